@@ -1,0 +1,7 @@
+Option Strict Off
+
+Imports System.Xml.Serialization
+
+Namespace NonprofitCentralServiceProxy
+
+End Namespace

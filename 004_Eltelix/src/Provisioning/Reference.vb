@@ -1,0 +1,80 @@
+Option Strict Off
+Option Explicit On
+
+Imports System
+Imports System.ComponentModel
+Imports System.Web.Services
+Imports System.Web.Services.Protocols
+Imports System.Xml.Serialization
+
+Namespace WebServices.WSE.RE.Provisioning
+    
+    '''<remarks/>
+    <System.SerializableAttribute(), _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1"),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://schemas.datacontract.org/2004/07/Eltelix.WebServices.CommonComponents")>  _
+    Public Enum Application
+        
+        '''<remarks/>
+        REMobile
+        
+        '''<remarks/>
+        RELO
+        
+        '''<remarks/>
+        REEvents
+        
+        '''<remarks/>
+        EECustom
+        
+        '''<remarks/>
+        EEMobile
+        
+        '''<remarks/>
+        RERP
+    End Enum
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1")>  _
+    Public Delegate Sub ValidateCustomerInformationCompletedEventHandler(ByVal sender As Object, ByVal e As ValidateCustomerInformationCompletedEventArgs)
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1")>  _
+    Public Delegate Sub ValidateVendorAccessCompletedEventHandler(ByVal sender As Object, ByVal e As ValidateVendorAccessCompletedEventArgs)
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1")>  _
+    Public Delegate Sub SetDataSourceCompletedEventHandler(ByVal sender As Object, ByVal e As SetDataSourceCompletedEventArgs)
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1")>  _
+    Public Delegate Sub SetVendorDataSourceCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1")>  _
+    Public Delegate Sub GetDataSourcesCompletedEventHandler(ByVal sender As Object, ByVal e As GetDataSourcesCompletedEventArgs)
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1")>  _
+    Public Delegate Sub RemoveDataSourceCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1")>  _
+    Public Delegate Sub GetVendorDataSourcesCompletedEventHandler(ByVal sender As Object, ByVal e As GetVendorDataSourcesCompletedEventArgs)
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1")>  _
+    Public Delegate Sub SetAdminSettingsCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1")>  _
+    Public Delegate Sub SetDatabaseNumberCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1")>  _
+    Public Delegate Sub GetEndpointCompletedEventHandler(ByVal sender As Object, ByVal e As GetEndpointCompletedEventArgs)
+
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("wsdl", "4.0.30319.1")>  _
+    Public Delegate Sub GetAdminSettingsCompletedEventHandler(ByVal sender As Object, ByVal e As GetAdminSettingsCompletedEventArgs)
+End Namespace

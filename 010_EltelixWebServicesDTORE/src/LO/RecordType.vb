@@ -1,0 +1,19 @@
+Option Strict On
+Option Explicit On
+
+Namespace LO
+
+	''' <summary>
+	''' No member is 0, so an unset field of this type holds a value that names no member.
+	''' </summary>
+	Public Enum RecordType
+
+		[Constituent] = 1
+		Gift = 2
+		RecurringGift = 3
+		TeamRaiserRegistration = 4
+		EventAttendee = 5
+
+	End Enum
+
+End Namespace

@@ -1,0 +1,66 @@
+using System.Web.Http.Routing;
+using System.Collections.Generic;
+using System.Linq;
+
+namespace Eltelix.WebServices.ServiceComponents.DTO
+{
+    /// <summary>
+    /// Extension class for creating hypermedias
+    /// </summary>
+    public static class WapiItemExtensions
+    {
+        /// <summary>
+        /// Extension method for creating hypermedias in DTO's. This method must first ensure that
+        /// the DTO is castable to IWapiCollection.
+        /// </summary>
+        /// <typeparam name="T">IWapiItem collection type</typeparam>
+        public static void CreateHypermedias<T>(this IWapiItem dto, UrlHelper urlHelper, IWapiItem topObject)
+            where T : IWapiItem
+        {
+            // A null topObject makes this item the top of the hierarchy, so every child's links
+            // are built against it.
+            if (topObject == null) topObject = dto;
+
+            // Items that are not collections of T get no links here; the call is a no-op for them.
+            if (dto as IWapiCollection<T> != null)
+            {
+                foreach (T item in (dto as IWapiCollection<T>).Items)
+                {
+                    item.CreateHypermedia(urlHelper, ref topObject);
+                }
+            }
+
+            return;
+        }
+
+        public static void AddHyperlink(this IWapiItem dto, string rel, string href)
+        {
+            if (dto.Links == null) dto.Links = new List<WapiLink>();
+
+            // At most one link per rel is kept; a second call with the same rel is ignored, even
+            // if the href differs.
+            if (dto.Links.Count(l => l.Rel == rel) == 0)
+            {
+                dto.Links.Add(new WapiLink { Href = href, Rel = rel });
+            }
+
+        }
+
+        /// <summary>
+        /// A null list is allowed and simply produces no links.
+        /// </summary>
+        public static void CreateHypermediasChildList<T>(UrlHelper urlHelper, List<T> childList, IWapiItem topObject)
+            where T : IWapiItem
+        {
+            if (childList == null)
+            {
+                return;
+            }
+
+            foreach (T item in childList)
+            {
+                item.CreateHypermedia(urlHelper, ref topObject);
+            }
+        }
+   }
+}
