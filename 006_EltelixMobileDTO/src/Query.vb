@@ -71,4 +71,10 @@ Public NotInheritable Class Query
 		End Set
 	End Property
 
+	' Filled by the web-services query search (001); left out of the output when Nothing.
+	<DataMemberAttribute(EmitDefaultValue := False, Name := "type")> Public Property Type As String
+	<DataMemberAttribute(EmitDefaultValue := False, Name := "queryFormat")> Public Property QueryFormat As String
+	<DataMemberAttribute(EmitDefaultValue := False, Name := "createdBy")> Public Property CreatedBy As String
+	<DataMemberAttribute(EmitDefaultValue := False, Name := "createdOn")> Public Property CreatedOn As String
+
 End Class

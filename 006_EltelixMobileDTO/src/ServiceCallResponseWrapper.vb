@@ -67,6 +67,7 @@ Public NotInheritable Class TableEntryWrapper
 End Class
 
 
+#If Not WEBSERVICES_DTO Then ' 012 builds this file without the wrappers whose payloads live in 010
 ''' <summary>
 ''' EmitDefaultValue False drops the field only when the list is Nothing. An empty list is still
 ''' written, so clients still see the field when no constituents are found.
@@ -87,6 +88,7 @@ Public NotInheritable Class ConstituentListWrapper
     Public Property Constituents() As List(Of Constituent) = New List(Of Constituent)
 
 End Class
+#End If
 
 <DataContract()>
 Public NotInheritable Class ConstituentAttributeListWrapper
@@ -139,6 +141,7 @@ Public NotInheritable Class ConstituentEmailAddressListWrapper
 
 End Class
 
+#If Not WEBSERVICES_DTO Then
 <DataContract()>
 Public NotInheritable Class NoteListWrapper
     Inherits ServiceCallResponseWrapper
@@ -331,12 +334,14 @@ Public NotInheritable Class MobileQueryListWrapper
     Public Property Queries As List(Of Query) = New List(Of Query)
 
 End Class
+#End If
 
 #End Region  'List Wrappers
 
 #Region "Other Wrappers"
 
 
+#If Not WEBSERVICES_DTO Then
 <DataContract()>
 Public NotInheritable Class UserWrapper
     Inherits ServiceCallResponseWrapper
@@ -363,5 +368,6 @@ Public NotInheritable Class UserWrapper
 #End Region  'Properties
 
 End Class
+#End If
 
 #End Region  'Other Wrappers

@@ -8,5 +8,7 @@ Imports System.Runtime.Serialization
     ''' <summary>
     ''' A count of 0 is still sent, so a missing field means Nothing rather than zero.
     ''' </summary>
+    ' Set by the web-services user lists (001); left out when 0.
+    <DataMember(Name:="userId", EmitDefaultValue:=False)> Public Property UserID As Integer
     <DataMember(Name:="alertCount", EmitDefaultValue:=False)> Public Property AlertCount As Integer?
 End Class

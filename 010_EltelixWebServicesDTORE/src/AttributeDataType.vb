@@ -15,5 +15,7 @@ Public Enum AttributeDataType
 	Currency = 4
 	Constituent = 7
 	FuzzyDate = 8
+	' 001 tests for this name beside Date; no other value is known for it.
+	DateTime = [Date]
 
 End Enum

@@ -84,7 +84,7 @@ End Class
 ''' </summary>
 <DataContract([Namespace]:="http://eltelix.com/")> _
 Public NotInheritable Class ConstituentRelationshipListWrapper
-    Inherits Eltelix.WebServices.DTO.RE.ServiceCallResponseWrapper
+    Inherits Eltelix.WebServices.DTO.ServiceCallResponseWrapper
     Private _Relationships As List(Of ConstituentRelationship)
 
     ''' <summary>
@@ -143,7 +143,7 @@ End Class
 
 <DataContract([Namespace]:="http://eltelix.com/")> _
 Public NotInheritable Class DefaultSetWrapper
-    Inherits Eltelix.WebServices.DTO.RE.ServiceCallResponseWrapper
+    Inherits Eltelix.WebServices.DTO.ServiceCallResponseWrapper
 
     ''' <summary>
     ''' Unlike the members of DefaultSet, Sets is written even when Nothing, as a nil element.

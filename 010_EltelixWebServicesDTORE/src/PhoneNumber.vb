@@ -26,7 +26,7 @@ End Class
 
 <DataContract([Namespace]:="http://eltelix.com/")> _
 Public NotInheritable Class ConstituentPhoneNumberListWrapper
-    Inherits Eltelix.WebServices.DTO.RE.ServiceCallResponseWrapper
+    Inherits Eltelix.WebServices.DTO.ServiceCallResponseWrapper
 
     Private _PhoneNumbers As List(Of ConstituentPhoneNumber)
 

@@ -16,10 +16,11 @@ Namespace Logging
 		Private Sub New()
 		End Sub
 
-		Public Shared Sub AddEntry(message As String, level As LogLevel)
+		Public Shared Sub AddEntry(message As String, Optional level As LogLevel = LogLevel.Core)
 			' A message passes when its level value is at or below the LogLevel threshold.
 			If level <= LogLevel Then
-				If Environment.UserInteractive Then
+				' Mono always reports UserInteractive as False, so a console start logs to the console there too.
+				If Environment.UserInteractive OrElse Type.GetType("Mono.Runtime") IsNot Nothing Then
 					Console.WriteLine(message)
 				Else
 					' Only Warning maps to Warning; every other level is written as Information.
@@ -33,6 +34,10 @@ Namespace Logging
 			' The database number doubles as the event id. The description and stack trace go in
 			' the extra message, set apart by blank lines.
 			AddException(ex, vbCrLf & vbCrLf & ServiceHelper.REDatabaseDescription(dbNumber) & vbCrLf & vbCrLf & ex.StackTrace, dbNumber, eventType)
+		End Sub
+
+		Public Shared Sub AddException(ex As Exception, extraMessage As String, level As LogLevel, eventType As TraceEventType)
+			If level <= LogLevel Then AddException(ex, extraMessage, 0, eventType)
 		End Sub
 
 		Public Shared Sub AddException(ex As Exception, Optional extraMessage As String = "", Optional eventId As Integer = 0, Optional eventType As TraceEventType = TraceEventType.Error)

@@ -24,6 +24,12 @@ Namespace Logging
         ''' When more information is needed to facilitate the debugging process
         ''' </summary>
         Debug = 3
+
+        ' Spellings the callers use, each an alias of one level above.
+        [Error] = Core
+        Errors = Core
+        Info = Core
+        All = Debug
     End Enum
 End Namespace
 

@@ -210,7 +210,7 @@ Namespace Events
     ''' </remarks>
     <DataContract([Namespace]:="http://eltelix.com/")> _
     Public NotInheritable Class EventDetailsWrapper
-        Inherits Eltelix.WebServices.DTO.RE.ServiceCallResponseWrapper
+        Inherits Eltelix.WebServices.DTO.ServiceCallResponseWrapper
 
         ''' <summary>
         ''' Details has no EmitDefaultValue setting, so a Nothing list is written as nil rather than
@@ -246,7 +246,7 @@ Namespace Events
     ''' </remarks>
     <DataContract([Namespace]:="http://eltelix.com/")> _
     Public NotInheritable Class EventListWrapper
-        Inherits Eltelix.WebServices.DTO.RE.ServiceCallResponseWrapper
+        Inherits Eltelix.WebServices.DTO.ServiceCallResponseWrapper
 
         ''' <summary>
         ''' The element type is Event. Putting EventDetails objects in this list requires
@@ -276,7 +276,7 @@ Namespace Events
 
     <DataContract([Namespace]:="http://eltelix.com/")> _
     Public NotInheritable Class EventSettingsWrapper
-        Inherits Eltelix.WebServices.DTO.RE.ServiceCallResponseWrapper
+        Inherits Eltelix.WebServices.DTO.ServiceCallResponseWrapper
 
         ''' <summary>
         ''' Settings has no EmitDefaultValue setting, so Nothing is written as a nil element.
@@ -585,7 +585,7 @@ Namespace Events
 
     <DataContract([Namespace]:="http://eltelix.com/")> _
     Public NotInheritable Class EventPriceQuantityOptionWrapper
-        Inherits Eltelix.WebServices.DTO.RE.ServiceCallResponseWrapper
+        Inherits Eltelix.WebServices.DTO.ServiceCallResponseWrapper
 
         ''' <summary>
         ''' Quantity starts at 0; no list needs creating here.

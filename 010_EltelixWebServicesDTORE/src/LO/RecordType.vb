@@ -14,6 +14,13 @@ Namespace LO
 		TeamRaiserRegistration = 4
 		EventAttendee = 5
 
+		' Names the LO facade (001) uses for the same record types.
+		Constituents = [Constituent]
+		Payments = Gift
+		PaymentPlans = RecurringGift
+		TeamRaiser = TeamRaiserRegistration
+		CorporateEventAttendee = EventAttendee
+
 	End Enum
 
 End Namespace

@@ -79,6 +79,16 @@ namespace Eltelix.Mobile.Common.Caching {
 			}
 		}
 
+		//Replaces any entry; expires by limit or slidingly, under the caller's policy (its callbacks kept).
+		public static void Set(string key, object value, int seconds, bool useSlidingExpiration, CacheItemPolicy policy) {
+			if (useSlidingExpiration) {
+				policy.SlidingExpiration = new TimeSpan(0, 0, seconds);
+			} else {
+				policy.AbsoluteExpiration = DateTime.Now.AddSeconds(seconds);
+			}
+			_cache.Set(key, new CacheItem(value), policy);
+		}
+
 		public static T Remove<T>(string key) {
 			CacheItem cacheItem = (CacheItem)_cache.Remove(key);
 			if (cacheItem != null) {

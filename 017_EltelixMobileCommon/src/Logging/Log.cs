@@ -26,12 +26,17 @@ namespace Eltelix.Mobile.Common.Logging {
 		private Log() {
 		}
 
+		public static void AddEntry(string message) {
+			AddEntry(message, LogLevel.Info);
+		}
+
 		//Adds an entry to the log. Log should not have an invasive affect.
 		public static void AddEntry(string message, LogLevel level) {
 			// Lower enum values rank as more severe; the default Warning admits Warning and
 			// anything below it.
 			if (level <= LogLevel) {
-				if (Environment.UserInteractive) {
+				// Mono always reports UserInteractive as false, so a console start logs to the console there too.
+				if (Environment.UserInteractive || Type.GetType("Mono.Runtime") != null) {
 					Console.WriteLine(message);
 				} else {
 					// Every level other than Warning, including errors, is written as Information.
