@@ -130,7 +130,7 @@ Public MustInherit Class SPResultSetDataRow
 #End Region
 #End Region
 
-	Private Overloads Property Value(ByVal index As Int32) As Object Implements IResultSetDataRow.Item
+	Private Overloads Property Value(ByVal index As Int32) As Object Implements IResultSetDataRow.ColumnValue
 		Get
 			Return moData(index)
 		End Get
@@ -148,7 +148,7 @@ Public MustInherit Class SPResultSetDataRow
 	End Property
 
 	Private Overloads ReadOnly Property Value(ByVal index As Int32, ByVal valueIfNull As Object) As Object _
-	 Implements IResultSetDataRow.Item
+	 Implements IResultSetDataRow.ColumnValue
 		Get
 			Return GetValueIfNull(index, valueIfNull)
 		End Get

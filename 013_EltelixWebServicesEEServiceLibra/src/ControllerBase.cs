@@ -6,7 +6,7 @@ using System.Net.Http;
 using System.Threading;
 using System.Web;
 using System.Web.Http;
-using Eltelix.WebServices.Common.Caching;
+using Eltelix.Mobile.Common.Caching;
 using Eltelix.WebServices.EE.Adapter;
 using Eltelix.WebServices.EE.Adapter.Custom;
 using Eltelix.WebServices.EE.Adapter.TokenAuth;

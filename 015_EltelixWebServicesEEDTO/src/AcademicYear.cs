@@ -72,7 +72,7 @@ namespace Eltelix.WebServices.EE.DTO
             this.CreateHypermedias(urlHelper, topObject);
             // The academicYearID route value must match the parameter name in the
             // GetClassTermsByYear route, or the route will not match.
-            this.AddHyperlink("classes", urlHelper.Link("GetClassTermsByYear", new { academicYearID = this.EA7AcademicYearID }));
+            this.AddHyperlink("classes", urlHelper.Link("GetClassTermsByYear", new { ea7_academic_year_id = this.EA7AcademicYearID }));
             // A null Sessions list is passed through unchanged; how it is handled is left to the
             // helper.
             WapiItemExtensions.CreateHypermediasChildList<Session>(urlHelper, this.Sessions, topObject);

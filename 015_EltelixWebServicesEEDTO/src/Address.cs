@@ -133,10 +133,10 @@ namespace Eltelix.WebServices.EE.DTO
         public void CreateHypermedia(UrlHelper urlHelper, ref IWapiItem topObject)
         {
             // address types
-            topObject.AddHyperlink("address_types", urlHelper.Link(Constants.ROUTE_NAMES.GET_TABLE_ENTRIES_BY_NAME, new { name = "address type" }));
+            topObject.AddHyperlink("address_types", urlHelper.Link(Constants.ROUTE_NAMES.GET_TABLE_ENTRIES_BY_NAME, new { table_name = "address type" }));
 
             // states
-            topObject.AddHyperlink("states", urlHelper.Link(Constants.ROUTE_NAMES.GET_TABLE_ENTRIES_BY_NAME, new { name = "state" }));
+            topObject.AddHyperlink("states", urlHelper.Link(Constants.ROUTE_NAMES.GET_TABLE_ENTRIES_BY_NAME, new { table_name = "state" }));
         }
     }
 }

@@ -56,7 +56,7 @@ namespace Eltelix.WebServices.EE.DTO
 			((IWapiItem)this).AddHyperlink(
 				"code_type",
 				urlHelper.Link("GetStaticTableEntries",
-					new { id = 422 }));
+					new { table_number = 422 }));
 			#endregion Code Link
 		}
 	}

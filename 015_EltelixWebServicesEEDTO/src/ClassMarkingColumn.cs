@@ -31,7 +31,7 @@ namespace Eltelix.WebServices.EE.DTO
 			// Collection links come first, then the link to static table 425, filed under
 			// "values_allowed".
 			this.CreateHypermedias(urlHelper, topObject);
-			this.AddHyperlink("values_allowed", urlHelper.Link("GetStaticTableEntries", new { tableNumber = 425 }));
+			this.AddHyperlink("values_allowed", urlHelper.Link("GetStaticTableEntries", new { table_number = 425 }));
 		}
 
 	}

@@ -34,7 +34,7 @@ namespace Eltelix.WebServices.EE.DTO
             this.CreateHypermedias(urlHelper, topObject);
             // When ID is null, the "entries" link gets no route value for id, and the link that
             // results depends on the GetTableEntries route.
-            this.AddHyperlink("entries", urlHelper.Link("GetTableEntries", new { id = this.ID }));
+            this.AddHyperlink("entries", urlHelper.Link("GetTableEntries", new { table_number = this.ID }));
         }
 
     }

@@ -46,7 +46,7 @@ namespace Eltelix.WebServices.EE.DTO
         /// </summary>
         public void CreateHypermedia(UrlHelper urlHelper, ref IWapiItem topObject)
         {
-            topObject.AddHyperlink("contact_types", urlHelper.Link("GetTableEntriesByName", new {name = "phone type"}));
+            topObject.AddHyperlink("contact_types", urlHelper.Link("GetTableEntriesByName", new {table_name = "phone type"}));
         }
     }
 }

@@ -6,10 +6,7 @@ using System.Runtime.Serialization.Json;
 using System.Web.Http;
 using System.Web.Http.Routing;
 using Eltelix.WebServices.ServiceComponents.DTO;
-using Eltelix.WebServices.ServiceComponents.Serialization;
-using Eltelix.WebServices.ServiceComponents.Helper;
 
-using Eltelix.WebServices.ServiceComponents.WapiSwagger;
 
 using Newtonsoft.Json;
 using Newtonsoft.Json.Converters;

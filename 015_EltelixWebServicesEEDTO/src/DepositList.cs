@@ -44,19 +44,19 @@ namespace Eltelix.WebServices.EE.DTO
             this.CreateHypermedias<Deposit>(urlHelper, topObject);
 
             // deposit_status
-            this.AddHyperlink("deposit_status", urlHelper.Link(Constants.ROUTE_NAMES.GET_STATIC_TABLE_ENTRIES, new { id = 287 }));
+            this.AddHyperlink("deposit_status", urlHelper.Link(Constants.ROUTE_NAMES.GET_STATIC_TABLE_ENTRIES, new { table_number = 287 }));
 
             // payment_method
-            this.AddHyperlink("payment_method", urlHelper.Link(Constants.ROUTE_NAMES.GET_STATIC_TABLE_ENTRIES, new { id = 291 }));
+            this.AddHyperlink("payment_method", urlHelper.Link(Constants.ROUTE_NAMES.GET_STATIC_TABLE_ENTRIES, new { table_number = 291 }));
 
             // payment_source
-            this.AddHyperlink("payment_source", urlHelper.Link(Constants.ROUTE_NAMES.GET_TABLE_ENTRIES_BY_NAME, new { name = "payment source" }));
+            this.AddHyperlink("payment_source", urlHelper.Link(Constants.ROUTE_NAMES.GET_TABLE_ENTRIES_BY_NAME, new { table_name = "payment source" }));
 
             // post_status
-            this.AddHyperlink("post_status", urlHelper.Link(Constants.ROUTE_NAMES.GET_STATIC_TABLE_ENTRIES, new { id = 2 }));
+            this.AddHyperlink("post_status", urlHelper.Link(Constants.ROUTE_NAMES.GET_STATIC_TABLE_ENTRIES, new { table_number = 2 }));
 
             // system_of_origin
-            this.AddHyperlink("system_of_origin", urlHelper.Link(Constants.ROUTE_NAMES.GET_STATIC_TABLE_ENTRIES, new { id = 99 }));
+            this.AddHyperlink("system_of_origin", urlHelper.Link(Constants.ROUTE_NAMES.GET_STATIC_TABLE_ENTRIES, new { table_number = 99 }));
         }
     }
 }

@@ -57,7 +57,7 @@ namespace Eltelix.WebServices.EE.DTO
             this.CreateHypermedias(urlHelper, topObject);
 
             //add link to static table.
-            this.AddHyperlink("grade_post_status", urlHelper.Link("GetStaticTableEntries", new { id = 443 }));
+            this.AddHyperlink("grade_post_status", urlHelper.Link("GetStaticTableEntries", new { table_number = 443 }));
         }
     }
 }

@@ -39,7 +39,7 @@ namespace Eltelix.WebServices.EE.DTO
 			// Collection links come first, then the link to static table 445, filed under
 			// "grade_type".
 			this.CreateHypermedias(urlHelper, topObject);
-			this.AddHyperlink("grade_type", urlHelper.Link("GetStaticTableEntries", new { tableNumber = 445 }));
+			this.AddHyperlink("grade_type", urlHelper.Link("GetStaticTableEntries", new { table_number = 445 }));
 		}
 	}
 

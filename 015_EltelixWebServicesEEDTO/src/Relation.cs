@@ -73,7 +73,7 @@ namespace Eltelix.WebServices.EE.DTO
 	/// </summary>
 	public void CreateHypermedia(UrlHelper urlHelper, ref IWapiItem topObject)
 	{
-        topObject.AddHyperlink("relationship_types", urlHelper.Link("GetTableEntriesByName", new { tableName = "relationship" }));
+        topObject.AddHyperlink("relationship_types", urlHelper.Link("GetTableEntriesByName", new { table_name = "relationship" }));
 	}
   }
 }

@@ -58,7 +58,7 @@ namespace Eltelix.WebServices.EE.DTO
             this.CreateHypermedias(urlHelper, topObject);
             // A null session id is passed as the route value; whether the link still resolves
             // depends on the GetClassTermsBySession route.
-            this.AddHyperlink("classes", urlHelper.Link("GetClassTermsBySession", new { sessionID = this.EA7SessionID }));
+            this.AddHyperlink("classes", urlHelper.Link("GetClassTermsBySession", new { ea7_session_id = this.EA7SessionID }));
             // Terms are linked against the same top object as the session, so the whole tree
             // shares one root.
             WapiItemExtensions.CreateHypermediasChildList<Term>(urlHelper, this.Terms, topObject);

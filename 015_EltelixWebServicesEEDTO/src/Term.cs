@@ -41,7 +41,7 @@ namespace Eltelix.WebServices.EE.DTO
         {
             this.CreateHypermedias(urlHelper, topObject);
             // termID must match the parameter name in the GetClassTermsByTerm route.
-            this.AddHyperlink("classes", urlHelper.Link("GetClassTermsByTerm", new { termID = this.EA7TermID }));
+            this.AddHyperlink("classes", urlHelper.Link("GetClassTermsByTerm", new { ea7_term_id = this.EA7TermID }));
         }
     }
 }

@@ -16,7 +16,9 @@ namespace Eltelix.WebServices.CommonComponents
         REEvents = 3,
         EECustom = 4,
         EEMobile = 5,
-        RERP = 6
+        RERP = 6,
+        Custom = EECustom,
+        EducationEdge = EECustom
     }
 
     /// <summary>
@@ -27,6 +29,10 @@ namespace Eltelix.WebServices.CommonComponents
         Unknown = 0,
         Dev,
         Test,
-        Prod
+        Prod,
+        Local = Unknown,
+        QA = Dev,
+        TestEnvironment = Test,
+        Production = Prod
     }
 }

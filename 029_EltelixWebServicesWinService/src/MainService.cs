@@ -106,18 +106,29 @@ namespace Eltelix.WebServices.WinService
             }
         }
 
+        /// <summary>
+        /// Console start: an interactive session, or the --console switch (Mono's
+        /// Environment.UserInteractive is always False).
+        /// </summary>
+        internal static bool Interactive
+        {
+            get { return Environment.UserInteractive || Environment.GetCommandLineArgs().Contains("--console"); }
+        }
+
         public static void Main()
         {
             MainService service = new MainService();
             // When run from a console the code skips the service control manager; pressing Enter
             // triggers the stop.
-            if(Environment.UserInteractive)
+            if(Interactive)
             {
                 Log.LogLevel = LogLevel.Debug;
                 service.OnStart(null);
+                Log.AddEntry(String.Format("Started {0} feature(s). Press Enter to stop.", service.hostServices.Count), LogLevel.Core);
 
                 Console.ReadLine();
                 service.OnStop();
+                Log.AddEntry("Stopped.", LogLevel.Core);
             }
             else
             {
@@ -181,7 +192,7 @@ namespace Eltelix.WebServices.WinService
             // holds stay isolated there.
             myFeature = (IServiceFeature)Activator.CreateInstance(featureType);
 
-            if (Environment.UserInteractive)
+            if (Interactive)
             {
                 Log.LogLevel = LogLevel.Debug;
             }

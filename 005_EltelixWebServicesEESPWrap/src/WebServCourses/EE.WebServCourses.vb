@@ -257,7 +257,7 @@ Namespace WebServCourses
         ''' Executes the dbo.WebServCourses() and returns a collection of classes 
         ''' that wrap the results returned by the Stored Procedure. 
         ''' </Summary> 
-        Public Function ExecuteSP(ByVal conn As Global.System.Data.SqlClient.SqlConnection, ByVal iea7AcademicYearID As Integer, ByVal iea7SessionID As Integer, ByVal dateChanged As Date, ByVal sattributeName As String, ByVal bonCampusOnly As Boolean, Optional ByRef iReturnValue As Integer = 0) As Global.Eltelix.WebServices.EE.SPWrap.SPResultCollection
+        Public Function ExecuteSP(ByVal conn As Global.System.Data.SqlClient.SqlConnection, ByVal iea7AcademicYearID As Integer, ByVal iea7SessionID As Integer, ByVal dateChanged As Date, ByVal sattributeName As String, ByVal bonCampusOnly As Boolean, Optional ByRef iReturnValue As Integer = 0) As Global.Eltelix.WebServices.EE.SPWrap.WebServCourses.SPResultCollection
             ' The connection must already be open, because ExecuteReader throws on a closed
             ' connection.
             Dim cmd As Global.System.Data.SqlClient.SqlCommand
@@ -268,7 +268,7 @@ Namespace WebServCourses
             rdr = cmd.ExecuteReader()
             ' The collection always receives seven sets, indexed 0 to 6 in this order. A set the
             ' procedure does not return becomes an empty array, never a missing slot.
-            Dim res As New Global.Eltelix.WebServices.EE.SPWrap.SPResultCollection()
+            Dim res As New Global.Eltelix.WebServices.EE.SPWrap.WebServCourses.SPResultCollection()
 
             Try
                 'Read all rows from the first result set and create an instance of ResultRow 
@@ -369,7 +369,7 @@ Namespace WebServCourses
         ''' Executes the dbo.WebServCourses() and returns a collection of classes 
         ''' that wrap the results returned by the Stored Procedure. 
         ''' </Summary> 
-        Public Function ExecuteSP(ByVal sConnString As String, ByVal iea7AcademicYearID As Integer, ByVal iea7SessionID As Integer, ByVal dateChanged As Date, ByVal sattributeName As String, ByVal bonCampusOnly As Boolean, Optional ByRef iReturnValue As Integer = 0) As Global.Eltelix.WebServices.EE.SPWrap.SPResultCollection
+        Public Function ExecuteSP(ByVal sConnString As String, ByVal iea7AcademicYearID As Integer, ByVal iea7SessionID As Integer, ByVal dateChanged As Date, ByVal sattributeName As String, ByVal bonCampusOnly As Boolean, Optional ByRef iReturnValue As Integer = 0) As Global.Eltelix.WebServices.EE.SPWrap.WebServCourses.SPResultCollection
             Dim conn As Global.System.Data.SqlClient.SqlConnection
             ' This overload owns the connection. It opens it here and closes it in Finally, even
             ' when execution throws.

@@ -1,8 +1,5 @@
 Imports System.Data
 Imports System.Data.SqlClient
-Imports System.Data.SqlClient.SqlParameter
-Imports System.Data.SqlClient.SqlParameterCollection
-Imports System.Data.SqlClient.SqlDataReader
 Imports System.Reflection
 
 Namespace WebServTranslationTables
@@ -56,7 +53,7 @@ Namespace WebServTranslationTables
         ''' The connection must already be open, and it is left open. Result set 0 becomes ResultRow
         ''' items and result set 1 becomes ResultRow1 items.
         ''' </summary>
-        Public Function ExecuteSP(conn As SqlConnection, iea7TranslationTableID As Integer, Optional ByRef iReturnValue As Integer = 0) As Eltelix.WebServices.EE.SPWrap.SPResultCollection
+        Public Function ExecuteSP(conn As SqlConnection, iea7TranslationTableID As Integer, Optional ByRef iReturnValue As Integer = 0) As Eltelix.WebServices.EE.SPWrap.WebServTranslationTables.SPResultCollection
             ' Create SQL DB Command to execute stored procedure
             Dim cmd As SqlCommand = CreateSQLCommand(conn, iea7TranslationTableID)
 
@@ -65,7 +62,7 @@ Namespace WebServTranslationTables
 
             ' Execute SP and process result sets
             reader = cmd.ExecuteReader()
-            Dim rsc As New Eltelix.WebServices.EE.SPWrap.SPResultCollection()
+            Dim rsc As New Eltelix.WebServices.EE.SPWrap.WebServTranslationTables.SPResultCollection()
             Try
                 ' Result Set SP Common Result Set 0
                 Dim rs_CommonResultSet0 As New System.Collections.Generic.List(Of Eltelix.WebServices.EE.SPWrap.WebServTranslationTables.ResultRow)
@@ -109,7 +106,7 @@ Namespace WebServTranslationTables
         ''' This overload owns the connection. It opens it and closes it in Finally, even when
         ''' execution throws.
         ''' </summary>
-        Public Function ExecuteSP(sConnString As String, iea7TranslationTableID As Integer, Optional ByRef iReturnValue As Integer = 0) As Eltelix.WebServices.EE.SPWrap.SPResultCollection
+        Public Function ExecuteSP(sConnString As String, iea7TranslationTableID As Integer, Optional ByRef iReturnValue As Integer = 0) As Eltelix.WebServices.EE.SPWrap.WebServTranslationTables.SPResultCollection
             Dim conn As New SqlConnection(sConnString)
             conn.Open()
             Try

@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Linq;
 using System.Xml.Serialization;
 
 namespace Eltelix.WebServices.CommonComponents.DTO
@@ -32,5 +33,39 @@ namespace Eltelix.WebServices.CommonComponents.DTO
         public string Extension { get; set; }
 
         public int Revision { get; set; }
+
+        public bool AppSettingsExist(Application app)
+        {
+            return Apps.Any(x => x.App == app);
+        }
+
+        public AppSettings GetAppSettings(Application app)
+        {
+            return Apps.FirstOrDefault(x => x.App == app);
+        }
+
+        /// <summary>
+        /// The data source the vendor was given for the application, or Guid.Empty.
+        /// </summary>
+        public Guid GetVendorDataSource(Application app, string vendorId)
+        {
+            var vendor = GetAppSettings(app)?.Vendors?.FirstOrDefault(v => string.Equals(v.VendorID, vendorId, StringComparison.OrdinalIgnoreCase));
+            return vendor == null ? Guid.Empty : vendor.DataSourceID;
+        }
+
+        /// <summary>
+        /// Adds (or replaces) the vendor in the application's list when it has access, else removes it.
+        /// </summary>
+        public void SetVendor(Application app, Vendor vendor, bool hasAccess)
+        {
+            var appSettings = GetAppSettings(app);
+            if (appSettings == null)
+                Apps.Add(appSettings = new AppSettings { App = app, Key = string.Empty });
+            if (appSettings.Vendors == null)
+                appSettings.Vendors = new List<Vendor>();
+            appSettings.Vendors.RemoveAll(v => string.Equals(v.VendorID, vendor.VendorID, StringComparison.OrdinalIgnoreCase));
+            if (hasAccess)
+                appSettings.Vendors.Add(vendor);
+        }
     }
 }

@@ -30,6 +30,11 @@ namespace Eltelix.WebServices.CommonComponents.Logging
 
         #region Methods
 
+        public static void AddEntry(string message)
+        {
+            AddEntry(message, LogLevel.Info);
+        }
+
         public static void AddEntry(string message, LogLevel level)
         {
             // Lower enum values are more important, so an entry is written when its level is at or
@@ -38,7 +43,7 @@ namespace Eltelix.WebServices.CommonComponents.Logging
             {
                 // Output goes to the console only in an interactive session; otherwise the entry
                 // is dropped.
-                if (System.Environment.UserInteractive)
+                if (System.Environment.UserInteractive || Type.GetType("Mono.Runtime") != null)
                     Console.WriteLine(message); //for Interactive Windows Services
             }
         }

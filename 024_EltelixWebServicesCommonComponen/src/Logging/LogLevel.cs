@@ -8,6 +8,11 @@ namespace Eltelix.WebServices.CommonComponents.Logging
         Core = 0,
         Warning,
         Verbose,
-        Debug
+        Debug,
+        // Spellings other parts use, each an alias of one level above.
+        Error = Core,
+        Warn = Warning,
+        Info = Verbose,
+        Information = Verbose
     }
 }

@@ -25,7 +25,7 @@ namespace Eltelix.WebServices.ServiceComponents.DTO
     }
 
 
-    public interface IWapiCollection<T> where T : IWapiItem
+    public interface IWapiCollection<T> : IWapiItem where T : IWapiItem
     {
         IList<T> Items { get; set; }
     }

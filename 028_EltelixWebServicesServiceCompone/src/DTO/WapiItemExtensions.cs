@@ -33,6 +33,27 @@ namespace Eltelix.WebServices.ServiceComponents.DTO
             return;
         }
 
+        /// <summary>
+        /// Creates the hypermedias of a DTO's items when the DTO is an IWapiCollection of any item
+        /// type; for other DTOs it does nothing.
+        /// </summary>
+        public static void CreateHypermedias(this IWapiItem dto, UrlHelper urlHelper, IWapiItem topObject)
+        {
+            if (topObject == null) topObject = dto;
+
+            var collectionType = dto.GetType().GetInterfaces()
+                .FirstOrDefault(i => i.IsGenericType && i.GetGenericTypeDefinition() == typeof(IWapiCollection<>));
+            if (collectionType == null) return;
+
+            var items = collectionType.GetProperty("Items").GetValue(dto) as System.Collections.IEnumerable;
+            if (items == null) return;
+
+            foreach (IWapiItem item in items)
+            {
+                item.CreateHypermedia(urlHelper, ref topObject);
+            }
+        }
+
         public static void AddHyperlink(this IWapiItem dto, string rel, string href)
         {
             if (dto.Links == null) dto.Links = new List<WapiLink>();
@@ -49,7 +70,7 @@ namespace Eltelix.WebServices.ServiceComponents.DTO
         /// <summary>
         /// A null list is allowed and simply produces no links.
         /// </summary>
-        public static void CreateHypermediasChildList<T>(UrlHelper urlHelper, List<T> childList, IWapiItem topObject)
+        public static void CreateHypermediasChildList<T>(this UrlHelper urlHelper, IEnumerable<T> childList, IWapiItem topObject)
             where T : IWapiItem
         {
             if (childList == null)

@@ -57,6 +57,7 @@ namespace Eltelix.WebServices.ServiceComponents.Exceptions
         /// </summary>
         public bool IsSupervisor { get; set; }
         public bool IsAccountLockedOut { get; set; }
+        public bool ErrorCheckingActiveDirectory { get; set; }
 
         public InvalidCredentialsException() : base(DefaultMessage) { }
         public InvalidCredentialsException(string message) : base(message) { }
@@ -112,6 +113,7 @@ namespace Eltelix.WebServices.ServiceComponents.Exceptions
 
         public NoRightsException(RightsType type, string objectName) : base(GetMessage(type, objectName)) { _type = type; _objectName = objectName; }
         public NoRightsException(RightsType type, string objectName, Exception inner) : base(GetMessage(type, objectName), inner) { _type = type; _objectName = objectName; }
+        public NoRightsException(RightsType type, string objectName, string message) : base(message) { _type = type; _objectName = objectName; }
 
         private static string GetMessage(RightsType type, string objectName)
         {

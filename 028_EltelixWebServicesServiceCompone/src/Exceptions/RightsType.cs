@@ -8,6 +8,12 @@ namespace Eltelix.WebServices.ServiceComponents.Exceptions
         View = 0,
         Add,
         Edit,
-        Delete
+        Delete,
+        // Rights 001 checks as well.
+        Update,
+        Allocate,
+        AddRights,
+        EditRights,
+        eAddConstituent
     }
 }

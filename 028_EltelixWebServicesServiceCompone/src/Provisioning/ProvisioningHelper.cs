@@ -1,5 +1,4 @@
 using System;
-using Bb;
 using Eltelix.WebServices.CommonComponents.Utility;
 
 namespace Eltelix.WebServices.ServiceComponents.Provisioning

@@ -44,7 +44,7 @@ namespace Eltelix.WebServices.EE.Adapter
         /// </summary>
         internal static int ReleaseComObject(object obj)
         {
-            if (obj != null)
+            if (obj != null && Marshal.IsComObject(obj))
             {
                 return Marshal.ReleaseComObject(obj);
             }

@@ -11,16 +11,15 @@ using System.Threading;
 using System.Web.Http;
 using System.Web.Http.Tracing;
 using Eltelix.PIA.FE7.AFNInterfaces;
-using Eltelix.PIA.FE7.AFNInterfaces.Extensions;
+using IBBSessionContext = Eltelix.PIA.FE7.AFNInterfaces.IBBSessionContext;
 using Eltelix.PIA.FE7.AFNLibA;
 using Eltelix.PIA.FE7.AFNLibB;
-using Eltelix.PIA.FE7.AFNLibB.Security;
+using Application = Eltelix.WebServices.CommonComponents.Application;
 using Eltelix.PIA.FE7.AFNSuperData;
 using Eltelix.PIA.FE7.BBAFNAPI7;
 using Eltelix.WebServices.Common;
-using Eltelix.WebServices.Common.Caching;
-using Eltelix.WebServices.Common.Security;
-using Eltelix.WebServices.Common.Util;
+using Eltelix.Mobile.Common.Caching;
+using Eltelix.WebServices.Common.Utility;
 using Eltelix.WebServices.CommonComponents;
 using Eltelix.WebServices.CommonComponents.Logging;
 using Eltelix.WebServices.EE.DTO;
@@ -29,7 +28,6 @@ using Eltelix.WebServices.ServiceComponents.Exceptions;
 using Eltelix.WebServices.ServiceComponents.I;
 using Eltelix.WebServices.ServiceComponents.Provisioning;
 using Microsoft.Win32;
-using Security = Eltelix.WebServices.Common.Security;
 using TraceLevel = System.Web.Http.Tracing.TraceLevel;
 
 namespace Eltelix.WebServices.EE.Adapter
@@ -342,7 +340,7 @@ namespace Eltelix.WebServices.EE.Adapter
             {
                 if (string.IsNullOrWhiteSpace(_sdlickey2))
                 {
-                    _sdlickey2 = "<app-role-password>";
+                    _sdlickey2 = System.Configuration.ConfigurationManager.AppSettings["EEWebServiceRolePassword"] ?? "<app-role-password>";
                 }
 
                 return _sdlickey2;
@@ -834,7 +832,7 @@ namespace Eltelix.WebServices.EE.Adapter
                 }
                 catch (Exception ex)
                 {
-                    this.AddLogEntry($"Error setting approle{Environment.NewLine}{ex.StackTrace}", TraceLevel.Error);
+                    this.AddLogEntry($"Error setting approle{System.Environment.NewLine}{ex.StackTrace}", TraceLevel.Error);
                 }
 
                 superData.ExecuteSQLStatement("execute dbo.CreateGlobals");
@@ -915,7 +913,7 @@ namespace Eltelix.WebServices.EE.Adapter
                     }
                     catch (Exception ex)
                     {
-                        AddLogEntry($"Unable to CloseDown SessionContext{Environment.NewLine}{ex.StackTrace}", TraceLevel.Error);
+                        AddLogEntry($"Unable to CloseDown SessionContext{System.Environment.NewLine}{ex.StackTrace}", TraceLevel.Error);
                     }
                 }
             }
@@ -972,7 +970,7 @@ namespace Eltelix.WebServices.EE.Adapter
                     {
                         cmd.CommandType = CommandType.Text;
                         cmd.CommandText = "delete dbo.LOCKCONNECTIONS where (MACHINENAME like @MACHINENAME + '%') and (DESCRIPTION = @DESCRIPTION)";
-                        cmd.Parameters.Add(new SqlParameter("@MACHINENAME", SqlDbType.VarChar) { Value = Environment.MachineName });
+                        cmd.Parameters.Add(new SqlParameter("@MACHINENAME", SqlDbType.VarChar) { Value = System.Environment.MachineName });
                         cmd.Parameters.Add(new SqlParameter("@DESCRIPTION", SqlDbType.VarChar) { Value = DefaultModuleDescription });
                         cmd.ExecuteNonQuery();
                     }
@@ -1012,7 +1010,7 @@ namespace Eltelix.WebServices.EE.Adapter
             internal static string GetMachineNameField(string deviceId)
             {
                 var sDeviceId = string.IsNullOrEmpty(deviceId) ? "WebServices" : deviceId;
-                return $"{Environment.MachineName}:{sDeviceId}";
+                return $"{System.Environment.MachineName}:{sDeviceId}";
             }
 
             internal static void RemoveLock(string dsn, int lockID, out bool usesWindowsAuthentication)

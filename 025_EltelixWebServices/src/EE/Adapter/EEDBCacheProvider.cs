@@ -1,5 +1,5 @@
 using Eltelix.WebServices.CommonComponents;
-using Eltelix.WebServices.Common.Util;
+using Eltelix.WebServices.Common.Utility;
 using Eltelix.WebServices.ServiceComponents.I;
 using System;
 using System.Data.SqlClient;

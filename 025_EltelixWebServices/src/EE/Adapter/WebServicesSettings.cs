@@ -41,7 +41,7 @@ namespace Eltelix.WebServices.EE.Adapter
 
                         // A missing row and a database null both come back as null here and lead
                         // to the exception, not to default settings.
-                        var x = Common.Utility.ConvertDatabaseValue<string>(cmd.ExecuteScalar());
+                        var x = Utility.ConvertDatabaseValue<string>(cmd.ExecuteScalar());
 
                         if (x != null)
                         {

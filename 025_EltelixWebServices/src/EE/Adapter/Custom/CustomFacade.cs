@@ -4,11 +4,9 @@ using System.Data;
 using System.Data.SqlClient;
 using Eltelix.WebServices.EE.Adapter.Requests;
 using DTO = Eltelix.WebServices.EE.DTO;
-using SPWrapTypes = Eltelix.WebServices.EE.SPWrap.Types;
 using PIATypes = Eltelix.PIA.FE7.BBAFNAPI7;
-using Eltelix.WebServices.EE.SPWrap.Types;
 using Eltelix.WebServices.ServiceComponents.DTO;
-using EEContext;
+using static Eltelix.WebServices.EE.Adapter.EEContext;
 
 namespace Eltelix.WebServices.EE.Adapter.Custom
 {
@@ -26,7 +24,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
         /// <param name="context">Caller context.</param>
 		/// <param name="reqParams">Request parameters</param>
         /// <returns>A list of attendance code information.</returns>
-        public static IList<DTO.AttendanceCode> GetAttendanceCodes(AccessToken token, CallerContext context, RequestParameters reqParams)
+        public static IList<DTO.AttendanceCode> GetAttendanceCodes(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams)
         {
             // Every facade method follows this pattern: one request object per call, built from a
             // new ContextCredentials. The result is computed before the using block disposes the
@@ -45,7 +43,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
         /// <param name="startDate">Start date of query.</param>
         /// <param name="endDate">End date of query.</param>
         /// <returns>List of attendance records by class, one per student that has the class on the schedule.</returns>
-        public static IList<DTO.AttendanceByClass> GetAttendanceByClass(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7ClassTermID, DateTime startDate, DateTime endDate)
+        public static IList<DTO.AttendanceByClass> GetAttendanceByClass(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7ClassTermID, DateTime startDate, DateTime endDate)
         {
             // The class, start and end date are passed through unchanged. This method checks
             // neither the order of the dates nor the ID.
@@ -61,7 +59,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
         /// <param name="attendance">List of attendance records to post.</param>
         /// <returns>List of the attendance records that were posted.</returns>
-        public static IList<DTO.AttendanceByClass> PostAttendanceByClass(AccessToken token, CallerContext context, RequestParameters reqParams, DTO.AttendanceByClassList attendance)
+        public static IList<DTO.AttendanceByClass> PostAttendanceByClass(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, DTO.AttendanceByClassList attendance)
         {
             // The posted list is handed over whole. What comes back is the request's list of
             // records it posted, which is not necessarily the full input.
@@ -79,7 +77,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
         /// <param name="startDate">Start date of query.</param>
         /// <param name="endDate">End date of query.</param>
         /// <returns>List of attendance records by day, one per student that has the class on the schedule.</returns>
-        public static IList<DTO.AttendanceByDay> GetAttendanceByDay(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7ClassTermID, DateTime startDate, DateTime endDate)
+        public static IList<DTO.AttendanceByDay> GetAttendanceByDay(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7ClassTermID, DateTime startDate, DateTime endDate)
         {
             // This takes the same arguments as GetAttendanceByClass, but it returns day-shaped
             // records from a different request method.
@@ -95,7 +93,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
         /// <param name="attendance">List of attendance records to post.</param>
         /// <returns>List of the attendance records that were posted.</returns>
-        public static IList<DTO.AttendanceByDay> PostAttendanceByDay(AccessToken token, CallerContext context, RequestParameters reqParams, DTO.AttendanceByDayList attendance)
+        public static IList<DTO.AttendanceByDay> PostAttendanceByDay(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, DTO.AttendanceByDayList attendance)
         {
             // The day records are posted in one call on a single request, so they share one set of
             // credentials.
@@ -114,7 +112,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
         /// <param name="tableNumber">The value of the code table (See sample app effwsconst.cs 
         /// for table numbers).</param>
         /// <returns>List of code table items.</returns>
-        public static IList<DTO.TableEntry> GetCodeTableEntries(AccessToken token, CallerContext context, RequestParameters reqParams, int tableNumber)
+        public static IList<DTO.TableEntry> GetCodeTableEntries(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int tableNumber)
         {
             // The request owns the lookup by table number; this facade only converts the number
             // and disposes the request.
@@ -129,7 +127,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
         /// <param name="tableName">Name of the table from which to return entries.</param>
         /// <returns>List of code table items.</returns>
-        public static IList<DTO.TableEntry> GetCodeTableEntriesByName(AccessToken token, CallerContext context, RequestParameters reqParams, string tableName)
+        public static IList<DTO.TableEntry> GetCodeTableEntriesByName(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, string tableName)
         {
             // The table name is passed as given; a null or unknown name is left for the request to
             // handle.
@@ -146,7 +144,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
         /// <param name="tableNumber">The value of the code table (See sample app effwsconst.cs 
         /// for table numbers).</param>
         /// <returns>List of code table items.</returns>
-        public static IList<DTO.TableEntry> GetStaticCodeTableEntries(AccessToken token, CallerContext context, RequestParameters reqParams, int tableNumber)
+        public static IList<DTO.TableEntry> GetStaticCodeTableEntries(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int tableNumber)
         {
             // Static tables use their own enum and their own request method, separate from the
             // configurable code tables.
@@ -160,7 +158,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
         /// <param name="context">Caller context.</param>
 		/// <param name="reqParams">Request parameters</param>
         /// <returns>List of code tables.</returns>
-        public static IList<DTO.CodeTable> GetCodeTables(AccessToken token, CallerContext context, RequestParameters reqParams)
+        public static IList<DTO.CodeTable> GetCodeTables(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams)
 		{
 			using ( CommonRequest request = new CommonRequest(new ContextCredentials(token, context, reqParams)) )
 				return request.GetCodeTables();
@@ -173,7 +171,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="tableEntry">The TableEntry with the name and description you want to add.</param>
 		/// <returns>Returns the created TableEntry which contains the new table entry id.</returns>
-		public static DTO.TableEntry AddCodeTableEntry(AccessToken token, CallerContext context, RequestParameters reqParams, DTO.TableEntry tableEntry)
+		public static DTO.TableEntry AddCodeTableEntry(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, DTO.TableEntry tableEntry)
 		{
 			// The caller gets the entry returned by the request, which carries the new ID, rather
 			// than the object it passed in.
@@ -187,7 +185,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="context">Caller context.</param>
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="tableEntryID">TableEntryID to delete.</param>
-		public static void DeleteCodeTableEntry(AccessToken token, CallerContext context, RequestParameters reqParams, int tableEntryID)
+		public static void DeleteCodeTableEntry(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int tableEntryID)
 		{
 			// Nothing is returned, so a delete is seen to fail only through an exception from the
 			// request.
@@ -202,7 +200,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="signOnSystem">SingOnSystem to filter on.</param>
 		/// <returns>List of single sign-on setting objects.</returns>
-		public static IList<DTO.SSOSetting> GetSSOSettings(AccessToken token, CallerContext context, RequestParameters reqParams, int signOnSystem)
+		public static IList<DTO.SSOSetting> GetSSOSettings(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int signOnSystem)
 		{
 			// The sign-on system number is passed as a plain int, with no enum cast.
 			using ( CommonRequest request = new CommonRequest(new ContextCredentials(token, context, reqParams)) )
@@ -216,7 +214,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ssoSettings">List of single sign-on setting objects to post.</param>
 		/// <returns>List of posted single sign-on setting objects.</returns>
-		public static IList<DTO.SSOSetting> PostSSOSettings(AccessToken token, CallerContext context, RequestParameters reqParams, DTO.SSOSettingList ssoSettings)
+		public static IList<DTO.SSOSetting> PostSSOSettings(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, DTO.SSOSettingList ssoSettings)
 		{
 			// The settings list is posted in a single request call.
 			using ( CommonRequest request = new CommonRequest(new ContextCredentials(token, context, reqParams)) )
@@ -229,7 +227,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="context">Caller context.</param>
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7SSOSettingID">ID of single sign-on setting to delete.</param>
-		public static void DeleteSSOSetting(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7SSOSettingID)
+		public static void DeleteSSOSetting(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7SSOSettingID)
 		{
 			using ( CommonRequest request = new CommonRequest(new ContextCredentials(token, context, reqParams)) )
 				request.DeleteSSOSetting(ea7SSOSettingID);
@@ -245,7 +243,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
         /// <param name="ea7AcademicYearID">AcademicYearID (EA7AcademicYearID) to filter the sessions by.</param>
         /// <returns>A list of MarkingColumns and sessions for the specified year.</returns>
-        public static IList<DTO.Session> GetMarkingColumnsByYear(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7AcademicYearID)
+        public static IList<DTO.Session> GetMarkingColumnsByYear(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7AcademicYearID)
         {
             // Sessions come back with their marking columns nested inside them for the given year.
             using ( ConfigurationRequest request = new ConfigurationRequest(new ContextCredentials(token, context, reqParams)) )
@@ -259,7 +257,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
         /// <param name="ea7SessionID">Session ID (EA7SessionID).</param>
         /// <returns>A list of MarkingColumns for the specified session (term).</returns>
-        public static IList<DTO.MarkingColumn> GetMarkingColumnsBySession(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7SessionID)
+        public static IList<DTO.MarkingColumn> GetMarkingColumnsBySession(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7SessionID)
         {
             // This returns only the flat list of columns for one session.
             using ( ConfigurationRequest request = new ConfigurationRequest(new ContextCredentials(token, context, reqParams)) )
@@ -276,7 +274,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7RecordID">Person to return.</param>
 		/// <returns>List of people.</returns>
-		public static IList<DTO.Person> GetPerson(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7RecordID)
+		public static IList<DTO.Person> GetPerson(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7RecordID)
 		{
 			// A single ID still yields a list, matching the return type.
 			using ( PersonRequest request = new PersonRequest(new ContextCredentials(token, context, reqParams)) )
@@ -290,7 +288,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7AcademicYearID">Id of an HR Academic Year.</param>
 		/// <returns>List of people grouped by student, staff, and family</returns>
-		public static IList<DTO.PeopleByType> GetPeopleByYear(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7AcademicYearID)
+		public static IList<DTO.PeopleByType> GetPeopleByYear(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7AcademicYearID)
 		{
 			// GetPeople takes year, session and term in that order. Only the year carries an ID
 			// here, and the other two are passed as zero.
@@ -305,7 +303,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7SessionID">Id of an HR session.</param>
 		/// <returns>List of people grouped by people by student, staff, and family</returns>
-		public static IList<DTO.PeopleByType> GetPeopleBySession(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7SessionID)
+		public static IList<DTO.PeopleByType> GetPeopleBySession(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7SessionID)
 		{
 			// Only the session position carries an ID; year and term are zero.
 			using ( PersonRequest request = new PersonRequest(new ContextCredentials(token, context, reqParams)) )
@@ -319,7 +317,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7TermID">Id of an HR term.</param>
 		/// <returns>List of people grouped by people by student, staff, and family</returns>
-		public static IList<DTO.PeopleByType> GetPeopleByTerm(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7TermID)
+		public static IList<DTO.PeopleByType> GetPeopleByTerm(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7TermID)
 		{
 			// Only the term position carries an ID; year and session are zero.
 			using ( PersonRequest request = new PersonRequest(new ContextCredentials(token, context, reqParams)) )
@@ -336,7 +334,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="year">Year by which to filter the academic year list; zero defaults to the current calendar year.</param>
 		/// <returns>List of academic years for the given calendar year.</returns>
-		public static IList<DTO.AcademicYear> GetAcademicYears(AccessToken token, CallerContext context, RequestParameters reqParams, int year)
+		public static IList<DTO.AcademicYear> GetAcademicYears(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int year)
 		{
 			// The year goes to the request as is. Per the parameter note, zero selects the current
 			// calendar year.
@@ -351,7 +349,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7AcademicYearID">Id of an academic year</param>
 		/// <returns>List of class terms for the year.</returns>
-		public static IList<DTO.ClassTerm> GetClassTermsByYear(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7AcademicYearID)
+		public static IList<DTO.ClassTerm> GetClassTermsByYear(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7AcademicYearID)
 		{
 			// GetClasses uses the same year, session and term order as GetPeople. Here only the
 			// year is set.
@@ -366,7 +364,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7SessionID">Id of an HR session</param>
 		/// <returns>List of class terms for the session.</returns>
-		public static IList<DTO.ClassTerm> GetClassTermsBySession(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7SessionID)
+		public static IList<DTO.ClassTerm> GetClassTermsBySession(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7SessionID)
 		{
 			// Only the session position is set.
 			using ( ScheduleRequest request = new ScheduleRequest(new ContextCredentials(token, context, reqParams)) )
@@ -380,7 +378,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7TermID">The Id of an HR Term</param>
 		/// <returns>List of class terms for the term.</returns>
-		public static IList<DTO.ClassTerm> GetClassTermsByTerm(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7TermID)
+		public static IList<DTO.ClassTerm> GetClassTermsByTerm(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7TermID)
 		{
 			// Only the term position is set.
 			using ( ScheduleRequest request = new ScheduleRequest(new ContextCredentials(token, context, reqParams)) )
@@ -394,7 +392,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7ClassTermID">ClassTermID (EA7ClassTermID) to return.</param>
 		/// <returns>List with a single ClassTerm or empty list if no ClassTerm is found.</returns>
-		public static IList<DTO.ClassTerm> GetClassTermByID(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7ClassTermID)
+		public static IList<DTO.ClassTerm> GetClassTermByID(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7ClassTermID)
 		{
 			// A single class comes back as a list, which is empty when no class term is found.
 			using ( ScheduleRequest request = new ScheduleRequest(new ContextCredentials(token, context, reqParams)) )
@@ -408,7 +406,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7ClassTermID">ClassTermID (EA7ClassTermID) to return.</param>
 		/// <returns>List of class terms with class roster changes.</returns>
-		public static IList<DTO.ClassTerm> GetRosterChanges(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7ClassTermID)
+		public static IList<DTO.ClassTerm> GetRosterChanges(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7ClassTermID)
 		{
 			// This overload takes a class term ID. It differs from the three-argument overload
 			// used by the scope-based methods below.
@@ -423,7 +421,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7AcademicYearID">Id of an academic year</param>
 		/// <returns>List of class terms with roster changes for the year.</returns>
-		public static IList<DTO.ClassTerm> GetRosterChangesByYear(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7AcademicYearID)
+		public static IList<DTO.ClassTerm> GetRosterChangesByYear(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7AcademicYearID)
 		{
 			// GetRosterChanges uses year, session and term order. Only the year is set here.
 			using ( ScheduleRequest request = new ScheduleRequest(new ContextCredentials(token, context, reqParams)) )
@@ -437,7 +435,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7SessionID">Id of an HR session</param>
 		/// <returns>List of class terms with roster changes for the session.</returns>
-		public static IList<DTO.ClassTerm> GetRosterChangesBySession(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7SessionID)
+		public static IList<DTO.ClassTerm> GetRosterChangesBySession(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7SessionID)
 		{
 			// Only the session position is set.
 			using ( ScheduleRequest request = new ScheduleRequest(new ContextCredentials(token, context, reqParams)) )
@@ -451,7 +449,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
 		/// <param name="ea7TermID">The Id of an HR Term</param>
 		/// <returns>List of class terms with roster changes for the term.</returns>
-		public static IList<DTO.ClassTerm> GetRosterChangesByTerm(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7TermID)
+		public static IList<DTO.ClassTerm> GetRosterChangesByTerm(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7TermID)
 		{
 			// Only the term position is set.
 			using ( ScheduleRequest request = new ScheduleRequest(new ContextCredentials(token, context, reqParams)) )
@@ -465,7 +463,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
         /// <param name="ea7AcademicYearID">AcademicYearID (EA7AcademicYearID) to return.</param>
         /// <returns>List of courses for the specified year.</returns>
-        public static IList<DTO.Course> GetCoursesByYear(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7AcademicYearID)
+        public static IList<DTO.Course> GetCoursesByYear(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7AcademicYearID)
         {
             // GetCourses takes year then session. Only the year is set here, and the session is
             // zero.
@@ -480,7 +478,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
         /// <param name="ea7SessionID">SessionID (EA7SessionID) to return.</param>
         /// <returns>List of courses for the specified session.</returns>
-        public static IList<DTO.Course> GetCoursesBySession(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7SessionID)
+        public static IList<DTO.Course> GetCoursesBySession(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7SessionID)
         {
             // Only the session position is set; the year is zero.
             using ( ScheduleRequest request = new ScheduleRequest(new ContextCredentials(token, context, reqParams)) )
@@ -494,7 +492,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
         /// <param name="ea7CourseID">CourseID (EA7CourseID) to return.</param>
         /// <returns>List with a single course or empty list if no course is found.</returns>
-        public static IList<DTO.Course> GetCourse(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7CourseID)
+        public static IList<DTO.Course> GetCourse(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7CourseID)
         {
             // A single course comes back as a list, which is empty when nothing is found.
             using ( ScheduleRequest request = new ScheduleRequest(new ContextCredentials(token, context, reqParams)) )
@@ -511,7 +509,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
         /// <param name="ea7ClassTermID">Class ID (EA7ClassTermID).</param>
         /// <returns>A list of marking column information</returns>
-        public static IList<DTO.ClassMarkingColumn> GetMarkingColumnsByClass(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7ClassTermID)
+        public static IList<DTO.ClassMarkingColumn> GetMarkingColumnsByClass(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7ClassTermID)
         {
             // Column scores come back together with the marking columns.
             using ( GradeRequest request = new GradeRequest(new ContextCredentials(token, context, reqParams)) )
@@ -526,7 +524,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
         /// <param name="ea7ClassTermID">Class ID (EA7ClassTermID).</param>
         /// <param name="ea7MarkingColumnID">Marking column ID (EA7MarkingColumnID) of grades to return.</param>
         /// <returns>A list of student grades.</returns>
-        public static IList<DTO.Grade> GetGradesByClassMC(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7ClassTermID, int ea7MarkingColumnID)
+        public static IList<DTO.Grade> GetGradesByClassMC(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7ClassTermID, int ea7MarkingColumnID)
         {
             // Both the class and the marking column select the grades; neither one is optional
             // here.
@@ -553,7 +551,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
         /// <para>
         /// This issue is a bug: CSBOS00009453
         /// </para>
-        public static IList<DTO.Grade> PostGradesByClassMC(AccessToken token, CallerContext context, RequestParameters reqParams, DTO.GradeList grades)
+        public static IList<DTO.Grade> PostGradesByClassMC(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, DTO.GradeList grades)
         {
             // The returned list holds only the grades that were staged successfully, per the
             // return note. Compare it with the input to find rejected rows.
@@ -568,7 +566,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
         /// <param name="ea7TranslationTableID">The ea7TranslationTableID to filter results on. Use 0 for all.</param>
         /// <returns>A list of EA translation tables</returns>
-        public static IList<DTO.TranslationTable> GetTranslationTables(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7TranslationTableID)
+        public static IList<DTO.TranslationTable> GetTranslationTables(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7TranslationTableID)
         {
             // Passing zero returns all translation tables, per the parameter note.
             using ( GradeRequest request = new GradeRequest(new ContextCredentials(token, context, reqParams)) )
@@ -583,7 +581,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
         /// <param name="ea7ClassTermID">Class ID (EA7ClassTermID).</param>
         /// <param name="ea7MarkingColumnID">Marking column ID (EA7MarkingColumnID).</param>
         /// <returns>A list of FA web grades</returns>
-        public static IList<DTO.FAWebGrade> GetFAWebGradesByClassMC(AccessToken token, CallerContext context, RequestParameters reqParams, int ea7ClassTermID, int ea7MarkingColumnID)
+        public static IList<DTO.FAWebGrade> GetFAWebGradesByClassMC(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, int ea7ClassTermID, int ea7MarkingColumnID)
         {
             // The class and the marking column together select the web grades.
             using ( GradeRequest request = new GradeRequest(new ContextCredentials(token, context, reqParams)) )
@@ -597,7 +595,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <param name="reqParams">Request parameters</param>
         /// <param name="grades">The fa web grades to post.</param>
         /// <returns>A list of the grades posted staging successfully.</returns>
-        public static IList<DTO.FAWebGrade> PostFAWebGradesByClassMC(AccessToken token, CallerContext context, RequestParameters reqParams, DTO.FAWebGradeList grades)
+        public static IList<DTO.FAWebGrade> PostFAWebGradesByClassMC(AccessToken token, Adapter.CallerContext context, RequestParameters reqParams, DTO.FAWebGradeList grades)
         {
             // As with PostGradesByClassMC, the result lists only the grades staged successfully.
             using ( GradeRequest request = new GradeRequest(new ContextCredentials(token, context, reqParams)) )
@@ -616,7 +614,7 @@ namespace Eltelix.WebServices.EE.Adapter.Custom
 		/// <exception cref="Eltelix.WebServices.ServiceComponents.Exceptions.InvalidCredentialsException">The token failed lockout validation.</exception>
 		/// <exception cref="Eltelix.WebServices.ServiceComponents.Exceptions.TimedOutException">The authentication timed out.</exception>
 		/// <exception cref="Eltelix.WebServices.ServiceComponents.Exceptions.NotFoundException">The data for the token could not be found.</exception>
-		public static void AuthenticateToken(ref AccessToken token, CallerContext context, RequestParameters reqParams)
+		public static void AuthenticateToken(ref AccessToken token, Adapter.CallerContext context, RequestParameters reqParams)
 		{
 			// Building the CommonRequest is what validates the token, and the empty block disposes
 			// it at once. Any InvalidSession, InvalidCredentials, TimedOut or NotFound exception

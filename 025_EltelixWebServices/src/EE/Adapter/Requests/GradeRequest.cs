@@ -495,7 +495,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                                     EA7ClassTermID = ea7ClassTermID,
                                     EA7MarkingColumnID = ea7MarkingColumnID,
                                     EA7StudentID = ConvertValue<int?>(mcGrade.Fields[eEAStudentGradebookGradeFields.ssgbgStudentID]),
-                                    EA7StudentCourseID = ConvertValue<int?>(mcGrade.Fields[eEAStudentGradebookGradeFields.ssgbgScheduledClassID]),
+                                    EA7StudentCourseID = ConvertValue<int>(mcGrade.Fields[eEAStudentGradebookGradeFields.ssgbgScheduledClassID]),
                                     Message = "Student may be dropped or withdrawn."
                                 };
                                 rtnList.Add(x);

@@ -229,7 +229,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                         //people can also be staff, gibbon server returns an extra flag to let us know if the person is staff.
                         if ((person.RecordType & 8) == 8)
                         {
-                            newPerson = new Person();
+                            newPerson = new Faculty();
                         }
                         else
                         {
@@ -399,9 +399,9 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                             //we have a faculty member
                             if (returnValue[0].Faculty == null)
                             {
-                                returnValue[0].Faculty = new List<Person>();
+                                returnValue[0].Faculty = new List<Faculty>();
                             }
-                            returnValue[0].Faculty.Add(newPerson);
+                            returnValue[0].Faculty.Add((Faculty)newPerson);
                         }
                         else
                         {

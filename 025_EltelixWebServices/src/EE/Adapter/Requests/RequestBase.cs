@@ -170,7 +170,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                     }
                     catch (Exception ex)
                     {
-                        Log.AddEntry(string.Format("Unable to CloseDown CodeTableServer{0}{1}", Environment.NewLine, ex.StackTrace), LogLevel.Warning);
+                        Log.AddEntry(string.Format("Unable to CloseDown CodeTableServer{0}{1}", System.Environment.NewLine, ex.StackTrace), LogLevel.Warning);
                     }
                 }
 

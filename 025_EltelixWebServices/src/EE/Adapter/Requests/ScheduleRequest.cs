@@ -31,7 +31,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                 // Open a DB connection.
                 using (EEContext.EEWebServiceRoleConn dbWrap = new EEContext.EEWebServiceRoleConn(this.EEContext))
                 {
-                    using (SqlCommand cmd = WebServAcademicYears.WrapperRoutines.CreateSQLCommand(dbWrap.Conn, year))
+                    using (SqlCommand cmd = SPWrap.WebServAcademicYears.WrapperRoutines.CreateSQLCommand(dbWrap.Conn, year))
                     {
                         using (SqlDataReader reader = cmd.ExecuteReader())
                         {
@@ -40,7 +40,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                             {
                                 AcademicYear newAcademicYear = new AcademicYear
                                 {
-                                    EA7AcademicYearID = this.ConvertValue<int?>(reader.GetValue(0)),
+                                    EA7AcademicYearID = this.ConvertValue<int>(reader.GetValue(0)),
                                     ShortDesc = this.ConvertValue<string>(reader.GetValue(1)),
                                     Description = this.ConvertValue<string>(reader.GetValue(2)),
                                     SchoolID = this.ConvertValue<int?>(reader.GetValue(3)),
@@ -184,7 +184,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                     // The minimum SQL datetime, the zero, the empty strings and the second minimum
                     // date are passed as fixed arguments. This method never varies them. Only the
                     // year, session, term and row window change per call.
-                    using (SqlCommand cmd = WebServClasses.WrapperRoutines.CreateSQLCommand(dbWrap.Conn, ea7AcademicYearID, ea7SessionID, ea7TermID, SqlDateTime.MinValue.Value, 0, string.Empty, string.Empty, start, end, SqlDateTime.MinValue.Value, string.Empty))
+                    using (SqlCommand cmd = SPWrap.WebServClasses.WrapperRoutines.CreateSQLCommand(dbWrap.Conn, ea7AcademicYearID, ea7SessionID, ea7TermID, SqlDateTime.MinValue.Value, 0, string.Empty, string.Empty, start, end, SqlDateTime.MinValue.Value, string.Empty))
                     {
                         using (SqlDataReader reader = cmd.ExecuteReader())
                         {
@@ -212,7 +212,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                             {
                                 while (reader.Read())
                                 {
-                                    Person newPerson = new Person
+                                    Faculty newPerson = new Faculty
                                     {
                                         EA7RecordID = this.ConvertValue<int?>(reader.GetValue(1)),
                                         NameForDisplay = this.ConvertValue<string>(reader.GetValue(2)),
@@ -235,7 +235,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                                     {
                                         if (currentClassTerm.Faculty == null)
                                         {
-                                            currentClassTerm.Faculty = new List<Person>();
+                                            currentClassTerm.Faculty = new List<Faculty>();
                                         }
 
                                         currentClassTerm.Faculty.Add(newPerson);
@@ -321,7 +321,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                     // Unlike the list methods, this fills typed result sets through the wrapper.
                     // The address date and address type filters are applied by the stored
                     // procedure.
-                    WebServClass.SPResultCollection results = WebServClass.WrapperRoutines.ExecuteSP(dbWrap.Conn,
+                    SPWrap.WebServClass.SPResultCollection results = SPWrap.WebServClass.WrapperRoutines.ExecuteSP(dbWrap.Conn,
                         ea7ClassTermID, addressDateFilter, addressTypeFilter, ref fetchTime);
 
                     // First result set contains class info. 
@@ -338,7 +338,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
 
                     // Second result set contains constituents in class.
                     // Note that you should never rely on result sets always coming back in the expected order because this is a DB query.
-                    foreach (WebServClass.ResultRow1 classData in results.ResultSet1)
+                    foreach (SPWrap.WebServClass.ResultRow1 classData in results.ResultSet1)
                     {
                         Student student = null;
 
@@ -350,7 +350,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                         // 8 is standard faculty record type -> create a faculty member
                         if ((classData.RecordType & 8) == 8)
                         {
-                            newPerson = new Person();
+                            newPerson = new Faculty();
                         }
                         else // not faculty -> create student
                         {
@@ -389,7 +389,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                             // Phone numbers are attached only when a contact-type filter was
                             // supplied. Each number must also have a type listed in that filter.
                             // Without a filter no ContactInfos list is created.
-                            foreach (WebServClass.ResultRow2 phoneData in results.ResultSet2.Where(r => r.EA7RecordID == newPerson.EA7RecordID.Value))
+                            foreach (SPWrap.WebServClass.ResultRow2 phoneData in results.ResultSet2.Where(r => r.EA7RecordID == newPerson.EA7RecordID.Value))
                             {
                                 if (filterContactType.FilterValuesInt.Contains(phoneData.ContactTypeID))
                                 {
@@ -414,7 +414,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                         // Add Addresses.
                         // Fourth result set contains addresses if address field respected/included.
                         // Note that you should never rely on result sets always coming back in the expected order because this is a DB query.
-                        foreach (WebServClass.ResultRow3 addressData in results.ResultSet3.Where(r => r.EA7RecordID == newPerson.EA7RecordID.Value))
+                        foreach (SPWrap.WebServClass.ResultRow3 addressData in results.ResultSet3.Where(r => r.EA7RecordID == newPerson.EA7RecordID.Value))
                         {
                             var newAddress = new Address()
                             {
@@ -447,10 +447,10 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                         {
                             if (newClassTerm.Faculty == null)
                             {
-                                newClassTerm.Faculty = new List<Person>();
+                                newClassTerm.Faculty = new List<Faculty>();
                             }
 
-                            newClassTerm.Faculty.Add(newPerson);
+                            newClassTerm.Faculty.Add((Faculty)newPerson);
                         }
                         else // not faculty -> create student
                         {
@@ -509,7 +509,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                 {
                     //Call the stored procedure wrapper to get the data for this class.
                     int iFetchTime = 0;
-                    WebServClassRosterChanges.SPResultCollection results = WebServClassRosterChanges.WrapperRoutines.ExecuteSP(dbWrap.Conn, ea7ClassTermID,
+                    SPWrap.WebServClassRosterChanges.SPResultCollection results = SPWrap.WebServClassRosterChanges.WrapperRoutines.ExecuteSP(dbWrap.Conn, ea7ClassTermID,
                         iCreateModifyTimestamp, ref iFetchTime);
 
                     //first result set contains the class info. 
@@ -663,7 +663,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                 {
                     // Unlike GetClasses, this call passes the roster-changed timestamp along with
                     // the paging window, so the class list is limited by both.
-                    using (SqlCommand cmd = WebServClassesRosterChanges.WrapperRoutines.CreateSQLCommand(dbWrap.Conn,
+                    using (SqlCommand cmd = SPWrap.WebServClassesRosterChanges.WrapperRoutines.CreateSQLCommand(dbWrap.Conn,
                         ea7AcademicYearID, ea7SessionID, ea7TermID, iCreateModifyTimestamp, start, end))
                     {
                         using (SqlDataReader reader = cmd.ExecuteReader())
@@ -795,7 +795,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                     // The literal string is passed as an argument to the stored procedure
                     // alongside the on-campus flag. Changing its text changes what the procedure
                     // receives.
-                    WebServCourses.SPResultCollection results = WebServCourses.WrapperRoutines.ExecuteSP(dbWrap.Conn,
+                    SPWrap.WebServCourses.SPResultCollection results = SPWrap.WebServCourses.WrapperRoutines.ExecuteSP(dbWrap.Conn,
                         ea7AcademicYearID, ea7SessionID, changedSince, "Include in onCampus?", onCampusOnly, ref fetchTime);
 
                     // Get the lookup table entry data into a dictionary.
@@ -804,7 +804,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
 
                     // The child result sets are scanned once per course. The total work grows with
                     // the number of courses times the number of child rows.
-                    foreach (WebServCourses.ResultRow newCourse in results.ResultSet)
+                    foreach (SPWrap.WebServCourses.ResultRow newCourse in results.ResultSet)
                     {
                         Course course = new Course
                         {
@@ -995,7 +995,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                 using (EEContext.EEWebServiceRoleConn dbWrap = new EEContext.EEWebServiceRoleConn(this.EEContext))
                 {
                     int fetchTime = 0;
-                    WebServCourse.SPResultCollection results = WebServCourse.WrapperRoutines.ExecuteSP(dbWrap.Conn, ea7CourseID,
+                    SPWrap.WebServCourse.SPResultCollection results = SPWrap.WebServCourse.WrapperRoutines.ExecuteSP(dbWrap.Conn, ea7CourseID,
                         ref fetchTime);
 
                     //first result set contains the course and credit info. 

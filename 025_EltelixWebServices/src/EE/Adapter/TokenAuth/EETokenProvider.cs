@@ -6,7 +6,7 @@ namespace Eltelix.WebServices.EE.Adapter.TokenAuth
     using System.Runtime.Caching;
     using System.Text;
     using Eltelix.PIA.FE7.BBAFNAPI7;
-    using Eltelix.WebServices.Common.Caching;
+    using Eltelix.Mobile.Common.Caching;
     using Eltelix.WebServices.ServiceComponents.DTO;
     using Eltelix.WebServices.ServiceComponents.I;
 
