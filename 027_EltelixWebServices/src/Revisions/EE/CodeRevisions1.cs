@@ -107,14 +107,14 @@ namespace Eltelix.WebServices.Revisions.EE
                 if(attributeTypes != null)
                 {
                     attributeTypes.CloseDown();
-                    Marshal.ReleaseComObject(attributeTypes);
+                    if (Marshal.IsComObject(attributeTypes)) Marshal.ReleaseComObject(attributeTypes);
                     attributeTypes = null;
                 }
 
                 if(attObj != null)
                 {
                     attObj.CloseDown();
-                    Marshal.ReleaseComObject(attObj);
+                    if (Marshal.IsComObject(attObj)) Marshal.ReleaseComObject(attObj);
                     attObj = null;
                 }
             }
@@ -122,7 +122,7 @@ namespace Eltelix.WebServices.Revisions.EE
 
         private static string MyKey()
         {
-            return "<DB_ROLE_PASSWORD>";
+            return System.Configuration.ConfigurationManager.AppSettings["EEWebServiceRolePassword"] ?? "<app-role-password>";
         }
     }
 }
