@@ -85,6 +85,8 @@ CREATE TEMP VIEW sys_columns AS SELECT m.rowid AS object_id, p.name COLLATE NOCA
 CREATE TEMP VIEW syscolumns AS SELECT object_id AS id, name, max_length AS length FROM sys_columns;
 CREATE TEMP VIEW sys_triggers AS SELECT m.name AS name, (SELECT t.rowid FROM main.sqlite_master t WHERE t.type = 'table' AND t.name = m.tbl_name) AS parent_id, m.rowid AS object_id FROM main.sqlite_master m WHERE m.type = 'trigger' AND m.name NOT LIKE 'df!_%' ESCAPE '!';
 CREATE TEMP VIEW sys_check_constraints AS SELECT NULL AS name, NULL AS parent_object_id WHERE 0;
+CREATE TEMP VIEW sysobjtypes AS SELECT id AS objid, xtype AS objxtype FROM sysobjects;
+CREATE TEMP VIEW sysindexes AS SELECT object_id AS id, name FROM sys_indexes;
 CREATE TEMP VIEW sysusers AS SELECT 'dbo' AS name;
 CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
 
@@ -284,7 +286,8 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
                 case "INSERT": case "UPDATE": case "DELETE": case "MERGE":
                     if (s.First == "INSERT" && t.Count > 1 && !t[1].Is("INTO")) t = new List<Tok> { t[0], W("INTO") }.Concat(t.Skip(1)).ToList(); // INSERT x (...)
                     if (s.First == "DELETE" && t.Count > 1 && !t[1].Is("FROM") && !t[1].Is("TOP")) t = new List<Tok> { t[0], W("FROM") }.Concat(t.Skip(1)).ToList(); // DELETE x WHERE ...
-                    NonQuery(s.First == "DELETE" ? DeleteTop(t) : s.First == "UPDATE" ? UpdateFrom(t) : t, scope, sink, true);
+                    try { NonQuery(s.First == "DELETE" ? DeleteTop(t) : s.First == "UPDATE" ? UpdateFrom(t) : t, scope, sink, true); }
+                    catch (SqliteException e) when (s.First == "INSERT" && e.Message.Contains("values were supplied")) { NonQuery(InsertColumns(t, scope), scope, sink, true); }
                     return;
                 case "DECLARE": Declare(t, scope); return;
                 case "SET": Set(t, scope, sink); return;
@@ -314,6 +317,7 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
                 case "TRUNCATE": NonQuery(new List<Tok> { W("DELETE"), W("FROM") }.Concat(t.Skip(2)).ToList(), scope, sink, false); return;
                 case "CREATE":
                     if (t.Count > 2 && t[1].Is("DATABASE")) { _server.Create(t[2].Text); return; }
+                    if (t.Count > 1 && t[1].Is("STATISTICS")) return;   // no query optimiser statistics in SQLite's sense
                     NonQuery(Ddl(t), scope, sink, false); return;
                 case "DROP":
                     if (t.Count > 2 && (t[1].Is("PROCEDURE") || t[1].Is("PROC") || t[1].Is("FUNCTION") || t[1].Is("TRIGGER")))
@@ -359,9 +363,11 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
                 int n = r.FieldCount;
                 while (!_fmtOnly && r.Read()) { var row = new object[n]; for (int i = 0; i < n; i++) row[i] = Read(r, i); rows.Add(row); }
                 var cols = new List<Column>();
+                var converted = ConvertedTypes(t);
                 for (int i = 0; i < n; i++)
                 {
                     string decl = ""; try { decl = r.GetDataTypeName(i) ?? ""; } catch (Exception) { }
+                    if (converted != null && converted.Count == n && converted[i] != null) decl = converted[i];
                     string name = r.GetName(i);
                     if (name.IndexOfAny(new[] { '(', ' ', '\'', '*', '+', '-', '|', '@' }) >= 0 || (name.Length > 0 && char.IsDigit(name[0]))) name = "";
                     cols.Add(new Column { Name = name, Type = Types.ForColumn(decl, rows, i) });
@@ -369,6 +375,60 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
                 _rowCount = rows.Count;
                 sink.Result(cols, rows);
             }
+        }
+
+        /// <summary>INSERT INTO t VALUES/SELECT .. without a column list: SQL Server fills the columns other than the IDENTITY one.</summary>
+        List<Tok> InsertColumns(List<Tok> t, Scope scope)
+        {
+            int i = 2; string table = t[i].Kind == K.Var && scope.Vars.TryGetValue(t[i].Text, out var tv) && tv.Table != null ? tv.Table : null;
+            if (table != null) i++; else table = Parser.Name(t, ref i);
+            var cols = new List<Tok>();
+            using (var c = _db.CreateCommand())
+            {
+                c.CommandText = "SELECT p.name, p.pk > 0 AND upper(p.type) = 'INTEGER' AND EXISTS (SELECT 1 FROM (SELECT sql FROM sqlite_master WHERE name = @t UNION ALL SELECT sql FROM sqlite_temp_master WHERE name = @t) WHERE sql LIKE '%AUTOINCREMENT%') FROM pragma_table_info(@t) p";
+                c.Parameters.AddWithValue("@t", table);
+                using (var r = c.ExecuteReader())
+                    while (r.Read()) if (r.GetInt64(1) == 0) { cols.Add(cols.Count == 0 ? Op("(") : Op(",")); cols.Add(new Tok { Kind = K.Ident, Text = r.GetString(0) }); }
+            }
+            if (cols.Count == 0) return t;
+            cols.Add(Op(")"));
+            var res = t.Take(i).ToList(); res.AddRange(cols); res.AddRange(t.Skip(i));
+            return res;
+        }
+
+        static readonly HashSet<string> ConvertTypes = new HashSet<string>(StringComparer.OrdinalIgnoreCase) { "int", "bigint", "smallint", "tinyint", "bit", "datetime", "smalldatetime" };
+
+        /// <summary>Per column of the outer select list: the type of a CONVERT(type, ..) / CAST(.. AS type) column, else null;
+        /// null when the list can't be counted (*).</summary>
+        static List<string> ConvertedTypes(List<Tok> t)
+        {
+            int i = 0, depth = 0;
+            for (; i < t.Count; i++) { if (t[i].IsOp("(")) depth++; else if (t[i].IsOp(")")) depth--; else if (depth == 0 && t[i].Is("SELECT")) break; }
+            if (++i >= t.Count) return null;
+            if (t[i].Is("DISTINCT") || t[i].Is("ALL")) i++;
+            if (i < t.Count && t[i].Is("TOP")) { i++; i = t[i].IsOp("(") ? SkipParen(t, i) + 1 : i + 1; if (i < t.Count && t[i].Is("PERCENT")) i++; if (i + 1 < t.Count && t[i].Is("WITH") && t[i + 1].Is("TIES")) i += 2; }
+            int end = i; depth = 0;
+            for (; end < t.Count; end++)
+            {
+                if (t[end].IsOp("(")) depth++; else if (t[end].IsOp(")")) depth--;
+                else if (depth == 0 && (t[end].Is("FROM") || t[end].Is("INTO") || t[end].Is("WHERE") || t[end].Is("UNION") || t[end].Is("ORDER") || t[end].Is("GROUP") || t[end].Is("EXCEPT") || t[end].Is("INTERSECT"))) break;
+            }
+            var r = new List<string>();
+            foreach (var item in SplitArgs(t, i, end))
+            {
+                if (item.Count == 0 || item[item.Count - 1].IsOp("*")) return null;
+                int a = 0, e = item.Count;
+                if (e - a > 2 && item[e - 2].Is("AS")) e -= 2;                                                                              // expr AS alias
+                else if (e - a > 1 && item[e - 2].IsOp(")") && (item[e - 1].Kind == K.Word || item[e - 1].Kind == K.Ident || item[e - 1].Kind == K.Str)) e--; // expr alias
+                string type = null;
+                if (e - a > 3 && item[a + 1].IsOp("(") && SkipParen(item, a + 1) == e - 1)
+                {
+                    if (item[a].Is("CONVERT")) type = item[a + 2].Text;
+                    else if (item[a].Is("CAST") && item[e - 3].Is("AS")) type = item[e - 2].Text;
+                }
+                r.Add(type != null && ConvertTypes.Contains(type) ? type : null);
+            }
+            return r;
         }
 
         void NonQuery(List<Tok> t, Scope scope, Sink sink, bool count)
@@ -554,7 +614,13 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
 
         int CallProc(string name, List<Arg> args, Scope caller, Sink sink)
         {
-            if (IsNoop(name)) return 0; // application roles and locks: nothing to switch or hold in the stand-in
+            if (IsNoop(name))   // application roles and locks: nothing to switch or hold in the stand-in
+            {
+                // sp_setapprole @fCreateCookie = 1: the @cookie output that sp_unsetapprole takes back
+                if (name.Equals("sp_setapprole", StringComparison.OrdinalIgnoreCase) && args.Any(a => string.Equals(a.Name, "@fCreateCookie", StringComparison.OrdinalIgnoreCase) && Convert.ToString(Values.ToDb(a.Value)) == "1"))
+                    foreach (var a in args) if (a.Output && string.Equals(a.Name, "@cookie", StringComparison.OrdinalIgnoreCase)) a.Value = Guid.NewGuid().ToByteArray();
+                return 0;
+            }
             if (name.Equals("sp_tablecollations_100", StringComparison.OrdinalIgnoreCase))
             {
                 // the columns of a table, for SqlBulkCopy: colid, name, tds_collation, collation_name

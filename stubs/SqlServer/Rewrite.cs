@@ -188,14 +188,23 @@ namespace SqlServerStandIn
                             t.Insert(i + 2, new Tok { Kind = K.Str, Text = first });
                             return "tsql_" + x.Text.ToLowerInvariant();
                         }
+                    case "COL_LENGTH":
+                        {
+                            // COL_LENGTH(t, c) -> (SELECT tsql_col_length(type) FROM pragma_table_info(tsql_objname(t)) WHERE name = c): NULL when no such column
+                            int close = SkipParen(t, i + 1); int comma = i + 2; int d = 0;
+                            while (comma < close && !(d == 0 && t[comma].IsOp(","))) { if (t[comma].IsOp("(")) d++; else if (t[comma].IsOp(")")) d--; comma++; }
+                            t.RemoveAt(comma); t.InsertRange(comma, new[] { Op(")"), Op(")"), W("WHERE"), W("name"), Op("=") });
+                            t.InsertRange(i + 2, new[] { W("tsql_objname"), Op("(") });
+                            return "(SELECT tsql_col_length(type) FROM pragma_table_info";
+                        }
                     case "OBJECT_ID": return "(SELECT id FROM sysobjects WHERE name = tsql_objname";   // closed after its argument
                     case "OBJECTPROPERTY":
                         {
-                            // OBJECTPROPERTY(id, prop) -> tsql_objectproperty((SELECT xtype FROM sysobjects WHERE id = id), prop)
+                            // OBJECTPROPERTY(id, prop) -> tsql_objectproperty((SELECT objxtype FROM sysobjtypes WHERE objid = id), prop)
                             int close = SkipParen(t, i + 1); int comma = i + 2; int d = 0;
                             while (comma < close && !(d == 0 && t[comma].IsOp(","))) { if (t[comma].IsOp("(")) d++; else if (t[comma].IsOp(")")) d--; comma++; }
                             t.InsertRange(comma, Lexer.Lex(") )"));
-                            t.InsertRange(i + 2, Lexer.Lex("( SELECT xtype FROM sysobjects WHERE id = ("));
+                            t.InsertRange(i + 2, Lexer.Lex("( SELECT objxtype FROM sysobjtypes WHERE objid = ("));   // names that don't hide the caller's id
                             return "tsql_objectproperty";
                         }
                     case "YEAR": case "MONTH": case "DAY":
@@ -265,6 +274,9 @@ namespace SqlServerStandIn
                     if (x.Is("IDENTITY")) { identity = true; if (i + 1 < d.Count && d[i + 1].IsOp("(")) i = SkipParen(d, i + 1); continue; }
                     if (x.Is("CLUSTERED") || x.Is("NONCLUSTERED") || x.Is("ROWGUIDCOL") || x.Is("SPARSE")) continue;
                     if (x.Is("NOT") && i + 2 < d.Count && d[i + 1].Is("FOR") && d[i + 2].Is("REPLICATION")) { i += 2; continue; }
+                    if (x.Is("FOREIGN") && i + 1 < d.Count && d[i + 1].Is("KEY")) { i++; continue; }   // column-level FOREIGN KEY REFERENCES t(c)
+                    if (x.Is("DEFAULT") && i + 2 < d.Count && d[i + 1].Kind == K.Word && d[i + 2].IsOp("("))      // DEFAULT f(..): SQLite takes (f(..))
+                    { int e = SkipParen(d, i + 2); rest.Add(x); rest.Add(Op("(")); rest.AddRange(d.GetRange(i + 1, e - i)); rest.Add(Op(")")); i = e; continue; }
                     if (x.Is("COLLATE")) { collate = true; rest.Add(x); rest.Add(W(d[i + 1].Text.IndexOf("_CS", StringComparison.OrdinalIgnoreCase) >= 0 ? "BINARY" : "NOCASE")); i++; continue; }
                     rest.Add(x);
                 }
@@ -420,6 +432,12 @@ namespace SqlServerStandIn
             return new DateTime(1900, 1, 1).AddDays(Convert.ToInt64(v));
         }
 
+        // The text SqlClient makes of a DateTime in a (n)varchar parameter (the client's culture: invariant or en-US here).
+        static readonly string[] ClientDateFormats = { "MM/dd/yyyy HH:mm:ss", "M/d/yyyy h:mm:ss tt", CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern + " " + CultureInfo.CurrentCulture.DateTimeFormat.LongTimePattern };
+
+        public static bool ClientDate(string s, out DateTime d) =>
+            DateTime.TryParseExact(s, ClientDateFormats, CultureInfo.InvariantCulture, DateTimeStyles.None, out d);
+
         public static bool IsText(string type) => type != null && (type.Contains("char") || type.Contains("text") || type == "sysname");
 
         /// <summary>A value assigned to a variable of a declared T-SQL type.</summary>
@@ -497,6 +515,17 @@ namespace SqlServerStandIn
                 string x = Values.ToText(a[0]).Trim(), p = Values.ToText(a[1]).ToLowerInvariant();
                 bool r = p == "isusertable" || p == "istable" ? x == "U" : p == "isprocedure" ? x == "P" : p == "isview" ? x == "V" : p == "istrigger" ? x == "TR" : p == "isscalarfunction" ? x == "FN" : false;
                 return r ? 1L : 0L;
+            }
+        }
+
+        /// <summary>COL_LENGTH of a declared column type: bytes of a (n)(var)char(n), -1 for (max)/no length.</summary>
+        [SqliteFunction(Name = "tsql_col_length", Arguments = 1, FuncType = FunctionType.Scalar)]
+        public class ColLength : SqliteFunction
+        {
+            public override object Invoke(object[] a)
+            {
+                var m = System.Text.RegularExpressions.Regex.Match(Values.ToText(a[0]) ?? "", @"(?i)^(n?)\w*\((\d+)\)");
+                return m.Success ? long.Parse(m.Groups[2].Value) * (m.Groups[1].Value.Length > 0 ? 2 : 1) : -1L;
             }
         }
 

@@ -226,6 +226,7 @@ namespace SqlServerStandIn
                 if (u == "SELECT" && (first == "INSERT" || first == "WITH" || first == "CREATE" || first == "ALTER") && !seenSelect) { seenSelect = true; continue; }
                 if ((u == "INSERT" || u == "UPDATE" || u == "DELETE") && first == "WITH" && !seenSelect) { seenSelect = true; continue; }
                 if (u == "SET" && first == "UPDATE" && !seenSet) { seenSet = true; continue; }
+                if (u == "ALTER" && first == "ALTER" && i + 1 < t.Count && t[i + 1].Is("COLUMN")) continue; // ALTER TABLE t ALTER COLUMN c ...
                 if ((u == "UPDATE" || u == "DELETE") && (prev == "ON" && (first == "CREATE" || first == "ALTER") || prev == "FOR")) continue;
                 if (u == "WITH" && i + 1 < t.Count && t[i + 1].IsOp("(")) continue;
                 if (u == "SET" && prev == "ON" && (first == "CREATE" || first == "ALTER")) continue; // ON DELETE SET NULL

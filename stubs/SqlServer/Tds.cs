@@ -490,6 +490,7 @@ namespace SqlServerStandIn
                     var prm = new Param { Name = r.BVarChar() };
                     byte status = r.B(); prm.Output = (status & 1) != 0;
                     prm.Type = r.TypeInfo(); prm.Value = r.Value(prm.Type);
+                    if (prm.Type.IsText && prm.Value is string sv && Values.ClientDate(sv, out var dv)) prm.Value = dv;   // a DateTime sent in a (n)varchar parameter
                     prms.Add(prm);
                 }
                 bool more = r.More; if (more) r.B();

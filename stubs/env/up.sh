@@ -32,6 +32,9 @@ fi
 mono "$SQL_EXE" --registry "$DB_NUMBER" "$RE_DSN" "127.0.0.1,$SQL_PORT" "$RE_DB" re
 mono "$SQL_EXE" --registry "$DB_NUMBER" "$EE_DSN" "127.0.0.1,$SQL_PORT" "$EE_DB" ee
 
+# EE host tables in the EE database (the FE7 stand-in's schema), found through the registry values above
+MONO_IOMAP=all mono "$ROOT/stubs/Eltelix.PIA.FE7/EESetup/bin/Debug/net48/EESetup.exe" "$DB_NUMBER"
+
 # Integrated (Windows) logins: Mono's SqlClient authenticates through GSSAPI; the NTLM mechanism
 # (Debian package gss-ntlmssp) takes its credentials from the file named by NTLM_USER_FILE.
 echo "WORKGROUP:$(id -un):standin" > "$ENV_DATA/ntlm_users"

@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.Diagnostics;
 using System.IO;
 
@@ -20,7 +21,7 @@ namespace Eltelix.WebServices.WinService.Tests
             }
         }
 
-        internal static Process StartConsole(string folder)
+        internal static Process StartConsole(string folder, IDictionary<string, string> environment = null)
         {
             var psi = new ProcessStartInfo("mono", "Eltelix.WebServices.WinService.exe --console")
             {
@@ -30,6 +31,8 @@ namespace Eltelix.WebServices.WinService.Tests
                 RedirectStandardOutput = true,
             };
             psi.EnvironmentVariables["MONO_IOMAP"] = "all";
+            foreach (var pair in environment ?? new Dictionary<string, string>())
+                psi.EnvironmentVariables[pair.Key] = pair.Value;
             return Process.Start(psi);
         }
 

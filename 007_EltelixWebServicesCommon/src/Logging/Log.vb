@@ -41,7 +41,13 @@ Namespace Logging
 		End Sub
 
 		Public Shared Sub AddException(ex As Exception, Optional extraMessage As String = "", Optional eventId As Integer = 0, Optional eventType As TraceEventType = TraceEventType.Error)
-			My.Application.Log.WriteException(ex, eventType, extraMessage, eventId)
+			' Under Mono My.Application.Log is one object per thread, each holding the log file open, so a second
+			' thread's write fails: there the entry goes to the console, as AddEntry's does.
+			If Type.GetType("Mono.Runtime") IsNot Nothing Then
+				Console.WriteLine(ex.Message & " " & extraMessage)
+			Else
+				My.Application.Log.WriteException(ex, eventType, extraMessage, eventId)
+			End If
 		End Sub
 
 		Public Shared Function GetExceptionMessage(ex As Exception) As String

@@ -1,0 +1,100 @@
+using System;
+using System.Collections.Generic;
+using System.Net;
+using System.Net.Http;
+using System.Text;
+using Newtonsoft.Json.Linq;
+using Xunit;
+
+namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
+{
+    /// <summary>EE-2: access tokens for an EE user (and the refusals), over HTTP against 029 on the EE database stand-in.</summary>
+    public class AccessTokenTests : IClassFixture<AccessTokenTests.Fixture>
+    {
+        /// <summary>The EE database stand-in, and 029 running against it.</summary>
+        public class Fixture : IDisposable
+        {
+            public readonly EEDatabaseFixture Database = new EEDatabaseFixture();
+            public readonly ServiceFixture Service;
+
+            public Fixture()
+            {
+                Service = new ServiceFixture(new Dictionary<string, string>(), Database.ServiceEnvironment);
+            }
+
+            public void Dispose()
+            {
+                Service.Dispose();
+                Database.Dispose();
+            }
+        }
+
+        private readonly ServiceFixture _service;
+        private readonly EEDatabaseFixture _database;
+
+        public AccessTokenTests(Fixture fixture)
+        {
+            _service = fixture.Service;
+            _database = fixture.Database;
+        }
+
+        private HttpResponseMessage PostToken(object token)
+        {
+            var body = new StringContent(JObject.FromObject(token).ToString(), Encoding.UTF8, "application/json");
+            return _service.Client.PostAsync("security/access_token", body).Result;
+        }
+
+        private static JObject Json(HttpResponseMessage response)
+        {
+            return JObject.Parse(response.Content.ReadAsStringAsync().Result);
+        }
+
+        [Fact]
+        public void User_GetsAToken_KeptInTheDatabaseCache()
+        {
+            var response = PostToken(new { database_number = 1, database_key = EEDatabaseFixture.DatabaseKey,
+                user_name = EEDatabaseFixture.UserName, user_password = EEDatabaseFixture.UserPassword });
+            Assert.Equal(HttpStatusCode.OK, response.StatusCode);
+            var token = Json(response);
+            Assert.Matches("^[0-9a-f-]{36}_1$", (string)token["token"]); // a new GUID and the database number
+            Assert.Equal(EEDatabaseFixture.UserName, (string)token["user_name"]);
+            Assert.True((int)token["user_id"] > 0);
+            Assert.Null(token["user_password"]); // never sent back
+
+            Assert.Equal(1, Convert.ToInt32(_database.Scalar("select count(*) from dbo.WebServicesCache where CacheKey = @p0", "AccessToken_" + (string)token["token"])));
+        }
+
+        [Fact]
+        public void WrongDatabaseKey_IsRefused()
+        {
+            var response = PostToken(new { database_number = 1, database_key = "not-the-key",
+                user_name = EEDatabaseFixture.UserName, user_password = EEDatabaseFixture.UserPassword });
+            Assert.Equal(HttpStatusCode.Unauthorized, response.StatusCode);
+        }
+
+        [Fact]
+        public void WrongPassword_IsRefused()
+        {
+            var response = PostToken(new { database_number = 1, database_key = EEDatabaseFixture.DatabaseKey,
+                user_name = EEDatabaseFixture.UserName, user_password = "wrong" });
+            Assert.Equal(HttpStatusCode.Unauthorized, response.StatusCode);
+        }
+
+        [Fact]
+        public void Vendor_NotGivenThisDatabase_IsRefusedBeforeProvisioning()
+        {
+            // The settings give no vendor a data source, so the vendor check fails without asking the provisioning service.
+            var response = PostToken(new { database_number = 1, database_key = EEDatabaseFixture.DatabaseKey,
+                vendor_id = "acme", vendor_key = "acme-key" });
+            Assert.Equal(HttpStatusCode.Unauthorized, response.StatusCode);
+            Assert.Equal("Not authorized.", (string)Json(response)["Message"]);
+        }
+
+        [Fact]
+        public void DeletingVendorTokens_WithoutTheServiceAccessKey_IsRefused()
+        {
+            var response = _service.Client.DeleteAsync("security/access_token?vendor_id=abc&db_number=1&access_key=guess").Result;
+            Assert.Equal(HttpStatusCode.Unauthorized, response.StatusCode);
+        }
+    }
+}
