@@ -97,7 +97,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
 
                   If (favoritesOnly) Then
                      ' Select my actions marked as favorites
-                     FilterFields.add(EACTIONFields.eaActionsFavorite, bbSQLOperators.bbSQLOpEqual, , , , Eltelix.PIA.RE7.BBREAPI.bbTF.bbTrue)
+                     FilterFields.add(EACTIONFields.eaActionsFavorite, bbSQLOperators.bbSQLOpEqual, , , , Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTrue)
 
                   ElseIf filterforSingleConstituent Then
                      ' Select actions related to the speficied constituent
@@ -238,7 +238,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
             reavactAPI = New CAction()
             ' Every bypass flag except BYPASS_SECURITY is used, so the API still enforces the
             ' user's own rights when loading and saving.
-            reavactAPI.Init(CType(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_SECURITY), Eltelix.PIA.RE7.BBREAPI.IBBSessionContext))
+            reavactAPI.Init(CType(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_SECURITY), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
 
             If action.ActionID = 0 Then
                reavactAPI.Fields(EACTIONFields.eaActionConstituentId) = action.ConstituentID
@@ -268,11 +268,11 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
             ' Complete wipes both the flag and the date.
             If action.Complete Then   ' an action can only be set to complete, i.e. done
                If Not CType(ConvertDatabaseValue(Of Boolean)(reavactAPI.Fields(EACTIONFields.eaActionCompleted)), Boolean) Then
-                  reavactAPI.Fields(EACTIONFields.eaActionCompleted) = Eltelix.PIA.RE7.BBREAPI.bbTF.bbTrue
+                  reavactAPI.Fields(EACTIONFields.eaActionCompleted) = Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTrue
                   reavactAPI.Fields(EACTIONFields.eaActionCompletedOnDate) = Now.Date
                End If
             Else
-               reavactAPI.Fields(EACTIONFields.eaActionCompleted) = Eltelix.PIA.RE7.BBREAPI.bbTF.bbFalse
+               reavactAPI.Fields(EACTIONFields.eaActionCompleted) = Eltelix.PIA.RE7.BBInterfaces.bbTF.bbFalse
                reavactAPI.Fields(EACTIONFields.eaActionCompletedOnDate) = String.Empty
             End If
 
@@ -428,7 +428,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
                      FilterFields.add(EACTIONFields.eaActionsActionDate, bbSQLOperators.bbSQLOpSmaller, , , , DateTime.Now)
                      ' Overdue means dated before now and not completed. The future window also
                      ' includes completed actions.
-                     FilterFields.add(EACTIONFields.eaActionsCompleted, bbSQLOperators.bbSQLOpEqual, , , , Eltelix.PIA.RE7.BBREAPI.bbTF.bbFalse)
+                     FilterFields.add(EACTIONFields.eaActionsCompleted, bbSQLOperators.bbSQLOpEqual, , , , Eltelix.PIA.RE7.BBInterfaces.bbTF.bbFalse)
 
                   End If
 

@@ -117,7 +117,7 @@ Friend NotInheritable Class BatchObjects
 	End Sub
 
 	Private Sub ReleaseComObject(obj As Object)
-		If obj IsNot Nothing Then
+		If obj IsNot Nothing AndAlso Marshal.IsComObject(obj) Then
 			Marshal.ReleaseComObject(obj)
 		End If
 	End Sub

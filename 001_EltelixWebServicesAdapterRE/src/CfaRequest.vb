@@ -180,7 +180,7 @@ Friend NotInheritable Class CfaRequest
                                                                                   ' become "General (GEN)".
                                                                                   result.Description = $"{ConvertDatabaseValue(Of String)(reader.GetValue(1))} ({ConvertDatabaseValue(Of String)(reader.GetValue(2))})"
                                                                                   Me.CalcualteCfaLimits(reader, result)
-                                                                                  Return result
+                                                                                  Return DirectCast(CObj(result), T)
 																		   End Function)
 	End Sub
 

@@ -18,7 +18,7 @@ Friend Class ComHelper
     ''' count.
     ''' </summary>
     Public Shared Function ReleaseComObject(obj As Object) As Integer
-        If obj IsNot Nothing Then
+        If obj IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(obj) Then
             Return System.Runtime.InteropServices.Marshal.ReleaseComObject(obj)
         Else
             'No object, return something silly

@@ -933,7 +933,7 @@ Friend Class ConstituentRequest
   ''' </summary>
   Public Function SetConstituentAsFavorite(ByVal constituentId As Integer, ByVal favorite As Boolean) As ServiceCallResponse
     Dim response As New ServiceCallResponse
-    Dim quicKdataobjFavroiteCon As BBREAPI.CRecord = Nothing
+    Dim quicKdataobjFavroiteCon As ConstitData.CRecord = Nothing
     Dim favHelper As Object = Nothing
 
     Try
@@ -943,7 +943,7 @@ Friend Class ConstituentRequest
           ' duplicates.
           If Not Me.FavoriteExists(constituentId) Then
             'add the favorite
-            quicKdataobjFavroiteCon = New BBREAPI.CRecord
+            quicKdataobjFavroiteCon = New ConstitData.CRecord
             quicKdataobjFavroiteCon.Init(Me.REContext.ApiSessionContext)
             quicKdataobjFavroiteCon.Load(constituentId, False)
 
@@ -984,7 +984,7 @@ Friend Class ConstituentRequest
   ''' </summary>
   Public Function SetConstituentNote(ByVal note As Note) As ServiceCallResponse
     Dim response As New ServiceCallResponse
-    Dim constit As BBREAPI.CRecord = Nothing
+    Dim constit As ConstitData.CRecord = Nothing
 
     Try
       If Not note.ConstituentID > 0 Then
@@ -1014,23 +1014,23 @@ Friend Class ConstituentRequest
           End If
         End If
 
-        constit = New BBREAPI.CRecord
+        constit = New ConstitData.CRecord
         constit.Init(Me.REContext.ApiSessionContext)
         constit.Load(note.ConstituentID.Value, False)
 
-        Dim notePad As BBREAPI.IBBNotepad = Nothing
+        Dim notePad As BBInterfaces.IBBNotepad = Nothing
         ' Only a new note gets an author. An edited note keeps the author it already has.
         If String.IsNullOrEmpty(note.ImportID) Then
           'create a new note
           notePad = constit.Notepads.Add()
 
           'set the author in its native format here instead of going through the field formatter layer.
-          notePad.Fields(BBREAPI.ENotepadFields.bbnFLD_AUTHOR) = Me._credentials.UserCredentials.User
+          notePad.Fields(BBInterfaces.ENotepadFields.bbnFLD_AUTHOR) = Me._credentials.UserCredentials.User
         Else
           ' Scans the constituent's notepads and takes the first whose import id matches. When
           ' none match, it throws below and the record is not saved.
-          For Each existingNotePad As BBREAPI.IBBNotepad In constit.Notepads
-            If Me.ConvertDatabaseValue(Of String)(existingNotePad.Fields(BBREAPI.ENotepadFields.bbnFLD_IMPORTID)) = note.ImportID Then
+          For Each existingNotePad As BBInterfaces.IBBNotepad In constit.Notepads
+            If Me.ConvertDatabaseValue(Of String)(existingNotePad.Fields(BBInterfaces.ENotepadFields.bbnFLD_IMPORTID)) = note.ImportID Then
               'we found our note
               notePad = existingNotePad
               Exit For
@@ -1042,13 +1042,13 @@ Friend Class ConstituentRequest
           End If
         End If
 
-        notePad.Fields(BBREAPI.ENotepadFields.bbnFLD_TITLE) = note.Note
-        notePad.Fields(BBREAPI.ENotepadFields.bbnFLD_BODY) = note.Note
+        notePad.Fields(BBInterfaces.ENotepadFields.bbnFLD_TITLE) = note.Note
+        notePad.Fields(BBInterfaces.ENotepadFields.bbnFLD_BODY) = note.Note
         ' Stored as eight digits, year then month then day, with no separators.
-        notePad.Fields(BBREAPI.ENotepadFields.bbnFLD_DATE) = note.Date.ToString("yyyyMMdd")
-        notePad.Fields(BBREAPI.ENotepadFields.bbnFLD_TYPE) = note.Type
-        notePad.Fields(BBREAPI.ENotepadFields.bbnFLD_SHORT_DESCRIPTION) = note.Title
-        notePad.Fields(BBREAPI.ENotepadFields.bbnFLD_DESCRIPTION) = note.Description
+        notePad.Fields(BBInterfaces.ENotepadFields.bbnFLD_DATE) = note.Date.ToString("yyyyMMdd")
+        notePad.Fields(BBInterfaces.ENotepadFields.bbnFLD_TYPE) = note.Type
+        notePad.Fields(BBInterfaces.ENotepadFields.bbnFLD_SHORT_DESCRIPTION) = note.Title
+        notePad.Fields(BBInterfaces.ENotepadFields.bbnFLD_DESCRIPTION) = note.Description
 
         ' Released before Save. The save goes through constit, which still owns the notepad.
         ReleaseComObject(notePad)
@@ -1111,7 +1111,7 @@ Friend Class ConstituentRequest
               .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.q_CRINVCONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpIsNotNull)
 
               If favoritesOnly Then
-                .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.pa_FAVORITESONLY_FILTER, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , Eltelix.PIA.RE7.BBREAPI.bbTF.bbTrue)
+                .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.pa_FAVORITESONLY_FILTER, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTrue)
               End If
 
               If isByConstituentId Then
@@ -1172,7 +1172,7 @@ Friend Class ConstituentRequest
               .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.q_CXINVCONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpIsNotNull)
 
               If favoritesOnly Then
-                .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.pa_FAVORITESONLY_FILTER, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , Eltelix.PIA.RE7.BBREAPI.bbTF.bbTrue)
+                .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.pa_FAVORITESONLY_FILTER, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTrue)
               End If
 
               If isByConstituentId Then
@@ -1262,7 +1262,7 @@ Friend Class ConstituentRequest
               .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cx_PARTNERID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpIsNotNull)
 
               If favoritesOnly Then
-                .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.pa_FAVORITESONLY_FILTER, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , Eltelix.PIA.RE7.BBREAPI.bbTF.bbTrue)
+                .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.pa_FAVORITESONLY_FILTER, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTrue)
               End If
 
               If isByConstituentId Then
@@ -1318,7 +1318,7 @@ Friend Class ConstituentRequest
             .FilterFields.add(Eltelix.PIA.RE7.REQUEX.ESQLFields.q_CXEDUCATIONID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpNotEqual, , , , 0) ' set val to zero so GROUPBY gets added.
 
             If favoritesOnly Then
-              .FilterFields.add(Eltelix.PIA.RE7.REQUEX.ESQLFields.pa_FAVORITESONLY_FILTER, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , Eltelix.PIA.RE7.BBREAPI.bbTF.bbTrue)
+              .FilterFields.add(Eltelix.PIA.RE7.REQUEX.ESQLFields.pa_FAVORITESONLY_FILTER, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTrue)
             End If
 
             If isByConstituentId Then
@@ -1372,7 +1372,7 @@ Friend Class ConstituentRequest
             .FilterFields.add(Eltelix.PIA.RE7.REQUEX.ESQLFields.gi_FUNDID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpNotEqual, , , , 0) ' set val to zero so GROUPBY gets added.
 
             If favoritesOnly Then
-              .FilterFields.add(Eltelix.PIA.RE7.REQUEX.ESQLFields.pa_FAVORITESONLY_FILTER, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , Eltelix.PIA.RE7.BBREAPI.bbTF.bbTrue)
+              .FilterFields.add(Eltelix.PIA.RE7.REQUEX.ESQLFields.pa_FAVORITESONLY_FILTER, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTrue)
             End If
 
             If isByConstituentId Then

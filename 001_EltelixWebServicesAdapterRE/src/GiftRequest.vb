@@ -101,11 +101,64 @@ Friend NotInheritable Class GiftRequest
 		Return recentGifts
 	End Function
 
+	''' <summary>
+	''' Lifetime giving per constituent: the constituent filter of GetRecentGifts and the gift types
+	''' GetYtdGiving counts, summed per constituent in the order read, at most limit constituents.
+	''' </summary>
+	Public Function GetGivingSummary(ByVal constituentId As Integer, ByVal favoritesOnly As Boolean, ByVal limit As Integer) As List(Of GivingSummary)
+		If constituentId < 0 Then
+			Throw New ArgumentException("Invalid ConstituentID argument: " & Convert.ToString(constituentId))
+		End If
+		If limit < 0 Then
+			Throw New ArgumentException("Invalid Limit argument: " & limit.ToString())
+		End If
+		If limit = 0 Or limit > MaxNumberOfRecords Then
+			limit = MaxNumberOfRecords
+		End If
+		Dim summaries As New List(Of GivingSummary)()
+		If Me.REContext IsNot Nothing AndAlso Me.REContext.Security.CanViewGifts Then
+			Dim sql As String
+			Using query As New QueryObjects(REContext, bbQueryTypes.bbQTPledge)
+				query.SqlStmt.SelectFields.add(GiftQueryFields.RecordID, "", "")
+				query.SqlStmt.SelectFields.add(GiftQueryFields.Amount, "", "")
+				If favoritesOnly Then
+					query.SqlStmt.FilterFields.add(GiftQueryFields.IsFavorite, bbSQLOperators.SQL_OP_EQUAL, ESQLCompare.SQL_NONE, False, False, -1)
+				ElseIf constituentId > 0 Then
+					query.SqlStmt.FilterFields.add(GiftQueryFields.RecordID, bbSQLOperators.SQL_OP_EQUAL, ESQLCompare.SQL_NONE, False, False, constituentId)
+				End If
+				query.SqlStmt.FilterFields.add(GiftQueryFields.Type, bbSQLOperators.SQL_OP_IN_LIST, ESQLCompare.SQL_NONE, _
+					False, False, EST_GiftTypes.bbGTCash, EST_GiftTypes.bbGTMatchingGift, EST_GiftTypes.bbGTPledgePayment, EST_GiftTypes.bbGTPayrollDeduct, _
+						EST_GiftTypes.bbGTGift, EST_GiftTypes.bbGTStock, EST_GiftTypes.bbGTCheck, EST_GiftTypes.bbGTSale, EST_GiftTypes.bbGTInKind, EST_GiftTypes.bbGTOnlinePayment)
+				sql = query.GetSql()
+			End Using
+			Dim byConstituent As New Dictionary(Of Integer, GivingSummary)
+			Using connection As SqlConnection = REContext.GetDatabaseConnection()
+				Using command As SqlCommand = connection.CreateCommand()
+					command.CommandText = sql
+					Using reader As SqlDataReader = command.ExecuteReader()
+						While reader.Read()
+							Dim id As Integer = ConvertDatabaseValue(Of Integer)(reader.GetValue(0))
+							Dim summary As GivingSummary = Nothing
+							If Not byConstituent.TryGetValue(id, summary) Then
+								If byConstituent.Count >= limit Then Continue While
+								summary = New GivingSummary() With {.ConstituentID = id, .LifetimeGiving = 0}
+								byConstituent.Add(id, summary)
+								summaries.Add(summary)
+							End If
+							summary.LifetimeGiving += ConvertDatabaseValue(Of Single)(reader.GetValue(1))
+						End While
+					End Using
+				End Using
+			End Using
+		End If
+		Return summaries
+	End Function
+
 	Public Function GetYtdGiving() As Double
 		If (Me.REContext IsNot Nothing) Then
 			If (Me.REContext.Security.CanViewGifts) Then
 				Dim sql As String = String.Empty
-				Using Query As New Eltelix.PIA.RE7.REQUEX.QueryObjects(Me.REContext, bbQueryTypes.bbQTPledge)
+				Using Query As New QueryObjects(Me.REContext, bbQueryTypes.bbQTPledge)
 					' This sums the same field that GetRecentGifts reads into Amount, limited
 					' to this calendar year.
 					Query.SqlStmt.SelectFields.add(649, "", "").Aggregate = bbqAGGREGATES.GRP_SUM

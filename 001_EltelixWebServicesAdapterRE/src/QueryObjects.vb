@@ -236,7 +236,7 @@ Public NotInheritable Class QueryObjects
 	End Function
 
 	Private Sub ReleaseComObject(ByVal obj As Object)
-		If obj IsNot Nothing Then
+		If obj IsNot Nothing AndAlso System.Runtime.InteropServices.Marshal.IsComObject(obj) Then
 			System.Runtime.InteropServices.Marshal.ReleaseComObject(obj)
 		End If
 	End Sub
@@ -247,6 +247,7 @@ Public NotInheritable Class QueryObjects
 	' IDisposable
 	Protected Sub Dispose(ByVal disposing As Boolean)
 		If Not Me._disposedValue Then
+			Try
 			' Cleanup any COM components that implement Dispose()
 			If _queryServer IsNot Nothing Then
 				' CloseDown must come before ReleaseComObject, because the object is unusable
@@ -262,7 +263,9 @@ Public NotInheritable Class QueryObjects
 			' Nothing else releases the permit, so an instance that is never disposed blocks
 			' every later constructor. The _disposedValue guard keeps a repeated Dispose from
 			' releasing twice, which would exceed the maximum count of 1.
+			Finally
 			_semaphore.Release()
+			End Try
 		End If
 		Me._disposedValue = True
 	End Sub

@@ -223,7 +223,7 @@ Friend NotInheritable Class QueryRequest
             Dim insertFieldName As String = String.Empty
 
             'UcPayload - 360    ET 362
-            Using query As New QueryObjects(Me.REContext, qt)
+            Using query As New QueryObjects(Me.REContext, CType(qt, bbQueryTypes))
                 query.LoadById(queryId)
                 Dim recordIdFieldId As Integer = -1
                 ' Matching is case-insensitive and the first match wins. Its field ID becomes

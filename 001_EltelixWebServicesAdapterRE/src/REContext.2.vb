@@ -30,6 +30,8 @@ Friend Class REContext
   Private Shared _sdlickey2 As String
   Private Shared _cryptoService As HashAlgorithm = New SHA256Managed
   Private Shared _productIs_SyncLock As New Object
+  ' Mono's registry fails when threads open and close the same key at once; reads are taken one at a time.
+  Private Shared _registrySyncLock As New Object
 
 #End Region
 
@@ -99,7 +101,7 @@ Friend Class REContext
   Friend ReadOnly Property NumberOfMobileDevicesAllowed As Integer
     Get
       If _contextCredentials.CallerContext.Application = Application.REMobile Then
-        Dim maxUsers As Object = Eltelix.WebServices.Common.Caching.Cache.Get(Of Object)(_key.ToUpper & ";MaxUsers")
+        Dim maxUsers As Object = Eltelix.Mobile.Common.Caching.Cache.Get(Of Object)(_key.ToUpper & ";MaxUsers")
 
         If maxUsers IsNot Nothing Then
           Return DirectCast(maxUsers, Integer)
@@ -122,7 +124,7 @@ Friend Class REContext
       If _contextCredentials.CallerContext.Application = Application.REMobile Then
         ' The cached MobileEnterprise flag has the same meaning as RE_ENTERPRISE, so it is
         ' inverted as well.
-        Dim mobileEnterpriseValue As Object = Eltelix.WebServices.Common.Caching.Cache.Get(Of Object)(_key.ToUpper & ";MobileEnterprise")
+        Dim mobileEnterpriseValue As Object = Eltelix.Mobile.Common.Caching.Cache.Get(Of Object)(_key.ToUpper & ";MobileEnterprise")
 
         If mobileEnterpriseValue IsNot Nothing Then
           Return Not DirectCast(mobileEnterpriseValue, Boolean)
@@ -182,9 +184,9 @@ Friend Class REContext
     End Get
   End Property
 
-  Friend ReadOnly Property ApiSessionContext As Eltelix.PIA.RE7.BBREAPI.IBBSessionContext
+  Friend ReadOnly Property ApiSessionContext As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext
     Get
-      Return DirectCast(SessionContext, Eltelix.PIA.RE7.BBREAPI.IBBSessionContext)
+      Return DirectCast(SessionContext, Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext)
     End Get
   End Property
 
@@ -245,11 +247,11 @@ Friend Class REContext
       ' The cache key is "<dsn>;<userId>;UserCache". The entry is looked up against
       ' DateUserLastChanged and added for 86400 seconds (one day). Each call repeats the lookup.
       Dim cacheKey As String = Me.GetCacheKey & "UserCache"
-      _userCache = Eltelix.WebServices.Common.Caching.Cache.Get(Of UserCache)(cacheKey, Me.DateUserLastChanged)
+      _userCache = Eltelix.Mobile.Common.Caching.Cache.Get(Of UserCache)(cacheKey, Me.DateUserLastChanged)
 
       If _userCache Is Nothing Then
         _userCache = New UserCache
-        Eltelix.WebServices.Common.Caching.Cache.Add(cacheKey, _userCache, 86400, True)
+        Eltelix.Mobile.Common.Caching.Cache.Add(cacheKey, _userCache, 86400, True)
       End If
 
       Return _userCache
@@ -262,16 +264,16 @@ Friend Class REContext
     End Get
   End Property
 
-  Friend ReadOnly Property ProductIs(ByVal product As EBBProductTypes) As Boolean
+  Default Friend ReadOnly Property ProductIs(ByVal product As EBBProductTypes) As Boolean
     Get
       ' One dictionary is kept per DSN and user. It is filled lazily, and the shared lock
       ' ensures each product is asked of CommonCode only once.
       Dim cacheKey As String = Me.GetCacheKey & "ProductIs"
-      Dim productValues As Dictionary(Of EBBProductTypes, Boolean) = Eltelix.WebServices.Common.Caching.Cache.Get(Of Dictionary(Of EBBProductTypes, Boolean))(cacheKey)
+      Dim productValues As Dictionary(Of EBBProductTypes, Boolean) = Eltelix.Mobile.Common.Caching.Cache.Get(Of Dictionary(Of EBBProductTypes, Boolean))(cacheKey)
 
       If productValues Is Nothing Then
         productValues = New Dictionary(Of EBBProductTypes, Boolean)
-        Eltelix.WebServices.Common.Caching.Cache.Add(cacheKey, productValues)
+        Eltelix.Mobile.Common.Caching.Cache.Add(cacheKey, productValues)
       End If
 
       If Not productValues.ContainsKey(product) Then
@@ -429,7 +431,7 @@ Friend Class REContext
 
     '--- Check if the user has been authenticated before.
     Dim authKey As String = Me.GetCacheKey & BitConverter.ToString(_cryptoService.ComputeHash((Encoding.UTF8.GetBytes(_userName & _password))))
-    Dim liteContext As REContextLite = Eltelix.WebServices.Common.Caching.Cache.Get(Of REContextLite)(authKey)
+    Dim liteContext As REContextLite = Eltelix.Mobile.Common.Caching.Cache.Get(Of REContextLite)(authKey)
     ' A cache hit skips password validation and session setup. The session context is built
     ' lazily later through SessionContext.
     If liteContext IsNot Nothing Then
@@ -441,7 +443,7 @@ Friend Class REContext
     SetupSessionContext()
     liteContext = New REContextLite With {.UserId = _userId}
     ' The entry lives 10 * 60 = 600 seconds. After that, the full login path runs again.
-    Eltelix.WebServices.Common.Caching.Cache.Add(authKey, liteContext, (10 * 60))
+    Eltelix.Mobile.Common.Caching.Cache.Add(authKey, liteContext, (10 * 60))
 
   End Sub
 
@@ -864,6 +866,7 @@ Friend Class REContext
 
     ' A missing key or DSN value throws NullReferenceException with the registry path in the
     ' message.
+    SyncLock _registrySyncLock
     Dim generalKey As RegistryKey = Registry.LocalMachine.OpenSubKey(regRoot & "\General")
     If generalKey Is Nothing OrElse generalKey.GetValue("DSN") Is Nothing Then
       Throw New NullReferenceException("Unable to find a registry key for " + regRoot + "\General\DSN")
@@ -871,6 +874,7 @@ Friend Class REContext
       dsn = generalKey.GetValue("DSN").ToString
     End If
     generalKey.Close()
+    End SyncLock
 
     Return dsn
   End Function
@@ -880,6 +884,7 @@ Friend Class REContext
     Dim regKeyName As String = "Software\ODBC\ODBC.INI\" & dsn
 
     ' The current user's ODBC DSN takes precedence over the machine-wide one.
+    SyncLock _registrySyncLock
     Dim dsnKey As RegistryKey = Registry.CurrentUser.OpenSubKey(regKeyName)
     If dsnKey Is Nothing Then
       dsnKey = Registry.LocalMachine.OpenSubKey(regKeyName)
@@ -898,6 +903,7 @@ Friend Class REContext
     End If
 
     dsnKey.Close()
+    End SyncLock
 
   End Sub
 
@@ -1168,7 +1174,7 @@ Friend Class REContext
         Return _context.UserCache.Security.CanEditConstituentActions(_context)
       End Get
     End Property
-    Friend ReadOnly Property CanEditActionType(ByVal type As String) As Boolean
+    Default Friend ReadOnly Property CanEditActionType(ByVal type As String) As Boolean
       Get
         Return _context.UserCache.Security.CanEditActionType(_context, type)
       End Get

@@ -5,7 +5,7 @@ Imports Eltelix.WebServices.Adapter.Common
 Imports System.ComponentModel.DataAnnotations
 Imports Eltelix.PIA.RE7.BBInterfaces
 Imports Eltelix.WebServices.DTO.RE.RP
-Imports BBREAPI = Eltelix.PIA.RE7.BBREAPI
+Imports BBREAPI = Eltelix.PIA.RE7.BBInterfaces
 Imports RELibB = Eltelix.PIA.RE7.RELibB
 Imports BBInterfaces = Eltelix.PIA.RE7.BBInterfaces
 
@@ -19,7 +19,7 @@ Friend Class SyncHelper
     ''' Website. &lt;message&gt;".
     ''' </summary>
     Private Const ERROR_SYNC As String = "Error syncing {0}. {1}"
-    Private Const RP_SOURCE As String = "ResearchPoint"
+    Friend Const RP_SOURCE As String = "ResearchPoint"
     Private Const BBA_SOURCE As String = "Eltelix Analytics - WP"
     Private Const PEOPLEGRAPH_SOURCE As String = "PeopleGraph"
     Private Const EMPTY_STRING As String = ""
@@ -238,7 +238,7 @@ Friend Class SyncHelper
     ''' Returns the constituent attribute type ID for codetype's description, and creates the type
     ''' when it is missing.
     ''' </summary>
-    Private Shared Function getAttributeTypeID(ByRef attributeTypeServer As CAttributeTypeServer, ByRef codetype As RECodeType) As Integer
+    Friend Shared Function getAttributeTypeID(ByRef attributeTypeServer As CAttributeTypeServer, ByRef codetype As RECodeType) As Integer
         Dim codedesc = GetCodeDescByID(codetype)
         Dim attributeTypeID As Integer = attributeTypeServer.GetAttributeTypeID(codeDesc, bbAttributeRecordTypes.bbAttRT_Constituents)
 
@@ -277,7 +277,7 @@ Friend Class SyncHelper
     ''' Maps a code to its RE display description. The description argument is used only when
     ''' codeType has no named member.
     ''' </summary>
-    Private Shared Function GetCodeDescByID(codeType As RECodeType, Optional description As String = EMPTY_STRING) As String
+    Friend Shared Function GetCodeDescByID(codeType As RECodeType, Optional description As String = EMPTY_STRING) As String
         Select Case codeType
             Case RECodeType.TotalRealestateAssets
                 Return "Real Estate"
@@ -426,28 +426,28 @@ Friend Class SyncHelper
 
         ' An existing entry with this description counts as success and is not updated.
         If codeTableServer.GetTableEntryID(codeDescription, tableNumber, False) = 0 Then
-            Dim recTableEntry As BBREAPI.CTableEntry = New BBREAPI.CTableEntry
+            Dim recTableEntry As RELibB.CTableEntry = New RELibB.CTableEntry
 
             Try
                 With recTableEntry
                     .Init(sessionContext, False)
                     .TableNumber = tableNumber
-                    .Fields(BBREAPI.ETableEntryFields.bbTEF_Description) = codeDescription
+                    .Fields(RELibB.ETableEntryFields.bbTEF_Description) = codeDescription
 
                     If String.IsNullOrEmpty(shortDescription) Then
                         ' A blank short description is built from the first two characters plus
                         ' "WP", so "Website" gives "WeWP". Descriptions under three characters are
                         ' used whole, so "X" gives "XWP".
                         If codeDescription.Length < 3 Then
-                            .Fields(BBREAPI.ETableEntryFields.bbTEF_ShortDesc) = codeDescription + "WP"
+                            .Fields(RELibB.ETableEntryFields.bbTEF_ShortDesc) = codeDescription + "WP"
                         Else
-                            .Fields(BBREAPI.ETableEntryFields.bbTEF_ShortDesc) = codeDescription.Substring(0, 2) + "WP"
+                            .Fields(RELibB.ETableEntryFields.bbTEF_ShortDesc) = codeDescription.Substring(0, 2) + "WP"
                         End If
                     Else
-                        .Fields(BBREAPI.ETableEntryFields.bbTEF_ShortDesc) = shortDescription
+                        .Fields(RELibB.ETableEntryFields.bbTEF_ShortDesc) = shortDescription
                     End If
 
-                    .Fields(BBREAPI.ETableEntryFields.bbTEF_Active) = bbTF.bbTF_TRUE
+                    .Fields(RELibB.ETableEntryFields.bbTEF_Active) = bbTF.bbTF_TRUE
 
                     Select Case tableNumber
                         Case BBREAPI.ECodeTableNumbers.bbCTN_UserAttributeTypes
@@ -456,20 +456,20 @@ Friend Class SyncHelper
                                 ' descriptions, or isMoney, make the entry Currency, and
                                 ' everything else is Text.
                                 If (codeDescription.Equals(GetCodeDescByID(RECodeType.EstimatedWealthValue)) OrElse codeDescription.Equals(GetCodeDescByID(RECodeType.MajorGivingCapacityValue)) OrElse isMoney) Then
-                                    .Fields(BBREAPI.ETableEntryFields.bbTEF_DataType) = CURRENCY_DATATYPE
+                                    .Fields(RELibB.ETableEntryFields.bbTEF_DataType) = CURRENCY_DATATYPE
                                 Else
-                                    .Fields(BBREAPI.ETableEntryFields.bbTEF_DataType) = TEXT_DATATYPE
+                                    .Fields(RELibB.ETableEntryFields.bbTEF_DataType) = TEXT_DATATYPE
                                 End If
                             Else
-                                .Fields(BBREAPI.ETableEntryFields.bbTEF_DataType) = dataType
+                                .Fields(RELibB.ETableEntryFields.bbTEF_DataType) = dataType
                             End If
 
                         Case BBREAPI.ECodeTableNumbers.bbCTN_PhoneTypes
-                            .Fields(BBREAPI.ETableEntryFields.bbTEF_Format) = codeTableServer.StaticTableTranslation(EStaticTableNumbers.bbSTN_PhoneFormat, 4)
+                            .Fields(RELibB.ETableEntryFields.bbTEF_Format) = codeTableServer.StaticTableTranslation(EStaticTableNumbers.bbSTN_PhoneFormat, 4)
                             ' Phone type entries store no short description, which overrides the
                             ' value set above. The current entry count is used as the sort order.
-                            .Fields(BBREAPI.ETableEntryFields.bbTEF_ShortDesc) = Nothing
-                            .Fields(BBREAPI.ETableEntryFields.bbTEF_SortOrder) = codeTableServer.GetTableEntryCount(BBInterfaces.ECodeTableNumbers.bbCTN_PhoneTypes)
+                            .Fields(RELibB.ETableEntryFields.bbTEF_ShortDesc) = Nothing
+                            .Fields(RELibB.ETableEntryFields.bbTEF_SortOrder) = codeTableServer.GetTableEntryCount(BBInterfaces.ECodeTableNumbers.bbCTN_PhoneTypes)
                     End Select
 
                     .Save()
@@ -787,7 +787,7 @@ Friend Class SyncHelper
     ''' Picks the rating source text from the code, then from the normalised description, then from
     ''' ratingTitle. A Nothing codeDescription, or a Nothing ratingTitle when it is reached, throws.
     ''' </summary>
-    Private Shared Function GetRatingSource(codeType As RECodeType, codeDescription As String, ratingTitle As String) As String
+    Friend Shared Function GetRatingSource(codeType As RECodeType, codeDescription As String, ratingTitle As String) As String
         Select Case codeType
             Case RECodeType.Company
                 Return PEOPLEGRAPH_SOURCE

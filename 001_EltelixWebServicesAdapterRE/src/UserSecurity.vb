@@ -84,7 +84,7 @@ Friend NotInheritable Class UserSecurity
 	Private Const GetActionTypeIdSql As String =
 "select TABLEENTRIES.TABLEENTRIESID from dbo.TABLEENTRIES where (CODETABLESID = 4) and (LONGDESCRIPTION = @ACTIONTYPE)"
 
-	Private Default ReadOnly Property SecurityGroups(context As REContext) As List(Of Integer)
+	Private ReadOnly Property SecurityGroups(context As REContext) As List(Of Integer)
 		Get
 			' This first check skips the semaphore once the list is loaded.
 			If _securityGroups.Count = 0 Then

@@ -9,7 +9,7 @@ Friend Module ValidationExtensions
     Dim results As New List(Of ValidationResult)
     If Not Validator.TryValidateObject(dataObject, New ValidationContext(dataObject, Nothing, Nothing), results, True) Then
       Dim message As String = ""
-      For Each err In results
+      For Each err As ValidationResult In results
         If Len(message) > 0 Then
           message &= ", " & err.ErrorMessage
         Else

@@ -186,7 +186,7 @@ Public NotInheritable Class WebServicesSettings : Implements IDisposable
          Try
             If (_dbStreams IsNot Nothing) Then
                _dbStreams.CloseDown()
-               Marshal.ReleaseComObject(_dbStreams)
+               If Marshal.IsComObject(_dbStreams) Then Marshal.ReleaseComObject(_dbStreams)
                _dbStreams = Nothing
             End If
          Catch ex As Exception

@@ -97,6 +97,7 @@ Friend Enum ActionQueryFields
 	NoteDate = 118311
 End Enum
 
+Namespace LO
 ''' <summary>
 ''' Values are constituent query field identifiers. The same concept repeated per address, spouse,
 ''' relationship or solicitor context has a separate identifier for each context.
@@ -370,6 +371,7 @@ Friend Enum ConstituentQueryFields
 	LargestGiftDate = 69476
 
 End Enum
+End Namespace
 
 ''' <summary>
 ''' Values are participant query field identifiers. RecordsID (69538) is a different number from the

@@ -58,7 +58,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     [Guid("F085B627-68EF-11D2-BCDB-00E0290E1347")]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ClassInterface(ClassInterfaceType.None)]
-    public class CQueryObjectClass : _CQueryObject, CQueryObject, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBMetaLegend, IBBMRUItem, IBBTopObject, IObjectSafety.IObjectSafety
+    public partial class CQueryObjectClass : _CQueryObject, CQueryObject, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBMetaLegend, IBBMRUItem, IBBTopObject, IObjectSafety.IObjectSafety
     {
         /// <summary>
         /// The DispId values fix the dispatch identifiers for late-bound callers. Changing them

@@ -11,7 +11,7 @@ namespace Eltelix.PIA.RE7.REQUEX;
 [ComImport]
 [Guid("BB37B8D6-8ECB-482D-AD32-36C4CC0F4363")]
 [ClassInterface(ClassInterfaceType.None)]
-public class CAddressDataObjectClass : _CAddressDataObject, CAddressDataObject, IBBStaticDataServer, IBBDataObject, IBBMetaField, IBBQueryAddressDataObject
+public partial class CAddressDataObjectClass : _CAddressDataObject, CAddressDataObject, IBBStaticDataServer, IBBDataObject, IBBMetaField, IBBQueryAddressDataObject
 {
 	/// <summary>
 	/// InternalCall externs have no managed body; every call is forwarded through COM, and

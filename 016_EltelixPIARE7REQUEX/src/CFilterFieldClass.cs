@@ -10,7 +10,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     /// layout of the interfaces it implements.
     /// </summary>
     [ComImport, ClassInterface(ClassInterfaceType.None), Guid("A6FF2F8E-33B1-11D2-BCA2-00E0290E1347"), TypeLibType(TypeLibTypeFlags.FCanCreate)]
-    public class CFilterFieldClass : _CFilterField, CFilterField, _IBBPropEnumerator, Eltelix.PIA.RE7.BBInterfaces.IBBFilterField, _IBBQueryField, Eltelix.PIA.RE7.BBInterfaces.IBBDataSecurity
+    public partial class CFilterFieldClass : _CFilterField, CFilterField, _IBBPropEnumerator, Eltelix.PIA.RE7.BBInterfaces.IBBFilterField, _IBBQueryField, Eltelix.PIA.RE7.BBInterfaces.IBBDataSecurity
     {
         /// <summary>
         /// A property split into get_/set_ pairs sharing one DispId; late-bound callers reach both

@@ -12,7 +12,7 @@ namespace Eltelix.PIA.RE7.REQUEX
 	[Guid("60A72BA0-B817-40EF-B337-0DFB3B7C66F9")]
 	[ComImport]
 	[ClassInterface(ClassInterfaceType.None)]
-	public class CQueryCategoryClass : _CQueryCategory, CQueryCategory, BBInterfaces.IBBPermissionInfo, BBInterfaces.IBBDataObject, BBInterfaces.IBBMetaField, BBInterfaces.IBBSpecificRule, BBInterfaces.IBBUIConfirmed, BBInterfaces.IBBDeletionRule, BBInterfaces.IBBMetaProperty
+	public partial class CQueryCategoryClass : _CQueryCategory, CQueryCategory, BBInterfaces.IBBPermissionInfo, BBInterfaces.IBBDataObject, BBInterfaces.IBBMetaField, BBInterfaces.IBBSpecificRule, BBInterfaces.IBBUIConfirmed, BBInterfaces.IBBDeletionRule, BBInterfaces.IBBMetaProperty
 	{
 		// Methods
 		[DispId(0x60070030)]

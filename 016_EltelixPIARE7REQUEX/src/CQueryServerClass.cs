@@ -1,4 +1,3 @@
-using Eltelix.PIA.RE7.BBCore;
 using Eltelix.PIA.RE7.BBInterfaces;
 using System;
 using System.Runtime.CompilerServices;

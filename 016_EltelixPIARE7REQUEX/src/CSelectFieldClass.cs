@@ -11,7 +11,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     [Guid("A6FF2F96-33B1-11D2-BCA2-00E0290E1347")]
     [ClassInterface(ClassInterfaceType.None)]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
-    public class CSelectFieldClass : _CSelectField, CSelectField, _IBBPropEnumerator, _IBBQueryField, Eltelix.PIA.RE7.BBInterfaces.IBBSelectField
+    public partial class CSelectFieldClass : _CSelectField, CSelectField, _IBBPropEnumerator, _IBBQueryField, Eltelix.PIA.RE7.BBInterfaces.IBBSelectField
     {
         [MethodImpl(MethodImplOptions.InternalCall), DispId(1610809404)]
         [return: MarshalAs(UnmanagedType.BStr)]

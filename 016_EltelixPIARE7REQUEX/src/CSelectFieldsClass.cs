@@ -13,7 +13,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     [Guid("A6FF2F98-33B1-11D2-BCA2-00E0290E1347")]
     [ClassInterface(ClassInterfaceType.None)]
     [DefaultMember("Item")]
-    public class CSelectFieldsClass : _CSelectFields, CSelectFields, _IBBPropEnumerator, IEnumerable
+    public partial class CSelectFieldsClass : _CSelectFields, CSelectFields, _IBBPropEnumerator, IEnumerable
     {
         [MethodImpl(MethodImplOptions.InternalCall), DispId(1610809350)]
         public virtual extern bool HasMemos();

@@ -12,7 +12,7 @@ namespace Eltelix.PIA.RE7.REQUEX;
 [Guid("A6FF2FA2-33B1-11D2-BCA2-00E0290E1347")]
 [TypeLibType((short)2)]
 [ClassInterface((short)0)]
-public class CSqlStmtClass :
+public partial class CSqlStmtClass :
     _CSqlStmt,
     CSqlStmt,
     _IBBPropEnumerator,

@@ -14,7 +14,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     [Guid("FDC5D018-29C3-40C1-BD14-E67330A5A809")]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ClassInterface(ClassInterfaceType.None)]
-    public class CSrch_Crit_33dClass : _CSrch_Crit_33d, CSrch_Crit_33d, IBBSearchCriteriaData, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBStaticDataServer, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety
+    public partial class CSrch_Crit_33dClass : _CSrch_Crit_33d, CSrch_Crit_33d, IBBSearchCriteriaData, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBStaticDataServer, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void CloseDown();

@@ -5,7 +5,6 @@ using System.ComponentModel;
 using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
 using Eltelix.PIA.RE7.BBInterfaces;
-using Eltelix.PIA.RE7.BBCore;
 using Eltelix.PIA.RE7.IObjectSafety;
 using VBA;
 
@@ -18,7 +17,7 @@ using VBA;
 [TypeLibType(TypeLibTypeFlags.FCanCreate)]
 [ClassInterface(ClassInterfaceType.None)]
 [Guid("338A84D1-7956-4AA0-ADA4-34A8F06E6184")]
-public class CSrch_Crit_35dClass : _CSrch_Crit_35d,  CSrch_Crit_35d, IObjectSafety, BBInterfaces.IBBSearchCriteriaData, BBInterfaces.IBBDataObject, BBInterfaces.IBBMetaField, BBInterfaces.IBBSpecificRule
+public partial class CSrch_Crit_35dClass : _CSrch_Crit_35d,  CSrch_Crit_35d, IObjectSafety, BBInterfaces.IBBSearchCriteriaData, BBInterfaces.IBBDataObject, BBInterfaces.IBBMetaField, BBInterfaces.IBBSpecificRule
 {
   [MethodImpl(MethodImplOptions.InternalCall)]
   public virtual extern void GetInterfaceSafetyOptions([In] int riid, [In] ref int pdwSupportedOptions, [In] ref int pdwEnabledOptions);

@@ -1,7 +1,6 @@
 using System;
 using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
-using Eltelix.PIA.RE7.BBCore;
 using Eltelix.PIA.RE7.BBInterfaces;
 using Eltelix.PIA.RE7.IObjectSafety;
 
@@ -18,7 +17,7 @@ namespace Eltelix.PIA.RE7.REQUEX
 	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[Guid("12f65049-d7ef-11d2-bd27-00e0290e1347")]
 	[ClassInterface(ClassInterfaceType.None)]
-	public class CSrch_crit_13dClass : _CSrch_crit_13d, CSrch_crit_13d, IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
+	public partial class CSrch_crit_13dClass : _CSrch_crit_13d, CSrch_crit_13d, IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
 	{
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		public virtual extern void GetInterfaceSafetyOptions([In] int riid, [In] ref int pdwSupportedOptions, [In] ref int pdwEnabledOptions);

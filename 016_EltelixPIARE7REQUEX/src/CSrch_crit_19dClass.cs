@@ -13,7 +13,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ClassInterface(ClassInterfaceType.None)]
     [ComImport]
-    public class CSrch_crit_19dClass : _CSrch_crit_19d, CSrch_crit_19d, IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
+    public partial class CSrch_crit_19dClass : _CSrch_crit_19d, CSrch_crit_19d, IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
     {
         /// <summary>
         /// Every member here is an InternalCall extern with no body, and the runtime routes each

@@ -1,7 +1,6 @@
 using System;
 using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
-using Eltelix.PIA.RE7.BBCore;
 using Eltelix.PIA.RE7.BBInterfaces;
 using Eltelix.PIA.RE7.IObjectSafety;
 
@@ -17,7 +16,7 @@ namespace Eltelix.PIA.RE7.REQUEX
 	[ClassInterface(ClassInterfaceType.None)]
 	[Guid("5858DBAE-4B9B-11D4-80B5-00B0D0119B1C")]
 	[ComImport]
-	public class CSrch_crit_22dClass : _CSrch_crit_22d, CSrch_crit_22d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
+	public partial class CSrch_crit_22dClass : _CSrch_crit_22d, CSrch_crit_22d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
 	{
 		[MethodImpl(MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
 		public virtual extern void GetInterfaceSafetyOptions([In] int riid, [In] ref int pdwSupportedOptions, [In] ref int pdwEnabledOptions);

@@ -10,7 +10,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     [System.Runtime.InteropServices.TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
     [System.Runtime.InteropServices.Guid("5858DBB1-4B9B-11D4-80B5-00B0D0119B1C")]
     [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)]
-    public class CSrch_crit_23dClass : _CSrch_crit_23d, CSrch_crit_23d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject,
+    public partial class CSrch_crit_23dClass : _CSrch_crit_23d, CSrch_crit_23d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject,
       Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData
     {
         /// <summary>

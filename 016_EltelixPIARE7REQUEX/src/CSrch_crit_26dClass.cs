@@ -13,7 +13,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     /// </summary>
     [ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FCanCreate), Guid("5858DC27-4B9B-11D4-80B5-00B0D0119B1C")]
     [ComImport]
-    public class CSrch_crit_26dClass : _CSrch_crit_26d, CSrch_crit_26d, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, Eltelix.PIA.RE7.BBInterfaces.IBBStaticDataServer, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety
+    public partial class CSrch_crit_26dClass : _CSrch_crit_26d, CSrch_crit_26d, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, Eltelix.PIA.RE7.BBInterfaces.IBBStaticDataServer, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety
     {
         /// <summary>
         /// The default false is compiled into each caller's call site. Changing it here has no

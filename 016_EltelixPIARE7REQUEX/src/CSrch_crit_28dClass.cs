@@ -17,7 +17,7 @@ namespace Eltelix.PIA.RE7.REQUEX;
 [ComImport,
  Guid("2205935A-659B-11D5-8044-00E0290ECC04"), ClassInterface(ClassInterfaceType.None),
  TypeLibType(TypeLibTypeFlags.FCanCreate)]
-public class CSrch_crit_28dClass : _CSrch_crit_28d, CSrch_crit_28d, IBBSearchCriteriaData, IBBDataObject,
+public partial class CSrch_crit_28dClass : _CSrch_crit_28d, CSrch_crit_28d, IBBSearchCriteriaData, IBBDataObject,
     IBBMetaField, IBBSpecificRule, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, IBBStaticDataServer
 {
     // Methods

@@ -12,7 +12,7 @@ namespace Eltelix.PIA.RE7.REQUEX {
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [Guid("88166680-5069-49AD-9FC6-CF8E0B2C5991")]
     [ClassInterface(ClassInterfaceType.None)]
-    public class CSrch_crit_31dClass : _CSrch_crit_31d, CSrch_crit_31d, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData, Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, Eltelix.PIA.RE7.BBInterfaces.IBBStaticDataServer, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety
+    public partial class CSrch_crit_31dClass : _CSrch_crit_31d, CSrch_crit_31d, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData, Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, Eltelix.PIA.RE7.BBInterfaces.IBBStaticDataServer, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety
     {
         /// <summary>
         /// No member here sets PreserveSig, so a failing HRESULT from the object is thrown as a

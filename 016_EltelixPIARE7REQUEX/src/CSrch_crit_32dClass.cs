@@ -14,7 +14,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     /// changing its signature breaks that mapping.
     /// </summary>
     [ComImport, Guid("59F87ADE-FDC6-4661-8089-54D443A307FA"), TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None)]
-    public class CSrch_crit_32dClass : _CSrch_crit_32d, CSrch_crit_32d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSearchCriteriaData, IBBSpecificRule
+    public partial class CSrch_crit_32dClass : _CSrch_crit_32d, CSrch_crit_32d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSearchCriteriaData, IBBSpecificRule
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void GetInterfaceSafetyOptions([In] int riid, [In] ref int pdwSupportedOptions, [In] ref int pdwEnabledOptions);

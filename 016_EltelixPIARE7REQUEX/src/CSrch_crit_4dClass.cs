@@ -11,7 +11,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     /// (None) exposes no generated class interface. TypeLibType 2 (FCanCreate) marks it creatable.
     /// </summary>
     [Guid("12F65053-D7EF-11D2-BD27-00E0290E1347"), TypeLibType((short) 2), ClassInterface((short) 0), ComImport]
-    public class CSrch_crit_4dClass : _CSrch_crit_4d, CSrch_crit_4d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
+    public partial class CSrch_crit_4dClass : _CSrch_crit_4d, CSrch_crit_4d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
     {
         /// <summary>
         /// riid is declared as int rather than a GUID, so the value passed is forwarded exactly as

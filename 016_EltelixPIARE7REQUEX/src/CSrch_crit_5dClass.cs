@@ -4,7 +4,6 @@ namespace Eltelix.PIA.RE7.REQUEX
     using System.Runtime.CompilerServices;
     using System.Runtime.InteropServices;
     using Eltelix.PIA.RE7.BBInterfaces;
-    using Eltelix.PIA.RE7.BBCore;
     
     
     /// <summary>
@@ -16,7 +15,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     [Guid("12F65055-D7EF-11D2-BD27-00E0290E1347")]
     [ClassInterface(ClassInterfaceType.None)]
     [ComImport()]
-    public class CSrch_crit_5dClass : _CSrch_crit_5d, CSrch_crit_5d, IObjectSafety.IObjectSafety, BBInterfaces.IBBDataObject, BBInterfaces.IBBMetaField, BBInterfaces.IBBSpecificRule, BBInterfaces.IBBSearchCriteriaData
+    public partial class CSrch_crit_5dClass : _CSrch_crit_5d, CSrch_crit_5d, IObjectSafety.IObjectSafety, BBInterfaces.IBBDataObject, BBInterfaces.IBBMetaField, BBInterfaces.IBBSpecificRule, BBInterfaces.IBBSearchCriteriaData
     {
         
         /// <summary>

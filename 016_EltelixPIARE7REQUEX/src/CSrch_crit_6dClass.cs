@@ -17,7 +17,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     [ComImport]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ClassInterface(ClassInterfaceType.None)]
-    public class CSrch_crit_6dClass : _CSrch_crit_6d, CSrch_crit_6d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
+    public partial class CSrch_crit_6dClass : _CSrch_crit_6d, CSrch_crit_6d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
     {
         /// <summary>
         /// The two ref ints are written back with the supported and enabled option masks for the

@@ -14,7 +14,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [Guid("12F6505B-D7EF-11D2-BD27-00E0290E1347")]
     [ClassInterface(ClassInterfaceType.None)]
-    public class CSrch_crit_8dClass : _CSrch_crit_8d, CSrch_crit_8d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
+    public partial class CSrch_crit_8dClass : _CSrch_crit_8d, CSrch_crit_8d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         public virtual extern void GetInterfaceSafetyOptions([In] int riid, [In] ref int pdwSupportedOptions, [In] ref int pdwEnabledOptions);

@@ -15,7 +15,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     [Guid("A6FF2FC9-33B1-11D2-BCA2-00E0290E1347")]
     [ClassInterface(ClassInterfaceType.None)]
     [ComSourceInterfaces("Eltelix.PIA.RE7.REQUEX.__CStaticQ\0\0")]
-    public class CStaticQClass : _CStaticQ, CStaticQ, __CStaticQ_Event, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety
+    public partial class CStaticQClass : _CStaticQ, CStaticQ, __CStaticQ_Event, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809356)]

@@ -11,7 +11,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     [global::System.Runtime.InteropServices.GuidAttribute("12F65047-D7EF-11D2-BD27-00E0290E1347")]
     [global::System.Runtime.InteropServices.ClassInterfaceAttribute((short)0)]
     [global::System.Runtime.InteropServices.ComImportAttribute()]
-    public class CSrch_crit_12dClass : global::Eltelix.PIA.RE7.REQUEX._CSrch_crit_12d, global::Eltelix.PIA.RE7.REQUEX.CSrch_crit_12d, global::Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, global::Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, global::Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, global::Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, global::Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData
+    public partial class CSrch_crit_12dClass : global::Eltelix.PIA.RE7.REQUEX._CSrch_crit_12d, global::Eltelix.PIA.RE7.REQUEX.CSrch_crit_12d, global::Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, global::Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, global::Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, global::Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, global::Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData
     {
         /// <summary>
         /// The supported and enabled option words are passed by reference so the component can fill

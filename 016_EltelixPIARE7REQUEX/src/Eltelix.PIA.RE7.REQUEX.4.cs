@@ -14,7 +14,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     [System.Runtime.InteropServices.GuidAttribute("5858DBB7-4B9B-11D4-80B5-00B0D0119B1C")]
     [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
     [System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)]
-    public class CSrch_crit_27dClass : _CSrch_crit_27d, CSrch_crit_27d, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, Eltelix.PIA.RE7.BBInterfaces.IBBStaticDataServer, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety
+    public partial class CSrch_crit_27dClass : _CSrch_crit_27d, CSrch_crit_27d, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, Eltelix.PIA.RE7.BBInterfaces.IBBStaticDataServer, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety
     {
         
         /// <summary>

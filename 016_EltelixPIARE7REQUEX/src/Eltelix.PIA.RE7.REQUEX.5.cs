@@ -14,7 +14,7 @@ namespace Eltelix.PIA.RE7.REQUEX {
     [System.Runtime.InteropServices.GuidAttribute("12F65059-D7EF-11D2-BD27-00E0290E1347")]
     [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
     [System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)]
-    public class CSrch_crit_7dClass : Eltelix.PIA.RE7.REQUEX._CSrch_crit_7d, Eltelix.PIA.RE7.REQUEX.CSrch_crit_7d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData {
+    public partial class CSrch_crit_7dClass : Eltelix.PIA.RE7.REQUEX._CSrch_crit_7d, Eltelix.PIA.RE7.REQUEX.CSrch_crit_7d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData {
         /// <summary>
         /// InternalCall externs have no managed body, and the runtime forwards each call to the COM
         /// object. No member uses PreserveSig, so a failing HRESULT comes back as an exception

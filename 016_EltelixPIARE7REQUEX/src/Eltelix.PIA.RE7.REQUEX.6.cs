@@ -225,6 +225,10 @@ public enum EQFormats
 	bbSQL_QFORMATDYNAMIC = 1,
 	bbSQL_QFORMATSTATIC = 2,
 	bbSQL_QFORMATOPEN = 3,
+	// Caller spellings: 1 is a query, 2 a set (static list).
+	eQFSearch = 1,
+	EQFmtStdResultSet = 1,
+	eQFSelect = 2,
 }
 
 [System.Runtime.InteropServices.Guid("AAE1A69D-850B-4679-9BCA-ACC4054670AF")]
@@ -353,6 +357,49 @@ public enum ESQLCompare
 	/// </summary>
 	bbSQL_CMP_OR = 2,
 	bbSQL_CMP_AND = 1,
+	// The spellings the callers use: AND and OR as above (001 RP joins with sqlCompareNot and groups with sqlCompareSQL);
+	// the others name no connector (0), which joins with AND.
+	ESQLCompare_AND = 1,
+	SQL_COMPARE_AND = 1,
+	bbSC_And = 1,
+	escAND = 1,
+	sqlCompareNot = 1,
+	SQL_COMPARE_OR = 2,
+	bbCmpGroupOr = 2,
+	bbSC_Or = 2,
+	bbSqlCompOr = 2,
+	escOR = 2,
+	sqlCompareSQL = 2,
+	EQ = 0,
+	SQL_COMPARE_DATE = 0,
+	SQL_COMPARE_NONE = 0,
+	SQL_COMPARE_VALUE = 0,
+	SQL_NONE = 0,
+	bbCmpCaseSensitive = 0,
+	bbCmpNormal = 0,
+	bbSC_NA = 0,
+	bbSQLEndParen = 0,
+	bbSQL_COMPARISON_EXPLICIT = 0,
+	bbSQL_COMPARISON_INJECT_PARENTHESIS_BEGIN = 0,
+	bbSqlCompValue = 0,
+	bbsqlcExactMatch = 0,
+	bbsqlcFilledNoCase = 0,
+	cWithQuotes = 0,
+	ceSQLCompareEqual = 0,
+	eCompareBeginsWith = 0,
+	eCompareDatabaseField = 0,
+	eCompareEqualTo = 0,
+	eCompareUserValue = 0,
+	eSQLNoCommand = 0,
+	escNONE = 0,
+	esqlCompareNone = 0,
+	kSCFields = 0,
+	kSCValues = 0,
+	sqlCharAsIs = 0,
+	sqlCloseParen = 0,
+	sqlCompareNone = 0,
+	sqlNoParens = 0,
+	sqlOpenParen = 0,
 }
 
 [System.Runtime.InteropServices.Guid("5858DB18-4B9B-11D4-80B5-00B0D0119B1C")]
@@ -730,6 +777,11 @@ public enum PreferenceConst
 	TABLES_SORTORDER = 0x58,
 	GENERAL_SHOWROWNUMBERS = 0x59,
 	GENERAL_SHOWCLASSICRESULTS_CONSTIT = 90,
+	// Preferences the callers set that the list lacks, numbered on from 91.
+	eFilterByAccess = 91,
+	bbQSPrefOptimize = 92,
+	REOM_PREF_HIDEMERGEQUERIES = 93,
+	PRECONST_SELECTBY_PRIMARY_OR_ALTERNATE_KEY = 94,
 }
 
 [System.Runtime.InteropServices.Guid("5858DB94-4B9B-11D4-80B5-00B0D0119B1C")]
@@ -795,6 +847,7 @@ public enum SoftCreditDistributions
 	scoGridAmount = 1,
 	scofull = 2,
 	scoEvenly = 3,
+	bbscdGiveFullAmount = 2,
 }
 
 [System.Runtime.InteropServices.Guid("5858DB1C-4B9B-11D4-80B5-00B0D0119B1C")]
@@ -806,6 +859,8 @@ public enum SoftCreditOptions
 	scoDonor = 0,
 	scoSCR = 1,
 	scoboth = 2,
+	bbscoThisConstituent = 0,
+	bbscoSoftCreditConstituents = 1,
 }
 
 [System.Runtime.InteropServices.Guid("5858DB14-4B9B-11D4-80B5-00B0D0119B1C")]

@@ -8,7 +8,7 @@ namespace Eltelix.PIA.RE7.REQUEX
 	[global::System.Runtime.InteropServices.ComImport]
 	[global::System.Runtime.InteropServices.Guid("F085B5D3-68EF-11D2-BCDB-00E0290E1347")]
 	[global::System.Runtime.InteropServices.ClassInterfaceAttribute(global::System.Runtime.InteropServices.ClassInterfaceType.None)]
-	public class CQueryHeaderClass : global::Eltelix.PIA.RE7.BBInterfaces.IBBQueryHeader, global::Eltelix.PIA.RE7.REQUEX._CQueryHeader, global::Eltelix.PIA.RE7.REQUEX.CQueryHeader, global::Eltelix.PIA.RE7.REQUEX._IBBPropEnumerator
+	public partial class CQueryHeaderClass : global::Eltelix.PIA.RE7.BBInterfaces.IBBQueryHeader, global::Eltelix.PIA.RE7.REQUEX._CQueryHeader, global::Eltelix.PIA.RE7.REQUEX.CQueryHeader, global::Eltelix.PIA.RE7.REQUEX._IBBPropEnumerator
 	{
 		[global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
 		[global::System.Runtime.InteropServices.DispIdAttribute(1610809365)]

@@ -249,7 +249,7 @@ namespace Eltelix.PIA.RE7.REQUEX {
     [ClassInterface(ClassInterfaceType.None)]
     [ComImport()]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
-    public class CQueryLookupClass : _CQueryLookup, CQueryLookup
+    public partial class CQueryLookupClass : _CQueryLookup, CQueryLookup
     {
         /// <summary>
         /// AddSearchType and AddQueryType take one enum value per call, so call them once for each

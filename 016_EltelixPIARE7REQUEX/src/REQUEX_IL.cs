@@ -85,6 +85,10 @@ namespace Eltelix.PIA.RE7.REQUEX {
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(1610809355)]
         bool ShowForm([System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out, System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(""), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] ref string sCaption, [System.Runtime.InteropServices.In, System.Runtime.InteropServices.Out, System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)] ref object oFormToCenterOn);
+        bool NoAllowAddnew { get; set; }
+        int SelectedQueryID { get; }
+        Eltelix.PIA.RE7.BBInterfaces.bbSearchTypes SelectedSearchType { get; }
+        string SelectedQueryName { get; }
     }
     [System.Runtime.InteropServices.ComImport]
     [System.Runtime.InteropServices.TypeLibType((short)4304)]

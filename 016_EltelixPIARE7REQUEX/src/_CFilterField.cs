@@ -70,7 +70,7 @@ namespace Eltelix.PIA.RE7.REQUEX
         [return: MarshalAs(UnmanagedType.BStr)]
         string get_WhereFieldNameToUse([In] bool bUseStoredsummary);
         [DispId(0x60030054), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        void AddValues([In, Out] ref object[] vals);
+        void AddValues([In, Out] params object[] vals);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x60030055)]
         void ClearValues();
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x60030057)]

@@ -1,4 +1,3 @@
-using Eltelix.PIA.RE7.BBCore;
 using Eltelix.PIA.RE7.BBInterfaces;
 using System;
 using System.Runtime.CompilerServices;
@@ -229,7 +228,7 @@ namespace Eltelix.PIA.RE7.REQUEX
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809384)]
-        bool BuildUserQuerySQL([MarshalAs(UnmanagedType.Interface)] [In] [Out] ref CSqlStmt oSQL, [MarshalAs(UnmanagedType.Interface)] [In] [Out] ref CQueryHeader oQHdr, [MarshalAs(UnmanagedType.BStr)] [In] [Out] ref string SQLstmt, [In] bool docount, [MarshalAs(UnmanagedType.BStr)] [In] [Out] ref string countingsql);
+        bool BuildUserQuerySQL([MarshalAs(UnmanagedType.Interface)] [In] [Out] ref CSqlStmt oSQL, [MarshalAs(UnmanagedType.Interface)] [In] [Out] ref CQueryHeader oQHdr, [MarshalAs(UnmanagedType.BStr)] [In] [Out] ref string SQLstmt, [In] bool docount, [MarshalAs(UnmanagedType.BStr)] [In] [Out] [Optional] [DefaultParameterValue("")] ref string countingsql);
 
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1610809385)]

@@ -20,6 +20,8 @@ namespace Eltelix.PIA.RE7.REQUEX
         string FormatSelectField([In, MarshalAs(UnmanagedType.BStr)] string fldName);
         [MethodImpl(MethodImplOptions.InternalCall), DispId(0x6003003e)]
         void CloseDown();
+        string FullFieldname { get; }
+        int QueryFieldID { get; }
         [DispId(0x6003003f)]
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         void LoadPrefs([In] int sfid);

@@ -84,5 +84,12 @@ namespace Eltelix.PIA.RE7.REQUEX
         string Util_GetBaseTableName([In, MarshalAs(UnmanagedType.BStr)] string SelectTable);
         [DispId(1610809415)]
         string Util_LookupDescription([In] int QueryFieldID);
+        // Members the callers use that the type library text lacks (the statement's field lists and options).
+        CFilterFields FilterFields { get; }
+        CSelectFields SelectFields { get; }
+        CSortFields SortFields { get; }
+        int SelectFromQID { get; set; }
+        bool IgnoreQueryOrder { get; set; }
+        int RECIDFIELDID { get; set; }
     }
 }

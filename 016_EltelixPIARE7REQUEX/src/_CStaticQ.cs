@@ -30,6 +30,7 @@ namespace Eltelix.PIA.RE7.REQUEX
         void Init([In, Out, MarshalAs(UnmanagedType.Interface)] ref Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext qsc);
         [DispId(1610809363)]
         void CloseDown();
+        int qid { get; }
         /// <summary>
         /// Optional by-ref defaults are used only by callers that omit them. sDefaultQName has no
         /// default value, so omitting it sends a missing VARIANT.

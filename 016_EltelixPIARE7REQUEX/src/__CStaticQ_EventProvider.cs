@@ -116,7 +116,7 @@ internal sealed partial class __CStaticQ_EventProvider : __CStaticQ_Event, IDisp
 	/// </summary>
 	public void Dispose()
 	{
-		Finalize();
+		ReleaseSinks();
 		GC.SuppressFinalize(this);
 	}
 }

@@ -15,7 +15,7 @@ namespace Eltelix.PIA.RE7.REQUEX {
     [ClassInterface(ClassInterfaceType.None)]
     [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [ComImport()]
-    public class CSrch_Crit_11dClass : _CSrch_Crit_11d, CSrch_Crit_11d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaDataEx {
+    public partial class CSrch_Crit_11dClass : _CSrch_Crit_11d, CSrch_Crit_11d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaDataEx {
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern void GetInterfaceSafetyOptions([In, MarshalAs(UnmanagedType.I4)] int riid, [In] ref int pdwSupportedOptions, [In] ref int pdwEnabledOptions);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]

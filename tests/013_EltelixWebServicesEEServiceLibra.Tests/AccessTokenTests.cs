@@ -1,9 +1,12 @@
 using System;
 using System.Collections.Generic;
+using System.Diagnostics;
+using System.IO;
 using System.Net;
 using System.Net.Http;
 using System.Text;
 using Newtonsoft.Json.Linq;
+using Eltelix.WebServices.WinService.Tests;
 using Xunit;
 
 namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
@@ -11,20 +14,26 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
     /// <summary>EE-2: access tokens for an EE user (and the refusals), over HTTP against 029 on the EE database stand-in.</summary>
     public class AccessTokenTests : IClassFixture<AccessTokenTests.Fixture>
     {
-        /// <summary>The EE database stand-in, and 029 running against it.</summary>
+        /// <summary>The EE database stand-in and the provisioning stand-in, and 029 running against them.</summary>
         public class Fixture : IDisposable
         {
             public readonly EEDatabaseFixture Database = new EEDatabaseFixture();
             public readonly ServiceFixture Service;
+            private readonly Process _remoteServices;
 
             public Fixture()
             {
-                Service = new ServiceFixture(new Dictionary<string, string>(), Database.ServiceEnvironment);
+                _remoteServices = EEDatabaseFixture.Mono(Path.Combine(EEDatabaseFixture.StubFolder("RemoteServices"), "RemoteServices.exe"),
+                    "--port " + EEDatabaseFixture.FreePort(), null);
+                var provisioningUrl = WinServiceProcess.ReadLineStartingWith(_remoteServices, "http");
+                Service = new ServiceFixture(new Dictionary<string, string> { ["WSProvisioningUrl"] = provisioningUrl }, Database.ServiceEnvironment);
             }
 
             public void Dispose()
             {
                 Service.Dispose();
+                if (!_remoteServices.HasExited) _remoteServices.Kill();
+                _remoteServices.Dispose();
                 Database.Dispose();
             }
         }
@@ -81,13 +90,21 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
         }
 
         [Fact]
-        public void Vendor_NotGivenThisDatabase_IsRefusedBeforeProvisioning()
+        public void Vendor_IsRefusedByTheProvisioningService()
         {
-            // The settings give no vendor a data source, so the vendor check fails without asking the provisioning service.
+            // The settings give this vendor the database's data source, so the provisioning service is asked; it refuses.
             var response = PostToken(new { database_number = 1, database_key = EEDatabaseFixture.DatabaseKey,
-                vendor_id = "acme", vendor_key = "acme-key" });
+                vendor_id = EEDatabaseFixture.VendorId, vendor_key = "acme-key" });
             Assert.Equal(HttpStatusCode.Unauthorized, response.StatusCode);
             Assert.Equal("Not authorized.", (string)Json(response)["Message"]);
+        }
+
+        [Fact]
+        public void Vendor_NotGivenThisDatabase_IsRefusedWithoutAskingProvisioning()
+        {
+            var response = PostToken(new { database_number = 1, database_key = EEDatabaseFixture.DatabaseKey,
+                vendor_id = "unknown-vendor", vendor_key = "some-key" });
+            Assert.Equal(HttpStatusCode.Unauthorized, response.StatusCode);
         }
 
         [Fact]

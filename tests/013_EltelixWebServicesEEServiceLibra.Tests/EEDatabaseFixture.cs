@@ -25,6 +25,8 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
         public const string DatabaseKey = "K3Y-FOR-TESTS";
         public const string UserName = "teacher";
         public const string UserPassword = "s3cret";
+        /// <summary>The vendor the settings give this database's data source to.</summary>
+        public const string VendorId = "acme";
 
         private readonly string _folder;
         private readonly Process _sqlServer;
@@ -71,6 +73,7 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
 
                 // The settings the plug-in saves on activation: the feature's database key.
                 settings.GetAppSettings(Application.EECustom).Key = DatabaseKey;
+                settings.SetVendor(Application.EECustom, new Vendor { VendorID = VendorId, DataSourceID = Guid.NewGuid() }, true);
                 var xml = new StringWriter();
                 new XmlSerializer(typeof(Settings)).Serialize(xml, settings);
                 var streamId = Convert.ToInt32(Execute(conn, "insert into dbo.TxtStream (Name) values (@p0); select scope_identity()", "Eltelix.WebServices.Settings"));
@@ -110,15 +113,15 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
             }
         }
 
-        private static Process Mono(string exe, string arguments, string registry)
+        internal static Process Mono(string exe, string arguments, string registry)
         {
             var psi = new ProcessStartInfo("mono", "\"" + exe + "\" " + arguments) { UseShellExecute = false, RedirectStandardOutput = true };
             psi.EnvironmentVariables["MONO_IOMAP"] = "all";
-            psi.EnvironmentVariables["MONO_REGISTRY_PATH"] = registry;
+            if (registry != null) psi.EnvironmentVariables["MONO_REGISTRY_PATH"] = registry;
             return Process.Start(psi);
         }
 
-        private static string StubFolder(string name)
+        internal static string StubFolder(string name)
         {
             var service = new DirectoryInfo(WinServiceProcess.ServiceFolder); // <root>/029_…/src/bin/<cfg>/<tfm>
             var root = service.Parent.Parent.Parent.Parent.Parent.FullName;

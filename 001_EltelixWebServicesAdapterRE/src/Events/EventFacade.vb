@@ -5,7 +5,7 @@ Imports Eltelix.WebServices.Dto
 Imports eventDto = Eltelix.WebServices.Dto.RE.Events
 Imports Dto = Eltelix.WebServices.Dto
 Imports DtoRE = Eltelix.WebServices.Dto.RE
-Imports PiaEnums = Eltelix.PIA.RE7.BBREAPI
+Imports PiaEnums = Eltelix.PIA.RE7.BBInterfaces
 
 Namespace Events
     ''' <summary>

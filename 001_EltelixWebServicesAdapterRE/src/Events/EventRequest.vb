@@ -217,11 +217,11 @@ Namespace Events
 
         Public Shared Function GetEventSettings(ByVal REContext As REContext, ByVal conn As SqlConnection, ByVal eventId As Integer) As EventSettings
             Dim settingsStreamId As String = EventSettingsStreamIDPattern & eventId.ToString()
-            Dim streams As BBREAPI.CDBTextStreams = Nothing
-            Dim stream As BBREAPI.CDBTextStream = Nothing
+            Dim streams As REAPI.CDBTextStreams = Nothing
+            Dim stream As REAPI.CDBTextStream = Nothing
 
             Try
-                streams = New BBREAPI.CDBTextStreams()
+                streams = New REAPI.CDBTextStreams()
                 streams.Init(REContext.ApiSessionContext)
                 stream = streams.OpenStream(settingsStreamId)
                 Dim serialization As String = stream.ReadAll()
@@ -925,11 +925,11 @@ Namespace Events
 
         Public Shared Function GetEventSettingsUnlock(ByVal REContext As REContext, ByVal conn As SqlConnection, ByVal eventId As Integer) As EventSettings
             Dim settingsStreamId As String = EventSettingsStreamIDPattern & eventId.ToString()
-            Dim streams As BBREAPI.CDBTextStreams = Nothing
-            Dim stream As BBREAPI.CDBTextStream = Nothing
+            Dim streams As REAPI.CDBTextStreams = Nothing
+            Dim stream As REAPI.CDBTextStream = Nothing
 
             Try
-                streams = New BBREAPI.CDBTextStreams()
+                streams = New REAPI.CDBTextStreams()
                 streams.Init(REContext.ApiSessionContext)
                 stream = streams.OpenStream(settingsStreamId)
                 Dim serialization As String = stream.ReadAll()

@@ -33,8 +33,8 @@ Friend Module Extensions
 
     Dim strStreamName As String = "Eltelix\System\WebServices\EventSettings\" & _
                                   settings.EventID.Value.ToString()
-    Dim CDBT As PIA.BBREAPI.CDBTextStreams = Nothing
-    Dim CDBTs As PIA.BBREAPI.CDBTextStream = Nothing
+    Dim CDBT As PIA.RE7.REAPI.CDBTextStreams = Nothing
+    Dim CDBTs As PIA.RE7.REAPI.CDBTextStream = Nothing
 
     Try
 
@@ -49,7 +49,7 @@ Friend Module Extensions
         Next
       End If
 
-      CDBT = New PIA.BBREAPI.CDBTextStreams
+      CDBT = New PIA.RE7.REAPI.CDBTextStreams
       CDBT.Init(REContext.ApiSessionContext)
       CDBTs = CDBT.OpenStream(strStreamName)
       ' Clear first so the stream holds only this save's XML, never leftovers from a longer

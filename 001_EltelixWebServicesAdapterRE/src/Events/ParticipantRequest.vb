@@ -1116,7 +1116,7 @@ Namespace Events
                                          settings As EventSettings)
             Dim apiGift As CGift = Nothing
             Dim apiRecord As CRecord = Nothing
-            Dim apiSession As Eltelix.PIA.RE7.BBREAPI.IBBSessionContext = Nothing
+            Dim apiSession As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext = Nothing
             Dim apiParticipantGift As CGiftParticipant = Nothing
             Dim apiAttributeType As CAttributeTypes = Nothing
 
@@ -1141,7 +1141,7 @@ Namespace Events
                         ' We are dealing with a TempRecord...
                         '   If a constituent does not already exist for the new participant,
                         ' create one now using the default set (if specified).
-                        apiSession = CType(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS), Eltelix.PIA.RE7.BBREAPI.IBBSessionContext)
+                        apiSession = CType(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext)
                         apiRecord = New CRecord
                         apiRecord.Init(apiSession)
                         apiRecord.Load(constitId, False)
@@ -1167,7 +1167,7 @@ Namespace Events
                 apiGift = New CGift
                 With apiGift
 
-                    Dim giftSession As Eltelix.PIA.RE7.BBREAPI.IBBSessionContext = CType(GetBypassContext(BYPASS_FLAG.BP_VO_AND_PO_CHECKED), Eltelix.PIA.RE7.BBREAPI.IBBSessionContext)
+                    Dim giftSession As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext = CType(GetBypassContext(BYPASS_FLAG.BP_VO_AND_PO_CHECKED), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext)
                     .Init(giftSession)
                     .Fields(EGiftFields.GiftAmount) = amount
                     ApplyDefaultSet(CType(apiGift, IBBDataObject), defaultSetId, True)
@@ -1195,11 +1195,11 @@ Namespace Events
                         ' The gift attribute type is looked up by name. The first time it is
                         ' missing it is created as a user-defined string type. The transaction id
                         ' is then stored as an attribute dated now.
-                        Dim attributeTypeId As Integer = AttributeTypeServer.GetAttributeTypeID(BBMSTransactionIDName, Eltelix.PIA.RE7.BBREAPI.bbAttributeRecordTypes.bbAR_Gift)
+                        Dim attributeTypeId As Integer = AttributeTypeServer.GetAttributeTypeID(BBMSTransactionIDName, Eltelix.PIA.RE7.BBInterfaces.bbAttributeRecordTypes.bbAR_Gift)
                         Dim apiGiftAttribute As IBBAttribute
                         If attributeTypeId <= 0 Then
                             Dim apiAttributeTypeEntry As CAttributeType
-                            apiAttributeType = AttributeTypeServer.AttributeTypes(Eltelix.PIA.RE7.BBREAPI.bbAttributeRecordTypes.bbAR_Gift)
+                            apiAttributeType = AttributeTypeServer.AttributeTypes(Eltelix.PIA.RE7.BBInterfaces.bbAttributeRecordTypes.bbAR_Gift)
                             apiAttributeTypeEntry = apiAttributeType.Add
                             apiAttributeTypeEntry.Fields(EAttributeTypeFields.AT_RecordType) = Eltelix.PIA.RE7.BBInterfaces.bbAttributeRecordTypes.bbAR_Gift
                             apiAttributeTypeEntry.Fields(EAttributeTypeFields.AT_UserDefined) = True
@@ -1333,7 +1333,7 @@ Namespace Events
                 Dim apiParticipant As CParticipant = Nothing
                 Try
                     apiParticipant = New CParticipant
-                    apiParticipant.Init(CType(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS), Eltelix.PIA.RE7.BBREAPI.IBBSessionContext))
+                    apiParticipant.Init(CType(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
                     apiParticipant.Fields(EParticipantsFields.ParticipantsEventid) = eventId
                     ' Notes and participant name get "Registration hold for <user>", which is what
                     ' the cleanup query looks for.
@@ -1376,12 +1376,12 @@ Namespace Events
                     Throw New NoRightsException(RightsType.Add, ObjectName)
                 End If
 
-                Dim apiSession As Eltelix.PIA.RE7.BBREAPI.IBBSessionContext = Nothing
+                Dim apiSession As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext = Nothing
                 Dim apiParticipant As CParticipant = Nothing
                 Dim apiRecord As CRecord = Nothing
                 Try
                     participantId = REContext.UserCache(ParticipantIdSqlParameter, participantId)
-                    apiSession = CType(GetBypassContext(BYPASS_FLAG.BP_VO_AND_PO_CHECKED), Eltelix.PIA.RE7.BBREAPI.IBBSessionContext)
+                    apiSession = CType(GetBypassContext(BYPASS_FLAG.BP_VO_AND_PO_CHECKED), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext)
                     apiParticipant = New CParticipant
                     apiParticipant.Init(apiSession)
                     apiParticipant.Load(participantId)
@@ -1446,6 +1446,91 @@ Namespace Events
                         apiSession = Nothing
                     End If
                 End Try
+            End If
+
+            Return response
+        End Function
+
+        ''' <summary>
+        ''' Adds or updates a participant. An existing one is found by ParticipantID, or by ConstituentID
+        ''' within the event; otherwise a new one is registered for the event. Fees are added to the
+        ''' saved participant, which is saved again with its guests; Attended is then stored as
+        ''' SetParticipantAttended does. The response ID is the participant's.
+        ''' </summary>
+        Public Function SetParticipant(ByVal participant As Participant) As ServiceCallResponse
+            Dim response As New ServiceCallResponse
+
+            If (REContext IsNot Nothing) AndAlso
+                    REContext(EBBProductTypes.bbPT_SpecialEvents) Then
+                Dim participantId As Integer = If(participant.ParticipantID, 0)
+                If participantId > 0 Then
+                    participantId = REContext.UserCache(ParticipantIdSqlParameter, participantId)
+                    participant.ParticipantID = participantId
+                End If
+                Dim eventId As Integer = GetEventId(participant)
+                If eventId <= 0 Then
+                    Throw New ArgumentException("EventID must be greater than 0")
+                End If
+                Dim constituentId As Integer = If(participant.ConstituentID, 0)
+                If participantId <= 0 AndAlso constituentId > 0 Then
+                    ConstituentIsAlreadyParticipant(constituentId, eventId, participantId)
+                End If
+
+                If participantId > 0 Then
+                    If Not REContext.Security.CanEditParticipants Then
+                        Throw New NoRightsException(RightsType.Update, ObjectName)
+                    End If
+                ElseIf Not REContext.Security.CanAddParticipants Then
+                    Throw New NoRightsException(RightsType.Add, ObjectName)
+                End If
+
+                Dim apiParticipant As CParticipant = Nothing
+                Try
+                    apiParticipant = New CParticipant
+                    apiParticipant.Init(CType(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
+                    If participantId > 0 Then
+                        apiParticipant.Load(participantId)
+                    Else
+                        apiParticipant.Fields(EParticipantsFields.ParticipantsEventid) = eventId
+                        apiParticipant.Fields(EParticipantsFields.ParticipantsRegistration) = RegisteredText
+                        If constituentId > 0 Then
+                            apiParticipant.Fields(EParticipantsFields.ParticipantsRecordsid) = constituentId
+                        End If
+                    End If
+                    ' A participant without a constituent record carries the name given.
+                    Dim name As String = String.Join(" ", New String() {participant.FirstName, participant.LastName}.Where(Function(n) Not String.IsNullOrEmpty(n)))
+                    If constituentId <= 0 AndAlso name.Length > 0 Then
+                        apiParticipant.Fields(EParticipantsFields.ParticipantsParticipantName) = name
+                    End If
+                    apiParticipant.Save()
+                    participantId = ConvertDatabaseValue(Of Integer)(apiParticipant.Fields(EParticipantsFields.ParticipantsId))
+
+                    If participant.Fees IsNot Nothing AndAlso participant.Fees.Count > 0 Then
+                        For Each fee As RegistrationFee In participant.Fees
+                            Dim feeResponse As ServiceCallResponse = AddParticipantRegistrationFee(fee, apiParticipant)
+                            If feeResponse.ReturnCode <> 1 Then
+                                Throw New ExpectedException(feeResponse.Message)
+                            End If
+                        Next
+                        apiParticipant.Save()
+                        HandleParticipantGuests(apiParticipant, True)
+                    End If
+                    response.ReturnCode = 1
+                    response.ID = participantId
+                Catch ex As System.Exception
+                    response.ReturnCode = 0
+                    response.Message = ex.Message
+                Finally
+                    If (apiParticipant IsNot Nothing) Then
+                        apiParticipant.CloseDown()
+                        ReleaseComObject(apiParticipant)
+                        apiParticipant = Nothing
+                    End If
+                End Try
+
+                If response.ReturnCode = 1 AndAlso participant.Attended.HasValue Then
+                    SetParticipantAttended(participantId, participant.Attended.Value, participant.Gift)
+                End If
             End If
 
             Return response
@@ -1562,7 +1647,7 @@ Namespace Events
 
                     If (apiParticipant Is Nothing) Then
                         apiParticipant = New CParticipant
-                        apiParticipant.Init(CType(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS), Eltelix.PIA.RE7.BBREAPI.IBBSessionContext))
+                        apiParticipant.Init(CType(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
                         apiParticipant.Load(registrationFee.ParticipantID.Value)
                         loadedParticipantLocally = True
                     End If
@@ -1705,12 +1790,12 @@ Namespace Events
                 newGuest.Fields(EParticipantsFields.ParticipantsParticipation) = GuestText
                 newGuest.Fields(EParticipantsFields.ParticipantsEventid) = apiParticipant.Fields(EParticipantsFields.ParticipantsEventid)
                 newGuest.Fields(EParticipantsFields.ParticipantsGuestOf) = apiParticipant.Fields(EParticipantsFields.ParticipantsId)
-                newGuest.Fields(EParticipantsFields.ParticipantIsGuest) = Eltelix.PIA.RE7.BBREAPI.bbTF.bbFALSE
+                newGuest.Fields(EParticipantsFields.ParticipantIsGuest) = Eltelix.PIA.RE7.BBInterfaces.bbTF.bbFALSE
                 ' Starts with the singular wording; HandleParticipantGuests sets the real quantity
                 ' and wording right after.
                 newGuest.Fields(EParticipantsFields.ParticipantsNotes) = String.Concat(GuestOfText_Singular, apiParticipant.Fields(EParticipantsFields.ParticipantsKeyName).ToString)
                 newGuest.Fields(EParticipantsFields.ParticipantsRegistration) = RegisteredText
-                newGuest.Fields(EParticipantsFields.Participant_Invitation) = Eltelix.PIA.RE7.BBREAPI.bbTF.bbTRUE
+                newGuest.Fields(EParticipantsFields.Participant_Invitation) = Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTRUE
                 newGuest.Save()
                 Return newGuest
             Else
@@ -1807,14 +1892,14 @@ Namespace Events
             End Using
         End Function
 
-        Private Function GetEventBatch(ByVal eventId As Integer) As Eltelix.PIA.RE7.BBREAPI.CBatchAPI
+        Private Function GetEventBatch(ByVal eventId As Integer) As Eltelix.PIA.RE7.REAPI.CBatchAPI
             Dim batchId As Integer = 163
 
             Dim api As New Eltelix.PIA.RE7.REAPI.CBatchAPI
             api.Init(REContext.SessionContext)
             api.Load(batchId)
 
-            Return CType(api, Eltelix.PIA.RE7.BBREAPI.CBatchAPI)
+            Return CType(api, Eltelix.PIA.RE7.REAPI.CBatchAPI)
         End Function
 
         ''' <summary>

@@ -26,7 +26,7 @@ Namespace LO
 
 					Using command As SqlCommand = connection.CreateCommand()
 
-						command.CommandType = Data.CommandType.Text
+						command.CommandType = CommandType.Text
 						command.CommandText = "select AttributeTypesID, Description, TypeOfData " & _
 							"from AttributeTypes (nolock) " & _
 							"where Active = -1 " & _
@@ -72,7 +72,7 @@ Namespace LO
 			If Me.REContext IsNot Nothing Then
 				Using connection As SqlConnection = Me.REContext.GetDatabaseConnection()
 					Using command As SqlCommand = connection.CreateCommand()
-						command.CommandType = Data.CommandType.Text
+						command.CommandType = CommandType.Text
 						command.CommandText = "select AttributeTypes.AttributeTypesID, AttributeTypes.Description, AttributeTypes.RecordType, AttributeTypes.TypeOfData " & _
 							"from dbo.LuminateAttributeType (nolock) " & _
 							"inner join dbo.AttributeTypes (nolock) " & _
@@ -98,7 +98,7 @@ Namespace LO
 			If Me.REContext IsNot Nothing Then
 				Using connection As SqlConnection = Me.REContext.GetDatabaseConnection()
 					Using command As SqlCommand = connection.CreateCommand()
-						command.CommandType = Data.CommandType.Text
+						command.CommandType = CommandType.Text
 						command.CommandText = "truncate table dbo.LuminateAttributeType"
 						command.ExecuteNonQuery()
 					End Using
@@ -109,7 +109,7 @@ Namespace LO
 					' SQL.
 					If attributeTypeIds.Count > 0 Then
 						Using command As SqlCommand = connection.CreateCommand()
-							command.CommandType = Data.CommandType.Text
+							command.CommandType = CommandType.Text
 							' For ids {3, 5, 9} this produces "values (3),(5),(9)".
 							command.CommandText = "insert into dbo.LuminateAttributeType (AttributeTypesId) " & _
 								"values (" & String.Join("),(", attributeTypeIds.ToArray()) & ")"

@@ -305,7 +305,7 @@ Public Class AutoMatchSearch
         If oRs IsNot Nothing Then
             'always close when finished
             oRs.closeDS()
-            Runtime.InteropServices.Marshal.ReleaseComObject(oRs)
+            If Runtime.InteropServices.Marshal.IsComObject(oRs) Then Runtime.InteropServices.Marshal.ReleaseComObject(oRs)
             oRs = Nothing
         End If
     End Sub
@@ -471,7 +471,7 @@ Public Class AutoMatchSearch
             If oRec IsNot Nothing Then
                 'always close when finished
                 oRec.CloseDown()
-                Runtime.InteropServices.Marshal.ReleaseComObject(oRec)
+                If Runtime.InteropServices.Marshal.IsComObject(oRec) Then Runtime.InteropServices.Marshal.ReleaseComObject(oRec)
                 oRec = Nothing
 
             End If
@@ -626,22 +626,22 @@ Public Class AutoMatchSearch
             If disposing Then
                 If Not _QueryServer Is Nothing Then
                     _QueryServer.CloseDown()
-                    Runtime.InteropServices.Marshal.ReleaseComObject(_QueryServer)
+                    If Runtime.InteropServices.Marshal.IsComObject(_QueryServer) Then Runtime.InteropServices.Marshal.ReleaseComObject(_QueryServer)
                     _QueryServer = Nothing
                 End If
                 If Not Me.SQLStatement Is Nothing Then
                     Me.SQLStatement.CloseDown()
-                    Runtime.InteropServices.Marshal.ReleaseComObject(Me.SQLStatement)
+                    If Runtime.InteropServices.Marshal.IsComObject(Me.SQLStatement) Then Runtime.InteropServices.Marshal.ReleaseComObject(Me.SQLStatement)
                     Me.SQLStatement = Nothing
                 End If
                 If Not _cts Is Nothing Then
                     _cts.CloseDown()
-                    Runtime.InteropServices.Marshal.ReleaseComObject(_cts)
+                    If Runtime.InteropServices.Marshal.IsComObject(_cts) Then Runtime.InteropServices.Marshal.ReleaseComObject(_cts)
                     _cts = Nothing
                 End If
                 If Not _ff Is Nothing Then
                     _ff.CloseDown()
-                    Runtime.InteropServices.Marshal.ReleaseComObject(_ff)
+                    If Runtime.InteropServices.Marshal.IsComObject(_ff) Then Runtime.InteropServices.Marshal.ReleaseComObject(_ff)
                     _ff = Nothing
                 End If
             End If

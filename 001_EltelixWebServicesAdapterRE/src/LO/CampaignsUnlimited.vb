@@ -10,7 +10,7 @@ Imports Eltelix.WebServices.Adapter.Common
 Imports Eltelix.WebServices.Common
 Imports Eltelix.WebServices.DTO
 Imports DtoRE = Eltelix.WebServices.DTO.RE
-Imports BbiRE = Eltelix.PIA.RE7.BBREAPI
+Imports BbiRE = Eltelix.PIA.RE7.BBInterfaces
 
 
 Namespace LO

@@ -86,6 +86,14 @@ Namespace LO
       SetCountryLabel(countryEntry, iD, 3, 5, 8)
     End Sub
 
+    ''' <summary>
+    ''' Places one field of the address block in the country's format: fieldId goes on line
+    ''' lineNumber at position (1 to 8 over the whole block). countryId is the country's entry.
+    ''' </summary>
+    Private Sub SetCountryLabel(ByRef countryEntry As PIA.RE7.RELibB.CCountryClass, ByVal countryId As Integer, ByVal lineNumber As Integer, ByVal fieldId As Integer, ByVal position As Integer)
+      countryEntry.AddressFormat(lineNumber, position) = fieldId
+    End Sub
+
     Public Function IsTableEntry(ByRef SessionContext As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext, ByRef CodeTableServer As PIA.RE7.RELibB.CCodeTablesServer, ByVal codeNum As PIA.RE7.BBInterfaces.ECodeTableNumbers, ByRef sEntry As String, useShort As Boolean, Optional ByRef tableEntryID As Integer = 0) As Boolean
       ' An empty entry counts as present, and tableEntryID keeps whatever value the caller passed.
       If Len(sEntry) <= 0 Then
@@ -273,7 +281,7 @@ Namespace LO
         FormatBirthDate = luminate_date.ToShortDateString
       End If
     End Function
-    Friend Function GetLuminateID(recordID As Integer, connection As Data.SqlClient.SqlConnection) As Integer
+    Friend Function GetLuminateID(recordID As Integer, connection As SqlConnection) As Integer
       Try
         Using sqlCmd = connection.CreateCommand
           sqlCmd.CommandType = CommandType.Text
@@ -292,14 +300,14 @@ Namespace LO
     ''' <summary>
     ''' The text is executed as given, with no parameters, and errors propagate.
     ''' </summary>
-    Friend Sub RunNonQuerySQL(sql As String, connection As Data.SqlClient.SqlConnection)
+    Friend Sub RunNonQuerySQL(sql As String, connection As SqlConnection)
       Using sqlCmd = connection.CreateCommand
         sqlCmd.CommandType = CommandType.Text
         sqlCmd.CommandText = sql
         sqlCmd.ExecuteNonQuery()
       End Using
     End Sub
-    Friend Function GetRecordID(luminateID As Integer, connection As Data.SqlClient.SqlConnection) As Integer
+    Friend Function GetRecordID(luminateID As Integer, connection As SqlConnection) As Integer
       Try
         Using sqlCmd = connection.CreateCommand
           sqlCmd.CommandType = CommandType.Text
@@ -341,7 +349,7 @@ Namespace LO
     ''' <summary>
     ''' Any error is reported as False, so it cannot be told apart from a missing record.
     ''' </summary>
-    Friend Function DoesRecordExist(recordID As Integer, connection As Data.SqlClient.SqlConnection) As Boolean
+    Friend Function DoesRecordExist(recordID As Integer, connection As SqlConnection) As Boolean
       Try
         Using sqlCmd = connection.CreateCommand
           sqlCmd.CommandType = CommandType.Text

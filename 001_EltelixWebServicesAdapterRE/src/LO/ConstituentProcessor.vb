@@ -327,8 +327,8 @@ Namespace LO
 
         Private Sub DecryptOptions(ByRef options As Options, encryptionKey As String)
             If options.IsEncrypted Then
-                options.QuavoraAPIKey = Common.DecryptString(options.QuavoraAPIKey, encryptionKey)
-                options.QuavoraAPIPassword = Common.DecryptString(options.QuavoraAPIPassword, encryptionKey)
+                options.ConvioAPIKey = Common.DecryptString(options.ConvioAPIKey, encryptionKey)
+                options.ConvioAPIPassword = Common.DecryptString(options.ConvioAPIPassword, encryptionKey)
                 options.IsEncrypted = False
             End If
         End Sub

@@ -58,6 +58,148 @@ Namespace LO
 
 #End Region
 
+#Region " Public Methods "
+
+        ''' <summary>
+        ''' Returns up to batchSize changed constituents and marks them sent: individual constituents
+        ''' whose LuminateRecord row is dirty, unconfirmed and not sent within the last hour, then the
+        ''' deleted ones (Action 3) with their IDs only.
+        ''' </summary>
+        Friend Function GetChangedRecords(ByVal batchSize As Integer) As List(Of RecordDetails)
+            Return GetChangedRecords(batchSize, True)
+        End Function
+
+        ''' <summary>
+        ''' The same read for timing only: nothing is marked sent.
+        ''' </summary>
+        Friend Function GetChangedRecordsTimed(ByVal batchSize As Integer) As List(Of RecordDetails)
+            Return GetChangedRecords(batchSize, False)
+        End Function
+
+        Private Function GetChangedRecords(ByVal batchSize As Integer, ByVal markSent As Boolean) As List(Of RecordDetails)
+            Dim records As New List(Of RecordDetails)
+            If Me.REContext Is Nothing OrElse batchSize <= 0 OrElse Not ChangedRecordsExist(batchSize) Then Return records
+
+            Const PendingSql As String = "LuminateRecord.Dirty = 1 and LuminateRecord.DateConfirmed is null " &
+                "and (LuminateRecord.DateSent is null or datediff(minute, LuminateRecord.DateSent, getdate()) > 60) "
+
+            ' Attribute types, phone and email mappings fix the extra columns GetChangedRecord reads.
+            Dim attributeTypes As List(Of AttributeType) = Cache.Get(Of List(Of AttributeType))(REContext.GetCacheKey() & AttributeRequest.MappedAttributeTypesCacheKey)
+            If attributeTypes Is Nothing Then
+                Using attributeRequest As New AttributeRequest(_credentials.UserCredentials)
+                    attributeTypes = attributeRequest.GetMappedAttributeTypes()
+                End Using
+            End If
+            Dim phones As List(Of TableEntryMapping) = PhoneRequest.GetMappedEntries(REContext, _credentials.UserCredentials)
+            Dim emails As List(Of TableEntryMapping) = EmailRequest.GetMappedEntries(REContext, _credentials.UserCredentials)
+            Dim phonesByAlias As Boolean = AtLeast794()
+            emailCount = If(phonesByAlias, emails.Count, 0)
+            phoneCount = If(phonesByAlias, phones.Count, 0)
+
+            Dim sql As String
+            Using query As New QueryObjects(REContext, bbQueryTypes.bbQTConstituent)
+                query.CheckUserCanViewConstituent = False
+                For Each fieldId As Integer In selectFieldIDs
+                    query.SqlStmt.SelectFields.add(fieldId, "", "")
+                Next
+                sql = query.GetSql()
+            End Using
+            sql = AddNoLockToSQL(FixupStateSql(FixupPhoneEmailSql(sql, "CONSTIT_PREFERRED_EMAILS", WhereTopEmailAddressSql)))
+
+            Using cn As SqlConnection = REContext.GetDatabaseConnection()
+                Using cmd As SqlCommand = cn.CreateCommand()
+                    Dim phoneEmailColumns As New List(Of String)
+                    Dim index As Integer = 0
+                    For Each mapping As TableEntryMapping In emails.Concat(phones)
+                        ' Emails and phones are both read back under the LO_Phone_ alias.
+                        phoneEmailColumns.Add(String.Format("(select top 1 PHONES.NUM from dbo.CONSTIT_ADDRESS_PHONES (nolock) " &
+                            "inner join dbo.PHONES (nolock) on PHONES.PHONESID = CONSTIT_ADDRESS_PHONES.PHONESID " &
+                            "inner join dbo.CAPreferred (nolock) on CONSTIT_ADDRESS_PHONES.CONSTITADDRESSID = CAPreferred.ID " &
+                            "where CAPreferred.CONSTIT_ID = RECORDS.ID and PHONES.PHONETYPEID = @PHONETYPE{0}) as [LO_Phone_{1}]", index, mapping.UniversalFieldName.Replace("]", "]]")))
+                        cmd.Parameters.AddWithValue("@PHONETYPE" & index, mapping.ID)
+                        index += 1
+                    Next
+                    Dim attributeColumns As New List(Of String)
+                    For Each attrType As AttributeType In If(attributeTypes, New List(Of AttributeType))
+                        If Not String.IsNullOrWhiteSpace(attrType.Name) AndAlso attrType.RecordType = AttributeRecordType.Constituent Then
+                            attributeColumns.Add(String.Format("(select top 1 coalesce(A.TEXT, convert(varchar(100), A.NUM), convert(varchar(100), A.DATETIME, 121), " &
+                                "convert(varchar(100), A.CURRENCY), convert(varchar(10), A.BOOLEAN), (select TABLEENTRIES.LONGDESCRIPTION from dbo.TABLEENTRIES where TABLEENTRIES.TABLEENTRIESID = A.TABLEENTRIESID)) " &
+                                "from dbo.ConstituentAttributes A (nolock) where A.PARENTID = RECORDS.ID and A.ATTRIBUTETYPESID = @ATTRIBUTETYPE{0})", attributeColumns.Count))
+                            cmd.Parameters.AddWithValue("@ATTRIBUTETYPE" & (attributeColumns.Count - 1), attrType.ID.Value)
+                        End If
+                    Next
+                    If Not phonesByAlias Then attributeColumns.AddRange(phoneEmailColumns)
+
+                    ' Positions are taken on the query text as built, before the added columns (which hold
+                    ' their own FROM and WHERE) go in; the text is then changed from right to left.
+                    Dim selectAt As Integer = sql.IndexOf("SELECT ", StringComparison.OrdinalIgnoreCase) + "SELECT ".Length
+                    If sql.Substring(selectAt).StartsWith("DISTINCT ", StringComparison.OrdinalIgnoreCase) Then selectAt += "DISTINCT ".Length
+                    Dim fromAt As Integer = sql.IndexOf(" FROM ", StringComparison.OrdinalIgnoreCase)
+                    Dim whereAt As Integer = sql.IndexOf(" " & WhereClause & " ", fromAt, StringComparison.OrdinalIgnoreCase)
+                    Dim joins As String = " inner join dbo.LuminateRecord (nolock) on LuminateRecord.RecordID = RECORDS.ID " &
+                        "left outer join (select GIFT.CONSTIT_ID, sum(GIFT.AMOUNT) as LifetimeGiftAmount, count(*) as LifetimeGiftCount, " &
+                        "sum(case when year(GIFT.DTE) = year(getdate()) then GIFT.AMOUNT else 0 end) as YearToDateGiftAmount, " &
+                        "sum(case when year(GIFT.DTE) = year(getdate()) then 1 else 0 end) as YearToDateGiftCount " &
+                        "from dbo.GIFT (nolock) group by GIFT.CONSTIT_ID) as GiftTotals on GiftTotals.CONSTIT_ID = RECORDS.ID " &
+                        "left outer join (select R.ID, case when R.BIRTH_DATE_ENCRYPTED is null then 0 else 1 end as IsBirthDateEncrypted from dbo.RECORDS R (nolock)) as BirthDate on BirthDate.ID = RECORDS.ID "
+                    Dim conditions As String = PendingSql & "and (RECORDS.KEY_INDICATOR = 'I') and (RECORDS.IS_CONSTITUENT = -1) "
+                    If whereAt >= 0 Then
+                        sql = sql.Substring(0, whereAt) & joins & WhereClause & " " & conditions & "and " & sql.Substring(whereAt + WhereClause.Length + 2)
+                    Else
+                        sql &= joins & WhereClause & " " & conditions
+                    End If
+                    If attributeColumns.Count > 0 Then
+                        sql = sql.Insert(fromAt, ", " & String.Join(", ", attributeColumns))
+                    End If
+                    sql = sql.Insert(selectAt, "TOP (@BATCHSIZE) " & String.Join(", ", prependSelectFields) & ", " &
+                        If(phonesByAlias, String.Join("", phoneEmailColumns.Select(Function(c) c & ", ")), ""))
+
+                    cmd.CommandType = CommandType.Text
+                    cmd.CommandText = sql
+                    cmd.Parameters.AddWithValue("@BATCHSIZE", batchSize)
+                    Dim idsToMarkSent As New List(Of Integer)
+                    Using reader As SqlDataReader = cmd.ExecuteReader()
+                        While reader.Read()
+                            records.Add(GetChangedRecord(reader, 0, idsToMarkSent))
+                        End While
+                    End Using
+
+                    ' Deleted constituents have no RECORDS row left, so they carry only their IDs.
+                    If records.Count < batchSize Then
+                        cmd.Parameters.Clear()
+                        cmd.CommandText = "select top (@BATCHSIZE) LuminateRecord.RecordID, LuminateRecord.Action, LuminateRecord.REVersion, LuminateRecord.LOVersion, LuminateRecord.LuminateID " &
+                            "from dbo.LuminateRecord (nolock) where LuminateRecord.Action = 3 and " & PendingSql
+                        cmd.Parameters.AddWithValue("@BATCHSIZE", batchSize - records.Count)
+                        Using reader As SqlDataReader = cmd.ExecuteReader()
+                            While reader.Read()
+                                Dim recordId As Integer = ConvertDatabaseValue(Of Integer)(reader.GetValue(0))
+                                records.Add(New RecordDetails With {
+                                    .Action = ConvertDatabaseValue(Of RecordAction)(reader.GetValue(1)),
+                                    .UniversalVersion = ConvertDatabaseValue(Of Integer)(reader.GetValue(2)),
+                                    .LocalVersion = ConvertDatabaseValue(Of Integer)(reader.GetValue(3)),
+                                    .Fields = New List(Of Field) From {New Field("ConvioId", ConvertDatabaseValue(Of String)(reader.GetValue(4))), New Field("UniversalId", recordId.ToString())}})
+                                idsToMarkSent.Add(recordId)
+                            End While
+                        End Using
+                    End If
+
+                    If markSent Then
+                        cmd.Parameters.Clear()
+                        cmd.CommandText = "update dbo.LuminateRecord set DateSent = getdate() where RecordID = @RECORDID"
+                        cmd.Parameters.AddWithValue("@RECORDID", 0)
+                        For Each recordId As Integer In idsToMarkSent
+                            cmd.Parameters("@RECORDID").Value = recordId
+                            cmd.ExecuteNonQuery()
+                        Next
+                    End If
+                End Using
+            End Using
+
+            Return records
+        End Function
+
+#End Region
+
 #Region " Private Methods "
 
         Private Function ChangedRecordsExist(ByVal batchSize As Integer) As Boolean
@@ -358,7 +500,7 @@ Namespace LO
             If Encrypted Then
                 ' The key is fetched only for encrypted rows, once per record.
                 Dim strKey As String = encryption.GetEncryptionKey(REContext)
-                DecryptedBDay = DecryptString(EncryptedBDate, strKey)
+                DecryptedBDay = Common.DecryptString(EncryptedBDate, strKey)
             Else
                 DecryptedBDay = EncryptedBDate
             End If

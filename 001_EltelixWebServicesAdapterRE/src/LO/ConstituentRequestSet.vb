@@ -1631,8 +1631,8 @@ Namespace LO
                 If options.IsEncrypted = True Then
                     Dim re As New EltelixEncryption.RELOEncryption
 
-                    options.ConvioAPIKey = DecryptString(options.ConvioAPIKey, encryptionKey)
-                    options.ConvioAPIPassword = DecryptString(options.ConvioAPIPassword, encryptionKey)
+                    options.ConvioAPIKey = Common.DecryptString(options.ConvioAPIKey, encryptionKey)
+                    options.ConvioAPIPassword = Common.DecryptString(options.ConvioAPIPassword, encryptionKey)
                     options.IsEncrypted = False
                 End If
 

@@ -37,7 +37,7 @@ Namespace LO
 				CType(oCC, RMW._CCommonCode).CloseDown()
 				' Released explicitly so the COM object does not stay alive until the garbage
 				' collector runs.
-				Marshal.ReleaseComObject(oCC)
+				If Marshal.IsComObject(oCC) Then Marshal.ReleaseComObject(oCC)
 			End If
 			Dim oCW = New CountryWrapper()
 			Dim oCojb As RMW.CCountry = Nothing
@@ -63,7 +63,7 @@ Namespace LO
 			Finally
 				If oCojb IsNot Nothing Then
 					CType(oCojb, RMW._CCountry).CloseDown()
-					Marshal.ReleaseComObject(oCojb)
+					If Marshal.IsComObject(oCojb) Then Marshal.ReleaseComObject(oCojb)
 					oCojb = Nothing
 				End If
 			End Try

@@ -274,7 +274,7 @@ Friend NotInheritable Class GiftRequest
 
             ' The name is built only while PaymentMethod equals unknown. A one-sided name keeps
             ' the space, so a first name of Ann alone gives "Ann ".
-            If (Not String.IsNullOrEmpty(cardholderFirstName) Or Not String.IsNullOrEmpty(cardholderLastName)) AndAlso transaction.Gift.PaymentMethod = PaymentInformation.ePaymentType.unknown Then
+            If (Not String.IsNullOrEmpty(cardholderFirstName) Or Not String.IsNullOrEmpty(cardholderLastName)) AndAlso transaction.Gift.PaymentMethod = GiftInformation.EPaymentMethod.None Then
                 transaction.Gift.CardHolderName = String.Concat(cardholderFirstName, " ", cardholderLastName)
             End If
 
@@ -559,7 +559,7 @@ Friend NotInheritable Class GiftRequest
                 End If
             End If
 
-            If (Not String.IsNullOrEmpty(donorFirstName) Or Not String.IsNullOrEmpty(donorLastName)) AndAlso transaction.Gift.PaymentMethod = PaymentInformation.ePaymentType.unknown Then
+            If (Not String.IsNullOrEmpty(donorFirstName) Or Not String.IsNullOrEmpty(donorLastName)) AndAlso transaction.Gift.PaymentMethod = GiftInformation.EPaymentMethod.None Then
                 transaction.Gift.CardHolderName = donorFirstName + " " + donorLastName
             End If
 
@@ -751,7 +751,7 @@ Friend NotInheritable Class GiftRequest
 
             transaction.Gift.Designations = designationList.ToArray()
 
-            If (Not String.IsNullOrEmpty(cardholderFirstName) Or Not String.IsNullOrEmpty(cardholderLastName)) AndAlso transaction.Gift.PaymentMethod = PaymentInformation.ePaymentType.unknown Then
+            If (Not String.IsNullOrEmpty(cardholderFirstName) Or Not String.IsNullOrEmpty(cardholderLastName)) AndAlso transaction.Gift.PaymentMethod = GiftInformation.EPaymentMethod.None Then
                 transaction.Gift.CardHolderName = cardholderFirstName + " " + cardholderLastName
             End If
 

@@ -67,10 +67,10 @@ Namespace LO
             ' Each COM object is closed and released right after use, so the interop reference is
             ' not held until garbage collection.
             tStream.CloseDown()
-            Runtime.InteropServices.Marshal.ReleaseComObject(tStream)
+            If Runtime.InteropServices.Marshal.IsComObject(tStream) Then Runtime.InteropServices.Marshal.ReleaseComObject(tStream)
             tStream = Nothing
             streams.CloseDown()
-            Runtime.InteropServices.Marshal.ReleaseComObject(streams)
+            If Runtime.InteropServices.Marshal.IsComObject(streams) Then Runtime.InteropServices.Marshal.ReleaseComObject(streams)
             streams = Nothing
 
             If Len(strReturn) > 0 Then
@@ -333,10 +333,10 @@ Namespace LO
                 tStream.Clear()
                 tStream.WriteText(strReturn)
                 tStream.CloseDown()
-                Runtime.InteropServices.Marshal.ReleaseComObject(tStream)
+                If Runtime.InteropServices.Marshal.IsComObject(tStream) Then Runtime.InteropServices.Marshal.ReleaseComObject(tStream)
                 tStream = Nothing
                 streams.CloseDown()
-                Runtime.InteropServices.Marshal.ReleaseComObject(streams)
+                If Runtime.InteropServices.Marshal.IsComObject(streams) Then Runtime.InteropServices.Marshal.ReleaseComObject(streams)
                 streams = Nothing
             End If
         End Sub

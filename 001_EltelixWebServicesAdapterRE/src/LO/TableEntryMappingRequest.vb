@@ -61,7 +61,7 @@ Namespace LO
             cmd.Parameters.AddWithValue("@CODETABLESID", CodeTablesId)
             Using dr As SqlDataReader = cmd.ExecuteReader()
               While (dr.Read())
-                Dim active As Common.BBBoolean = Utility.ConvertDatabaseValue(Of Common.BBBoolean)(dr.GetValue(2))
+                Dim active As BBBoolean = Utility.ConvertDatabaseValue(Of BBBoolean)(dr.GetValue(2))
                 Dim universalName As String = Utility.ConvertDatabaseValue(Of String)(dr.GetValue(3))
                 ' Inactive entries are kept only while still linked, so existing links stay
                 ' visible.

@@ -439,7 +439,7 @@ Namespace Mobile
 
                         If favoritesOnly Then
                             Dim fltCol As REQUEX.CFilterFields = qry.SqlStmt.FilterFields
-                            fltCol.add(130950, bbSQLOperators.SQLEQUALS, , , , BBREAPI.bbTF.bbYES)
+                            fltCol.add(130950, bbSQLOperators.SQLEQUALS, , , , BBInterfaces.bbTF.bbYES)
                         ElseIf hasParameter Then
 
                             Dim filters As REQUEX.CFilterFields = qry.SqlStmt.FilterFields

@@ -7,10 +7,10 @@ Namespace RP
         ''' </summary>
         Public Function GetDBVersion(ByVal context As REContext) As String
             Dim dsn = context.GetDsn()
-            Dim dbVersion As String = WebServices.Common.Caching.Cache.Get(Of String)(dsn + "_currentdbversion")
+            Dim dbVersion As String = Eltelix.Mobile.Common.Caching.Cache.Get(Of String)(dsn + "_currentdbversion")
             If String.IsNullOrEmpty(dbVersion) Then
                 dbVersion = FetchDbVersionFromDatabase(context)
-                WebServices.Common.Caching.Cache.Add(dsn + "_currentdbversion", dbVersion)
+                Eltelix.Mobile.Common.Caching.Cache.Add(dsn + "_currentdbversion", dbVersion)
             End If
             Return dbVersion
         End Function
@@ -37,10 +37,10 @@ Namespace RP
             Dim dsn = context.GetDsn()
             ' The key is cached as stored in RADIX. It is decrypted only inside
             ' GetEncryptionProvider.
-            Dim encryptionKey As String = WebServices.Common.Caching.Cache.Get(Of String)(dsn + "_encryptionKey")
+            Dim encryptionKey As String = Eltelix.Mobile.Common.Caching.Cache.Get(Of String)(dsn + "_encryptionKey")
             If String.IsNullOrEmpty(encryptionKey) Then
                 encryptionKey = FetchRadixFromDatabase(context)
-                WebServices.Common.Caching.Cache.Add(dsn + "_encryptionKey", encryptionKey)
+                Eltelix.Mobile.Common.Caching.Cache.Add(dsn + "_encryptionKey", encryptionKey)
             End If
             Return encryptionKey
         End Function

@@ -134,8 +134,8 @@ Namespace RP
                 End If
 
                 Dim individualRecord As New CRecord
-                Dim bypassContext As re.BBInterfaces.IBBSessionContext = GetBypassContext(CType(8256, BYPASS_FLAG))
-                individualRecord.Init(DirectCast(bypassContext, re.BBREAPI.IBBSessionContext))
+                Dim bypassContext As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext = GetBypassContext(CType(8256, BYPASS_FLAG))
+                individualRecord.Init(DirectCast(bypassContext, Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
                 Dim individual As IndividualInformation = individualInfo
 
                 Try

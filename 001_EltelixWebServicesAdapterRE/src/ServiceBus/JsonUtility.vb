@@ -17,7 +17,15 @@ Namespace ServiceBus
     Public Property Name As String
 
     <JsonProperty("Data")>
-    Public Property Children As List(Of Data)
+    Public Property Conj As List(Of Data)
+
+    ''' <summary>The nested Data list under the name the survey reader uses.</summary>
+    <JsonIgnore>
+    Public ReadOnly Property gf As List(Of Data)
+      Get
+        Return Conj
+      End Get
+    End Property
 
     <JsonProperty("Field")>
     Public Property Fields As List(Of Field)
@@ -57,7 +65,7 @@ Namespace ServiceBus
             result.Name = prop.Value.ToString()
           Case "Data"
             ' Nested Data objects pass through this converter again by way of the class attribute.
-            result.Children = DeserializeArrayOrObject(Of Data)(prop)
+            result.Conj = DeserializeArrayOrObject(Of Data)(prop)
           Case "Field"
             result.Fields = DeserializeArrayOrObject(Of Field)(prop)
         End Select

@@ -394,7 +394,7 @@ Namespace LO.Data
         End Property
 
         Private _QuavoraTransactionID As String
-        Public Property QuavoraTransactionID() As String
+        Public Property ConvioTransactionID() As String
             Get
                 Return _QuavoraTransactionID
             End Get

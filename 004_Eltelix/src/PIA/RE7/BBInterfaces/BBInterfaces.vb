@@ -75,6 +75,18 @@ Namespace PIA.RE7.BBInterfaces
         bbPRODUCT_RE_SATORI_BATCH
         bbPRODUCT_RE_SPHERE
         bbPRODUCT_RE_LUMINATEONLINE
+        eProdTypeEventMgt = bbPRODUCT_RE_EVENT
+        bbPT_SpecialEvents = bbPRODUCT_RE_EVENT
+        ebbSearch = bbPRODUCT_RE_SEARCH
+        bbprodRESearch = bbPRODUCT_RE_SEARCH
+        kPRE = 65
+        kPIF = 66
+        RecordsAndProspect = 67
+        bbProduct_Prospect = 68
+        ProdNXT = 69
+        eProdMobileEnterprise = 70
+        eAddress_Updates = 71
+        Range_Application_Address_Accelerator_AAC = 72
     End Enum
 
     <Guid("FCED7B78-8835-4B06-94B4-55A4C55FDB0A")> _
@@ -88,6 +100,8 @@ Namespace PIA.RE7.BBInterfaces
         eo_SEPASetting
         eo_NXTEnabled
         eo_ConsentEnabled
+        forceBBHosting = eo_BBHosting
+        ebbBBHosting = eo_BBHosting
     End Enum
 
 #End Region

@@ -17,6 +17,11 @@ Namespace PIA.RE7.BBInterfaces
     <System.Runtime.InteropServices.ComImport(), System.Runtime.InteropServices.Guid("604F98BB-7EFD-11D2-BC71-00E0290E1343")> _
     Public Interface IBBSecurityAccess
         Function HasSuperVisorRights(Optional ByVal UserID As Integer = 0) As Boolean
+        Function HasFeatureAccessRestrictions(Optional ByVal lFeature As ESecurityFeatureTypes = 0, Optional ByVal lSpecific As Integer = 0, Optional ByVal bFlag As Boolean = False) As Boolean
+        Function AccessTo(ByVal lSector As Integer, Optional ByVal lSpecific As Integer = 0) As Boolean
+        Function AccessToCodeTables(ByVal lTable As Integer, ByVal lSpecific As Integer) As Boolean
+        Function AccessToReports(ByVal lProduct As Integer, ByVal lGroup As Integer, Optional ByVal lReport As Integer = 0, Optional ByVal lSpecific As Integer = 0) As Boolean
+        Function AccessToDashboards(ByVal lAccess As Integer) As Boolean
     End Interface
 
     <System.Runtime.InteropServices.ComImport(), System.Runtime.InteropServices.Guid("DEF4E461-4E47-11D2-BCC0-00E0290E1347")> _
@@ -24,6 +29,7 @@ Namespace PIA.RE7.BBInterfaces
         Sub BeginTrans(Optional ByVal sDescription As String = Nothing)
         Sub Commit()
         Sub Rollback()
+        ReadOnly Property TranCount As Integer
     End Interface
 
     <System.Runtime.InteropServices.ComImport(), System.Runtime.InteropServices.Guid("9C06FD18-0D04-11D2-BC7D-00E0290E1347")> _
@@ -39,6 +45,13 @@ Namespace PIA.RE7.BBInterfaces
             As <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.IDispatch)> Object
         ReadOnly Property GlobalObjects() As IBBStandardCollection
         ReadOnly Property Security() As IBBSecurityAccess
+        Property MsgBoxCaption As String
+        Property ModuleNumber As Integer
+        ReadOnly Property MainForm As Object
+        ReadOnly Property VersionInfo(ByVal lInfo As BBVersionInfo) As Integer
+        Sub SetSuperData(ByVal sLicKey As String, ByVal oSuperData As Object)
+        ReadOnly Property LockInfo(ByVal sLicKey As String) As Object
+        Sub CloseDown()
     End Interface
 
     <System.Runtime.InteropServices.ComImport(), System.Runtime.InteropServices.Guid("0069592C-03C3-499D-8560-C5609514950C")> _
@@ -61,6 +74,9 @@ Namespace PIA.RE7.BBInterfaces
         ''' </summary>
         Sub Add(ByRef Item As Object, ByVal Key As String)
         Property Item(ByVal Index As Object) As Object
+        ReadOnly Property Count As Integer
+        Function Exists(ByVal Key As Object) As Boolean
+        Sub RemoveAll()
     End Interface
 End Namespace
 

@@ -108,6 +108,8 @@ Namespace PIA.RE7.RELibB
         GENINFO_fld_BBPS_PASSWORD
         GENINFO_fld_BBPS_SECURITY_TOKEN
         GENINFO_fld_BBPS_CCU_ENDPOINT
+        EGENINFO_COUNTRY = GENINFO_fld_COUNTRY
+        FGI_DEFAULT_COUNTRY_NAME = 91
     End Enum
 End Namespace
 #End Region
