@@ -38,6 +38,8 @@ Public Class MainService
 
         'Setup the service and app domains for our hosted services.
         For Each serviceType As Type In hostServiceTypes
+            ' Under Mono each domain's HTTP listener binds the port on its own, so there the hosts share this domain.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then hostServices.Add(New MainService(serviceType)) : Continue For
             ' One domain per host type, named after the type's full name. The domains are
             ' created in the constructor, so a failure here throws before OnStart.
             Dim serviceDomain As AppDomain = System.AppDomain.CreateDomain(serviceType.FullName)
@@ -134,7 +136,7 @@ Public Class MainService
         Dim service As New MainService
 
         ' In console mode, any input line stops all hosts and unloads their domains.
-        If Environment.UserInteractive Then
+        If Environment.UserInteractive OrElse Environment.GetCommandLineArgs.Contains("--console") Then
             service.OnStart(Nothing)
             Log.LogLevel = LogLevel.All
             Console.ReadLine()

@@ -279,6 +279,8 @@ Friend MustInherit Class ServiceHostBase
             ' Open throws TimeoutException if the host is not open within five minutes. The
             ' exception reaches StartService, which logs it.
             _svcHost.OpenTimeout = New TimeSpan(0, 5, 0) 'timeout in 5 minutes
+            ' WCF makes one service instance per call on these sessionless bindings; Mono keeps one, so say it.
+            _svcHost.Description.Behaviors.Find(Of ServiceBehaviorAttribute)().InstanceContextMode = InstanceContextMode.PerCall
             _svcHost.Open()
 
             ''''
@@ -292,7 +294,7 @@ Friend MustInherit Class ServiceHostBase
             If Not String.IsNullOrEmpty(logLevel) Then
                 Log.LogLevel = CType([Enum].Parse(GetType(LogLevel), logLevel, True), LogLevel)
             ElseIf System.Environment.UserInteractive Then
-                Log.LogLevel = LogLevel.All
+                Log.LogLevel = Common.Logging.LogLevel.All
             End If
             ' When endpoints come from the config file, _serviceUrlBase is not set by this
             ' call, so the entry shows whatever value it held before.
@@ -313,7 +315,7 @@ Friend MustInherit Class ServiceHostBase
 
     Private ReadOnly Property JsonBehavior As ServiceModel.Description.WebHttpBehavior
         Get
-            Return New ServiceModel.Description.WebHttpBehavior() With {.DefaultOutgoingResponseFormat = ServiceModel.Web.WebMessageFormat.Json}
+            Return New WrappedJsonWebHttpBehavior() With {.DefaultOutgoingResponseFormat = ServiceModel.Web.WebMessageFormat.Json}
         End Get
     End Property
 

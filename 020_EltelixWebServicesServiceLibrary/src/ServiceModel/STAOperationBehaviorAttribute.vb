@@ -18,7 +18,7 @@ Public Class STAOperationBehaviorAttribute
     Public Sub ApplyDispatchBehavior(ByVal operationDescription As OperationDescription, ByVal dispatchOperation As System.ServiceModel.Dispatcher.DispatchOperation) Implements IOperationBehavior.ApplyDispatchBehavior
         ' The existing invoker is wrapped rather than replaced, so the inner invoker still
         ' performs the actual call.
-        dispatchOperation.Invoker = New STAOperationInvoker(dispatchOperation.Invoker)
+        dispatchOperation.Invoker = New STAOperationInvoker(dispatchOperation.Invoker, operationDescription.SyncMethod.Name)
     End Sub
 
     Public Sub Validate(ByVal operationDescription As OperationDescription) Implements IOperationBehavior.Validate

@@ -33,14 +33,16 @@ Public Class STAOperationInvoker
     ''' Every call is delegated to this invoker.
     ''' </summary>
     Private _innerInvoker As IOperationInvoker
+    Private _methodName As String = UnknownMethod
 #End Region
 #Region "Constructors"
     ''' <summary>
     ''' Creates a new invoker. invoked methods that dispatch with this invoker will run in a different thread than that supplied by the underlying invoker
     ''' </summary>
     ''' <param name="invoker"></param>
-    Public Sub New(ByVal invoker As IOperationInvoker)
+    Public Sub New(ByVal invoker As IOperationInvoker, Optional ByVal methodName As String = UnknownMethod)
         _innerInvoker = invoker
+        _methodName = methodName ' Mono's invoker has no MethodName property
     End Sub 'New 
 #End Region
 #Region "Public Methods"
@@ -63,7 +65,7 @@ Public Class STAOperationInvoker
         Dim invokeThread As Thread
         Dim invokeContext As OperationContext
         Dim lastEnd As DateTime
-        Dim thisMethodName As String = UnknownMethod
+        Dim thisMethodName As String = _methodName
         ' The inner invoker's type may not expose MethodName, so it is read by reflection. If the
         ' property is absent, the name stays "Unknown Method".
         Dim lNameProperty As PropertyInfo = _innerInvoker.GetType.GetProperty("MethodName")

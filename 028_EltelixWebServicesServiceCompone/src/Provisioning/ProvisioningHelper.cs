@@ -18,11 +18,14 @@ namespace Eltelix.WebServices.ServiceComponents.Provisioning
             {
                 if (_provisioningService == null)
                 {
+                    // Read before the SOAP client is made: under Mono its constructor switches the
+                    // domain to System.Web's configuration, which does not hold this exe's appSettings.
+                    string url = Consts.UrlProvisioningService;
                     _provisioningService = new Service();
 
                     // The endpoint comes from configuration constants and is set once, when the
                     // instance is created.
-                    _provisioningService.Url = Consts.UrlProvisioningService;
+                    _provisioningService.Url = url;
                 }
 
                 return _provisioningService;

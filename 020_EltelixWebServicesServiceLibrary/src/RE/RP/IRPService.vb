@@ -162,7 +162,7 @@ Namespace RE.RP
   ''' <returns><see cref="ServiceCallResponse">ServiceCallResponse</see> and a <see cref="List(Of ConstituentSearchInformation)">List(Of ConstituentSearchInformation)</see> which includes constituents' RE address,etc.</returns>
   ''' <remarks>None</remarks>
 <OperationContract()> _
-<WebInvoke(Method:="POST", UriTemplate:="GetIndividualsSearchInformation?", BodyStyle:=WebMessageBodyStyle.WrappedRequest)> _
+<WebInvoke(Method:="POST", UriTemplate:="GetIndividualsSearchInformation", BodyStyle:=WebMessageBodyStyle.WrappedRequest)> _
   Function GetIndividualsSearchInformation(ByVal user As String, ByVal password As String, _
                               ByVal databaseNumber As Integer, ByVal key As String, ByVal deviceId As String, ByVal tag As String, _
                               ByVal constituentIds As List(Of Integer)) As ConstituentSearchInformationListWrapper

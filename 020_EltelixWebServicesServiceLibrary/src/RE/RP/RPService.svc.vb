@@ -8,6 +8,8 @@ Imports Eltelix.WebServices.DTO
 Namespace RE.RP
 
     ' NOTE: You can use the "Rename" command on the context menu to change the class name "RPService" in code, svc and config file together.
+<ServiceBehavior(AddressFilterMode:=AddressFilterMode.Any, Namespace:="http://eltelix.com/")>
+<ServiceModel.BindingNamespaceBehavior("http://eltelix.com/")>
 Public Class RPService
     Inherits ServiceBase
     Implements IRPService
