@@ -3,8 +3,8 @@ Imports Eltelix.WebServices.ServiceComponents.Exceptions
 
 ''' <summary>
 ''' The licence and lock rules the adapter's context applies when a mobile request opens it,
-''' reached through the mobile facade's log-in (ValidateKey is False in App.config, so only the
-''' context's own checks run). Each test starts from an empty LOCKCONNECTIONS.
+''' reached through the mobile facade's log-in with the system key the fixture stored as an
+''' activation leaves it, so the key check runs and passes. Each test starts from an empty LOCKCONNECTIONS.
 ''' </summary>
 <Collection("RE database")>
 Public Class REContextLicenceTests
