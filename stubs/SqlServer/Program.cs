@@ -58,11 +58,17 @@ namespace SqlServerStandIn
 
     public static class Program
     {
-        const string Usage = "SqlServer.exe [--port N] [--data DIR] [--db NAME]... | --registry DBNUMBER DSN SERVER DATABASE [re|ee]";
+        const string Usage = "SqlServer.exe [--port N] [--data DIR] [--db NAME]... | --registry DBNUMBER DSN SERVER DATABASE [re|ee] | --registry-value HKLM-KEY NAME VALUE";
 
         public static int Main(string[] args)
         {
             if (args.Length > 0 && args[0] == "--registry") return Registry(args);
+            if (args.Length == 4 && args[0] == "--registry-value")   // one string value under HKLM (e.g. the provisioning address)
+            {
+                using (var k = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(args[1])) k.SetValue(args[2], args[3]);
+                Console.WriteLine(@"registry: HKLM\{0} {1} = {2}", args[1], args[2], args[3]);
+                return 0;
+            }
             int port = 1433; string data = "sqldata"; var dbs = new List<string>();
             for (int i = 0; i < args.Length; i++)
             {

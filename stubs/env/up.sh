@@ -3,11 +3,12 @@
 # (build first: dotnet build BackEnd.sln), creates the databases, and writes the registry values
 # the code reads to find them. Stop with: bash stubs/env/down.sh
 #
-# Settings (environment): SQL_PORT (14330), ENV_DATA (/tmp/backend-env), DB_NUMBER (1),
+# Settings (environment): SQL_PORT (14330), REMOTE_PORT (8765), ENV_DATA (/tmp/backend-env), DB_NUMBER (1),
 #   RE_DSN / RE_DB (RE7), EE_DSN / EE_DB (EE).
 set -euo pipefail
 ROOT="$(cd "$(dirname "$0")/../.." && pwd)"
 SQL_PORT="${SQL_PORT:-14330}"
+REMOTE_PORT="${REMOTE_PORT:-8765}"
 ENV_DATA="${ENV_DATA:-/tmp/backend-env}"
 DB_NUMBER="${DB_NUMBER:-1}"
 RE_DSN="${RE_DSN:-RE7}"; RE_DB="${RE_DB:-RE7}"
@@ -27,10 +28,23 @@ else
   grep -q listening "$ENV_DATA/sqlserver.log" || { rm -f "$ENV_DATA/sqlserver.pid"; echo "SQL Server stand-in did not start" >&2; exit 1; }
 fi
 
+# Remote web services stand-in (provisioning etc., HTTP on 127.0.0.1:$REMOTE_PORT)
+if [ -f "$ENV_DATA/remoteservices.pid" ] && kill -0 "$(cat "$ENV_DATA/remoteservices.pid")" 2>/dev/null; then
+  echo "Remote services stand-in already running (pid $(cat "$ENV_DATA/remoteservices.pid"))"
+else
+  MONO_IOMAP=all nohup mono "$ROOT/stubs/RemoteServices/bin/Debug/net48/RemoteServices.exe" --port "$REMOTE_PORT" \
+    > "$ENV_DATA/remoteservices.log" 2>&1 &
+  echo $! > "$ENV_DATA/remoteservices.pid"
+  for _ in $(seq 50); do grep -q "127.0.0.1:$REMOTE_PORT" "$ENV_DATA/remoteservices.log" 2>/dev/null && break; sleep 0.2; done
+  cat "$ENV_DATA/remoteservices.log"
+  grep -q "127.0.0.1:$REMOTE_PORT" "$ENV_DATA/remoteservices.log" || { rm -f "$ENV_DATA/remoteservices.pid"; echo "Remote services stand-in did not start" >&2; exit 1; }
+fi
+
 # Registry (Mono's file-backed HKLM: /etc/mono/registry/LocalMachine, or $MONO_REGISTRY_PATH):
 # HKLM\Software\Eltelix\REINI_n\General DSN, AFNINI_n\General DSN, Software\ODBC\ODBC.INI\<dsn> Server/Database
 mono "$SQL_EXE" --registry "$DB_NUMBER" "$RE_DSN" "127.0.0.1,$SQL_PORT" "$RE_DB" re
 mono "$SQL_EXE" --registry "$DB_NUMBER" "$EE_DSN" "127.0.0.1,$SQL_PORT" "$EE_DB" ee
+mono "$SQL_EXE" --registry-value 'SOFTWARE\Eltelix\Raisers Edge\7.0' ProvisioningUrl "http://127.0.0.1:$REMOTE_PORT/WSProvisioning/Service.svc"
 
 # EE host tables in the EE database (the FE7 stand-in's schema), found through the registry values above
 MONO_IOMAP=all mono "$ROOT/stubs/Eltelix.PIA.FE7/EESetup/bin/Debug/net48/EESetup.exe" "$DB_NUMBER"

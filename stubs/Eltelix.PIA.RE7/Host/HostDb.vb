@@ -59,12 +59,11 @@ Namespace Host
             Dim cols As New List(Of String)(values.Keys)
             Dim names As String = String.Join(", ", cols)
             Dim marks As String = String.Join(", ", cols.Select(Function(c, i) "@p" & i))
+            ' The new row's ID comes back in the same batch (SCOPE_IDENTITY is this connection's).
             If cols.Count = 0 Then
-                Exec(sc, "INSERT INTO " & table & " DEFAULT VALUES")
-            Else
-                Exec(sc, "INSERT INTO " & table & " (" & names & ") VALUES (" & marks & ")", cols.Select(Function(c) values(c)).ToArray())
+                Return CInt(Scalar(sc, "INSERT INTO " & table & " DEFAULT VALUES; SELECT SCOPE_IDENTITY()"))
             End If
-            Return CInt(Scalar(sc, "SELECT MAX(" & idColumn & ") FROM " & table))
+            Return CInt(Scalar(sc, "INSERT INTO " & table & " (" & names & ") VALUES (" & marks & "); SELECT SCOPE_IDENTITY()", cols.Select(Function(c) values(c)).ToArray()))
         End Function
 
         ''' <summary>Updates the given columns of the row with this ID.</summary>

@@ -1,6 +1,6 @@
-' Part of the RE7 host objects stand-in: the members 004's PIA/RE7 interfaces gain with
-' /work/brief/004-pia-re7-additions.diff (IBBSessionContext, IBBSecurityAccess, IBBTransactor,
-' IBBStandardCollection).
+' Part of the RE7 host objects stand-in: the session's, security's, transactor's and global
+' objects' implementations of the members 004's PIA/RE7 interfaces (IBBSessionContext,
+' IBBSecurityAccess, IBBTransactor, IBBStandardCollection) carry beyond their first copies.
 
 Namespace RELibA
 
