@@ -1,0 +1,214 @@
+using System;
+using System.Linq;
+using Eltelix.PIA.RE7.BBInterfaces;
+using Eltelix.WebServices.Adapter.RE;
+using Xunit;
+
+namespace Eltelix.PIA.RE7.REQUEX.Tests
+{
+    /// <summary>
+    /// The query engine reached through 001's QueryObjects (New CQueryServer, the header, New CSqlStmt, the
+    /// field lists, BuildUserQuerySQL, the placeholders) and the static query calls of 001's QueryRequest and
+    /// 030's Common, with the SQL run in the RE7 database of the SQL Server stand-in.
+    /// </summary>
+    [Collection("RE7")]
+    public class QueryEngineTests
+    {
+        private readonly RE7Fixture _db;
+        public QueryEngineTests(RE7Fixture db) { _db = db; }
+
+        [Fact]
+        public void SelectWithFilterAndSort_ReturnsTheMatchingConstituentsInOrder()
+        {
+            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTConstituent))
+            {
+                q.SqlStmt.SelectFields.add(349);
+                q.SqlStmt.SelectFields.add(425);
+                q.SqlStmt.FilterFields.add(422, bbSQLOperators.bbSO_Like, ESQLCompare.bbSC_NA, false, false, QueryObjects.QueryStringPlaceHolder1);
+                q.SqlStmt.FilterFields.add(354, bbSQLOperators.OpEquals, ESQLCompare.bbSC_And, false, false, "I");
+                q.SqlStmt.SortFields.add(424, 2, 0);
+                string sql = QueryObjects.ReplaceStringPlaceHolder(q.GetSql(), "@p0");
+
+                var rows = _db.Rows(sql, "Qsm%");
+
+                Assert.Equal(new[] { _db.RecordId("Q-2") + "|Q-2", _db.RecordId("Q-1") + "|Q-1" }, rows);
+            }
+        }
+
+        [Fact]
+        public void OrFilterWithParentheses_AndNumberPlaceholder()
+        {
+            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTConstituent))
+            {
+                q.SqlStmt.SelectFields.add(425);
+                q.SqlStmt.FilterFields.add(349, bbSQLOperators.bbOpEqual, 0, true, false, QueryObjects.QueryNumberPlaceHolder1);
+                q.SqlStmt.FilterFields.add(354, bbSQLOperators.bbOpEqual, ESQLCompare.escOR, false, true, "O");
+                q.SqlStmt.SortFields.add(425);
+                string sql = QueryObjects.ReplaceIntegerPlaceHolder(q.GetSql(), "@p0");
+
+                Assert.Equal(new[] { "Q-3", "Q-4" }, _db.Rows(sql, _db.RecordId("Q-3")).Where(r => r.StartsWith("Q-")));
+            }
+        }
+
+        [Fact]
+        public void SavedQuery_LoadedById_RunsItsFieldsFilterAndSort()
+        {
+            int id = Convert.ToInt32(_db.Scalar("insert into dbo.QUERIES2 (NAME, TYPE, QFORMAT, ADDEDBYID, DATEADDED) values ('Organisations', 1, 1, 1, getdate()); select scope_identity()"));
+            _db.Exec("insert into dbo.QUERY_SELECTFIELDS (QUERIESID, SEQUENCE, FIELDID) values (@p0, 1, 425)", id);
+            _db.Exec("insert into dbo.QUERY_SELECTFIELDS (QUERIESID, SEQUENCE, FIELDID) values (@p0, 2, 597)", id);
+            _db.Exec("insert into dbo.QUERY_FILTERFIELDS (QUERIESID, SEQUENCE, FIELDID, OPERATOR, VALUE1) values (@p0, 1, 425, @p1, 'Q-')", id, (int)bbSQLOperators.OpLike);
+            _db.Exec("insert into dbo.QUERY_SORTFIELDS (QUERIESID, SEQUENCE, FIELDID, DIRECTION) values (@p0, 1, 425, 2)", id);
+
+            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTConstituent))
+            {
+                q.LoadById(id);
+
+                Assert.Equal(new[] { "Q-4|Qsmith Works", "Q-3|Cid Qjones", "Q-2|Bob Qsmythe", "Q-1|Ann Qsmith" }, _db.Rows(q.GetSql()));
+            }
+        }
+
+        [Fact]
+        public void StaticQuerySnapshot_HoldsTheQueryRecords_AndSelectsFromThem()
+        {
+            int snapshot;
+            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTConstituent))
+            {
+                // 001 QueryRequest.GetPagedQueryResultsBySystemRecordID: the record id field only, no order, into a new static query.
+                q.SqlStmt.FilterFields.add(422, bbSQLOperators.bbSO_Like, 0, false, false, "Qsm");
+                q.SqlStmt.SelectFields.Clear();
+                q.SqlStmt.SortFields.Clear();
+                q.SqlStmt.RECIDFIELDID = 349;
+                q.SqlStmt.IgnoreQueryOrder = true;
+                CStaticQ temp = new CStaticQ();
+                IBBSessionContext sc = _db.Context;
+                temp.Init(ref sc);
+                string description = "";
+                Assert.True(temp.CreateWithoutPrompt(20, "Tests", "Snapshot", ref description, true, false, 0, true, false));
+                snapshot = temp.qid;
+                object form = null; bool cancel = false;
+                temp.EndCreate(ref form, ref cancel, true);
+                temp.CloseDown();
+                _db.Exec("insert into dbo.STATIC_RECS_" + snapshot + " select distinct " + q.GetSql().Substring(7));
+            }
+
+            Assert.Equal(new[] { _db.RecordId("Q-1"), _db.RecordId("Q-2") }.OrderBy(i => i).Select(i => i.ToString()),
+                         _db.Rows("select top 5 RECORD_ID from dbo.STATIC_RECS_" + snapshot + " where SEQUENCE > 0").OrderBy(s => int.Parse(s)));
+
+            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTConstituent))
+            {
+                // A set (format 2): the query selects from the static query's records.
+                q.LoadById(snapshot);
+                q.SqlStmt.SelectFields.add(425);
+                q.SqlStmt.SortFields.add(425);
+                Assert.Equal(new[] { "Q-1", "Q-2" }, _db.Rows(q.GetSql()));
+            }
+        }
+
+        [Fact]
+        public void OutputList_MadeByProgIdThroughTheSession_KeepsItsRecords()
+        {
+            // As 030 Common.CreateStaticQuery / Request: the host makes "REQuEx7.CStaticQ", Create with the offered name,
+            // AddRecord per record, then ReleaseStaticQuery ends it.
+            var list = (CStaticQ)((IBBCOMRoomate)_db.Session).CreateObjectInSameApartment("REQuEx7.CStaticQ");
+            IBBSessionContext sc = _db.Context;
+            list.Init(ref sc);
+            object form = null; string description = "Exceptions", name = "DES exceptions"; bool execute = true, modify = true;
+            Assert.True(list.Create(bbSearchTypes.bbSearchTypeConstituent, "Data Health Center", ref form, ref description, 0, ref name, ref execute, ref modify, false));
+            list.AddRecord(_db.RecordId("Q-3"));
+            list.AddRecord(_db.RecordId("Q-4"));
+            bool cancel = false;
+            list.EndCreate(ref form, ref cancel, false);
+            int id = list.qid;
+            list.CloseDown();
+
+            Assert.Equal(new[] { "DES exceptions|2|2" }, _db.Rows("select NAME, NUMRECORDS, QFORMAT from dbo.QUERIES2 where QUERIESID = @p0", id));
+            Assert.Equal(2, Convert.ToInt32(_db.Scalar("select count(*) from dbo.STATIC_RECS_" + id)));
+        }
+
+        [Fact]
+        public void LoadById_OfAQueryTheDatabaseLacks_IsNotFound()
+        {
+            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTConstituent))
+                Assert.Throws<Eltelix.WebServices.ServiceComponents.Exceptions.RecordNotFoundException>(() => q.LoadById(987654));
+        }
+
+        [Fact]
+        public void StaticQueryNotEnded_IsDroppedOnCloseDown()
+        {
+            CStaticQ list = new CStaticQ();
+            IBBSessionContext sc = _db.Context;
+            list.Init(ref sc);
+            string description = "";
+            list.CreateWithoutPrompt(1, "Tests", "Abandoned", ref description);
+            int id = list.qid;
+            list.AddRecord(_db.RecordId("Q-1"));
+            list.CloseDown();
+
+            Assert.Equal(0, Convert.ToInt32(_db.Scalar("select count(*) from dbo.QUERIES2 where QUERIESID = @p0", id)));
+            Assert.Equal(0, Convert.ToInt32(_db.Scalar("select case when object_id('dbo.STATIC_RECS_" + id + "') is null then 0 else 1 end")));
+        }
+
+        [Fact]
+        public void AttributeQuery_JoinedTablesTakeTheAliasesCallersAddColumnsOn()
+        {
+            int type = Convert.ToInt32(_db.Scalar("insert into dbo.ATTRIBUTETYPES (DESCRIPTION, RECORDTYPE, TYPEOFDATA) values ('Qcolour', 1, 1); select scope_identity()"));
+            _db.Exec("insert into dbo.CONSTITUENTATTRIBUTES (PARENTID, ATTRIBUTETYPESID, TEXT) values (@p0, @p1, 'Blue')", _db.RecordId("Q-3"), type);
+            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQueryConstitAttr))
+            {
+                // As 001 ConstituentRequest: the attribute fields, then its own columns put in front on T_1/T_2.
+                q.SqlStmt.SelectFields.add((int)ESQLFields.cf_CONSTITID);
+                q.SqlStmt.SelectFields.add((int)ESQLFields.cf_VALUE);
+                q.SqlStmt.SelectFields.add((int)ESQLFields.cf_TYPEOFDATA);
+                q.SqlStmt.FilterFields.add((int)ESQLFields.cf_CONSTITID, bbSQLOperators.bbOpEqual, (ESQLCompare)1, false, false, QueryObjects.QueryNumberPlaceHolder1);
+                string sql = QueryObjects.ReplaceIntegerPlaceHolder(q.GetSql(), "@p0").Replace("SELECT", "SELECT T_2.TYPEOFDATA, T_1.TEXT, ");
+
+                Assert.Equal(new[] { "1|Blue|" + _db.RecordId("Q-3") + "|Blue|1" }, _db.Rows(sql, _db.RecordId("Q-3")));
+            }
+        }
+
+        [Fact]
+        public void GiftTotal_SumsThisYearsGiftsOfTheListedTypes()
+        {
+            int donor = _db.RecordId("Q-1"), year = DateTime.Today.Year;
+            foreach (var g in new object[][] { new object[] { 10m, new DateTime(year, 1, 2), EST_GiftTypes.bbGTCash }, new object[] { 5m, new DateTime(year, 2, 3), EST_GiftTypes.bbGTCheck },
+                                               new object[] { 100m, new DateTime(year - 1, 12, 31), EST_GiftTypes.bbGTCash }, new object[] { 7m, new DateTime(year, 3, 4), EST_GiftTypes.bbGTSale } })
+                _db.Exec("insert into dbo.GIFT (CONSTIT_ID, AMOUNT, DTE, TYPE) values (@p0, @p1, @p2, @p3)", donor, g[0], g[1], (int)(EST_GiftTypes)g[2]);
+            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTPledge))
+            {
+                // As 001 GiftRequest.GetYtdGiving, for one donor.
+                q.SqlStmt.SelectFields.add(649, "", "").Aggregate = bbqAGGREGATES.GRP_SUM;
+                q.SqlStmt.FilterFields.add(536, bbSQLOperators.SQL_OP_EQUAL, ESQLCompare.SQL_NONE, false, false, EBBDateTypes.BBDATE_THIS_CLND_YEAR);
+                q.SqlStmt.FilterFields.add(639, bbSQLOperators.SQL_OP_IN_LIST, ESQLCompare.SQL_NONE, false, false, EST_GiftTypes.bbGTCash, EST_GiftTypes.bbGTCheck);
+                q.SqlStmt.FilterFields.add(69541, bbSQLOperators.bbOpEqual, ESQLCompare.SQL_NONE, false, false, donor);
+
+                Assert.Equal(15m, Convert.ToDecimal(_db.Scalar(q.GetSql())));
+            }
+        }
+
+        [Fact]
+        public void FavoritesOnly_KeepsTheCurrentUsersFavourites()
+        {
+            _db.Exec("insert into dbo.USERFAVORITES (USERSID, RECORDID) values (@p0, @p1)", _db.Session.CurrentUserID, _db.RecordId("Q-2"));
+            _db.Exec("insert into dbo.USERFAVORITES (USERSID, RECORDID) values (@p0, @p1)", _db.Session.CurrentUserID + 1, _db.RecordId("Q-3"));
+            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTConstituent))
+            {
+                // As 001 Mobile IndividualRequest: the favourite flag selected and filtered on.
+                q.SqlStmt.SelectFields.add(425);
+                q.SqlStmt.SelectFields.add(130950);
+                q.SqlStmt.FilterFields.add(130950, bbSQLOperators.SQLEQUALS, 0, false, false, (int)bbTF.bbYES);
+
+                Assert.Equal(new[] { "Q-2|-1" }, _db.Rows(q.GetSql()));
+            }
+        }
+
+        [Fact]
+        public void FieldOutsideTheCatalog_IsRefusedByName()
+        {
+            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTConstituent))
+            {
+                var e = Assert.Throws<NotSupportedException>(() => q.SqlStmt.SelectFields.add(119780));
+                Assert.Contains("119780", e.Message);
+            }
+        }
+    }
+}
