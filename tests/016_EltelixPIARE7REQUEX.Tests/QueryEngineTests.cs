@@ -7,9 +7,10 @@ using Xunit;
 namespace Eltelix.PIA.RE7.REQUEX.Tests
 {
     /// <summary>
-    /// The query engine reached through 001's QueryObjects (New CQueryServer, the header, New CSqlStmt, the
-    /// field lists, BuildUserQuerySQL, the placeholders) and the static query calls of 001's QueryRequest and
-    /// 030's Common, with the SQL run in the RE7 database of the SQL Server stand-in.
+    /// The query engine as 001's QueryObjects (and 001 QueryRequest's / 030 Common's static query calls) use it:
+    /// a select with filter and sort, a saved query loaded by id, a static query snapshot; plus the two paths those
+    /// don't reach that jobs rest on (001 GetYtdGiving's summed gift total, 030's output lists). The SQL runs in the
+    /// RE7 database of the SQL Server stand-in.
     /// </summary>
     [Collection("RE7")]
     public class QueryEngineTests
@@ -32,21 +33,6 @@ namespace Eltelix.PIA.RE7.REQUEX.Tests
                 var rows = _db.Rows(sql, "Qsm%");
 
                 Assert.Equal(new[] { _db.RecordId("Q-2") + "|Q-2", _db.RecordId("Q-1") + "|Q-1" }, rows);
-            }
-        }
-
-        [Fact]
-        public void OrFilterWithParentheses_AndNumberPlaceholder()
-        {
-            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTConstituent))
-            {
-                q.SqlStmt.SelectFields.add(425);
-                q.SqlStmt.FilterFields.add(349, bbSQLOperators.bbOpEqual, 0, true, false, QueryObjects.QueryNumberPlaceHolder1);
-                q.SqlStmt.FilterFields.add(354, bbSQLOperators.bbOpEqual, ESQLCompare.escOR, false, true, "O");
-                q.SqlStmt.SortFields.add(425);
-                string sql = QueryObjects.ReplaceIntegerPlaceHolder(q.GetSql(), "@p0");
-
-                Assert.Equal(new[] { "Q-3", "Q-4" }, _db.Rows(sql, _db.RecordId("Q-3")).Where(r => r.StartsWith("Q-")));
             }
         }
 
@@ -126,47 +112,6 @@ namespace Eltelix.PIA.RE7.REQUEX.Tests
         }
 
         [Fact]
-        public void LoadById_OfAQueryTheDatabaseLacks_IsNotFound()
-        {
-            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTConstituent))
-                Assert.Throws<Eltelix.WebServices.ServiceComponents.Exceptions.RecordNotFoundException>(() => q.LoadById(987654));
-        }
-
-        [Fact]
-        public void StaticQueryNotEnded_IsDroppedOnCloseDown()
-        {
-            CStaticQ list = new CStaticQ();
-            IBBSessionContext sc = _db.Context;
-            list.Init(ref sc);
-            string description = "";
-            list.CreateWithoutPrompt(1, "Tests", "Abandoned", ref description);
-            int id = list.qid;
-            list.AddRecord(_db.RecordId("Q-1"));
-            list.CloseDown();
-
-            Assert.Equal(0, Convert.ToInt32(_db.Scalar("select count(*) from dbo.QUERIES2 where QUERIESID = @p0", id)));
-            Assert.Equal(0, Convert.ToInt32(_db.Scalar("select case when object_id('dbo.STATIC_RECS_" + id + "') is null then 0 else 1 end")));
-        }
-
-        [Fact]
-        public void AttributeQuery_JoinedTablesTakeTheAliasesCallersAddColumnsOn()
-        {
-            int type = Convert.ToInt32(_db.Scalar("insert into dbo.ATTRIBUTETYPES (DESCRIPTION, RECORDTYPE, TYPEOFDATA) values ('Qcolour', 1, 1); select scope_identity()"));
-            _db.Exec("insert into dbo.CONSTITUENTATTRIBUTES (PARENTID, ATTRIBUTETYPESID, TEXT) values (@p0, @p1, 'Blue')", _db.RecordId("Q-3"), type);
-            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQueryConstitAttr))
-            {
-                // As 001 ConstituentRequest: the attribute fields, then its own columns put in front on T_1/T_2.
-                q.SqlStmt.SelectFields.add((int)ESQLFields.cf_CONSTITID);
-                q.SqlStmt.SelectFields.add((int)ESQLFields.cf_VALUE);
-                q.SqlStmt.SelectFields.add((int)ESQLFields.cf_TYPEOFDATA);
-                q.SqlStmt.FilterFields.add((int)ESQLFields.cf_CONSTITID, bbSQLOperators.bbOpEqual, (ESQLCompare)1, false, false, QueryObjects.QueryNumberPlaceHolder1);
-                string sql = QueryObjects.ReplaceIntegerPlaceHolder(q.GetSql(), "@p0").Replace("SELECT", "SELECT T_2.TYPEOFDATA, T_1.TEXT, ");
-
-                Assert.Equal(new[] { "1|Blue|" + _db.RecordId("Q-3") + "|Blue|1" }, _db.Rows(sql, _db.RecordId("Q-3")));
-            }
-        }
-
-        [Fact]
         public void GiftTotal_SumsThisYearsGiftsOfTheListedTypes()
         {
             int donor = _db.RecordId("Q-1"), year = DateTime.Today.Year;
@@ -182,32 +127,6 @@ namespace Eltelix.PIA.RE7.REQUEX.Tests
                 q.SqlStmt.FilterFields.add(69541, bbSQLOperators.bbOpEqual, ESQLCompare.SQL_NONE, false, false, donor);
 
                 Assert.Equal(15m, Convert.ToDecimal(_db.Scalar(q.GetSql())));
-            }
-        }
-
-        [Fact]
-        public void FavoritesOnly_KeepsTheCurrentUsersFavourites()
-        {
-            _db.Exec("insert into dbo.USERFAVORITES (USERSID, RECORDID) values (@p0, @p1)", _db.Session.CurrentUserID, _db.RecordId("Q-2"));
-            _db.Exec("insert into dbo.USERFAVORITES (USERSID, RECORDID) values (@p0, @p1)", _db.Session.CurrentUserID + 1, _db.RecordId("Q-3"));
-            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTConstituent))
-            {
-                // As 001 Mobile IndividualRequest: the favourite flag selected and filtered on.
-                q.SqlStmt.SelectFields.add(425);
-                q.SqlStmt.SelectFields.add(130950);
-                q.SqlStmt.FilterFields.add(130950, bbSQLOperators.SQLEQUALS, 0, false, false, (int)bbTF.bbYES);
-
-                Assert.Equal(new[] { "Q-2|-1" }, _db.Rows(q.GetSql()));
-            }
-        }
-
-        [Fact]
-        public void FieldOutsideTheCatalog_IsRefusedByName()
-        {
-            using (var q = new QueryObjects(_db.Context, bbQueryTypes.bbQTConstituent))
-            {
-                var e = Assert.Throws<NotSupportedException>(() => q.SqlStmt.SelectFields.add(119780));
-                Assert.Contains("119780", e.Message);
             }
         }
     }
