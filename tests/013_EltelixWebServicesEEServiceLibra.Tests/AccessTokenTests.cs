@@ -23,9 +23,11 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
 
             public Fixture()
             {
+                var port = EEDatabaseFixture.FreePort();
                 _remoteServices = EEDatabaseFixture.Mono(Path.Combine(EEDatabaseFixture.StubFolder("RemoteServices"), "RemoteServices.exe"),
-                    "--port " + EEDatabaseFixture.FreePort(), null);
-                var provisioningUrl = WinServiceProcess.ReadLineStartingWith(_remoteServices, "http");
+                    "--port " + port, null);
+                // The stand-in prints the address of each service it serves.
+                var provisioningUrl = WinServiceProcess.ReadLineStartingWith(_remoteServices, "http://127.0.0.1:" + port + "/WSProvisioning/");
                 Service = new ServiceFixture(new Dictionary<string, string> { ["WSProvisioningUrl"] = provisioningUrl }, Database.ServiceEnvironment);
             }
 
