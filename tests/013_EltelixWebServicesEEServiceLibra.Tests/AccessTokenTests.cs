@@ -12,12 +12,13 @@ using Xunit;
 namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
 {
     /// <summary>EE-2: access tokens for an EE user (and the refusals), over HTTP against 029 on the EE database stand-in.</summary>
+    [Collection("EE database")]
     public class AccessTokenTests : IClassFixture<AccessTokenTests.Fixture>
     {
         /// <summary>The EE database stand-in and the provisioning stand-in, and 029 running against them.</summary>
         public class Fixture : IDisposable
         {
-            public readonly EEDatabaseFixture Database = new EEDatabaseFixture();
+            public readonly EEDatabaseFixture Database = EEDatabaseFixture.Shared.Value;
             public readonly ServiceFixture Service;
             private readonly Process _remoteServices;
 
@@ -36,7 +37,6 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
                 Service.Dispose();
                 if (!_remoteServices.HasExited) _remoteServices.Kill();
                 _remoteServices.Dispose();
-                Database.Dispose();
             }
         }
 

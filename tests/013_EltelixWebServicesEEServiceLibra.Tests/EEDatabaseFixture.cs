@@ -8,6 +8,7 @@ using System.Net;
 using System.Net.Sockets;
 using System.Reflection;
 using System.Xml.Serialization;
+using Xunit;
 using Application = Eltelix.WebServices.CommonComponents.Application;
 using WebServicesSettings = Eltelix.WebServices.CommonComponents.WebServicesSettings;
 using Eltelix.WebServices.CommonComponents.DTO;
@@ -27,6 +28,12 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
         public const string UserPassword = "s3cret";
         /// <summary>The vendor the settings give this database's data source to.</summary>
         public const string VendorId = "acme";
+
+        /// <summary>
+        /// One database for the test classes of the "EE database" collection: Mono reads MONO_REGISTRY_PATH
+        /// once per process, so a second database's registry would not be seen here.
+        /// </summary>
+        public static readonly Lazy<EEDatabaseFixture> Shared = new Lazy<EEDatabaseFixture>(() => new EEDatabaseFixture());
 
         private readonly string _folder;
         private readonly Process _sqlServer;
@@ -136,5 +143,19 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
             listener.Stop();
             return port;
         }
+    }
+
+    /// <summary>Stops the shared database once every class of the collection has run.</summary>
+    public class EEDatabaseLifetime : IDisposable
+    {
+        public void Dispose()
+        {
+            if (EEDatabaseFixture.Shared.IsValueCreated) EEDatabaseFixture.Shared.Value.Dispose();
+        }
+    }
+
+    [CollectionDefinition("EE database")]
+    public class EEDatabaseCollection : ICollectionFixture<EEDatabaseLifetime>
+    {
     }
 }

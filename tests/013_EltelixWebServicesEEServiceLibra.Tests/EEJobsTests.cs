@@ -9,11 +9,12 @@ using Xunit;
 namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
 {
     /// <summary>EE-3 .. EE-10 over HTTP against 029 on the EE database stand-in, with a reusable (vendor) token.</summary>
+    [Collection("EE database")]
     public class EEJobsTests : IClassFixture<EEJobsTests.Fixture>
     {
         public class Fixture : IDisposable
         {
-            public readonly EEDatabaseFixture Database = new EEDatabaseFixture();
+            public readonly EEDatabaseFixture Database = EEDatabaseFixture.Shared.Value;
             public readonly ServiceFixture Service;
             public readonly string Token;
 
@@ -33,7 +34,6 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
             public void Dispose()
             {
                 Service.Dispose();
-                Database.Dispose();
             }
         }
 
