@@ -480,7 +480,7 @@ namespace Eltelix.PIA.RE7.REQUEX
         bbREFldConsAddressBlock = 482,
         bbREFldConsAddressType = 698,
         bbREFldConsAge = 931008,
-        bbREFldConsBirthDate = 752,
+        bbREFldConsBirthDate = 931028,
         bbREFldConsCity = 486,
         bbREFldConsConstituentID = 425,
         bbREFldConsCountry = 13529,

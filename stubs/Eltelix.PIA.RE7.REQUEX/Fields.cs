@@ -26,7 +26,8 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
         }
 
         /// <summary>The description of the code table entry a column holds.</summary>
-        private static string Describe(string column) => "(SELECT TE.LONGDESCRIPTION FROM DBO.TABLEENTRIES AS TE WHERE TE.TABLEENTRIESID = " + column + ")";
+        // (a line break after SELECT: callers put their own columns after the first "SELECT " of the statement)
+        private static string Describe(string column) => "(SELECT\nTE.LONGDESCRIPTION FROM DBO.TABLEENTRIES AS TE WHERE TE.TABLEENTRIESID = " + column + ")";
 
         static Catalog()
         {
@@ -65,7 +66,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F(13579, "CONSTIT_ADDRESS", "DATE_FROM", "Address Valid From", 'D');
             F(13580, "CONSTIT_ADDRESS", "DATE_TO", "Address Valid To", 'D');
             // Gifts (GiftQueryFields).
-            F(69540, "GIFT", "ID", "System Record ID", 'N');
+            F(69540, "RECORDS", "ID", "Constituent System Record ID", 'N');   // the gift's donor
             F(4572, "RECORDS", ConstitName, "Constituent Name", 'S');
             F(4542, "RECORDS", "KEY_INDICATOR", "Constituent Key Indicator", 'S');
             F(649, "GIFT", "AMOUNT", "Gift Amount", 'N');
@@ -86,7 +87,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             // Events (EventQueryFields, REGIK).
             F(954, "SPECIAL_EVENT", "ID", "System Record ID", 'N');
             F(956, "SPECIAL_EVENT", "NAME", "Event Name", 'S');
-            F(964, "SPECIAL_EVENT", "EVENT_ID", "Event ID", 'S');
+            F(964, "SPECIAL_EVENT", "EVENTID", "Event ID", 'S');
             F(1037, "SPECIAL_EVENT", "INACTIVE", "Inactive", 'B');
             F(958, "SPECIAL_EVENT", "START_DATE", "Start Date", 'D');
             F(950, "SPECIAL_EVENT", "END_DATE", "End Date", 'D');
@@ -237,6 +238,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F(4563, "CONSTIT_SOLICITORS", "DATE_FROM", "Solicitor Date From", 'D');
             F(4564, "CONSTIT_SOLICITORS", "DATE_TO", "Solicitor Date To", 'D');
             F(89937, "SPOUSE", "SUFFIX_2", "Spouse Suffix 2", 'N');
+            F(89906, "SPOUSE", "INACTIVE", "Spouse Inactive", 'B');
             F(89942, "SPOUSE", "TITLE_2", "Spouse Title 2", 'N');
             F(881, "RECORDS", "SEX", "Gender", 'N');
             F(409, "RECORDS", "INACTIVE", "Inactive", 'B');
@@ -249,6 +251,113 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F((int)ESQLFields.pa_FAVORITESONLY_FILTER, "FAVCONSTIT", "(CASE WHEN FAVCONSTIT.USERFAVORITESID IS NULL THEN 0 ELSE -1 END)", "Favorites Only", 'B');
             F(130952, "FAVGIFT", "(CASE WHEN FAVGIFT.USERFAVORITESID IS NULL THEN 0 ELSE -1 END)", "Is Favorite", 'B');
             F(130951, "FAVACTION", "(CASE WHEN FAVACTION.USERFAVORITESID IS NULL THEN 0 ELSE -1 END)", "Is Favorite", 'B');
+            // 001 RP's individual search and information (CoreINDFields, bbREField ids of 016's own numbering).
+            const string Age = "(YEAR(GETDATE()) - CAST(LEFT(RECORDS.BIRTH_DATE, 4) AS INT))";
+            F(930001, "BUSINESS", "NAME", "Business Name", 'S');
+            F(930002, "RECORDS", Age, "Age", 'N');
+            F(930003, "RECORDS", Describe("RECORDS.SUFFIX_1"), "Suffix 1", 'S');
+            F(930004, "RECORDS", "MAIDEN_NAME", "Married Last Name", 'S');
+            F(930005, "RECORDS", "CONSTITUENT_ID", "Constituent ID", 'S');
+            F(930006, "RECORDS", "(NULL)", "Class Of", 'N');
+            F(930007, "RECORDS", "INACTIVE", "Inactive", 'B');
+            F(930008, "RECORDS", "ID", "Record ID", 'N');
+            F(930009, "SPOUSE", "FIRST_NAME", "Spouse First Name", 'S');
+            F(930010, "SPOUSE", "LAST_NAME", "Spouse Last Name", 'S');
+            F(930011, "SPOUSE", "ORG_NAME", "Spouse Organization Name", 'S');
+            F(930012, "SPOUSE", "MAIDEN_NAME", "Spouse Previous Last Name", 'S');
+            F(930013, "SPOUSE", SpouseName, "Spouse Name", 'S');
+            F(930014, "ADDRESS", "STATE", "Preferred State", 'S');
+            F(931001, "BUSINESS", "ADDRESS_BLOCK", "Business Address Lines", 'S');
+            F(931002, "BUSINESS", "(NULL)", "Business Address Type", 'N');
+            F(931003, "BUSINESS", "CITY", "Business City", 'S');
+            F(931004, "BUSINESS", "COUNTRY", "Business Country", 'N');
+            F(931005, "BUSINESS", "NAME", "Business Name", 'S');
+            F(931006, "BUSINESS", "STATE", "Business State", 'S');
+            F(931007, "BUSINESS", "POST_CODE", "Business ZIP", 'S');
+            F(931008, "RECORDS", Age, "Age", 'N');
+            F(931009, "RECORDS", "SEX", "Gender", 'N');
+            F(931010, "RECORDS", "INACTIVE", "Inactive", 'B');
+            F(931011, "RECORDS", "SUFFIX_2", "Suffix 2", 'N');
+            F(931012, "RECORDS", "TITLE_2", "Title 2", 'N');
+            // 001 RP decrypts these (database version above 51): the encrypted birth dates.
+            F(931028, "RECORDS", "BIRTH_DATE_ENCRYPTED", "Birth Date", 'S');
+            F(931013, "SPOUSE", "BIRTH_DATE_ENCRYPTED", "Spouse Birth Date", 'S');
+            F(931014, "SPOUSE", "ID", "Spouse Record ID", 'N');
+            F(931015, "SPOUSE", "DECEASED", "Spouse Deceased", 'B');
+            F(931016, "SPOUSE", "DECEASED_DATE", "Spouse Deceased Date", 'S');
+            F(931017, "SPOUSE", "FIRST_NAME", "Spouse First Name", 'S');
+            F(931018, "SPOUSE", "INACTIVE", "Spouse Inactive", 'B');
+            F(931019, "SPOUSE", "IS_CONSTITUENT", "Spouse Is a Constituent", 'B');
+            F(931020, "SPOUSE", "LAST_NAME", "Spouse Last Name", 'S');
+            F(931021, "SPOUSE", "MIDDLE_NAME", "Spouse Middle Name", 'S');
+            F(931022, "SPOUSE", "NICKNAME", "Spouse Nickname", 'S');
+            F(931023, "SPOUSE", "SEX", "Spouse Gender", 'N');
+            F(931024, "SPOUSE", "SUFFIX_1", "Spouse Suffix 1", 'N');
+            F(931025, "SPOUSE", "SUFFIX_2", "Spouse Suffix 2", 'N');
+            F(931026, "SPOUSE", "TITLE_1", "Spouse Title 1", 'N');
+            F(931027, "SPOUSE", "TITLE_2", "Spouse Title 2", 'N');
+            // 001 RP's addresses and contact information (the preferred address, its phones).
+            F(13581, "ADDRESS", "DBO.ADDRESSLINE(1, ADDRESS.ADDRESS_BLOCK)", "Address Line 1", 'S');
+            F(13582, "ADDRESS", "DBO.ADDRESSLINE(2, ADDRESS.ADDRESS_BLOCK)", "Address Line 2", 'S');
+            F(13583, "ADDRESS", "DBO.ADDRESSLINE(3, ADDRESS.ADDRESS_BLOCK)", "Address Line 3", 'S');
+            F(95153, "CONSTIT_ADDRESS", "IMPORT_ID", "Address Import ID", 'S');
+            F(95152, "CONSTIT_ADDRESS", "DATE_LAST_CHANGED", "Address Date Changed", 'D');
+            F(13574, "CONSTIT_ADDRESS", "(NULL)", "Seasonal From", 'S');
+            F(13598, "CONSTIT_ADDRESS", "(NULL)", "Seasonal To", 'S');
+            F(101146, "CONSTIT_ADDRESS", "PREFERRED", "Preferred Address", 'B');
+            F(13571, "PHONES", "NUM", "Phone Number", 'S');
+            F(13572, "PHONES", "PHONETYPEID", "Phone Type", 'N');
+            F(131378, "PHONES", "NUM", "Phone Number", 'S');
+            F(131379, "PHONES", "PHONETYPEID", "Phone Type", 'N');
+            F(131381, "PHONES", "INACTIVE", "Phone Inactive", 'B');
+            // Attribute dates and type (no start/expiry dates on the stand-in's attributes) and 001's phone/e-mail and relationship lists.
+            F((int)ESQLFields.cf_LEGACYID, "CONSTITUENTATTRIBUTES", "ATTRIBUTETYPESID", "Attribute Type", 'N');
+            F((int)ESQLFields.cf_DATESTART, "CONSTITUENTATTRIBUTES", "(NULL)", "Attribute Start Date", 'D');
+            F((int)ESQLFields.cf_DATEEXPIRE, "CONSTITUENTATTRIBUTES", "(NULL)", "Attribute Expiry Date", 'D');
+            F((int)ESQLFields.pl_ADDRESS_TYPE, "CONSTIT_ADDRESS", "TYPE", "Address Type", 'N');
+            F((int)ESQLFields.pl_PHONE, "PHONES", "NUM", "Phone Number", 'S');
+            F((int)ESQLFields.pl_ACCOUNT_UI_TYPE, "PHONES", "PHONETYPEID", "Phone Type", 'N');
+            F((int)ESQLFields.pl_ACCOUNT_UI_ADDRESS, "PHONES", "NUM", "Phone Number / E-mail Address", 'S');
+            F((int)ESQLFields.pl_DONOTCONTACT, "PHONES", "DO_NOT_CALL", "Do Not Contact", 'B');
+            F((int)ESQLFields.pl_NUMBERNOEMAILS, "RECORDS", "NO_EMAIL", "Requests No E-mail", 'B');
+            F((int)ESQLFields.pl_IS_EMAIL_ADDRESS, "PHONES", "(CASE WHEN " + Describe("PHONES.PHONETYPEID") + " LIKE '%mail%' THEN -1 ELSE 0 END)", "Is E-mail Address", 'B');
+            F((int)ESQLFields.cx_PARTNERID, "CONSTIT_RELATIONSHIPS", "RELATION_ID", "Relationship System Record ID", 'N');
+            F((int)ESQLFields.cx_CONSTITNAME, "CONSTIT_RELATIONSHIPS", "NAME", "Relationship Name", 'S');
+            F((int)ESQLFields.cx_CONSTITFNAME, "CONSTIT_RELATIONSHIPS", "FIRST_NAME", "Relationship First Name", 'S');
+            F((int)ESQLFields.cx_ADDRESSEE, "CONSTIT_RELATIONSHIPS", "NAME", "Relationship Addressee", 'S');
+            F((int)ESQLFields.cx_CRINVIND, "CONSTIT_RELATIONSHIPS", "IS_CONSTITUENT", "Related Is a Constituent", 'B');
+            F((int)ESQLFields.q_CXBBTYPE, "CONSTIT_RELATIONSHIPS", "KIND", "Relationship Kind", 'S');
+            F((int)ESQLFields.q_CXINVCONSTITID, "CONSTIT_RELATIONSHIPS", "RELATION_ID", "Related System Record ID", 'N');
+            F((int)ESQLFields.q_CRINVCONSTITID, "CONSTIT_RELATIONSHIPS", "RELATION_ID", "Related System Record ID", 'N');
+            F((int)ESQLFields.q_CXINVRELTYPE, "CONSTIT_RELATIONSHIPS", "POSITION", "Reciprocal Relationship", 'S');
+            F((int)ESQLFields.q_CDINVRELTYPE, "CONSTIT_RELATIONSHIPS", "POSITION", "Reciprocal Relationship", 'S');
+            // Participant amount paid (its registration fees' gift amounts); no seating or participant attributes in the stand-in.
+            F(27623, "PARTICIPANTS", "(SELECT\nISNULL(SUM(PF.GIFTAMOUNT), 0) FROM DBO.PARTICIPANTFEES AS PF WHERE PF.PARTICIPANTSID = PARTICIPANTS.ID)", "Amount Paid", 'N');
+            F(119784, "PARTICIPANTS", "(NULL)", "Seating Section", 'S');
+            F(119782, "PARTICIPANTS", "(NULL)", "Seating Table", 'S');
+            F(119780, "PARTICIPANTS", "(NULL)", "Seating Seat", 'S');
+            F(24507, "PARTICIPANTS", "(NULL)", "Attribute Category", 'S');
+            F(24508, "PARTICIPANTS", "(NULL)", "Attribute Comments", 'S');
+            F(24509, "PARTICIPANTS", "(NULL)", "Attribute Date", 'D');
+            // 001 Mobile's action list (BBInterfaces EACTIONFields numbers).
+            F(1, "RECORDS", "ID", "Constituent System Record ID", 'N');
+            F(2, "ACTIONS", "ID", "Action System Record ID", 'N');
+            F(3, "ACTIONS", "CATEGORY", "Action Category", 'N');
+            F(4, "ACTIONS", "COMPLETED", "Completed", 'B');
+            F(5, "ACTIONS", "DTE", "Action Date", 'D');
+            F(6, "ACTIONS", Describe("ACTIONS.TYPE"), "Action Type", 'S');
+            F(7, "ACTIONS", "(SELECT\nMAX(DBO.BUILDFULLNAME2(AS_.RECORDS_ID)) FROM DBO.ACTIONSOLICITORS AS AS_ WHERE AS_.ACTIONID = ACTIONS.ID)", "Solicitors", 'S');
+            F(8, "ACTIONS", "DESCRIPTION", "Action Description", 'S');
+            F(9, "ACTIONS", "FUNDRAISING", "Department Fundraising", 'B');
+            F(10, "FAVACTION", "(CASE WHEN FAVACTION.USERFAVORITESID IS NULL THEN 0 ELSE -1 END)", "Is Favorite", 'B');
+            N(ESQLFields.cf_ATTACHMENTID, "NOTESID", "Notepad System Record ID", 'N');
+            N(ESQLFields.cf_AUTHOR, "AUTHOR", "Notepad Author", 'S');
+            N(ESQLFields.cf_DATE, "(LEFT(CONSTITUENTNOTEPADS.NOTEPADDATE, 4) + '-' + RIGHT(LEFT(CONSTITUENTNOTEPADS.NOTEPADDATE, 6), 2) + '-' + RIGHT(CONSTITUENTNOTEPADS.NOTEPADDATE, 2))", "Notepad Date", 'D');
+            N(ESQLFields.cf_DESCRIPTION, "DESCRIPTION", "Notepad Description", 'S');
+            N(ESQLFields.cf_NOTEPAD, "ACTUALNOTES", "Notes", 'S');
+            N(ESQLFields.cf_TITLE, "TITLE", "Notepad Title", 'S');
+            N(ESQLFields.cf_TYPE, Describe("CONSTITUENTNOTEPADS.TYPE"), "Notepad Type", 'S');
+            N(ESQLFields.cf_NAME, ConstitName, "Constituent Name", 'S');
             // Saved queries (QueriesQueryFields, RE7_DBFields).
             F(164, "QUERIES2", "QUERIESID", "System Record ID", 'N');
             F(166, "QUERIES2", "NAME", "Query Name", 'S');
@@ -262,10 +371,23 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F(218, "QUERIES2", "HIDDEN", "Hidden", 'B');
         }
 
+        // 001 reads notepads through the same query type and cf_ fields as attributes: a statement that names
+        // cf_ATTACHMENTID or cf_NOTEPAD reads CONSTITUENTNOTEPADS (set by the query server while it builds).
+        private static readonly Dictionary<int, FieldDef> NotepadFields = new Dictionary<int, FieldDef>();
+        [ThreadStatic] internal static bool Notepads;
+
+        internal static bool IsNotepadField(int id) => id == (int)ESQLFields.cf_ATTACHMENTID || id == (int)ESQLFields.cf_NOTEPAD;
+
+        private static void N(ESQLFields id, string column, string name, char kind)
+        {
+            NotepadFields[(int)id] = new FieldDef { Id = (int)id, Table = id == ESQLFields.cf_NAME ? "RECORDS" : "CONSTITUENTNOTEPADS", Expr = column.IndexOfAny(new[] { ' ', '(' }) >= 0 ? column : "CONSTITUENTNOTEPADS." + column, Name = name, Kind = kind };
+        }
+
         internal static FieldDef Field(int id)
         {
             FieldDef f;
-            if (!Fields.TryGetValue(id, out f))
+            if (Notepads && NotepadFields.TryGetValue(id, out f)) return f;
+            if (!Fields.TryGetValue(id, out f) && !NotepadFields.TryGetValue(id, out f))
                 throw new NotSupportedException("Query field " + id + " is not in the RE7 query engine stand-in's field catalog.");
             return f;
         }
@@ -299,6 +421,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             new[] { "CONSTIT_ADDRESS", "ADDRESS", "ADDRESS.ID = CONSTIT_ADDRESS.ADDRESS_ID", "" },
             new[] { "RECORDS", "GIFT", "GIFT.CONSTIT_ID = RECORDS.ID", "" },
             new[] { "RECORDS", "ACTIONS", "ACTIONS.RECORDS_ID = RECORDS.ID", "" },
+            new[] { "RECORDS", "CONSTITUENTNOTEPADS", "CONSTITUENTNOTEPADS.PARENTID = RECORDS.ID", "" },
             new[] { "RECORDS", "CONSTITUENTATTRIBUTES", "CONSTITUENTATTRIBUTES.PARENTID = RECORDS.ID", "" },
             new[] { "CONSTITUENTATTRIBUTES", "ATTRIBUTETYPES", "ATTRIBUTETYPES.ATTRIBUTETYPESID = CONSTITUENTATTRIBUTES.ATTRIBUTETYPESID", "" },
             new[] { "SPECIAL_EVENT", "SPECIAL_EVENT_EVENTPRICES", "SPECIAL_EVENT_EVENTPRICES.SPECIAL_EVENT_ID = SPECIAL_EVENT.ID", "" },

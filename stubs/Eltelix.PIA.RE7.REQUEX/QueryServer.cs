@@ -86,6 +86,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             var select = stmt.Selects.Items.Select(f => f.FieldId).ToList();
             if (select.Count == 0 && stmt.RECIDFIELDID != 0) select.Add(stmt.RECIDFIELDID);
             var used = select.Concat(stmt.Filters.Items.Select(f => f.FieldId)).Concat(stmt.Sorts.Items.Select(f => f.FieldId)).ToList();
+            Catalog.Notepads = used.Any(Catalog.IsNotepadField);
             string baseTable = Catalog.BaseOf(header.QueryType) ?? used.Select(id => Catalog.Field(id).Table).FirstOrDefault(t => !Catalog.IsLookup(t)) ?? "RECORDS";
 
             // "FROM DBO.<base> AS <base>", the base table keeping its name; each joined table is "DBO.<table> AS T_n"
@@ -96,7 +97,8 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
                 foreach (var join in Catalog.JoinPath(baseTable, table))
                     if (!aliases.ContainsKey(join.Key))
                     {
-                        aliases[join.Key] = "T_" + aliases.Count;
+                        // 001 Events patches an event's campaign join by the name "special_event_CAMPAIGN".
+                        aliases[join.Key] = baseTable == "SPECIAL_EVENT" && join.Key == "CAMPAIGN" ? "special_event_CAMPAIGN" : "T_" + aliases.Count;
                         joins.Append(" LEFT OUTER JOIN DBO.").Append(Catalog.RealTable(join.Key)).Append(" AS ").Append(aliases[join.Key]).Append(" ON ").Append(Aliased(join.Value.Replace("{USER}", Session == null ? "0" : Session.CurrentUserID.ToString(CultureInfo.InvariantCulture)), aliases));
                     }
 

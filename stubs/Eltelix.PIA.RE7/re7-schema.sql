@@ -102,7 +102,7 @@ create table dbo.QUERY_FILTERFIELDS (ID int identity(1,1) primary key, QUERIESID
 GO
 create table dbo.QUERY_SORTFIELDS (ID int identity(1,1) primary key, QUERIESID int not null, SEQUENCE int, FIELDID int not null, DIRECTION int default 1)
 GO
-create table dbo.SPECIAL_EVENT (ID int identity(1,1) primary key, EVENT_ID varchar(20), NAME varchar(100), START_DATE datetime, END_DATE datetime, START_TIME varchar(10), END_TIME varchar(10), CAPACITY int, INACTIVE smallint default 0, HIDDEN smallint default 0, USER1 varchar(255), EST_ATTENDANCE int, EST_REGISTRANTS int, CAMPAIGN_ID int)
+create table dbo.SPECIAL_EVENT (ID int identity(1,1) primary key, EVENTID varchar(20), NAME varchar(100), START_DATE datetime, END_DATE datetime, START_TIME varchar(10), END_TIME varchar(10), CAPACITY int, INACTIVE smallint default 0, HIDDEN smallint default 0, USER1 varchar(255), EST_ATTENDANCE int, EST_REGISTRANTS int, CAMPAIGN_ID int)
 GO
 create table dbo.CAMPAIGN (ID int identity(1,1) primary key, CAMPAIGN_ID varchar(20), DESCRIPTION varchar(100), INACTIVE smallint default 0, LIMITAPPEALS smallint default 0, LIMITFUNDS smallint default 0)
 GO
@@ -112,7 +112,7 @@ create table dbo.CONSTIT_SOLICITORS (ID int identity(1,1) primary key, CONSTIT_I
 GO
 create table dbo.EVENTPRICES (ID int identity(1,1) primary key, EVENTID int not null, UNIT int, GIFTAMOUNT money, RECEIPTAMOUNT money, SEQUENCE int)
 GO
-create table dbo.CONSTITUENT (ID int identity(1,1) primary key, RECORDS_ID int, ALIAS_NAME varchar(100), ALIAS_TYPE int, SEQUENCE int)
+create table dbo.CONSTITUENT (ID int identity(1,1) primary key, RECORDS_ID int, KEY_INDICATOR varchar(1), KEY_NAME varchar(100), FIRST_NAME varchar(50), MIDDLE_NAME varchar(50), ALIAS_NAME varchar(100), ALIAS_TYPE int, SEQUENCE int, SPOUSENAME varchar(100), SPOUSE_ID int)
 GO
 create table dbo.SECURITYSECTOR (ID int identity(1,1) primary key, SECURITYGROUP_ID int not null, TYPE int, SETTING_ID int, RIGHTS int)
 GO
@@ -133,3 +133,21 @@ GO
 create view dbo.GIFTSUMMARY as select R.ID as CONSTIT_ID, (select top 1 G.AMOUNT from dbo.GIFT G where G.CONSTIT_ID = R.ID order by G.DTE, G.ID) as FIRST_AMOUNT, (select min(G.DTE) from dbo.GIFT G where G.CONSTIT_ID = R.ID) as FIRST_DATE, (select top 1 G.AMOUNT from dbo.GIFT G where G.CONSTIT_ID = R.ID order by G.DTE desc, G.ID desc) as LAST_AMOUNT, (select max(G.DTE) from dbo.GIFT G where G.CONSTIT_ID = R.ID) as LAST_DATE, (select max(G.AMOUNT) from dbo.GIFT G where G.CONSTIT_ID = R.ID) as LARGEST_AMOUNT, (select top 1 G.DTE from dbo.GIFT G where G.CONSTIT_ID = R.ID order by G.AMOUNT desc, G.DTE, G.ID) as LARGEST_DATE from dbo.RECORDS R
 GO
 create table dbo.USERFAVORITES (USERFAVORITESID int identity(1,1) primary key, USERSID int, RECORDID int, RECORDTYPE int default 1)
+GO
+create table dbo.FUND (ID int identity(1,1) primary key, FUND_ID varchar(20), DESCRIPTION varchar(100), INACTIVE smallint default 0, LIMITCAMPAIGNS smallint default 0, LIMITAPPEALS smallint default 0)
+GO
+create table dbo.APPEAL (ID int identity(1,1) primary key, APPEAL_ID varchar(20), DESCRIPTION varchar(100), INACTIVE smallint default 0, LIMITCAMPAIGNS smallint default 0, LIMITFUNDS smallint default 0)
+GO
+create table dbo.PACKAGE (ID int identity(1,1) primary key, PACKAGE_ID varchar(20), DESCRIPTION varchar(100), INACTIVE smallint default 0, APPEAL_ID int)
+GO
+create table dbo.GivingHierarchy (CampaignId int, FundId int)
+GO
+create table dbo.CAMPAIGNAPPEALS (CAMPAIGNID int, APPEALID int)
+GO
+create table dbo.FUNDAPPEALS (FUNDID int, APPEALID int)
+GO
+create table dbo.BatchGift (BatchGiftID int identity(1,1) primary key, BatchHeaderID int)
+GO
+create table dbo.BatchParticipantGifts (ID int identity(1,1) primary key, BatchGiftID int, ParticipantsID int, AppliedAmount money, [Type] int)
+GO
+create view dbo.QBUSINESS as select R.*, (select top 1 CA.ID from dbo.CONSTIT_ADDRESS CA where CA.CONSTIT_ID = R.RELATION_ID and CA.PREFERRED <> 0) as CONSTIT_ADDRESS_ID from dbo.CONSTIT_RELATIONSHIPS R where R.KIND = 'O' and R.IS_PRIMARY <> 0

@@ -612,6 +612,9 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
 
         static bool IsNoop(string name) => Noops.Contains(name);
 
+        readonly Dictionary<int, (object Sql, object Decl)> _prepared = new Dictionary<int, (object Sql, object Decl)>();
+        int _lastHandle;
+
         int CallProc(string name, List<Arg> args, Scope caller, Sink sink)
         {
             if (IsNoop(name))   // application roles and locks: nothing to switch or hold in the stand-in
@@ -635,6 +638,19 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
                     new Column { Name = "tds_collation", Type = TdsType.VarBinary(false) }, new Column { Name = "collation_name", Type = TdsType.NVarChar(false) } }, rows);
                 return 0;
             }
+            // prepared statements (SqlCommand.Prepare): the handle names the statement and its parameter declaration
+            if (name.Equals("sp_prepexec", StringComparison.OrdinalIgnoreCase) && args.Count > 2)
+            {
+                _prepared[++_lastHandle] = (args[2].Value, args[1].Value);
+                args[0].Value = (long)_lastHandle;
+                return CallProc("sp_executesql", new[] { new Arg { Value = args[2].Value }, new Arg { Value = args[1].Value } }.Concat(args.Skip(3)).ToList(), caller, sink);
+            }
+            if (name.Equals("sp_execute", StringComparison.OrdinalIgnoreCase) && args.Count > 0)
+            {
+                if (!_prepared.TryGetValue(Convert.ToInt32(args[0].Value), out var prep)) throw new SqlError(8179, "Could not find prepared statement with handle " + args[0].Value + ".");
+                return CallProc("sp_executesql", new[] { new Arg { Value = prep.Sql }, new Arg { Value = prep.Decl } }.Concat(args.Skip(1)).ToList(), caller, sink);
+            }
+            if (name.Equals("sp_unprepare", StringComparison.OrdinalIgnoreCase)) { if (args.Count > 0) _prepared.Remove(Convert.ToInt32(args[0].Value)); return 0; }
             if (name.Equals("sp_executesql", StringComparison.OrdinalIgnoreCase))
             {
                 if (args.Count == 0) throw new SqlError(201, "Procedure or function 'sp_executesql' expects parameter '@statement', which was not supplied.");

@@ -323,11 +323,15 @@ namespace SqlServerStandIn
                 return null;
             }
             if (add < 0 || add + 1 >= t.Count || t[add + 1].Is("CONSTRAINT") || t[add + 1].Is("COLUMN")) return t;
-            var r = t.Take(add + 1).ToList(); r.Add(W("COLUMN"));
             var cols = SplitArgs(t, add + 1, t.Count);
-            var tmp = new List<Tok> { W("CREATE"), W("TABLE"), W("x"), Op("(") }; tmp.AddRange(cols[0]); tmp.Add(Op(")"));
-            var d = Ddl(tmp); r.AddRange(d.Skip(4).Take(d.Count - 5));
-            return r;
+            for (int c = 0; ; c++)   // ADD c1 t1, c2 t2: one ADD COLUMN each in SQLite (the last one returned)
+            {
+                var r = t.Take(add + 1).ToList(); r.Add(W("COLUMN"));
+                var tmp = new List<Tok> { W("CREATE"), W("TABLE"), W("x"), Op("(") }; tmp.AddRange(cols[c]); tmp.Add(Op(")"));
+                var d = Ddl(tmp); r.AddRange(d.Skip(4).Take(d.Count - 5));
+                if (c == cols.Count - 1) return r;
+                NonQuery(r, new Scope(), null, false);
+            }
         }
     }
 

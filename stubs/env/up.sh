@@ -52,4 +52,7 @@ MONO_IOMAP=all mono "$ROOT/stubs/Eltelix.PIA.FE7/EESetup/bin/Debug/net48/EESetup
 # Integrated (Windows) logins: Mono's SqlClient authenticates through GSSAPI; the NTLM mechanism
 # (Debian package gss-ntlmssp) takes its credentials from the file named by NTLM_USER_FILE.
 echo "WORKGROUP:$(id -un):standin" > "$ENV_DATA/ntlm_users"
+
+# RE7 host tables in the RE7 database and, when it is empty, the try data
+NTLM_USER_FILE="$ENV_DATA/ntlm_users" MONO_IOMAP=all mono "$ROOT/stubs/RE7Host/bin/Debug/net48/RE7Host.exe" --setup "$DB_NUMBER"
 echo "For integrated logins run programs with: export NTLM_USER_FILE=$ENV_DATA/ntlm_users"

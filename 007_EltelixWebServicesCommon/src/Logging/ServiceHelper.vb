@@ -65,11 +65,14 @@ Public NotInheritable Class ServiceHelper
 
                 ' OpenSubKey returns Nothing when the key is missing. The next line then
                 ' throws, and the Catch supplies the fallback.
+                ' Mono's registry is not safe for threads: one reader at a time, as the adapter's readers do.
+                SyncLock GetType(Microsoft.Win32.Registry)
                 Dim RegistryKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(LocalMachineHivePath & "\General")
                 ' A missing DB_Description value also returns Nothing and fails on ToString,
                 ' which ends in the fallback.
                 RetStr = RegistryKey.GetValue("DB_Description").ToString()
                 RegistryKey.Close()
+                End SyncLock
 
                 Return RetStr
             Catch ex As Exception

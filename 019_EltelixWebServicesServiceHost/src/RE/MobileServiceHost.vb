@@ -36,13 +36,17 @@ Namespace RE.Mobile
         ''' Before the host opens, the mobile lock rows this machine left in each RE7 database (REINI_n) are removed, each database on its own pool thread so an unreachable one doesn't hold up the start.
         ''' </summary>
         Protected Overrides Sub OnOpenBegin()
-            Using eltelixKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Eltelix")
-                If eltelixKey Is Nothing Then Return
-                For Each name In eltelixKey.GetSubKeyNames().Where(Function(n) n.StartsWith("REINI_", StringComparison.OrdinalIgnoreCase))
-                    Dim databaseNumber As Integer
-                    If Integer.TryParse(name.Substring(6), databaseNumber) Then Threading.ThreadPool.QueueUserWorkItem(Sub(state) Global.Eltelix.WebServices.Adapter.RE.Mobile.MobileFacade.CleanLockConnections(CInt(state)), databaseNumber)
-                Next
-            End Using
+            Dim names As String()
+            SyncLock GetType(Microsoft.Win32.Registry)
+                Using eltelixKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Eltelix")
+                    If eltelixKey Is Nothing Then Return
+                    names = eltelixKey.GetSubKeyNames()
+                End Using
+            End SyncLock
+            For Each name In names.Where(Function(n) n.StartsWith("REINI_", StringComparison.OrdinalIgnoreCase))
+                Dim databaseNumber As Integer
+                If Integer.TryParse(name.Substring(6), databaseNumber) Then Threading.ThreadPool.QueueUserWorkItem(Sub(state) Global.Eltelix.WebServices.Adapter.RE.Mobile.MobileFacade.CleanLockConnections(CInt(state)), databaseNumber)
+            Next
         End Sub
 
     End Class

@@ -63,8 +63,11 @@ Namespace ConstitData
             "NO_EMAIL=ERECORDSFields_No_Email_Flag,ConstitNoEMailFlag,RECORDS_fld_RequestsNoEmail_YN;" &
             "SPOUSE_ID=RECORDS_fld_SPOUSE_ID;" &
             "IS_CONSTITUENT=RECORD_fld_IS_CONSTITUENT;" &
-            "TITLE_1@5007=RECORD_fld_TITLE1,recTITLE1;" &
-            "SUFFIX_1@5008=RECORDS_fld_SUFFIX,RECORD_fld_SUFFIX1,recSUF_TITLE1;" &
+            "TITLE_1@5007=RECORD_fld_TITLE1,recTITLE1;TITLE_2@5007=recTITLE2;" &
+            "SUFFIX_1@5008=RECORDS_fld_SUFFIX,RECORD_fld_SUFFIX1,recSUF_TITLE1;SUFFIX_2@5008=RECORD_fld_SUFFIX2,recSUF_TITLE2;" &
+            "SEX=recGENDER_CODE,RECORDS_fld_GENDER,RECORD_fld_TYPE_GENDER;MARITAL_STATUS=RECORDS_fld_MARITAL_STATUS,RECORD_fld_MARITAL_STATUS;" &
+            "RELIGION=RECORDS_fld_RELIGION,RECORD_fld_RELIGION;ETHNICITY=RECORDS_fld_ETHNICITY,RECORD_fld_ETHNICITY;" &
+            "PRIMARY_SALUTATION=RECORDS_fld_PRIMARY_SALUTATION,RECORD_fld_SALUTATION1;PRIMARY_ADDRESSEE=RECORD_fld_ADDRESSEE1;" &
             "DATE_ADDED=Entry_Date;" &
             "#KEYINDICATOR=ERECORDSFields_Record_Type,records_DA_KeyIndicator,e_typeID,RECORD_fld_RECORDTYPE;" &
             "#ISINDIVIDUAL=erIndividual,recIS_INDIVIDUAL;" &
@@ -163,10 +166,15 @@ Namespace ConstitData
             End Get
         End Property
 
-        ''' <summary>The preferred address; Nothing when the record has no address.</summary>
+        ''' <summary>The preferred address; a new record (no ID yet) gets a new preferred one, saved with it; Nothing when a saved record has no address.</summary>
         Public ReadOnly Property PreferredAddress As CConstitAddress
             Get
                 Dim all As List(Of CConstitAddress) = Addresses.Cast(Of CConstitAddress)().ToList()
+                If all.Count = 0 AndAlso ID = 0 Then
+                    Dim a As CConstitAddress = Addresses.Add()
+                    a.SetColumn("PREFERRED", -1)
+                    Return a
+                End If
                 Return If(all.FirstOrDefault(Function(a) a.Preferred), all.FirstOrDefault())
             End Get
         End Property

@@ -106,7 +106,8 @@ Namespace Host
             _id = CInt(_row(_idColumn))
         End Sub
 
-        ''' <summary>A field by its number; "" for a field that holds nothing.</summary>
+        ''' <summary>A field by its number; a text or code-table field that holds nothing reads as "",
+        ''' another kind as Nothing.</summary>
         Default Public Overridable Property Fields(ByVal lField As Object) As Object
             Get
                 Return GetSpec(_columnOf(lField))
@@ -124,7 +125,7 @@ Namespace Host
                 col = col.Split("@"c)(0)
             End If
             Dim v As Object = Column(col)
-            If v Is Nothing Then Return ""
+            If v Is Nothing Then Return If(table <> 0 OrElse IsTextColumn(col), "", Nothing)
             If table <> 0 Then Return If(Host.Scalar(_sc, "SELECT LONGDESCRIPTION FROM TABLEENTRIES WHERE TABLEENTRIESID = @p0", CInt(v)), "")
             Return v
         End Function
@@ -148,6 +149,20 @@ Namespace Host
             If TypeOf value Is Boolean Then value = If(CBool(value), -1, 0)
             _changed(col) = value
         End Sub
+
+        Private Shared ReadOnly ColumnTypes As New Dictionary(Of String, DataColumnCollection)(StringComparer.OrdinalIgnoreCase)
+
+        ''' <summary>Whether the column holds text (an empty one reads as ""; other kinds read as Nothing).</summary>
+        Private Function IsTextColumn(ByVal col As String) As Boolean
+            Dim cols As DataColumnCollection = Nothing
+            SyncLock ColumnTypes
+                If Not ColumnTypes.TryGetValue(_table, cols) Then
+                    cols = Query(_sc, "SELECT * FROM " & _table & " WHERE 1 = 0").Columns
+                    ColumnTypes(_table) = cols
+                End If
+            End SyncLock
+            Return Not cols.Contains(col) OrElse cols(col).DataType Is GetType(String)
+        End Function
 
         Protected Overridable Function GetComputed(ByVal name As String) As Object
             Throw New ArgumentException(name)

@@ -42,7 +42,9 @@ Namespace LO.Shared
                 If Not _checkedProvisioningServiceOverrideUrl Then
                     ' GetValue gives Nothing when the key is missing and String.Empty when only
                     ' the value is missing. Both mean no override.
-                    _provisioningServiceOverrideUrl = Registry.GetValue(EndpointUrlKey, EndpointUrlValue, String.Empty)
+                    SyncLock GetType(Registry)
+                        _provisioningServiceOverrideUrl = Registry.GetValue(EndpointUrlKey, EndpointUrlValue, String.Empty)
+                    End SyncLock
                     _checkedProvisioningServiceOverrideUrl = True
                 End If
 

@@ -1,0 +1,155 @@
+Imports System.Diagnostics
+Imports Newtonsoft.Json.Linq
+
+''' <summary>
+''' The LO jobs as the LO connector reaches them: JSON over the started host's REST endpoint
+''' (RELuminate/Rest/), answered by 020's LoService through 001's LO facade on the stand-in database.
+''' LO's user is User2; the options text stream is the one LO's configuration leaves.
+''' </summary>
+<Collection("RE host")>
+Public Class LOTests
+
+    Private ReadOnly _host As REHostFixture
+    Private Shared _ready As Boolean
+    Private Shared ReadOnly OpenApiPort As Integer = FreePort()
+
+    Private Shared Function FreePort() As Integer
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        FreePort = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+        listener.Stop()
+    End Function
+
+    Public Sub New(ByVal host As REHostFixture)
+        _host = host
+        If _ready Then Return
+        Dim options As String = "<?xml version=""1.0""?><Options><ConvioAPIURL>http://127.0.0.1:" & OpenApiPort & "/</ConvioAPIURL><ConvioAPIKey>lo-key</ConvioAPIKey>" &
+            "<ConvioAPIUsername>api</ConvioAPIUsername><ConvioAPIPassword>pw</ConvioAPIPassword><NumberOfCampaigns>10</NumberOfCampaigns>" &
+            "<NumberOfFunds>10</NumberOfFunds><NumberOfAppeals>10</NumberOfAppeals><IsEncrypted>false</IsEncrypted>" &
+            "<ManualReviewSettings><ReviewUnmatchedNewConstituents>true</ReviewUnmatchedNewConstituents><ReviewLinkedConstituents>true</ReviewLinkedConstituents></ManualReviewSettings></Options>"
+        Dim streamId = _host.Scalar("insert into dbo.TXTSTREAM (NAME) values (@p0); select SCOPE_IDENTITY()", "LuminateOnline:Options")
+        _host.Scalar("insert into dbo.TXTBLOCK (TXTSTREAMID, TXT, SEQUENCE) values (@p0, @p1, 1)", streamId, options)
+        ' User2 in the staff group (query rights); User3 takes the event calls, which lock a device per user.
+        _host.Scalar("insert into dbo.SECURITYUSER (SECURITYGROUP_ID, USERS_ID) select 1, USER_ID from dbo.USERS where NAME = @p0", "User2")
+        _host.Scalar("insert into dbo.USERS (NAME, PASSWORD, HASSUPERVISORRIGHTS) values (@p0, @p1, 0)", "User3", "user3")
+        _host.Scalar("insert into dbo.SECURITYUSER (SECURITYGROUP_ID, USERS_ID) select 1, USER_ID from dbo.USERS where NAME = @p0", "User3")
+        ' The database has the events module installed (product 67), as its install leaves it.
+        _host.Scalar("insert into dbo.PRODUCTS (PRODUCTID) select @p0 where not exists (select * from dbo.PRODUCTS where PRODUCTID = @p0)", 67)
+        _ready = True
+    End Sub
+
+    Private Function Lo(ByVal op As String, Optional ByVal extra As Object = Nothing, Optional ByVal user As String = "User2") As JObject
+        Dim body As New Dictionary(Of String, Object) From {{"user", user}, {"password", user.ToLower()}, {"databaseNumber", REHostFixture.DatabaseNumber}, {"tag", "lo"}, {"key", REHostFixture.Key}, {"deviceId", "lo-" & user}}
+        If extra IsNot Nothing Then
+            For Each p In JObject.FromObject(extra).Properties() : body(p.Name) = p.Value : Next
+        End If
+        Return _host.Post("RELuminate/Rest/" & op, body)
+    End Function
+
+    Private Shared Function Code(ByVal answer As JObject) As Integer
+        Return CInt(answer("response")("returnCode"))
+    End Function
+
+    <Fact>
+    Public Sub RE11_FirstRequestRunsTheLORevisions()
+        Assert.Equal(1, Code(Lo("GetPhoneTypes")))
+        Assert.NotEqual(0, CInt(_host.Scalar("select count(*) from dbo.LuminateRecord where RecordID = @p0", 1)))
+    End Sub
+
+    <Fact>
+    Public Sub RE4_ChangedConstituentOut_ThenConfirmed()
+        Lo("GetPhoneTypes")
+        _host.Scalar("update dbo.LuminateRecord set Dirty = 1, DateSent = null, DateConfirmed = null, REVersion = 7 where RecordID = @p0", 1)
+        Dim changed As JObject = Lo("GetChangedRecords?recordType=1&batchSize=10")
+        Assert.Equal(1, Code(changed))
+        Dim record = changed("recordDetails").Single()
+        Assert.Equal(7, CInt(record("universalVersion")))
+        Assert.Equal("Hernandez", CStr(record("fields").Single(Function(f) CStr(f("key")) = "LastName")("value")))
+        Dim confirmed As JObject = Lo("ConfirmChangedRecords?recordType=1", New With {.records = {New With {.id = 1, .status = 0, .version = 7}}})
+        Assert.Equal(1, Code(confirmed))
+        Assert.Equal(0, CInt(_host.Scalar("select count(*) from dbo.LuminateRecord where RecordID = @p0 and Dirty = 1", 1)))
+    End Sub
+
+    <Fact>
+    Public Sub RE7_AttributeTypes_PhoneAndEmailMappings()
+        Dim typeId = CInt(_host.Scalar("insert into dbo.ATTRIBUTETYPES (DESCRIPTION, RECORDTYPE, TYPEOFDATA, SEQUENCE, ACTIVE, MUSTBEUNIQUE) values (@p0, 1, 1, 2, -1, -1); select SCOPE_IDENTITY()", "LO member number"))
+        Dim types As JObject = Lo("GetAttributeTypes?recordType=1")
+        Assert.Equal({"LO member number"}, types("attributeTypes").Select(Function(t) CStr(t("name"))).ToArray())
+        Assert.Equal(1, Code(Lo("SetAttributeTypeMapping", New With {.attributeTypeIds = {typeId}})))
+        Dim phoneTypeId = CInt(Lo("GetPhoneTypes")("phoneTypes").First()("id"))
+        Assert.Equal(1, Code(Lo("SetPhoneTypeMappings", New With {.phoneTypes = {New With {.id = phoneTypeId, .universalFieldName = "HomePhone"}}})))
+        Assert.Equal("HomePhone", CStr(Lo("GetPhoneTypes")("phoneTypes").Single(Function(t) CInt(t("id")) = phoneTypeId)("universalFieldName")))
+    End Sub
+
+    <Fact>
+    Public Sub RE8_Campaigns_Queries_PagedResults()
+        _host.Scalar("insert into dbo.CAMPAIGN (CAMPAIGN_ID, DESCRIPTION, INACTIVE) values ('C-19', @p0, 0)", "Spring drive")
+        _host.Scalar("insert into dbo.CAMPAIGN (CAMPAIGN_ID, DESCRIPTION, INACTIVE) values ('C-18', @p0, -1)", "Closed drive")
+        Dim campaigns As JObject = Lo("GetCampaigns?fundId=0&appealId=0")
+        Dim categoryId = _host.Scalar("insert into dbo.QUERYCATEGORIES (NAME) values (@p0); select SCOPE_IDENTITY()", "LO")
+        _host.Scalar("insert into dbo.QUERIES2 (NAME, DESCRIPTION, TYPE, QFORMAT, CATEGORIESID, ADDEDBYID, OTHERSEXECUTE, NUMRECORDS) values (@p0, 'x', 18, 1, @p1, 1, -1, 0)", "LO review", categoryId)
+        Dim queries As JObject = Lo("GetQueries?category=LO")
+        Dim page As JObject = Lo("GetPagedQueryResults?queryId=" & CInt(queries("queries").Single()("queryId")) & "&pageNumber=1&pageSize=10&queryResultId=0")
+        Assert.Equal(1, Code(page))
+        Assert.Equal({"Spring drive (C-19)"}, campaigns("campaigns").Select(Function(c) CStr(c("description"))).ToArray())
+        _host.Scalar("insert into dbo.FUND (FUND_ID, DESCRIPTION, INACTIVE) values ('F-19', @p0, 0)", "Building fund")
+        Dim appealId = _host.Scalar("insert into dbo.APPEAL (APPEAL_ID, DESCRIPTION, INACTIVE) values ('A-19', @p0, 0); select SCOPE_IDENTITY()", "Spring mailing")
+        _host.Scalar("insert into dbo.PACKAGE (PACKAGE_ID, DESCRIPTION, INACTIVE, APPEAL_ID) values ('P-19', @p0, 0, @p1)", "Letter A", appealId)
+        Assert.Contains("Building fund", CStr(Lo("GetFunds?campaignId=0&appealId=0")("funds").Single()("description")))
+        Assert.Contains("Spring mailing", CStr(Lo("GetAppeals?campaignId=0&fundId=0")("appeals").Single()("description")))
+        Assert.Contains("Letter A", CStr(Lo("GetPackages?appealId=" & CInt(appealId))("packages").Single()("description")))
+        Assert.Equal({"LO review"}, queries("queries").Select(Function(q) CStr(q("name"))).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub RE9_Events_Prices_CampaignForEvent()
+        Dim campaignId = _host.Scalar("insert into dbo.CAMPAIGN (CAMPAIGN_ID, DESCRIPTION, INACTIVE) values ('C-20', @p0, 0); select SCOPE_IDENTITY()", "Gala campaign")
+        Dim eventId = _host.Scalar("insert into dbo.SPECIAL_EVENT (EVENTID, NAME, START_DATE, END_DATE, CAPACITY, INACTIVE, CAMPAIGN_ID) values ('E-19', @p0, @p1, @p1, 100, 0, @p2); select SCOPE_IDENTITY()", "Spring gala", DateTime.Today.AddDays(30), campaignId)
+        _host.Scalar("insert into dbo.SPECIAL_EVENT_EVENTPRICES (SPECIAL_EVENT_ID, PRICE, RECEIPTPRICE, COMMENT) values (@p0, 50, 40, 'Adult')", eventId)
+        Dim events As JObject = Lo("GetEvents?name=&upcomingEvents=false&limit=10", user:="User3")
+        Assert.Equal(1, Code(events))
+        Assert.Contains("Spring gala", events("events").Select(Function(e) CStr(e("name"))))
+        Assert.Equal(1, Code(Lo("GetEventPrices?eventId=" & CInt(eventId) & "&includeParticipantCount=true", user:="User3")))
+        Dim campaign As JObject = Lo("GetCampaignForEvent?eventId=" & CInt(eventId), user:="User3")
+        Assert.Contains("Gala campaign", CStr(campaign("campaigns").Single()("description")))
+    End Sub
+
+    <Fact(Skip:="Blocked: the RE7 host stand-in keeps no CONSTIT_ADDRESS COUNTY/DNMAIL_SALES/FORMERADDR/... fields that LO SetRecordDetails reads (requests-re7host.md 02:08)")>
+    Public Sub RE10_LinkConflictIsCleanedThroughTheOpenApi()
+        Dim exe As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/RemoteServices/bin/Debug/net48/RemoteServices.exe"))
+        Using openApi As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ --port " & OpenApiPort) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Try
+                openApi.StandardOutput.ReadLine()
+                Lo("GetPhoneTypes")
+                _host.Scalar("update dbo.LuminateRecord set LuminateID = @p1, Dirty = 0 where RecordID = @p0", 1, "501")
+                ' LO sends record 1 under another LO constituent (777): the link is in conflict.
+                Lo("SetRecordDetails?recordType=1&universalVersion=1&localVersion=1", New With {.fields = {New With {.key = "UniversalId", .value = "1"}, New With {.key = "ConvioId", .value = "777"}, New With {.key = "LastName", .value = "Hernandez"}}, .attributes = New Object() {}})
+                Dim luminateId As Object = "501"
+                For i As Integer = 1 To 40
+                    luminateId = _host.Scalar("select LuminateID from dbo.LuminateRecord where RecordID = @p0 and Dirty = 1", 1)
+                    If luminateId Is DBNull.Value Then Exit For
+                    Threading.Thread.Sleep(500)
+                Next
+                Assert.Equal(DBNull.Value, luminateId)
+            Finally
+                openApi.Kill()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RE6_MatchByConstituentId_StoresTheLuminateId()
+        Dim matched As JObject = Lo("GetMatchedRecords", New With {.records = {New With {.constituentId = "1", .luminateId = 601}, New With {.constituentId = "no-such", .luminateId = 603}}})
+        Assert.Equal(1, Code(matched))
+        Assert.Equal({1, 0}, matched("records").Select(Function(r) CInt(If(r("systemId"), 0))).ToArray())
+        Assert.Equal("601", CStr(_host.Scalar("select LuminateID from dbo.LuminateRecord where RecordID = @p0", 1)))
+    End Sub
+
+    <Fact>
+    Public Sub RE5_NewConstituentFromLO_IsQueuedForReview()
+        Dim answer As JObject = Lo("SetRecordDetails?recordType=1&universalVersion=1&localVersion=1", New With {.fields = {New With {.key = "ConvioId", .value = "901"}, New With {.key = "FirstName", .value = "Ann"}, New With {.key = "LastName", .value = "Lee"}}, .attributes = New Object() {}})
+        Assert.Equal(1, Code(answer))
+        Assert.Equal(1, CInt(_host.Scalar("select count(*) from dbo.LuminateTransaction where LuminateID = @p0", "901")))
+    End Sub
+
+End Class

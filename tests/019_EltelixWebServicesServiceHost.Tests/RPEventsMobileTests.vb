@@ -1,0 +1,201 @@
+Imports Newtonsoft.Json.Linq
+
+''' <summary>
+''' RE-12 .. RE-22: the RP, Events and Mobile operations as their JSON clients call them on the
+''' started host, over sample records each test puts into the stand-in database itself.
+''' </summary>
+<Collection("RE host")>
+Public Class RPEventsMobileTests
+
+    Private ReadOnly _host As REHostFixture
+
+    Public Sub New(ByVal host As REHostFixture)
+        _host = host
+    End Sub
+
+    Private Shared Function Code(ByVal answer As JObject) As Integer
+        Return CInt(answer("response")("returnCode"))
+    End Function
+
+    ''' <summary>A constituent with a preferred address; returns its record ID.</summary>
+    Private Function AddIndividual(ByVal first As String, ByVal last As String, ByVal birth As String, ByVal street As String, ByVal city As String) As Integer
+        Dim id As Integer = CInt(_host.Scalar("insert into dbo.RECORDS (CONSTITUENT_ID, KEY_INDICATOR, IS_CONSTITUENT, FIRST_NAME, LAST_NAME, BIRTH_DATE, INACTIVE, DECEASED, DATE_ADDED, DATE_LAST_CHANGED) values (@p0, 'I', -1, @p1, @p2, @p3, 0, 0, getdate(), getdate()); select SCOPE_IDENTITY()",
+                                              "C-" & last, first, last, If(CObj(birth), DBNull.Value)))
+        Dim address As Integer = CInt(_host.Scalar("insert into dbo.ADDRESS (ADDRESS_BLOCK, CITY, STATE, POST_CODE) values (@p0, @p1, 'SC', '29401'); select SCOPE_IDENTITY()", street, city))
+        _host.Scalar("insert into dbo.CONSTIT_ADDRESS (CONSTIT_ID, ADDRESS_ID, TYPE, PREFERRED, SEND_MAIL) values (@p0, @p1, 1, -1, -1)", id, address)
+        Return id
+    End Function
+
+    ''' <summary>The database has this product (as its installation leaves it).</summary>
+    Private Sub WithProduct(ByVal productId As Integer)
+        If CInt(_host.Scalar("select count(*) from dbo.PRODUCTS where PRODUCTID = @p0", productId)) = 0 Then _host.Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (@p0)", productId)
+    End Sub
+
+    ''' <summary>The Events app's own user (in the try data's staff group): a user's Mobile lock row keeps the same user out of Events.</summary>
+    Private Function EventsCreds() As Dictionary(Of String, Object)
+        If CInt(_host.Scalar("select count(*) from dbo.USERS where NAME = 'Events19'")) = 0 Then
+            Dim user As Integer = CInt(_host.Scalar("insert into dbo.USERS (NAME, PASSWORD, HASSUPERVISORRIGHTS) values ('Events19', 'events19', 0); select SCOPE_IDENTITY()"))
+            _host.Scalar("insert into dbo.SECURITYUSER (SECURITYGROUP_ID, USERS_ID) values (1, @p0)", user)
+        End If
+        Dim creds = _host.Creds(password:="events19")
+        creds("user") = "Events19"
+        Return creds
+    End Function
+
+    <Fact>
+    Public Sub RE12_SearchIndividuals_AgeFromBirthDate_AddressOfTheFound()
+        Dim id As Integer = AddIndividual("Quentin", "Zabriskie", (DateTime.Today.Year - 40).ToString() & "0301", "4 Tide Row", "Beaufort")
+        Dim found As JObject = _host.Post("EltelixRPService/GetConstituents?lastName=Zabr&firstname=&middleName=&nickName=&ageMinimum=0&ageMaximum=0&spouseLastName=&spouseFirstName=&businessName=&streetAddress=&city=&state=&zipCode=&classOf=0&constituentID=&exactMatch=false&includeInactive=false&includeDeceased=false&limit=10", _host.Creds())
+        Assert.Equal(1, Code(found))
+        Dim individual As JToken = Assert.Single(found("individuals"))
+        Assert.Equal({CStr(id), "Quentin", "Beaufort", "40"}, {CStr(individual("re7RecordID")), CStr(individual("FirstName")), CStr(individual("City")), CStr(individual("Age"))})
+
+        Dim addresses As JObject = _host.Post("EltelixRPService/GetIndividualAddresses?individualId=" & id & "&addressType=0&limit=10", _host.Creds())
+        Assert.Equal("4 Tide Row", CStr(Assert.Single(addresses("addresses"))("address")))
+        Dim info As JToken = _host.Post("EltelixRPService/GetIndividualInformation?individualId=" & id & "&fullDetails=true", _host.Creds())("individualInformation")
+        Assert.Equal({"Quentin Zabriskie", "Beaufort", "40"}, {CStr(info("Name")), CStr(info("City")), CStr(info("Age"))})
+    End Sub
+
+    <Fact>
+    Public Sub RE17_QueriesList_PagedResultsOfASavedQuery_Delete()
+        Dim id As Integer = AddIndividual("Wilhelmina", "Strathmore", Nothing, "2 Quay St", "Florence")
+        Dim queryId As Integer = CInt(_host.Scalar("insert into dbo.QUERIES2 (NAME, DESCRIPTION, TYPE, QFORMAT, ADDEDBYID, DATEADDED, OTHERSEXECUTE, HIDDEN, NUMRECORDS) values ('Strathmore family', 'by last name', 1, 1, 2, getdate(), -1, 0, 0); select SCOPE_IDENTITY()"))
+        _host.Scalar("insert into dbo.QUERY_FILTERFIELDS (QUERIESID, SEQUENCE, FIELDID, OPERATOR, COMPARE, VALUE1) values (@p0, 1, 422, 1, 0, 'Strathmore')", queryId)
+
+        Dim queries As JObject = _host.Post("EltelixRPService/GetQueries?type=0&format=0&name=Strathmore&description=&createdOn=0001-01-01&createdBy=0&onlyMergedQueries=false&onlyExactMatches=false&onlyQueryLists=false&limit=10", _host.Creds())
+        Assert.Equal(1, Code(queries))
+        Assert.Equal(queryId, CInt(Assert.Single(queries("queries"))("queryId")))
+        Dim page As JObject = _host.Post("EltelixRPService/GetPagedQueryResults?queryId=" & queryId & "&pageNumber=1&pageSize=10&queryResultId=0", _host.Creds())
+        Assert.Equal(1, Code(page))
+        Assert.Equal({id}, page("ids").Select(Function(i) CInt(i)).ToArray())
+
+        Assert.Equal(1, Code(_host.Post("EltelixRPService/DeleteQuery?queryId=" & queryId, _host.Creds())))
+        Assert.Equal(0, CInt(_host.Scalar("select count(*) from dbo.QUERIES2 where QUERIESID = @p0", queryId)))
+    End Sub
+
+    <Fact>
+    Public Sub RE18_EventsList_Details_Settings()
+        WithProduct(67)
+        Dim id As Integer = CInt(_host.Scalar("insert into dbo.SPECIAL_EVENT (EVENTID, NAME, START_DATE, END_DATE, CAPACITY, INACTIVE, HIDDEN) values ('GALA19', @p0, @p1, @p1, 150, 0, 0); select SCOPE_IDENTITY()", "Harbor Lights Gala", DateTime.Today.AddDays(30)))
+        Dim events As JObject = _host.Post("EltelixEventsService/GetEvents?name=&upcomingEvents=false&limit=100", EventsCreds())
+        Assert.True(Code(events) = 1, events.ToString())
+        Assert.Contains(events("events"), Function(e) CInt(e("eventId")) = id AndAlso CStr(e("name")) = "Harbor Lights Gala")
+        Dim details As JObject = _host.Post("EltelixEventsService/GetEventDetails?eventId=" & id, EventsCreds())
+        Assert.Equal(150, CInt(Assert.Single(details("details"))("capacity")))
+        Dim settings As JObject = _host.Post("EltelixEventsService/GetEventSettings?eventId=" & id, EventsCreds())
+        Assert.Equal(id, CInt(Assert.Single(settings("settings"))("eventId")))
+    End Sub
+
+    <Fact>
+    Public Sub RE13_AddConstituent_SavedWithItsPreferredAddress()
+        Dim added As JObject = _host.Post("EltelixRPService/AddConstituent", New Dictionary(Of String, Object)(_host.Creds()) From {
+            {"individualInfo", New With {.FirstName = "Evangeline", .LastName = "Oakhurst", .AddressBlock = "21 Cannon St", .City = "Greer", .PostCode = "29650"}}})
+        Assert.Equal(1, Code(added))
+        Dim id As Integer = CInt(added("individualInformation")("re7RecordID"))
+        Assert.Equal("Evangeline Oakhurst I", CStr(_host.Scalar("select FIRST_NAME + ' ' + LAST_NAME + ' ' + KEY_INDICATOR from dbo.RECORDS where ID = @p0", id)))
+        Assert.Equal("Greer", CStr(_host.Scalar("select A.CITY from dbo.CONSTIT_ADDRESS CA inner join dbo.ADDRESS A on A.ID = CA.ADDRESS_ID where CA.CONSTIT_ID = @p0 and CA.PREFERRED <> 0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub RE14_SyncIndividual_WealthRatingWrittenToTheRecord()
+        Dim id As Integer = AddIndividual("Imogen", "Thistlewood", Nothing, "7 Fort St", "Camden")
+        Dim sync As JObject = _host.Post("EltelixRPService/SyncConstituent?constituentID=" & id & "&syncBio=true&syncPreferredAddress=true&syncPreferredBusiness=false&syncGifts=false&syncPhones=false",
+            New Dictionary(Of String, Object)(_host.Creds()) From {{"ratingValues", {New With {.codeType = 1, .value = "$1M-$5M", .description = "Real estate", .isMoney = False, .dataType = 1, .notes = "screening"}}},
+                                                                   {"financialValues", New Object() {}}, {"attributeValues", New Object() {}}, {"linkValues", New Object() {}},
+                                                                   {"contributions", New Object() {}}, {"constituentURL", ""}, {"giftsFilter", Nothing}})
+        Assert.Equal(1, Code(sync))
+        Assert.Equal({"Imogen", "Camden"}, {CStr(sync("constituentSyncInformation")("FirstName")), CStr(sync("constituentSyncInformation")("City"))})
+        Assert.Equal("$1M-$5M", CStr(_host.Scalar("select SCORE from dbo.RATINGS where CONSTIT_ID = @p0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub RE15_SolicitorAndSpouseSync()
+        Dim id As Integer = AddIndividual("Cornelius", "Pemberton", Nothing, "11 Sea Rd", "Easley")
+        Dim spouse As Integer = AddIndividual("Rosalind", "Pemberton", Nothing, "11 Sea Rd", "Easley")
+        Dim solicitor As Integer = AddIndividual("Augustin", "Wexley", Nothing, "12 Sea Rd", "Easley")
+        _host.Scalar("update dbo.RECORDS set SPOUSE_ID = @p0 where ID = @p1", spouse, id)
+        _host.Scalar("insert into dbo.CONSTIT_SOLICITORS (CONSTIT_ID, SOLICITOR_ID, SOLICITOR_TYPE) values (@p0, @p1, 0)", id, solicitor)
+
+        Dim solicitorSync As JToken = _host.Post("EltelixRPService/SyncSolicitorInformation?constituentId=" & id & "&solicitorType=0", _host.Creds())("solicitorSyncInformation")
+        Assert.Equal({CStr(solicitor), "Augustin", "Wexley"}, {CStr(solicitorSync("solicitorRecordID")), CStr(solicitorSync("FirstName")), CStr(solicitorSync("LastName"))})
+        Dim spouseSync As JObject = _host.Post("EltelixRPService/SyncGroupSpouseInformation", New Dictionary(Of String, Object)(_host.Creds()) From {{"constituentIDInfo", {New With {.re7RecordId = id}}}})
+        Dim info As JToken = Assert.Single(spouseSync("spouseSyncInformationList"))("spouseSyncInformation")
+        Assert.Equal({CStr(spouse), "Rosalind"}, {CStr(info("spouseRecordID")), CStr(info("FirstName"))})
+    End Sub
+
+    <Fact>
+    Public Sub RE16_ConstituentNoteWrittenFromMobile_ReadByRPAndMobile()
+        Dim id As Integer = AddIndividual("Hortensia", "Blackwood", Nothing, "3 Wharf St", "Conway")
+        Assert.Equal(1, Code(_host.Post("EltelixMobileService/SetConstituentNote?constituentId=" & id & "&noteImportId=&type=0&title=Gala&date=2026-11-30&description=Prefers%20jazz", _host.Creds())))
+        For Each service In {"EltelixRPService", "EltelixMobileService"}
+            Dim notes As JObject = _host.Post(service & "/GetConstituentNotes?constituentId=" & id & "&favoritesOnly=false&limit=10", _host.Creds())
+            Assert.Equal(1, Code(notes))
+            Dim note As JToken = Assert.Single(notes("notes"))
+            Assert.Equal({"Prefers jazz", "User1", "Hortensia Blackwood"}, {CStr(note("description")), CStr(note("author")), CStr(note("name"))})
+            Assert.Equal(New DateTime(2026, 11, 30), CDate(note("date")).Date)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub RE19_ParticipantAttended_HoldForAnEvent_FeesTotal()
+        WithProduct(5)
+        Dim id As Integer = AddIndividual("Florian", "Ashgrove", Nothing, "8 Pier Rd", "Cayce")
+        Dim eventId As Integer = CInt(_host.Scalar("insert into dbo.SPECIAL_EVENT (EVENTID, NAME, START_DATE, END_DATE, CAPACITY, INACTIVE, HIDDEN) values ('RUN19', 'Harbor Run', @p0, @p0, 80, 0, 0); select SCOPE_IDENTITY()", DateTime.Today.AddDays(10)))
+        Dim participant As Integer = CInt(_host.Scalar("insert into dbo.PARTICIPANTS (RECORDSID, EVENTID, REGISTRATION, ISPARTICIPANT, ATTENDED) values (@p0, @p1, 1, -1, 0); select SCOPE_IDENTITY()", id, eventId))
+
+        Dim attended As JObject = _host.Post("EltelixEventsService/SetParticipantAttended?participantId=" & participant & "&attended=true", EventsCreds())
+        Assert.True(Code(attended) = 1, attended.ToString())
+        Assert.Equal(-1, CInt(_host.Scalar("select ATTENDED from dbo.PARTICIPANTS where ID = @p0", participant)))
+        Dim hold As Integer = CInt(_host.Post("EltelixEventsService/GetParticipantHold?eventId=" & eventId, EventsCreds())("participantId"))
+        Assert.Equal(eventId, CInt(_host.Scalar("select EVENTID from dbo.PARTICIPANTS where ID = @p0", hold)))
+        Dim fees As JObject = _host.Post("EltelixEventsService/GetParticipantRegistrationFees?participantId=" & participant & "&limit=10", EventsCreds())
+        Dim total As JToken = Assert.Single(fees("registrationFees"))
+        Assert.Equal({"Total", "0"}, {CStr(total("unit")), CStr(total("giftAmount"))})
+    End Sub
+
+    <Fact>
+    Public Sub RE20_AddActionWithSolicitor_ListedForTheConstituent()
+        Dim id As Integer = AddIndividual("Leopold", "Fairweather", Nothing, "5 Dock St", "Lexington")
+        Dim solicitor As Integer = AddIndividual("Sabine", "Marchbanks", Nothing, "6 Dock St", "Lexington")
+        Dim added As JObject = _host.Post("EltelixMobileService/SetConstituentAction?actionId=0&constituentId=" & id & "&category=1&type=0&solicitor=" & solicitor & "&complete=false&date=2026-12-24", _host.Creds())
+        Assert.Equal(1, Code(added))
+        Dim actions As JObject = _host.Post("EltelixMobileService/GetConstituentActions?constituentId=" & id & "&favoritesOnly=false&limit=10", _host.Creds())
+        Dim action As JToken = Assert.Single(actions("actions"))
+        Assert.Equal({CStr(id), "Sabine Marchbanks"}, {CStr(action("constituentId")), CStr(action("solicitors"))})
+        Assert.Equal(New DateTime(2026, 12, 24), CDate(action("date")).Date)
+        ' The first commit's RemoveActionSolicitor answers "not done" (return code 0) and changes nothing.
+        Assert.Equal(0, Code(_host.Post("EltelixMobileService/RemoveActionSolicitor?solicitorId=" & solicitor & "&actionId=" & CInt(action("actionId")), _host.Creds())))
+    End Sub
+
+    <Fact>
+    Public Sub RE21_IndividualsList_Favourite_FavouritesOnly()
+        Dim id As Integer = AddIndividual("Ottoline", "Vanderpool", Nothing, "9 Mill St", "Aiken")
+        Dim list As JObject = _host.Post("EltelixMobileService/GetIndividuals?name=Vanderpool&queryId=0&favoritesOnly=false&limit=10", _host.Creds())
+        Assert.Equal(1, Code(list))
+        Dim individual As JToken = Assert.Single(list("individuals"))
+        Assert.Equal({CStr(id), "Ottoline Vanderpool", "False"}, {CStr(individual("individualId")), CStr(individual("name")), CStr(individual("isFavorite"))})
+        Assert.Contains("Aiken", CStr(individual("address")))
+
+        Assert.Equal(1, Code(_host.Post("EltelixMobileService/SetConstituentAsFavorite?constituentId=" & id & "&favorite=true", _host.Creds())))
+        Dim favourites As JObject = _host.Post("EltelixMobileService/GetIndividuals?name=&queryId=0&favoritesOnly=true&limit=10", _host.Creds())
+        Assert.Contains(favourites("individuals"), Function(i) CInt(i("individualId")) = id AndAlso CBool(i("isFavorite")))
+    End Sub
+
+    <Fact>
+    Public Sub RE22_GivingSummary_RecentGifts_YearToDate()
+        Dim id As Integer = AddIndividual("Perpetua", "Quillfeather", Nothing, "1 Bay St", "Sumter")
+        Dim thisYear As New DateTime(DateTime.Today.Year, 1, 2)
+        Dim ytdBefore As Decimal = CDec(_host.Post("EltelixMobileService/GetYTDGiving", _host.Creds())("YTDGiving"))
+        For Each gift In {New Object() {125D, thisYear}, New Object() {40D, thisYear.AddYears(-2)}}
+            _host.Scalar("insert into dbo.GIFT (CONSTIT_ID, AMOUNT, DTE, TYPE) values (@p0, @p1, @p2, 1)", id, gift(0), gift(1))
+        Next
+
+        Dim summary As JObject = _host.Post("EltelixMobileService/GetGivingSummary?constituentId=" & id & "&favoritesOnly=false&limit=10", _host.Creds())
+        Assert.Equal(1, Code(summary))
+        Assert.Equal(165D, CDec(Assert.Single(summary("givingSummaries"))("lifetimeGiving")))
+        Dim recent As JObject = _host.Post("EltelixMobileService/GetRecentGifts?constituentId=" & id & "&favoritesOnly=false&limit=10", _host.Creds())
+        Assert.Equal({125D, 40D}, recent("gifts").Select(Function(g) CDec(g("amount"))).ToArray())
+        Assert.Equal(ytdBefore + 125D, CDec(_host.Post("EltelixMobileService/GetYTDGiving", _host.Creds())("YTDGiving")))
+    End Sub
+
+End Class
