@@ -31,7 +31,7 @@ Friend Class REContext
   Private Shared _cryptoService As HashAlgorithm = New SHA256Managed
   Private Shared _productIs_SyncLock As New Object
   ' Mono's registry fails when threads open and close the same key at once; reads are taken one at a time.
-  Private Shared _registrySyncLock As New Object
+  Private Shared ReadOnly _registrySyncLock As Object = GetType(Microsoft.Win32.Registry) ' the lock the RE7 host objects and 007 take too
 
 #End Region
 
