@@ -79,7 +79,7 @@ Friend NotInheritable Class ActionRequest
                         Dim filterFields As CFilterFields = .SqlStmt.FilterFields
                         filterFields.add(69541, bbSQLOperators.bbSQLO_GREATER_THAN, ESQLCompare.ESQLCompare_AND, False, False)
                         If favoritesOnly Then
-                            filterFields.add(130951, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, Eltelix.PIA.RE7.BBREAPI.bbTF.bbTF_TRUE)
+                            filterFields.add(130951, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, bbTF.bbTF_TRUE)
                         ElseIf byConstituentId Then
                             ' This value is never bound directly. Once GetSql has run, the
                             ' statement goes through ReplaceIntegerPlaceHolder with
@@ -239,12 +239,12 @@ Friend NotInheritable Class ActionRequest
                 ' Saving an already completed action again keeps its original completion date.
                 If action.Complete Then
                     If Not Me.ConvertDatabaseValue(Of Boolean)(objAction.Fields(EACTIONFields.EACTIONFields_ACTION_COMPLETED)) Then
-                        objAction.Fields(EACTIONFields.EACTIONFields_ACTION_COMPLETED) = Eltelix.PIA.RE7.BBREAPI.bbTF.bbTF_TRUE
+                        objAction.Fields(EACTIONFields.EACTIONFields_ACTION_COMPLETED) = bbTF.bbTF_TRUE
                         objAction.Fields(EACTIONFields.EACTIONFields_COMPLETED_DATE) = Now.Date
                     End If
                 Else
                     ' Marking an action incomplete also clears its completed date.
-                    objAction.Fields(EACTIONFields.EACTIONFields_ACTION_COMPLETED) = Eltelix.PIA.RE7.BBREAPI.bbTF.bbTF_FALSE
+                    objAction.Fields(EACTIONFields.EACTIONFields_ACTION_COMPLETED) = bbTF.bbTF_FALSE
                     objAction.Fields(EACTIONFields.EACTIONFields_COMPLETED_DATE) = String.Empty
                 End If
                 ' Solicitors
@@ -364,7 +364,7 @@ Friend NotInheritable Class ActionRequest
                             filterFields.add(1436, bbSQLOperators.bbSQLO_LESS_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, False, True, Date.Now.AddDays(7))
                         Else
                             filterFields.add(1436, bbSQLOperators.bbSQLO_LESS_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, False, False, Date.Now)
-                            filterFields.add(2406, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, Eltelix.PIA.RE7.BBREAPI.bbTF.bbTF_FALSE)
+                            filterFields.add(2406, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, bbTF.bbTF_FALSE)
                         End If
                         MyBase.ReleaseComObject(filterFields)
                         ' Sort Fields

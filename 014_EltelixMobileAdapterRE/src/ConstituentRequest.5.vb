@@ -421,7 +421,7 @@ Partial Friend NotInheritable Class ConstituentRequest
      End If
 
      PopulateListFromSql(dbConnection, dbCommand, detailsList, limit,
-      Function(reader As SqlDataReader) GetIndividualRelationshipDetails(reader))
+      Function(reader As SqlDataReader) ReadIndividualDetails(reader, individualId))
 
     End Using
    End Using

@@ -34,17 +34,17 @@ Partial Friend NotInheritable Class ConstituentRequest
                 Using objects As New QueryObjects(Me.REContext, bbINT.bbQueryTypes.bbQTConstituencySelect)
                     Dim selectFields As bbREQUEX.CSelectFields = objects.SqlStmt.SelectFields
                     With selectFields
-                        .add(BBREAPI.ENCRecordFields.kFldNCOrganizationID)
-                        .add(BBREAPI.ENRecordFields.kFldENName)
-                        .add(BBREAPI.ECRecordFields.kFldCRIndustry)
+                        .add(ENCRecordFields.kFldNCOrganizationID)
+                        .add(ENRecordFields.kFldENName)
+                        .add(ECRecordFields.kFldCRIndustry)
                         .add(361)
                         ReleaseComObject(selectFields)
                     End With
                     If favoritesOnly Then
-                        objects.SqlStmt.FilterFields.add(BBREAPI.ECRecordFields.kFldCRIsFavorite, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
+                        objects.SqlStmt.FilterFields.add(ECRecordFields.kFldCRIsFavorite, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                              bbREQUEX.ESQLCompare.kSCFields, False, False, -1)
                     ElseIf returnAll Then
-                        objects.SqlStmt.FilterFields.add(BBREAPI.ENCRecordFields.kFldNCOrganizationID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
+                        objects.SqlStmt.FilterFields.add(ENCRecordFields.kFldNCOrganizationID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                              bbREQUEX.ESQLCompare.kSCFields, False, False, -345897345)
                     End If
                     sqlStatement = objects.GetSql()
@@ -80,7 +80,7 @@ Partial Friend NotInheritable Class ConstituentRequest
 
     Public Function SetConstituentAsFavorite(ByVal constituentId As Integer, ByVal favorite As Boolean) As Eltelix.Mobile.DTO.ServiceCallResponse
         Dim returnValue As New Eltelix.Mobile.DTO.ServiceCallResponse
-        Dim rec As bbREAPI.CRecord = Nothing
+        Dim rec As CRecord = Nothing
         Dim favoritesHelper As Object = Nothing
         Try
             If Me.REContext IsNot Nothing Then
@@ -90,7 +90,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                     'make sure the constituent isn't already a favorite
                     If Not FavoriteExists(constituentId) Then
                         'load the constituent record
-                        rec = New bbREAPI.CRecordClass
+                        rec = New CRecordClass
                         ' The record is initialised with the API session before Load. In
                         ' Finally it is closed down before its COM wrapper is released.
                         rec.Init(Me.REContext.ApiSessionContext)
@@ -129,7 +129,7 @@ Partial Friend NotInheritable Class ConstituentRequest
 
     Public Function SetConstituentNote(ByVal note As Eltelix.Mobile.DTO.Note) As Eltelix.Mobile.DTO.ServiceCallResponse
         Dim returnValue As New Eltelix.Mobile.DTO.ServiceCallResponse
-        Dim rec As bbREAPI.CRecord = Nothing
+        Dim rec As CRecord = Nothing
         Try
 
             '--- Validate parameters ---
@@ -171,25 +171,25 @@ Partial Friend NotInheritable Class ConstituentRequest
                 End If
 
                 'At this point, we are adding or editing a note
-                rec = New bbREAPI.CRecordClass
+                rec = New CRecordClass
                 rec.Init(Me.REContext.ApiSessionContext)
                 'load the record
                 rec.Load(note.ConstituentID, False)
 
                 'Obtain a note object
-                Dim objNote As bbREAPI.IBBNotepad = Nothing
+                Dim objNote As IBBNotepad = Nothing
 
                 ' NoteImportID was not specified, so we are adding a note
                 If String.IsNullOrEmpty(note.ImportID) Then
                     objNote = rec.Notepads.Add()
                     ' The database user is set only on new notes, so an edited note keeps its
                     ' existing value.
-                    objNote.Fields(bbREAPI.ENotepadFields.kFldNPDBUser) = _credentials.User
+                    objNote.Fields(ENotepadFields.kFldNPDBUser) = _credentials.User
                 Else
                     ' NoteImportId was specified, so we are editing an existing note
-                    For Each objExistingNote As bbREAPI.IBBNotepad In rec.Notepads
+                    For Each objExistingNote As IBBNotepad In rec.Notepads
                         ' Match on the NPBatchNumber field
-                        If ConvertDatabaseValue(Of String)(objExistingNote.Fields(bbREAPI.ENotepadFields.kFldNPBatchNumber)) = note.ImportID Then
+                        If ConvertDatabaseValue(Of String)(objExistingNote.Fields(ENotepadFields.kFldNPBatchNumber)) = note.ImportID Then
                             ' The first note whose batch number equals ImportID is edited, and
                             ' any later match is left as it is.
                             objNote = objExistingNote
@@ -204,15 +204,15 @@ Partial Friend NotInheritable Class ConstituentRequest
                 End If
 
                 'set fields
-                objNote.Fields(bbREAPI.ENotepadFields.kFldNPNote1) = note.Note
+                objNote.Fields(ENotepadFields.kFldNPNote1) = note.Note
                 ' On add and on edit every field here is overwritten from the request. An edit
                 ' must therefore carry the full note, including Type and Date, which are only
                 ' validated for adds.
-                objNote.Fields(bbREAPI.ENotepadFields.kFldNPNote2) = note.Note
-                objNote.Fields(bbREAPI.ENotepadFields.kFldNPDate) = note.Date
-                objNote.Fields(bbREAPI.ENotepadFields.kFldNPType) = note.Type
-                objNote.Fields(bbREAPI.ENotepadFields.kFldNPTag) = note.Title
-                objNote.Fields(bbREAPI.ENotepadFields.kFldNPDescription) = note.Description
+                objNote.Fields(ENotepadFields.kFldNPNote2) = note.Note
+                objNote.Fields(ENotepadFields.kFldNPDate) = note.Date
+                objNote.Fields(ENotepadFields.kFldNPType) = note.Type
+                objNote.Fields(ENotepadFields.kFldNPTag) = note.Title
+                objNote.Fields(ENotepadFields.kFldNPDescription) = note.Description
                 ' Only the note wrapper is released here, and the save itself goes through
                 ' rec.
                 ReleaseComObject(objNote)
@@ -260,17 +260,17 @@ Partial Friend NotInheritable Class ConstituentRequest
                     fullFieldname = field.FullFieldname
                     ReleaseComObject(field)
                     'Add organization filter
-                    .FilterFields.add(BBREAPI.ENCRecordFields.kFldNCOrganizationID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
+                    .FilterFields.add(ENCRecordFields.kFldNCOrganizationID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                          bbREQUEX.ESQLCompare.kSCValues, False, False, -345897345)
                     'contact is an individual
-                    .FilterFields.add(BBREAPI.ERecordFields.kFldRTIndividual, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
+                    .FilterFields.add(ERecordFields.kFldRTIndividual, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                                    bbREQUEX.ESQLCompare.kSCValues, False, False, bbINT.bbTF.bbTrue)
                     If i = -1 Then
                         Dim primaryTableId As Integer = GetTableEntryID("Primary", bbINT.ECodeTableNumbers.kctPrimaryContact)
-                        .FilterFields.add(BBREAPI.ECRecordFields.kFldCRPrimaryContactCode, _
+                        .FilterFields.add(ECRecordFields.kFldCRPrimaryContactCode, _
                            bbINT.bbSQLOperators.bbSQLOpEqualTo, bbREQUEX.ESQLCompare.kSCValues, False, False, primaryTableId)
                     Else
-                        .FilterFields.add(BBREAPI.ECRecordFields.kFldCRPrimaryContactCode, _
+                        .FilterFields.add(ECRecordFields.kFldCRPrimaryContactCode, _
                            bbINT.bbSQLOperators.bbSQLOpNone, bbREQUEX.ESQLCompare.kSCValues, False, False)
                     End If
 
@@ -318,25 +318,25 @@ Partial Friend NotInheritable Class ConstituentRequest
                     Dim selectFields As bbREQUEX.CSelectFields = objects.SqlStmt.SelectFields
                     With selectFields
                         'DO NOT CHANGE THE ORDER OF SELECT FIELDS AS THEY ARE MAPPED IN THE GetConstituentRelationshipParameters
-                        .add(BBREAPI.ERLRecordFields.kFldRLRecID)
-                        .add(BBREAPI.ERelationshipFields.kFldRLType)
-                        .add(BBREAPI.ERelationshipFields.kFldRLRelRecID)
-                        .add(BBREAPI.ERecordFields.kFldRTConstituent)
-                        .add(BBREAPI.ERecordFields.kFldRTIndividualReversed)
-                        .add(BBREAPI.ECRecordFields.kFldCRPrimaryContactCode)
-                        .add(BBREAPI.ERecordFields.kFldRTIndividual)
+                        .add(ERLRecordFields.kFldRLRecID)
+                        .add(ERelationshipFields.kFldRLType)
+                        .add(ERelationshipFields.kFldRLRelRecID)
+                        .add(ERecordFields.kFldRTConstituent)
+                        .add(ERecordFields.kFldRTIndividualReversed)
+                        .add(ECRecordFields.kFldCRPrimaryContactCode)
+                        .add(ERecordFields.kFldRTIndividual)
                         ReleaseComObject(selectFields)
                     End With
 
                     'relationship record is a constituent
-                    objects.SqlStmt.FilterFields.add(BBREAPI.ERecordFields.kFldRTConstituent, bbINT.bbSQLOperators.bbSQLOpNone, _
+                    objects.SqlStmt.FilterFields.add(ERecordFields.kFldRTConstituent, bbINT.bbSQLOperators.bbSQLOpNone, _
                          bbREQUEX.ESQLCompare.kSCFields, False, False)
                     If favoritesOnly Then
-                        objects.SqlStmt.FilterFields.add(BBREAPI.ECRecordFields.kFldCRIsFavorite, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
-                             bbREQUEX.ESQLCompare.kSCFields, False, False, BBREAPI.bbTF.bbTrue)
+                        objects.SqlStmt.FilterFields.add(ECRecordFields.kFldCRIsFavorite, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
+                             bbREQUEX.ESQLCompare.kSCFields, False, False, bbTF.bbTrue)
                     End If
                     If returnAll Then
-                        objects.SqlStmt.FilterFields.add(BBREAPI.ERLRecordFields.kFldRLRecID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
+                        objects.SqlStmt.FilterFields.add(ERLRecordFields.kFldRLRecID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                              bbREQUEX.ESQLCompare.kSCFields, False, False, -345897345)
                     End If
                     sqlStatement = objects.GetSql()
@@ -382,11 +382,11 @@ Partial Friend NotInheritable Class ConstituentRequest
                     Dim selectFields As bbREQUEX.CSelectFields = objects.SqlStmt.SelectFields
                     With selectFields
                         'DO NOT CHANGE THE ORDER OF SELECT FIELDS AS THEY ARE MAPPED IN THE GetConstituentRelationshipParameters
-                        .add(BBREAPI.ERLRecordFields.kFldRLRecID)
+                        .add(ERLRecordFields.kFldRLRecID)
                         .add(4123)
                         .add(4152)
                         .add(14640)
-                        .add(BBREAPI.ERelationshipFields.kFldRLOrgRelated)
+                        .add(ERelationshipFields.kFldRLOrgRelated)
                         ReleaseComObject(selectFields)
                     End With
 
@@ -394,11 +394,11 @@ Partial Friend NotInheritable Class ConstituentRequest
                     objects.SqlStmt.FilterFields.add(14640, bbINT.bbSQLOperators.bbSQLOpNone, _
                          bbREQUEX.ESQLCompare.kSCFields, False, False)
                     If favoritesOnly Then
-                        objects.SqlStmt.FilterFields.add(BBREAPI.ECRecordFields.kFldCRIsFavorite, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
-                             bbREQUEX.ESQLCompare.kSCFields, False, False, BBREAPI.bbTF.bbTrue)
+                        objects.SqlStmt.FilterFields.add(ECRecordFields.kFldCRIsFavorite, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
+                             bbREQUEX.ESQLCompare.kSCFields, False, False, bbTF.bbTrue)
                     End If
                     If returnAll Then
-                        objects.SqlStmt.FilterFields.add(BBREAPI.ERLRecordFields.kFldRLRecID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
+                        objects.SqlStmt.FilterFields.add(ERLRecordFields.kFldRLRecID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                              bbREQUEX.ESQLCompare.kSCFields, False, False, -345897345)
                     End If
                     sqlStatement = objects.GetSql()

@@ -58,7 +58,7 @@ Partial Friend NotInheritable Class ConstituentRequest
 
           If favoritesOnly Then
             ' apply where clause to restrict results to Favorites items only
-            .FilterFields.add(RelBaseFields.FaveFlag, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcExactMatch, False, False, Eltelix.PIA.RE7.BBREAPI.bbTF.bbtrue)
+            .FilterFields.add(RelBaseFields.FaveFlag, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcExactMatch, False, False, bbTF.bbtrue)
           End If
 
           If filterById Then
@@ -141,7 +141,7 @@ Partial Friend NotInheritable Class ConstituentRequest
 
           If favoritesOnly Then
             ' apply where clause to restrict results to Favorites items only
-            .FilterFields.add(RelBaseFields.FaveFlag, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcExactMatch, False, False, Eltelix.PIA.RE7.BBREAPI.bbTF.bbtrue)
+            .FilterFields.add(RelBaseFields.FaveFlag, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcExactMatch, False, False, bbTF.bbtrue)
           End If
 
           If filterById Then
@@ -214,7 +214,7 @@ Partial Friend NotInheritable Class ConstituentRequest
 
           If favoritesOnly Then
             ' apply where clause to restrict results to Favorites items only
-            .FilterFields.add(RelBaseFields.FaveFlag, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcExactMatch, False, False, Eltelix.PIA.RE7.BBREAPI.bbTF.bbtrue)
+            .FilterFields.add(RelBaseFields.FaveFlag, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcExactMatch, False, False, bbTF.bbtrue)
           End If
 
           If filterById Then

@@ -164,7 +164,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                 ' which keeps the cached statement identical for every caller.
                 cmd.Parameters.AddWithValue("@ALIASNAME", aliasValue)
                 cmd.Parameters.AddWithValue("@ALIASTYPEID", constituentAliasID)
-                PopulateListFromSql(connection, cmd, profiles, limit, AddressOf PopulateIndividualProfileFromReader)
+                PopulateListFromSql(connection, cmd, profiles, limit, Function(reader As SqlDataReader) ReadIndividualProfile(reader, selectFields, profiles))
             End Using
         End Using
 

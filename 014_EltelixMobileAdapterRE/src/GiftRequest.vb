@@ -191,4 +191,48 @@ Friend NotInheritable Class GiftRequest
         End If
         Return lifeTimeTotal
     End Function
+
+    ''' <summary>
+    ''' Lifetime giving and gift count per constituent: the constituent filter of GetRecentGifts and
+    ''' the payment types GetYtdGiving sums, at most limit constituents in the order read.
+    ''' </summary>
+    Public Function GetGivingSummary(ByVal constituentId As Integer, ByVal favoritesOnly As Boolean, ByVal limit As Integer) As List(Of GivingSummary)
+        If limit <= 0 OrElse limit > MaxNumberOfRecords Then limit = MaxNumberOfRecords
+        Dim summaries As New List(Of GivingSummary)()
+        If (REContext IsNot Nothing) AndAlso REContext.Security.CanViewGifts Then
+            Dim sql As String
+            Using query As New QueryObjects(REContext, bbQueryTypes.bbQTConstGift)
+                query.SqlStmt.SelectFields.add(GiftQueryFields.RecordID, "", "")
+                query.SqlStmt.SelectFields.add(GiftQueryFields.Amount, "", "")
+                If favoritesOnly Then
+                    query.SqlStmt.FilterFields.add(GiftQueryFields.IsFavorite, bbSQLOperators.bbSQLOprEQUALTO, ESQLCompare.cWithQuotes, False, False, -1)
+                ElseIf constituentId > 0 Then
+                    query.SqlStmt.FilterFields.add(GiftQueryFields.RecordID, bbSQLOperators.bbSQLOprEQUALTO, ESQLCompare.cWithQuotes, False, False, constituentId)
+                End If
+                query.SqlStmt.FilterFields.add(GiftQueryFields.Type, bbSQLOperators.bbSQLOprLIKE, ESQLCompare.cWithQuotes, False, False, EST_GiftTypes.gtPayCash, EST_GiftTypes.gtPayGiftInKind, EST_GiftTypes.gtPayOther, EST_GiftTypes.gtPayStockPropertySold, EST_GiftTypes.gtPayStockProperty, EST_GiftTypes.gtMGPayCash, EST_GiftTypes.gtMGPayGiftInKind, EST_GiftTypes.gtMGPayOther, EST_GiftTypes.gtMGPayStockPropertySold, EST_GiftTypes.gtMGPayStockProperty)
+                sql = query.GetSql()
+            End Using
+            Dim byConstituent As New Dictionary(Of Integer, GivingSummary)
+            Using connection As SqlConnection = REContext.GetDatabaseConnection()
+                Using command As SqlCommand = connection.CreateCommand()
+                    command.CommandText = sql
+                    Using reader As SqlDataReader = command.ExecuteReader()
+                        While reader.Read()
+                            Dim id As Integer = ConvertDatabaseValue(Of Integer)(reader.GetValue(0))
+                            Dim summary As GivingSummary = Nothing
+                            If Not byConstituent.TryGetValue(id, summary) Then
+                                If byConstituent.Count >= limit Then Continue While
+                                summary = New GivingSummary() With {.ConstituentID = id, .LifetimeGiving = 0, .GiftCount = 0}
+                                byConstituent.Add(id, summary)
+                                summaries.Add(summary)
+                            End If
+                            summary.LifetimeGiving += ConvertDatabaseValue(Of Single)(reader.GetValue(1))
+                            summary.GiftCount += 1
+                        End While
+                    End Using
+                End Using
+            End Using
+        End If
+        Return summaries
+    End Function
 End Class

@@ -491,7 +491,7 @@ Friend Class REContext
       If (_contextCount = 1) AndAlso (Not String.IsNullOrEmpty(backExError)) Then
          ' backExError is local to the call that started the thread, so only that request can
          ' throw here, and only while the count is still 1.
-         Throw New Adapter.Common.ConfigurationException(backExError)
+         Throw New ConfigurationException(backExError)
       End If
 
       _sessionContext = New CStandardSessionContext()
@@ -1191,9 +1191,9 @@ Friend Class REContext
       End Get
    End Property
 
-   Friend ReadOnly Property ApiSessionContext() As Eltelix.PIA.RE7.BBREAPI.IBBSessionContext
+   Friend ReadOnly Property ApiSessionContext() As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext
       Get
-         Return CType(SessionContext, Eltelix.PIA.RE7.BBREAPI.IBBSessionContext)
+         Return CType(SessionContext, Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext)
       End Get
    End Property
 

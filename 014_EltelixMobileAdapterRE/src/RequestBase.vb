@@ -86,13 +86,13 @@ Friend MustInherit Class RequestBase
     End Function
 
     Protected Function GetCachedSqlStatement(ByVal key As String) As String
-        Return REContext.UserCache.Item(key)
+        Return REContext.UserCache.SqlStatement(key)
     End Function
 
     Protected Sub CacheSqlStatement(ByVal key As String, ByVal sql As String)
         ' SQL that refers to dbo.tmp objects is never cached, so it is rebuilt on every call.
         If sql.IndexOf("dbo.tmp", StringComparison.OrdinalIgnoreCase) = -1 Then
-            REContext.UserCache.Item(key) = sql
+            REContext.UserCache.SqlStatement(key) = sql
         End If
     End Sub
 

@@ -70,7 +70,7 @@ Friend NotInheritable Class UserRequest
             If Not REContext.UserCheckedAgainstDatabase Then
                 ' Runs once per context, to set the user ID on REContext through the startup
                 ' object before any user queries run.
-                Dim rebusinessUser As New RELibA.CBBStandardAppStartClass
+                Dim rebusinessUser As New CBBStandardAppStartClass
                 rebusinessUser.InitForStartup(REContext.SessionContext)
                 REContext.SetUserID(rebusinessUser)
 

@@ -23,10 +23,10 @@ Friend NotInheritable Class CommonRequest : Inherits Adapter.RE.RequestBase
     ''' Returns an empty array when there is no REContext. The Finally block closes and releases the
     ''' server even when Init or a translation throws.
     ''' </summary>
-    Public Function GetStaticCodeTableEntries(ByVal tableNumber As Eltelix.PIA.RE7.BBREAPI.EStaticTableNumbers) As String()
+    Public Function GetStaticCodeTableEntries(ByVal tableNumber As Eltelix.PIA.RE7.BBInterfaces.EStaticTableNumbers) As String()
         Dim staticTables = New List(Of String)()
         If MyBase.REContext IsNot Nothing Then
-            Dim codeTablesServer As Eltelix.PIA.RE7.BBREAPI.CCodeTablesServer = New Eltelix.PIA.RE7.BBREAPI.CCodeTablesServerClass()
+            Dim codeTablesServer As CCodeTablesServer = New CCodeTablesServerClass()
             Try
                 codeTablesServer.Init(MyBase.REContext.ApiSessionContext)
                 ' Each element is an item number, which is passed back to get its display text.
@@ -43,10 +43,10 @@ Friend NotInheritable Class CommonRequest : Inherits Adapter.RE.RequestBase
         Return staticTables.ToArray()
     End Function
 
-    Public Function GetCodeTableEntries(ByVal tableNumber As Eltelix.PIA.RE7.BBREAPI.ECodeTableNumbers) As String()
+    Public Function GetCodeTableEntries(ByVal tableNumber As Eltelix.PIA.RE7.BBInterfaces.ECodeTableNumbers) As String()
         Dim codes = New List(Of String)()
         If MyBase.REContext IsNot Nothing Then
-            Dim codeTablesServer As Eltelix.PIA.RE7.BBREAPI.CCodeTablesServer = New Eltelix.PIA.RE7.BBREAPI.CCodeTablesServerClass()
+            Dim codeTablesServer As CCodeTablesServer = New CCodeTablesServerClass()
             Try
                 codeTablesServer.Init(MyBase.REContext.ApiSessionContext)
                 ' The result is a two-dimensional array with the description in row 1 of the first

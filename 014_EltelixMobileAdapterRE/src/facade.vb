@@ -68,7 +68,7 @@ Public NotInheritable Class Facade
     ''' </summary>
     Public Shared Function GetStaticCodeTableEntries(ByVal credentials As Eltelix.Mobile.DTO.UserCredentials, ByVal tableNumber As Integer) As String()
         Using request = New CommonRequest(credentials)
-            Return request.GetStaticCodeTableEntries(CType(tableNumber, Eltelix.PIA.RE7.BBREAPI.EStaticTableNumbers))
+            Return request.GetStaticCodeTableEntries(CType(tableNumber, Eltelix.PIA.RE7.BBInterfaces.EStaticTableNumbers))
         End Using
     End Function
 
@@ -77,7 +77,7 @@ Public NotInheritable Class Facade
     ''' </summary>
     Public Shared Function GetCodeTableEntries(ByVal credentials As Eltelix.Mobile.DTO.UserCredentials, ByVal tableNumber As Integer) As String()
         Using request = New CommonRequest(credentials)
-            Return request.GetCodeTableEntries(CType(tableNumber, Eltelix.PIA.RE7.BBREAPI.ECodeTableNumbers))
+            Return request.GetCodeTableEntries(CType(tableNumber, Eltelix.PIA.RE7.BBInterfaces.ECodeTableNumbers))
         End Using
     End Function
 

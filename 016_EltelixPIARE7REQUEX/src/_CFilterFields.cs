@@ -21,7 +21,7 @@ namespace Eltelix.PIA.RE7.REQUEX
         int AskFieldCount();
         [DispId(0x6003000d), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [return: MarshalAs(UnmanagedType.Interface)]
-        CFilterField add([In] int lFieldID, [In] Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators iOperator, [In, Optional] ESQLCompare iCompareType, [In, Optional] bool bLParen, [In, Optional] bool bRParen, [In, Out] params object[] Values);
+        CFilterField add([In] int lFieldID, [In, Optional] Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators iOperator, [In, Optional] ESQLCompare iCompareType, [In, Optional] bool bLParen, [In, Optional] bool bRParen, [In, Out] params object[] Values);
         [DispId(0x6003000e), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         void Clear();
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x60030010)]

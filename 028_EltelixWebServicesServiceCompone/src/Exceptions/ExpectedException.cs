@@ -58,6 +58,7 @@ namespace Eltelix.WebServices.ServiceComponents.Exceptions
         public bool IsSupervisor { get; set; }
         public bool IsAccountLockedOut { get; set; }
         public bool ErrorCheckingActiveDirectory { get; set; }
+        public bool IsPasswordExpired { get; set; }
 
         public InvalidCredentialsException() : base(DefaultMessage) { }
         public InvalidCredentialsException(string message) : base(message) { }
