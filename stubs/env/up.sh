@@ -56,3 +56,10 @@ echo "WORKGROUP:$(id -un):standin" > "$ENV_DATA/ntlm_users"
 # RE7 host tables in the RE7 database and, when it is empty, the try data
 NTLM_USER_FILE="$ENV_DATA/ntlm_users" MONO_IOMAP=all mono "$ROOT/stubs/RE7Host/bin/Debug/net48/RE7Host.exe" --setup "$DB_NUMBER"
 echo "For integrated logins run programs with: export NTLM_USER_FILE=$ENV_DATA/ntlm_users"
+
+# EE host folder: 022 (the plug-in updater) reads the host's SystemPath from the key its frmMain names, and
+# runs regasm from the runtime's folder: the regasm stand-in goes there.
+EE_HOST_KEY=$(grep -o 'APP_TO_UPDATE_REGISTRY_KEY_EE As String = "[^"]*"' "$ROOT/022_EltelixWebServicesPluginUpdaterE/src/frmMain.vb" | cut -d'"' -f2)
+mkdir -p "$ENV_DATA/ee-host/Custom/EEWebServicesPlugin"
+mono "$SQL_EXE" --registry-value "SOFTWARE\\Wow6432Node$EE_HOST_KEY" SystemPath "$ENV_DATA/ee-host"
+mono "$ROOT/stubs/RegAsm/bin/Debug/net48/regasm.exe" --install
