@@ -201,7 +201,7 @@ namespace Eltelix.WebServices.HelpPage
         {
             var element = ElementType(type);
             var name = IsDto(element) ? string.Format("<a href=\"{0}/dtos/{1}\">{1}</a>", HelpRoot, Encode(element.Name)) : Encode(TypeName(element));
-            return element == type ? name : "Collection of " + name;
+            return element == (Nullable.GetUnderlyingType(type) ?? type) ? name : "Collection of " + name;
         }
 
         private static string TypeName(Type type)

@@ -239,7 +239,7 @@ namespace Eltelix.WebServices.EE.Adapter
                     }
                 }
 
-                if ((string.IsNullOrEmpty(accessToken.VendorID) || !string.IsNullOrEmpty(accessToken.UserPassword)) &&
+                if (hasToken && (string.IsNullOrEmpty(accessToken.VendorID) || !string.IsNullOrEmpty(accessToken.UserPassword)) &&
                     !userPassword.Equals(accessToken.UserPassword ?? string.Empty, StringComparison.Ordinal))
                 {
                     TokenProvider.RemoveToken(accessToken.Token, () => new EEWebServiceRoleConn(this));
