@@ -73,6 +73,10 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
             Assert.Null(token["user_password"]); // never sent back
 
             Assert.Equal(1, Convert.ToInt32(_database.Scalar("select count(*) from dbo.WebServicesCache where CacheKey = @p0", "AccessToken_" + (string)token["token"])));
+
+            // The token alone serves the user's later calls (the cached token keeps no password).
+            for (int call = 0; call < 2; call++)
+                Assert.Equal(HttpStatusCode.OK, _service.Client.GetAsync("attendance/codes?token=" + (string)token["token"]).Result.StatusCode);
         }
 
         [Fact]

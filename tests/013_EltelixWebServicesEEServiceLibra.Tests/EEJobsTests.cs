@@ -8,7 +8,7 @@ using Xunit;
 
 namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
 {
-    /// <summary>EE-3 .. EE-10 over HTTP against 029 on the EE database stand-in, with a reusable (vendor) token.</summary>
+    /// <summary>EE-3 .. EE-10 over HTTP against 029 on the EE database stand-in, with a user's token.</summary>
     [Collection("EE database")]
     public class EEJobsTests : IClassFixture<EEJobsTests.Fixture>
     {
@@ -21,14 +21,10 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
             public Fixture()
             {
                 Service = new ServiceFixture(new System.Collections.Generic.Dictionary<string, string>(), Database.ServiceEnvironment);
-                // A user's token row keeps no password; given to the vendor, it is reusable alone (as a vendor's token row).
+                // The user's own token, reused alone on every call.
                 var body = new StringContent(JObject.FromObject(new { database_number = 1, database_key = EEDatabaseFixture.DatabaseKey,
                     user_name = EEDatabaseFixture.UserName, user_password = EEDatabaseFixture.UserPassword }).ToString(), Encoding.UTF8, "application/json");
                 Token = (string)JObject.Parse(Service.Client.PostAsync("security/access_token", body).Result.Content.ReadAsStringAsync().Result)["token"];
-                var key = "AccessToken_" + Token;
-                var data = (string)Database.Scalar("select Data from dbo.WebServicesCache where CacheKey = @p0", key);
-                Database.Scalar("update dbo.WebServicesCache set Data = @p0, VendorId = @p1 where CacheKey = @p2",
-                    data.Replace("<UserName>", "<VendorID>" + EEDatabaseFixture.VendorId + "</VendorID><UserName>"), EEDatabaseFixture.VendorId, key);
             }
 
             public void Dispose()
@@ -119,15 +115,32 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
             _f.Database.Scalar("insert into dbo.EA7COURSESESSIONS (EA7COURSESID, EA7SESSIONSID) values (@p0, @p1)", course, session);
             Assert.Contains("Year 2019-2020", Values(Get("schedule/2020/academic_years"), "description"));
             Assert.DoesNotContain("Year 2019-2020", Values(Get("schedule/2019/academic_years"), "description"));
+            // 0: the years ending in the current calendar year.
+            Insert("insert into dbo.EA7ACADEMICYEARS (SHORTDESC, DESCRIPTION, STARTDATE, ENDDATE) values (@p0, @p0, @p1, @p2)", "Current EE9", new DateTime(DateTime.Now.Year - 1, 9, 1), new DateTime(DateTime.Now.Year, 6, 30));
+            var current = Values(Get("schedule/0/academic_years"), "academic_years[*].description");
+            Assert.Contains("Current EE9", current);
+            Assert.DoesNotContain("Year 2019-2020", current);
             Assert.Contains("Biology EE9", Get("schedule/academic_years/" + year + "/courses").ToString());
             Assert.Contains("Biology EE9", Get("schedule/courses/" + course).ToString());
 
             var x = NewSchool("EE9", 2043);
             Assert.Equal(new[] { x.ClassTerm.ToString() }, Values(Get("schedule/academic_years/" + x.Year + "/classes"), "ea7_class_id"));
-            Assert.Equal(new[] { "Pupil EE9" }, Values(Get("schedule/classes/" + x.ClassTerm), "students[*].name_for_display"));
-            var changes = Get("schedule/classes/" + x.ClassTerm + "/roster_changes");
-            Assert.Equal(new[] { x.Record.ToString() }, Values(changes, "students_added[*].ea7_record_id"));
-            Assert.Equal(new[] { "1" }, Values(changes, "roster_change_type")); // added, not dropped
+            var teacher = NewPerson(x, "Teacher EE9", null, true);
+            var detail = Get("schedule/classes/" + x.ClassTerm);
+            Assert.Equal(new[] { "Pupil EE9" }, Values(detail, "students[*].name_for_display"));
+            Assert.Equal(new[] { teacher.ToString() }, Values(detail, "faculty[*].ea7_record_id"));
+
+            var dropped = NewPerson(x, "Dropped EE9", null, false);
+            _f.Database.Scalar("update dbo.EA7STUDENTCOURSES set DATEDROPPED = @p0 where EA7CLASSESID = @p1 and EA7STUDENTSID = (select EA7STUDENTSID from dbo.EA7STUDENTS where EA7RECORDSID = @p2)",
+                new DateTime(2042, 10, 1), x.Class, dropped);
+            foreach (var path in new[] { "schedule/classes/" + x.ClassTerm + "/roster_changes", "schedule/academic_years/" + x.Year + "/roster_changes" })
+            {
+                var changes = Get(path);
+                Assert.Equal(new[] { x.Record.ToString() }, Values(changes, "students_added[*].ea7_record_id"));
+                Assert.Equal(new[] { "1" }, Values(changes, "students_added[*].roster_change_type"));
+                Assert.Equal(new[] { dropped.ToString() }, Values(changes, "students_dropped[*].ea7_record_id"));
+                Assert.Equal(new[] { "2" }, Values(changes, "students_dropped[*].roster_change_type"));
+            }
         }
 
         [Fact]
@@ -140,6 +153,13 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
             var changed = Get("schedule/academic_years/0/courses?filter=" + Uri.EscapeDataString("(course.date_changed gt \"2020-01-01T00:00:00\")")).ToString();
             Assert.Contains("New EE10", changed);
             Assert.DoesNotContain("Old EE10", changed);
+
+            var x = NewSchool("EE10", 2046);
+            _f.Database.Scalar("update dbo.EA7RECORDS set DATECHANGED = @p0 where EA7RECORDSID = @p1", new DateTime(2010, 1, 1), x.Record);
+            var recent = NewPerson(x, "Recent EE10", new DateTime(2024, 1, 1), false);
+            var people = "person/academic_years/" + x.Year + "/people";
+            Assert.Equal(new[] { x.Record.ToString(), recent.ToString() }, Values(Get(people), "students[*].ea7_record_id"));
+            Assert.Equal(new[] { recent.ToString() }, Values(Get(people + "?filter=" + Uri.EscapeDataString("(person.date_changed gt \"2020-01-01T00:00:00\")")), "students[*].ea7_record_id"));
         }
 
         private int Insert(string sql, params object[] values)
@@ -168,8 +188,24 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
             Assert.Contains("Ada", person);
 
             var x = NewSchool("EE8", 2042);
+            var teacher = NewPerson(x, "Teacher EE8", null, true);
+            var parent = Insert("insert into dbo.EA7RECORDS (RECORDTYPE, NAMEFORDISPLAY) values (1, @p0)", "Parent EE8");
+            Insert("insert into dbo.EA7RELATIONSHIPS (EA7RECORDSID, RELATIONRECORDSID) values (@p0, @p1)", x.Record, parent);
+            Insert("insert into dbo.EA7ADDRESSES (EA7RECORDSID, ADDRESSBLOCK) values (@p0, @p1), (@p2, @p3)", x.Record, "1 Pupil Lane", parent, "2 Parent Road");
+
+            // The person's own address on the person, the relation's on the relation.
+            var one = Get("person/people/" + x.Record);
+            Assert.Equal(new[] { "1 Pupil Lane" }, Values(one, "people[*].addresses[*].address_block"));
+            Assert.Equal(new[] { "2 Parent Road" }, Values(one, "relations[*].person.addresses[*].address_block"));
             foreach (var list in new[] { "academic_years/" + x.Year, "sessions/" + x.Session, "terms/" + x.Term })
-                Assert.Equal(new[] { x.Record.ToString() }, Values(Get("person/" + list + "/people"), "ea7_record_id"));
+            {
+                var people = Get("person/" + list + "/people");
+                Assert.Equal(new[] { x.Record.ToString() }, Values(people, "students[*].ea7_record_id"));
+                Assert.Equal(new[] { "10" }, Values(people, "students[*].grade_level"));
+                Assert.Equal(new[] { "1 Pupil Lane" }, Values(people, "students[*].addresses[*].address_block"));
+                Assert.Equal(new[] { "2 Parent Road" }, Values(people, "students[*].relations[*].person.addresses[*].address_block"));
+                Assert.Equal(new[] { teacher.ToString() }, Values(people, "faculty[*].ea7_record_id"));
+            }
         }
 
         /// <summary>A year with a session, a term, a course's class (class term), a marking column graded by a translation table, and one student on the roster.</summary>
@@ -197,6 +233,18 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
             x.StudentCourse = Insert("insert into dbo.EA7STUDENTCOURSES (EA7STUDENTSID, EA7CLASSESID, EA7TERMSID, EA7SESSIONSID, DATEADDED) values (@p0, @p1, @p2, @p3, @p4)",
                 x.Student, x.Class, x.Term, x.Session, new DateTime(endYear - 1, 9, 2));
             return x;
+        }
+
+        /// <summary>A record on the school's class: a teacher of the class, or a student added to it.</summary>
+        private int NewPerson(School x, string name, DateTime? changed, bool teacher)
+        {
+            var record = Insert("insert into dbo.EA7RECORDS (RECORDTYPE, NAMEFORDISPLAY, DATECHANGED) values (1, @p0, @p1)", name, (object)changed ?? DBNull.Value);
+            if (teacher)
+                Insert("insert into dbo.EA7CLASSFACULTY (EA7CLASSESID, EA7RECORDSID) values (@p0, @p1)", x.Class, record);
+            else
+                Insert("insert into dbo.EA7STUDENTCOURSES (EA7STUDENTSID, EA7CLASSESID, EA7TERMSID, EA7SESSIONSID, DATEADDED) values (@p0, @p1, @p2, @p3, @p4)",
+                    Insert("insert into dbo.EA7STUDENTS (EA7RECORDSID, GRADELEVEL) values (@p0, @p1)", record, "11"), x.Class, x.Term, x.Session, new DateTime(2041, 9, 3));
+            return record;
         }
 
         [Fact]

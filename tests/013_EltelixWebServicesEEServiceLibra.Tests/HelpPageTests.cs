@@ -49,6 +49,7 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
             var html = Page("help/dtos/CodeTableList");
             Assert.Contains("<td>code_tables</td>", html);
             Assert.Contains("href=\"/EECustomService/help/dtos/CodeTable\"", html);
+            Assert.Contains("<td>start_date</td><td>DateTime</td>", Page("help/dtos/AcademicYear")); // a nullable member is no collection
 
             Page("help/dtos/NoSuchDto", HttpStatusCode.NotFound);
             Page("help/GET-no-such-api", HttpStatusCode.NotFound);

@@ -129,10 +129,35 @@ namespace Eltelix.WebServices.Revisions.EE.Tests
                 Assert.Equal("shared", sso.SharedKey);
                 Assert.Equal(300, sso.Delta);
 
+                // ... in the result-set order 005's wrappers and 025 read: added and dropped students apart, a person's own addresses before the relations'.
+                var cls = Insert(conn, "insert into dbo.EA7CLASSES (EA7COURSESID) values (@p0)", 0);
+                var classTerm = Insert(conn, "insert into dbo.EA7CLASSTERMS (EA7CLASSESID, EA7TERMSID) values (@p0, @p1)", cls, 7);
+                var added = Insert(conn, "insert into dbo.EA7RECORDS (NAMEFORDISPLAY) values (@p0)", "Added");
+                var dropped = Insert(conn, "insert into dbo.EA7RECORDS (NAMEFORDISPLAY) values (@p0)", "Dropped");
+                Insert(conn, "insert into dbo.EA7STUDENTCOURSES (EA7STUDENTSID, EA7CLASSESID, EA7TERMSID, DATEADDED) values (@p0, @p1, @p2, @p3)", Insert(conn, "insert into dbo.EA7STUDENTS (EA7RECORDSID) values (@p0)", added), cls, 7, new DateTime(2020, 9, 1));
+                Insert(conn, "insert into dbo.EA7STUDENTCOURSES (EA7STUDENTSID, EA7CLASSESID, EA7TERMSID, DATEADDED, DATEDROPPED) values (@p0, @p1, @p2, @p3, @p4)", Insert(conn, "insert into dbo.EA7STUDENTS (EA7RECORDSID) values (@p0)", dropped), cls, 7, new DateTime(2020, 9, 1), new DateTime(2020, 10, 1));
+                var roster = SPWrap.WebServClassRosterChanges.WrapperRoutines.ExecuteSP(conn, classTerm, new DateTime(1753, 1, 1), ref rc);
+                Assert.Equal(new[] { "Added" }, roster.ResultSet1.Select(r => r.NameForDisplay));
+                Assert.Equal(new[] { "Dropped" }, roster.ResultSet2.Select(r => r.NameForDisplay));
+                Insert(conn, "insert into dbo.EA7RELATIONSHIPS (EA7RECORDSID, RELATIONRECORDSID) values (@p0, @p1)", added, dropped);
+                Insert(conn, "insert into dbo.EA7ADDRESSES (EA7RECORDSID, ADDRESSBLOCK) values (@p0, @p1), (@p2, @p3)", added, "own", dropped, "relation's");
+                var person = SPWrap.WebServPerson.WrapperRoutines.ExecuteSP(conn, added, "", "", new DateTime(2020, 1, 1), "", ref rc);
+                Assert.Equal(new[] { "own" }, person.ResultSet4.Select(r => r.AddressBlock));
+                Assert.Equal(new[] { "relation's" }, person.ResultSet5.Select(r => r.AddressBlock));
+
                 // A second run from the recorded revision applies nothing again.
                 settings.Revision = 640;
                 Assert.Equal(640, RevisionRunner.RunRevisions(conn, settings, false, session));
                 Assert.Equal(1, Convert.ToInt32(db.Scalar(conn, "select count(*) from dbo.ATTRIBUTETYPES where NAME = @name", "Include in onCampus?")));
+            }
+        }
+
+        private static int Insert(SqlConnection conn, string sql, params object[] values)
+        {
+            using (var cmd = new SqlCommand(sql + "; select scope_identity()", conn))
+            {
+                for (int i = 0; i < values.Length; i++) cmd.Parameters.AddWithValue("@p" + i, values[i]);
+                return Convert.ToInt32(cmd.ExecuteScalar());
             }
         }
 
