@@ -99,8 +99,8 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F(1040, "SPECIAL_EVENT", "EST_ATTENDANCE", "Estimated Attendance", 'N');
             F(1041, "SPECIAL_EVENT", "EST_REGISTRANTS", "Estimated Registrants", 'N');
             F(1811, "TABLEENTRIES", "LONGDESCRIPTION", "Price Unit", 'S');
-            F(1812, "SPECIAL_EVENT_EVENTPRICES", "PRICE", "Price Gift Amount", 'N');
-            F(1813, "SPECIAL_EVENT_EVENTPRICES", "RECEIPTPRICE", "Price Receipt Amount", 'N');
+            F(1812, "SPECIAL_EVENT_EVENTPRICES", "GIFTAMOUNT", "Price Gift Amount", 'N');
+            F(1813, "SPECIAL_EVENT_EVENTPRICES", "RECEIPTAMOUNT", "Price Receipt Amount", 'N');
             F(1814, "SPECIAL_EVENT_EVENTPRICES", "COMMENT", "Price Comment", 'S');
             F(103629, "CAMPAIGN", "CAMPAIGN_ID", "Campaign ID", 'S');
             F(104041, "CAMPAIGN", "DESCRIPTION", "Campaign Description", 'S');
@@ -409,8 +409,8 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
         /// <summary>Tables that only describe codes of others: never the base of a query.</summary>
         internal static bool IsLookup(string table) => table == "TABLEENTRIES" || table == "ATTRIBUTETYPES" || table == "CAMPAIGN";
 
-        /// <summary>The table a catalog table name stands for (SOLICITOR, SPOUSE: that person's own RECORDS row; BUSINESS: the primary business relationship; ORGRELATION: any organization relationship; FAV*: the user's favourites).</summary>
-        internal static string RealTable(string table) => table == "SOLICITOR" || table == "SPOUSE" ? "RECORDS" : table == "BUSINESS" || table == "ORGRELATION" ? "CONSTIT_RELATIONSHIPS" : table.StartsWith("FAV") ? "USERFAVORITES" : table;
+        /// <summary>The table a catalog table name stands for (SOLICITOR, SPOUSE: that person's own RECORDS row; BUSINESS: the primary business relationship; ORGRELATION: any organization relationship; FAV*: the user's favourites; SPECIAL_EVENT_EVENTPRICES: the event's EVENTPRICES).</summary>
+        internal static string RealTable(string table) => table == "SOLICITOR" || table == "SPOUSE" ? "RECORDS" : table == "BUSINESS" || table == "ORGRELATION" ? "CONSTIT_RELATIONSHIPS" : table.StartsWith("FAV") ? "USERFAVORITES" : table == "SPECIAL_EVENT_EVENTPRICES" ? "EVENTPRICES" : table;
 
         internal static string IdExpr(string table) => table + "." + (table == "QUERIES2" ? "QUERIESID" : "ID");
 
@@ -424,8 +424,8 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             new[] { "RECORDS", "CONSTITUENTNOTEPADS", "CONSTITUENTNOTEPADS.PARENTID = RECORDS.ID", "" },
             new[] { "RECORDS", "CONSTITUENTATTRIBUTES", "CONSTITUENTATTRIBUTES.PARENTID = RECORDS.ID", "" },
             new[] { "CONSTITUENTATTRIBUTES", "ATTRIBUTETYPES", "ATTRIBUTETYPES.ATTRIBUTETYPESID = CONSTITUENTATTRIBUTES.ATTRIBUTETYPESID", "" },
-            new[] { "SPECIAL_EVENT", "SPECIAL_EVENT_EVENTPRICES", "SPECIAL_EVENT_EVENTPRICES.SPECIAL_EVENT_ID = SPECIAL_EVENT.ID", "" },
-            new[] { "SPECIAL_EVENT_EVENTPRICES", "TABLEENTRIES", "TABLEENTRIES.TABLEENTRIESID = SPECIAL_EVENT_EVENTPRICES.TABLEENTRIESID", "" },
+            new[] { "SPECIAL_EVENT", "SPECIAL_EVENT_EVENTPRICES", "SPECIAL_EVENT_EVENTPRICES.EVENTID = SPECIAL_EVENT.ID", "" },
+            new[] { "SPECIAL_EVENT_EVENTPRICES", "TABLEENTRIES", "TABLEENTRIES.TABLEENTRIESID = SPECIAL_EVENT_EVENTPRICES.UNIT", "" },
             new[] { "CONSTIT_SOLICITORS", "RECORDS", "RECORDS.ID = CONSTIT_SOLICITORS.CONSTIT_ID", "" },
             new[] { "CONSTIT_SOLICITORS", "SOLICITOR", "SOLICITOR.ID = CONSTIT_SOLICITORS.SOLICITOR_ID", "" },
             new[] { "CONSTIT_SOLICITORS", "TABLEENTRIES", "TABLEENTRIES.TABLEENTRIESID = CONSTIT_SOLICITORS.SOLICITOR_TYPE", "" },

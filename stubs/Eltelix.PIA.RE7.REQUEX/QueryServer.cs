@@ -111,7 +111,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             var groupBy = stmt.Selects.Items.Any(f => f.Aggregate != bbqAGGREGATES.GRP_NONE)
                 ? stmt.Selects.Items.Where(f => f.Aggregate == bbqAGGREGATES.GRP_NONE).Select(f => Catalog.Field(f.FieldId).Expr).ToList() : new List<string>();
             sql.Append(select.Count == 0 ? Catalog.IdExpr(baseTable) : Aliased(string.Join(", ", exprs), aliases));
-            sql.Append(" FROM DBO.").Append(baseTable).Append(" AS ").Append(baseTable).Append(joins);
+            sql.Append(" FROM DBO.").Append(Catalog.RealTable(baseTable)).Append(" AS ").Append(baseTable).Append(joins);
 
             var where = new List<string>();
             if (stmt.Filters.Items.Count > 0) where.Add("(" + Aliased(Filters(stmt.Filters.Items), aliases) + ")");

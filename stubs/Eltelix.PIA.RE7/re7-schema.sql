@@ -20,7 +20,7 @@ create table dbo.RECORDS (ID int identity(1,1) primary key, CONSTITUENT_ID varch
 GO
 create table dbo.ADDRESS (ID int identity(1,1) primary key, ADDRESS_BLOCK varchar(255), CITY varchar(60), STATE varchar(10), POST_CODE varchar(20), COUNTY int, COUNTRY int, SUBURB varchar(60), NZCITY varchar(60), DATE_ADDED datetime, DATE_LAST_CHANGED datetime)
 GO
-create table dbo.CONSTIT_ADDRESS (ID int identity(1,1) primary key, CONSTIT_ID int not null, ADDRESS_ID int not null, IMPORT_ID varchar(20), TYPE int, PREFERRED smallint default 0, INDICATOR int, DATE_FROM datetime, DATE_TO datetime, SEASONAL smallint default 0, SEND_MAIL smallint default -1, SEQUENCE int, DATE_ADDED datetime, DATE_LAST_CHANGED datetime)
+create table dbo.CONSTIT_ADDRESS (ID int identity(1,1) primary key, CONSTIT_ID int not null, ADDRESS_ID int not null, IMPORT_ID varchar(20), TYPE int, PREFERRED smallint default 0, INDICATOR int, DATE_FROM datetime, DATE_TO datetime, SEASONAL smallint default 0, SEND_MAIL smallint default -1, SEQUENCE int, DATE_ADDED datetime, DATE_LAST_CHANGED datetime, DNMAIL_SALES smallint default 0, FORMERADDR smallint default 0)
 GO
 create table dbo.PHONES (PHONESID int identity(1,1) primary key, NUM varchar(100), PHONETYPEID int, DO_NOT_CALL smallint default 0, INACTIVE smallint default 0, DATE_LAST_CHANGED datetime)
 GO
@@ -102,15 +102,13 @@ create table dbo.QUERY_FILTERFIELDS (ID int identity(1,1) primary key, QUERIESID
 GO
 create table dbo.QUERY_SORTFIELDS (ID int identity(1,1) primary key, QUERIESID int not null, SEQUENCE int, FIELDID int not null, DIRECTION int default 1)
 GO
-create table dbo.SPECIAL_EVENT (ID int identity(1,1) primary key, EVENTID varchar(20), NAME varchar(100), START_DATE datetime, END_DATE datetime, START_TIME varchar(10), END_TIME varchar(10), CAPACITY int, INACTIVE smallint default 0, HIDDEN smallint default 0, USER1 varchar(255), EST_ATTENDANCE int, EST_REGISTRANTS int, CAMPAIGN_ID int)
+create table dbo.SPECIAL_EVENT (ID int identity(1,1) primary key, EVENTID varchar(20), NAME varchar(100), START_DATE datetime, END_DATE datetime, START_TIME varchar(10), END_TIME varchar(10), CAPACITY int, INACTIVE smallint default 0, HIDDEN smallint default 0, USER1 varchar(255), EST_ATTENDANCE int, EST_REGISTRANTS int, CAMPAIGN_ID int, GiftDefaultsID int)
 GO
 create table dbo.CAMPAIGN (ID int identity(1,1) primary key, CAMPAIGN_ID varchar(20), DESCRIPTION varchar(100), INACTIVE smallint default 0, LIMITAPPEALS smallint default 0, LIMITFUNDS smallint default 0)
 GO
-create table dbo.SPECIAL_EVENT_EVENTPRICES (ID int identity(1,1) primary key, SPECIAL_EVENT_ID int not null, TABLEENTRIESID int, PRICE money, RECEIPTPRICE money, COMMENT varchar(255))
-GO
 create table dbo.CONSTIT_SOLICITORS (ID int identity(1,1) primary key, CONSTIT_ID int not null, SOLICITOR_ID int not null, SOLICITOR_TYPE int, DATE_FROM datetime, DATE_TO datetime, DATE_LAST_CHANGED datetime)
 GO
-create table dbo.EVENTPRICES (ID int identity(1,1) primary key, EVENTID int not null, UNIT int, GIFTAMOUNT money, RECEIPTAMOUNT money, SEQUENCE int)
+create table dbo.EVENTPRICES (ID int identity(1,1) primary key, EVENTID int not null, UNIT int, GIFTAMOUNT money, RECEIPTAMOUNT money, SEQUENCE int, COMMENT varchar(255))
 GO
 create table dbo.CONSTITUENT (ID int identity(1,1) primary key, RECORDS_ID int, KEY_INDICATOR varchar(1), KEY_NAME varchar(100), FIRST_NAME varchar(50), MIDDLE_NAME varchar(50), ALIAS_NAME varchar(100), ALIAS_TYPE int, SEQUENCE int, SPOUSENAME varchar(100), SPOUSE_ID int)
 GO

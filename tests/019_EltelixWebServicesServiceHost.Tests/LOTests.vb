@@ -114,7 +114,7 @@ Public Class LOTests
         Assert.Contains("Gala campaign", CStr(campaign("campaigns").Single()("description")))
     End Sub
 
-    <Fact(Skip:="Blocked: the RE7 host stand-in keeps no CONSTIT_ADDRESS COUNTY/DNMAIL_SALES/FORMERADDR/... fields that LO SetRecordDetails reads (requests-re7host.md 02:08)")>
+    <Fact>
     Public Sub RE10_LinkConflictIsCleanedThroughTheOpenApi()
         Dim exe As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/RemoteServices/bin/Debug/net48/RemoteServices.exe"))
         Using openApi As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ --port " & OpenApiPort) With {.UseShellExecute = False, .RedirectStandardOutput = True})
