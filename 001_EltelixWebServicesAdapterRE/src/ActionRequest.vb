@@ -358,10 +358,62 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
 
    Public Function RemoveActionSolicitor(solicitorId As Integer, actionId As Integer) As ServiceCallResponse
 
-      Return New ServiceCallResponse() With {
-              .ReturnCode = 0,
-              .Message = "RemoveActionSolicitor"
-              }
+      Dim result = New ServiceCallResponse()
+
+      Dim reavactAPI As CAction = Nothing
+
+      Try
+         If REContext IsNot Nothing Then
+
+            ' Removing a solicitor updates the action.
+            If Not (REContext.Security.CanEditConstituentActions) Then
+               Throw New NoRightsException(RightsType.Update, ObjectName)
+            End If
+
+            reavactAPI = New CAction()
+            reavactAPI.Init(CType(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_SECURITY), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
+            reavactAPI.Load(actionId, False)
+            Dim departmentalFundraising = Convert.ToString(reavactAPI.Fields(EACTIONFields.eaActionFundraisingDepartment))
+            If Not String.IsNullOrEmpty(departmentalFundraising) AndAlso Not REContext.Security(departmentalFundraising) Then
+               Throw New NoRightsException(RightsType.Update, ObjectName)
+            End If
+
+            Dim removed As Boolean = False
+            For index As Integer = reavactAPI.Solicitors.Count To 1 Step -1
+               Dim actionSolicitor As CActionSolicitor = reavactAPI.Solicitors.Item(index)
+               If ConvertDatabaseValue(Of Integer)(actionSolicitor.Fields(EActionSolicitorFields.eaSolicitorSolicitorId)) = solicitorId Then
+                  reavactAPI.Solicitors.Remove(index)
+                  removed = True
+               End If
+            Next
+            If Not removed Then
+               Throw New ArgumentException("Invalid Solicitor Argument: " & Convert.ToString(solicitorId))
+            End If
+
+            reavactAPI.Save()
+
+            result.ReturnCode = 1
+            result.Message = String.Empty
+
+         End If
+
+      Catch ex As Exception
+
+         result.Message = ex.Message
+         result.ReturnCode = 0
+
+      Finally
+
+         If reavactAPI IsNot Nothing Then
+
+            reavactAPI.CloseDown()
+            ReleaseComObject(reavactAPI)
+            reavactAPI = Nothing
+         End If
+
+      End Try
+
+      Return result
 
    End Function
 

@@ -12,6 +12,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
         internal int Id;
         internal string Table, Expr, Name;
         internal char Kind;   // N number, S text, D date, B yes/no flag (-1/0)
+        internal string FilterExpr;   // where a filter compares another expression than the select shows
     }
 
     internal static class Catalog
@@ -23,6 +24,13 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
         private static void F(int id, string table, string column, string name, char kind)
         {
             Fields[id] = new FieldDef { Id = id, Table = table, Expr = column.IndexOfAny(new[] { ' ', '(' }) >= 0 ? column : table + "." + column, Name = name, Kind = kind };
+        }
+
+        /// <summary>A code table field: selected as its entry's description, filtered by the entry's ID.</summary>
+        private static void T(int id, string table, string column, string name)
+        {
+            // (lower case: 001 RP puts a column after every upper-case "SELECT")
+            Fields[id] = new FieldDef { Id = id, Table = table, Expr = "(select TE.LONGDESCRIPTION from DBO.TABLEENTRIES AS TE where TE.TABLEENTRIESID = " + table + "." + column + ")", FilterExpr = table + "." + column, Name = name, Kind = 'N' };
         }
 
         /// <summary>The description of the code table entry a column holds.</summary>
@@ -108,11 +116,12 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             // joined tables' aliases T_1 = CONSTITUENTATTRIBUTES, T_2 = ATTRIBUTETYPES).
             F((int)ESQLFields.cf_CONSTITID, "RECORDS", "ID", "Constituent System Record ID", 'N');
             F((int)ESQLFields.cf_CONSTIT_ATTRIBUTEID, "CONSTITUENTATTRIBUTES", "ID", "Attribute System Record ID", 'N');
-            F((int)ESQLFields.cf_VALUE, "CONSTITUENTATTRIBUTES", "TEXT", "Attribute Value", 'S');
-            F((int)ESQLFields.cf_TABLEENTRIESID, "CONSTITUENTATTRIBUTES", "TABLEENTRIESID", "Attribute Table Entry", 'N');
+            // (001 reads its attribute list's select fields cf_VALUE, cf_TYPEOFDATA, cf_TABLEENTRIESID as category, comments, date)
+            F((int)ESQLFields.cf_VALUE, "ATTRIBUTETYPES", "DESCRIPTION", "Attribute Category", 'S');
+            F((int)ESQLFields.cf_TABLEENTRIESID, "CONSTITUENTATTRIBUTES", "ATTRIBUTEDATE", "Attribute Date", 'D');
             F((int)ESQLFields.cf_DATE, "CONSTITUENTATTRIBUTES", "ATTRIBUTEDATE", "Attribute Date", 'D');
             F((int)ESQLFields.cf_DESCRIPTION, "CONSTITUENTATTRIBUTES", "COMMENTS", "Attribute Comments", 'S');
-            F((int)ESQLFields.cf_TYPEOFDATA, "ATTRIBUTETYPES", "TYPEOFDATA", "Attribute Type of Data", 'N');
+            F((int)ESQLFields.cf_TYPEOFDATA, "CONSTITUENTATTRIBUTES", "COMMENTS", "Attribute Comments", 'S');
             F((int)ESQLFields.cf_TYPE, "ATTRIBUTETYPES", "DESCRIPTION", "Attribute Category", 'S');
             F(14339, "CONSTITUENTATTRIBUTES", "TEXT", "Attribute Value", 'S');            // 014's numbers
             F(14340, "ATTRIBUTETYPES", "TYPEOFDATA", "Attribute Type of Data", 'N');
@@ -151,9 +160,9 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F(13591, "ADDRESS", "COUNTRY", "Country", 'N');
             F(95151, "CONSTIT_ADDRESS", "DATE_ADDED", "Address Date Added", 'D');
             F(13576, "CONSTIT_ADDRESS", "SEASONAL", "Seasonal Address", 'B');
-            F(131221, "PHONES", "NUM", "Phone Number / E-mail Address", 'S');
-            F(131222, "PHONES", "PHONETYPEID", "Phone Type", 'N');
-            F(131224, "PHONES", "INACTIVE", "Phone Inactive", 'B');
+            F(131221, "QCONSTITPHONES2", "NUM", "Phone Number / E-mail Address", 'S');
+            T(131222, "QCONSTITPHONES2", "PHONETYPEID", "Phone Type");
+            F(131224, "QCONSTITPHONES2", "INACTIVE", "Phone Inactive", 'B');
             F(71939, "CONSTITUENT_CODES", "CODE", "Constituency Description", 'S');
             F(2214, "CONSTITUENT_CODES", "DATE_FROM", "Constituency From Date", 'S');
             F(2215, "CONSTITUENT_CODES", "DATE_TO", "Constituency To Date", 'S');
@@ -279,6 +288,29 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F(931010, "RECORDS", "INACTIVE", "Inactive", 'B');
             F(931011, "RECORDS", "SUFFIX_2", "Suffix 2", 'N');
             F(931012, "RECORDS", "TITLE_2", "Title 2", 'N');
+            // 001 Mobile's individual details, profile and relationships (RELATED: the related record's own RECORDS row;
+            // SPOUSEBUSINESS: the spouse's organization relationships). No education records in the stand-in.
+            F(880, "RECORDS", Age, "Age", 'N');
+            F(90604, "RECORDS", "(NULL)", "Primary Education School", 'S');
+            F(101141, "RECORDS", "(NULL)", "Primary Education Class Of", 'S');
+            F(98882, "BUSINESS", "(NULL)", "Business NZ City", 'S');
+            F(90726, "BUSINESS", "(NULL)", "Business Suburb", 'S');
+            F(90711, "BUSINESS", "(NULL)", "Business Address Type", 'N');
+            F(4102, "CONSTIT_RELATIONSHIPS", "NAME", "Relationship Addressee", 'S');
+            F(4075, "RELATED", "NICKNAME", "Relationship Nickname", 'S');
+            F(4079, "RELATED", "BIRTH_DATE", "Relationship Birth Date", 'S');
+            F(4078, "RELATED", "(YEAR(GETDATE()) - CAST(LEFT(RELATED.BIRTH_DATE, 4) AS INT))", "Relationship Age", 'N');
+            F(14480, "CONSTIT_RELATIONSHIPS", "NAME", "Relationship Organization Name", 'S');
+            F(14471, "CONSTIT_RELATIONSHIPS", "IS_EMPLOYEE", "Relationship Is Employee", 'B');
+            F(14454, "CONSTIT_RELATIONSHIPS", "(NULL)", "Relationship School", 'S');
+            F(101145, "CONSTIT_RELATIONSHIPS", "(NULL)", "Relationship Class Of", 'S');
+            F(14452, "CONSTIT_RELATIONSHIPS", "(NULL)", "Relationship Primary Education", 'B');
+            F(90368, "SPOUSEBUSINESS", "NAME", "Spouse Business", 'S');
+            F(90369, "SPOUSEBUSINESS", "POSITION", "Spouse Position", 'S');
+            F(90370, "SPOUSEBUSINESS", "IS_PRIMARY", "Spouse Primary Business", 'B');
+            F(90160, "SPOUSE", "(NULL)", "Spouse School", 'S');
+            F(101143, "SPOUSE", "(NULL)", "Spouse Class Of", 'S');
+            F(90158, "SPOUSE", "(NULL)", "Spouse Primary Education", 'B');
             // 001 RP decrypts these (database version above 51): the encrypted birth dates.
             F(931028, "RECORDS", "BIRTH_DATE_ENCRYPTED", "Birth Date", 'S');
             F(931013, "SPOUSE", "BIRTH_DATE_ENCRYPTED", "Spouse Birth Date", 'S');
@@ -307,16 +339,16 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F(101146, "CONSTIT_ADDRESS", "PREFERRED", "Preferred Address", 'B');
             F(13571, "PHONES", "NUM", "Phone Number", 'S');
             F(13572, "PHONES", "PHONETYPEID", "Phone Type", 'N');
-            F(131378, "PHONES", "NUM", "Phone Number", 'S');
-            F(131379, "PHONES", "PHONETYPEID", "Phone Type", 'N');
-            F(131381, "PHONES", "INACTIVE", "Phone Inactive", 'B');
+            F(131378, "QRELATIONPHONES2", "NUM", "Business Phone Number", 'S');
+            T(131379, "QRELATIONPHONES2", "PHONETYPEID", "Business Phone Type");
+            F(131381, "QRELATIONPHONES2", "INACTIVE", "Business Phone Inactive", 'B');
             // Attribute dates and type (no start/expiry dates on the stand-in's attributes) and 001's phone/e-mail and relationship lists.
             F((int)ESQLFields.cf_LEGACYID, "CONSTITUENTATTRIBUTES", "ATTRIBUTETYPESID", "Attribute Type", 'N');
             F((int)ESQLFields.cf_DATESTART, "CONSTITUENTATTRIBUTES", "(NULL)", "Attribute Start Date", 'D');
             F((int)ESQLFields.cf_DATEEXPIRE, "CONSTITUENTATTRIBUTES", "(NULL)", "Attribute Expiry Date", 'D');
             F((int)ESQLFields.pl_ADDRESS_TYPE, "CONSTIT_ADDRESS", "TYPE", "Address Type", 'N');
             F((int)ESQLFields.pl_PHONE, "PHONES", "NUM", "Phone Number", 'S');
-            F((int)ESQLFields.pl_ACCOUNT_UI_TYPE, "PHONES", "PHONETYPEID", "Phone Type", 'N');
+            T((int)ESQLFields.pl_ACCOUNT_UI_TYPE, "PHONES", "PHONETYPEID", "Phone Type");
             F((int)ESQLFields.pl_ACCOUNT_UI_ADDRESS, "PHONES", "NUM", "Phone Number / E-mail Address", 'S');
             F((int)ESQLFields.pl_DONOTCONTACT, "PHONES", "DO_NOT_CALL", "Do Not Contact", 'B');
             F((int)ESQLFields.pl_NUMBERNOEMAILS, "RECORDS", "NO_EMAIL", "Requests No E-mail", 'B');
@@ -330,15 +362,18 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F((int)ESQLFields.q_CXINVCONSTITID, "CONSTIT_RELATIONSHIPS", "RELATION_ID", "Related System Record ID", 'N');
             F((int)ESQLFields.q_CRINVCONSTITID, "CONSTIT_RELATIONSHIPS", "RELATION_ID", "Related System Record ID", 'N');
             F((int)ESQLFields.q_CXINVRELTYPE, "CONSTIT_RELATIONSHIPS", "POSITION", "Reciprocal Relationship", 'S');
+            F((int)ESQLFields.cx_SCHOOLNAME, "CONSTIT_RELATIONSHIPS", "(NULL)", "School Name", 'S');   // no education records in the stand-in
+            F((int)ESQLFields.q_CXSCHOOLTYPE, "CONSTIT_RELATIONSHIPS", "(NULL)", "School Type", 'S');
+            F((int)ESQLFields.q_CXEDUCATIONID, "CONSTIT_RELATIONSHIPS", "(NULL)", "Education System Record ID", 'N');
             F((int)ESQLFields.q_CDINVRELTYPE, "CONSTIT_RELATIONSHIPS", "POSITION", "Reciprocal Relationship", 'S');
             // Participant amount paid (its registration fees' gift amounts); no seating or participant attributes in the stand-in.
             F(27623, "PARTICIPANTS", "(SELECT\nISNULL(SUM(PF.GIFTAMOUNT), 0) FROM DBO.PARTICIPANTFEES AS PF WHERE PF.PARTICIPANTSID = PARTICIPANTS.ID)", "Amount Paid", 'N');
             F(119784, "PARTICIPANTS", "(NULL)", "Seating Section", 'S');
             F(119782, "PARTICIPANTS", "(NULL)", "Seating Table", 'S');
             F(119780, "PARTICIPANTS", "(NULL)", "Seating Seat", 'S');
-            F(24507, "PARTICIPANTS", "(NULL)", "Attribute Category", 'S');
-            F(24508, "PARTICIPANTS", "(NULL)", "Attribute Comments", 'S');
-            F(24509, "PARTICIPANTS", "(NULL)", "Attribute Date", 'D');
+            F(24507, "ATTRIBUTETYPES", "DESCRIPTION", "Attribute Category", 'S');
+            F(24508, "PARTICIPANTATTRIBUTES", "COMMENTS", "Attribute Comments", 'S');
+            F(24509, "PARTICIPANTATTRIBUTES", "ATTRIBUTEDATE", "Attribute Date", 'D');
             // 001 Mobile's action list (BBInterfaces EACTIONFields numbers).
             F(1, "RECORDS", "ID", "Constituent System Record ID", 'N');
             F(2, "ACTIONS", "ID", "Action System Record ID", 'N');
@@ -349,8 +384,9 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F(7, "ACTIONS", "(SELECT\nMAX(DBO.BUILDFULLNAME2(AS_.RECORDS_ID)) FROM DBO.ACTIONSOLICITORS AS AS_ WHERE AS_.ACTIONID = ACTIONS.ID)", "Solicitors", 'S');
             F(8, "ACTIONS", "DESCRIPTION", "Action Description", 'S');
             F(9, "ACTIONS", "FUNDRAISING", "Department Fundraising", 'B');
+            F(18, "ACTIONS", "RECORDS_ID", "Action Constituent System Record ID", 'N');
             F(10, "FAVACTION", "(CASE WHEN FAVACTION.USERFAVORITESID IS NULL THEN 0 ELSE -1 END)", "Is Favorite", 'B');
-            N(ESQLFields.cf_ATTACHMENTID, "NOTESID", "Notepad System Record ID", 'N');
+            N(ESQLFields.cf_ATTACHMENTID, "IMPORTID", "Notepad Import ID", 'S');
             N(ESQLFields.cf_AUTHOR, "AUTHOR", "Notepad Author", 'S');
             N(ESQLFields.cf_DATE, "(LEFT(CONSTITUENTNOTEPADS.NOTEPADDATE, 4) + '-' + RIGHT(LEFT(CONSTITUENTNOTEPADS.NOTEPADDATE, 6), 2) + '-' + RIGHT(CONSTITUENTNOTEPADS.NOTEPADDATE, 2))", "Notepad Date", 'D');
             N(ESQLFields.cf_DESCRIPTION, "DESCRIPTION", "Notepad Description", 'S');
@@ -406,11 +442,11 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             }
         }
 
-        /// <summary>Tables that only describe codes of others: never the base of a query.</summary>
-        internal static bool IsLookup(string table) => table == "TABLEENTRIES" || table == "ATTRIBUTETYPES" || table == "CAMPAIGN";
+        /// <summary>Tables that only describe codes of others, and the phone views 001 RP finds by their join: never the base of a query.</summary>
+        internal static bool IsLookup(string table) => table == "TABLEENTRIES" || table == "ATTRIBUTETYPES" || table == "CAMPAIGN" || table == "QCONSTITPHONES2" || table == "QRELATIONPHONES2";
 
         /// <summary>The table a catalog table name stands for (SOLICITOR, SPOUSE: that person's own RECORDS row; BUSINESS: the primary business relationship; ORGRELATION: any organization relationship; FAV*: the user's favourites; SPECIAL_EVENT_EVENTPRICES: the event's EVENTPRICES).</summary>
-        internal static string RealTable(string table) => table == "SOLICITOR" || table == "SPOUSE" ? "RECORDS" : table == "BUSINESS" || table == "ORGRELATION" ? "CONSTIT_RELATIONSHIPS" : table.StartsWith("FAV") ? "USERFAVORITES" : table == "SPECIAL_EVENT_EVENTPRICES" ? "EVENTPRICES" : table;
+        internal static string RealTable(string table) => table == "SOLICITOR" || table == "SPOUSE" ? "RECORDS" : table == "BUSINESS" || table == "ORGRELATION" ? "CONSTIT_RELATIONSHIPS" : table.StartsWith("FAV") ? "USERFAVORITES" : table == "SPECIAL_EVENT_EVENTPRICES" ? "EVENTPRICES" : table == "RELATED" ? "RECORDS" : table == "SPOUSEBUSINESS" ? "CONSTIT_RELATIONSHIPS" : table;
 
         internal static string IdExpr(string table) => table + "." + (table == "QUERIES2" ? "QUERIESID" : "ID");
 
@@ -437,6 +473,8 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             new[] { "PARTICIPANTS", "RECORDS", "RECORDS.ID = PARTICIPANTS.RECORDSID", "" },
             new[] { "PARTICIPANTS", "SPECIAL_EVENT", "SPECIAL_EVENT.ID = PARTICIPANTS.EVENTID", "" },
             new[] { "PARTICIPANTS", "PARTICIPANTFEES", "PARTICIPANTFEES.PARTICIPANTSID = PARTICIPANTS.ID", "" },
+            new[] { "PARTICIPANTS", "PARTICIPANTATTRIBUTES", "PARTICIPANTATTRIBUTES.PARENTID = PARTICIPANTS.ID", "" },
+            new[] { "PARTICIPANTATTRIBUTES", "ATTRIBUTETYPES", "ATTRIBUTETYPES.ATTRIBUTETYPESID = PARTICIPANTATTRIBUTES.ATTRIBUTETYPESID", "" },
             new[] { "RECORDS", "BUSINESS", "BUSINESS.CONSTIT_ID = RECORDS.ID AND BUSINESS.KIND = 'O' AND BUSINESS.IS_PRIMARY <> 0", "" },
             new[] { "RECORDS", "ORGRELATION", "ORGRELATION.CONSTIT_ID = RECORDS.ID AND ORGRELATION.KIND = 'O'", "" },
             new[] { "RECORDS", "FAVCONSTIT", "FAVCONSTIT.RECORDID = RECORDS.ID AND FAVCONSTIT.RECORDTYPE = 1 AND FAVCONSTIT.USERSID = {USER}", "" },
@@ -444,6 +482,10 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             new[] { "ACTIONS", "FAVACTION", "FAVACTION.RECORDID = ACTIONS.ID AND FAVACTION.RECORDTYPE = 3 AND FAVACTION.USERSID = {USER}", "" },
             new[] { "RECORDS", "GIFTSUMMARY", "GIFTSUMMARY.CONSTIT_ID = RECORDS.ID", "" },
             new[] { "SPECIAL_EVENT", "CAMPAIGN", "CAMPAIGN.ID = SPECIAL_EVENT.CAMPAIGN_ID", "" },
+            new[] { "CONSTIT_RELATIONSHIPS", "RELATED", "RELATED.ID = CONSTIT_RELATIONSHIPS.RELATION_ID", "" },
+            new[] { "SPOUSE", "SPOUSEBUSINESS", "SPOUSEBUSINESS.CONSTIT_ID = SPOUSE.ID AND SPOUSEBUSINESS.KIND = 'O'", "" },
+            new[] { "RECORDS", "QCONSTITPHONES2", "QCONSTITPHONES2.CONSTIT_ID = RECORDS.ID", "" },
+            new[] { "RECORDS", "QRELATIONPHONES2", "QRELATIONPHONES2.CONSTIT_ID = RECORDS.ID", "" },
         };
 
         /// <summary>The joins (table, condition) that reach table from the base, nearest first.</summary>

@@ -102,6 +102,10 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
                         joins.Append(" LEFT OUTER JOIN DBO.").Append(Catalog.RealTable(join.Key)).Append(" AS ").Append(aliases[join.Key]).Append(" ON ").Append(Aliased(join.Value.Replace("{USER}", Session == null ? "0" : Session.CurrentUserID.ToString(CultureInfo.InvariantCulture)), aliases));
                     }
 
+            // 001 Events reads a participant's search name (KEY_NAME) by the alias "Participants_SearchName".
+            if (baseTable == "PARTICIPANTS")
+                joins.Append(" LEFT OUTER JOIN DBO.SEARCHNAME AS Participants_SearchName ON Participants_SearchName.RECORDS_ID = PARTICIPANTS.RECORDSID");
+
             var sql = new StringBuilder("SELECT ");
             if (header.SuppressDups) sql.Append("DISTINCT ");
             var exprs = stmt.Selects.Items.Count > 0
@@ -111,6 +115,9 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             var groupBy = stmt.Selects.Items.Any(f => f.Aggregate != bbqAGGREGATES.GRP_NONE)
                 ? stmt.Selects.Items.Where(f => f.Aggregate == bbqAGGREGATES.GRP_NONE).Select(f => Catalog.Field(f.FieldId).Expr).ToList() : new List<string>();
             sql.Append(select.Count == 0 ? Catalog.IdExpr(baseTable) : Aliased(string.Join(", ", exprs), aliases));
+            // Constituent and participant queries end with the record's ID (QRECID), which 001 Events reads after its fields.
+            if (select.Count > 0 && groupBy.Count == 0 && (header.QueryType == bbQueryTypes.bbQT_Participant || header.QueryType == bbQueryTypes.bbQT_Constituent))
+                sql.Append(", ").Append(Catalog.IdExpr(baseTable)).Append(" AS QRECID");
             sql.Append(" FROM DBO.").Append(Catalog.RealTable(baseTable)).Append(" AS ").Append(baseTable).Append(joins);
 
             var where = new List<string>();
@@ -152,13 +159,16 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
 
         private static string Condition(FieldDef field, bbSQLOperators op, object[] values)
         {
-            string col = field.Expr, v = values.Length > 0 ? Literal(values[0], field.Kind) : "NULL";
+            string col = field.FilterExpr ?? field.Expr, v = values.Length > 0 ? Literal(values[0], field.Kind) : "NULL";
             if (values.Length == 1 && values[0] is EBBDateTypes && op == bbSQLOperators.bbOpEqual)
             {
                 // A date period: this calendar year.
                 int year = DateTime.Today.Year;
                 return "(" + col + " >= '" + year + "-01-01' AND " + col + " < '" + (year + 1) + "-01-01')";
             }
+            // An in-list may come as one comma-separated text (001 RP passes its record IDs so).
+            if ((op == bbSQLOperators.SQL_OP_IN_LIST || op == bbSQLOperators.eOpNotIn) && values.Length == 1 && values[0] is string)
+                values = ((string)values[0]).Split(',').Select(x => (object)x.Trim()).ToArray();
             if (op == bbSQLOperators.OpLike && (values.Length > 1 || field.Kind == 'N'))
                 op = bbSQLOperators.bbOpEqual;
             string list = "(" + string.Join(", ", values.Select(x => Literal(x, field.Kind))) + ")";

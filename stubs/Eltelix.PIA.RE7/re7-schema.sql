@@ -66,11 +66,11 @@ create table dbo.ACTIONSOLICITORS (ID int identity(1,1) primary key, ACTIONID in
 GO
 create table dbo.GIFT (ID int identity(1,1) primary key, CONSTIT_ID int not null, AMOUNT money, DTE datetime, POST_DATE datetime, REF varchar(255), TYPE int, PAYMENTMETHOD int, APPEALID int, CAMPAIGNID int, FUNDID int, PACKAGEID int, BACKOFFICEID int, PLEDGEID int, ANONYMOUS smallint default 0, BALANCE money, ACKNOWLEDGE int, ACKNOWLEDGEDATE datetime, DATECHANGED datetime)
 GO
-create table dbo.ACTIONS (ID int identity(1,1) primary key, RECORDS_ID int not null, DTE datetime, CATEGORY int, TYPE int, DESCRIPTION varchar(255), COMPLETED smallint default 0, COMPLETED_DATE datetime, FUNDRAISING smallint default 0, FAVORITE smallint default 0, DATE_ADDED datetime, DATE_LAST_CHANGED datetime)
+create table dbo.ACTIONS (ID int identity(1,1) primary key, RECORDS_ID int not null, DTE datetime, CATEGORY int, TYPE int, DESCRIPTION varchar(255), COMPLETED smallint default 0, COMPLETED_DATE datetime, FUNDRAISING smallint default 0, DEPARTMENT varchar(50), FAVORITE smallint default 0, DATE_ADDED datetime, DATE_LAST_CHANGED datetime)
 GO
-create table dbo.PARTICIPANTS (ID int identity(1,1) primary key, RECORDSID int, EVENTID int, REGISTRATION int, ISPARTICIPANT smallint default -1, ATTENDED smallint default 0, NOTES varchar(255), DISCOUNTAMT money, GUESTOF int, PARTYQUANTITY int, CREATIONDATE datetime, INVITATION int, ISGUEST smallint default 0, KEYNAME varchar(100), NAME varchar(100), USERIDFROMBVO varchar(50))
+create table dbo.PARTICIPANTS (ID int identity(1,1) primary key, RECORDSID int, EVENTID int, REGISTRATION int, ISPARTICIPANT smallint default -1, ATTENDED smallint default 0, NOTES varchar(255), DISCOUNTAMT money, GUESTOF int, PARTYQUANTITY int, CREATIONDATE datetime, INVITATION int, ISGUEST smallint default 0, KEYNAME varchar(100), NAME varchar(100), USERIDFROMBVO int)
 GO
-create table dbo.FIELDDEFAULTS (ID int identity(1,1) primary key, FIELDDEFAULTSETSID int not null, FIELDID int not null, VALUE varchar(255))
+create table dbo.FIELDDEFAULTS (ID int identity(1,1) primary key, FIELDDEFAULTSETSID int not null, METAOBJECTID int, FIELDNUMBER int not null, DEFAULTVALUE varchar(255))
 GO
 create table dbo.BATCHFIELDS (ID int identity(1,1) primary key, BATCHID int, METAOBJECTID int, FIELDNUMBER int, DEFAULTDATA varchar(255), HIDDEN smallint default 0, SEQUENCE int)
 GO
@@ -149,3 +149,18 @@ GO
 create table dbo.BatchParticipantGifts (ID int identity(1,1) primary key, BatchGiftID int, ParticipantsID int, AppliedAmount money, [Type] int)
 GO
 create view dbo.QBUSINESS as select R.*, (select top 1 CA.ID from dbo.CONSTIT_ADDRESS CA where CA.CONSTIT_ID = R.RELATION_ID and CA.PREFERRED <> 0) as CONSTIT_ADDRESS_ID from dbo.CONSTIT_RELATIONSHIPS R where R.KIND = 'O' and R.IS_PRIMARY <> 0
+
+GO
+create view dbo.QSPOUSE as select * from dbo.RECORDS
+GO
+create view dbo.SEARCHNAME as select ID as RECORDS_ID, KEY_INDICATOR, case when KEY_INDICATOR = 'O' then isnull(ORG_NAME, LAST_NAME) else LAST_NAME end as KEY_NAME, FIRST_NAME, MIDDLE_NAME from dbo.RECORDS
+GO
+create view dbo.QUERY_ORG_RELATIONSHIPS as select R.*, (select top 1 CA.ID from dbo.CONSTIT_ADDRESS CA where CA.CONSTIT_ID = R.RELATION_ID and CA.PREFERRED <> 0) as CONSTIT_ADDRESS_ID from dbo.CONSTIT_RELATIONSHIPS R where R.KIND = 'O'
+GO
+create function dbo.BuildFullName3(@last varchar(100), @first varchar(50), @middle varchar(50), @org varchar(100), @key char(1)) returns varchar(255) as begin if @key = 'O' return isnull(@org, @last) return ltrim(isnull(@first, '') + ' ' + isnull(@last, '')) end
+GO
+create view dbo.QCONSTITPHONES2 as select P.*, CA.CONSTIT_ID from dbo.PHONES P inner join dbo.CONSTIT_ADDRESS_PHONES CAP on CAP.PHONESID = P.PHONESID inner join dbo.CONSTIT_ADDRESS CA on CA.ID = CAP.CONSTITADDRESSID
+GO
+create view dbo.QRELATIONPHONES2 as select P.*, B.CONSTIT_ID from dbo.QBUSINESS B inner join dbo.CONSTIT_ADDRESS_PHONES CAP on CAP.CONSTITADDRESSID = B.CONSTIT_ADDRESS_ID inner join dbo.PHONES P on P.PHONESID = CAP.PHONESID
+GO
+create table dbo.PARTICIPANTATTRIBUTES (ID int identity(1,1) primary key, PARENTID int not null, ATTRIBUTETYPESID int not null, TEXT varchar(255), NUM float, DATETIME datetime, TABLEENTRIESID int, BOOLEAN smallint, CURRENCY money, CONSTITID int, ATTRIBUTEDATE datetime, COMMENTS varchar(255), SEQUENCE int)

@@ -369,7 +369,8 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
                     string decl = ""; try { decl = r.GetDataTypeName(i) ?? ""; } catch (Exception) { }
                     if (converted != null && converted.Count == n && converted[i] != null) decl = converted[i];
                     string name = r.GetName(i);
-                    if (name.IndexOfAny(new[] { '(', ' ', '\'', '*', '+', '-', '|', '@' }) >= 0 || (name.Length > 0 && char.IsDigit(name[0]))) name = "";
+                    // an expression's own text is no name; a quoted alias ("System Record ID") is
+                    if ((name.IndexOfAny(new[] { '(', ' ', '\'', '*', '+', '-', '|', '@' }) >= 0 || (name.Length > 0 && char.IsDigit(name[0]))) && !t.Any(x => x.Kind == K.Ident && x.Text == name)) name = "";
                     cols.Add(new Column { Name = name, Type = Types.ForColumn(decl, rows, i) });
                 }
                 _rowCount = rows.Count;

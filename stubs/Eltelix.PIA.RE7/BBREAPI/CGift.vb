@@ -423,7 +423,7 @@ Namespace BBREAPI
             "DTE=EACTIONFields_DATE,eaActionDate,eaActionsActionDate;CATEGORY=EACTIONFields_ACTION_CATEGORY,eaActionCategoryCode,eaActionsActionCategoryDescription;" &
             "TYPE=EACTIONFields_ACTION,eaActionTypeCode,eaActionsActionTypeDescription;DESCRIPTION=eaActionsActionDescription;" &
             "COMPLETED=EACTIONFields_ACTION_COMPLETED,eaActionCompleted,eaActionsCompleted;COMPLETED_DATE=EACTIONFields_COMPLETED_DATE,eaActionCompletedOnDate;" &
-            "FUNDRAISING=eaActionFundraisingDepartment,eaActionsDeptFundraisingFlag;FAVORITE=eaActionsFavorite;#SOLICITORNAMES=eaActionsSolicitorNames")
+            "FUNDRAISING=eaActionsDeptFundraisingFlag;DEPARTMENT=eaActionFundraisingDepartment;FAVORITE=eaActionsFavorite;#SOLICITORNAMES=eaActionsSolicitorNames")
 
         Private _solicitors As CActionSolicitors
 

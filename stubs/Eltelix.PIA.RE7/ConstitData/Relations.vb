@@ -218,6 +218,16 @@ Namespace ConstitData
             MyBase.New(table, "NOTESID", AddressOf Map.ColumnOf)
         End Sub
 
+        ''' <summary>The host gives a new notepad an import ID (its callers find a notepad to edit by it).</summary>
+        Public Overrides Sub Save()
+            MyBase.Save()
+            Dim importId As Object = Column("IMPORTID")
+            If importId Is Nothing OrElse IsDBNull(importId) OrElse CStr(importId) = "" Then
+                SetColumn("IMPORTID", CStr(ID))
+                MyBase.Save()
+            End If
+        End Sub
+
         Protected Overrides ReadOnly Property HasDates As Boolean
             Get
                 Return True
