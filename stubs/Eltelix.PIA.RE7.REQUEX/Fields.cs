@@ -27,8 +27,9 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
         }
 
         /// <summary>A code table field: selected as its entry's description, filtered by the entry's ID.</summary>
-        private static void T(int id, string table, string column, string name)
+        private static void T(int id, string table, string column, string name, string describedBy = null)
         {
+            if (describedBy != null) { Fields[id] = new FieldDef { Id = id, Table = table, Expr = table + "." + describedBy, FilterExpr = table + "." + column, Name = name, Kind = 'N' }; return; }
             // (lower case: 001 RP puts a column after every upper-case "SELECT")
             Fields[id] = new FieldDef { Id = id, Table = table, Expr = "(select TE.LONGDESCRIPTION from DBO.TABLEENTRIES AS TE where TE.TABLEENTRIESID = " + table + "." + column + ")", FilterExpr = table + "." + column, Name = name, Kind = 'N' };
         }
@@ -161,7 +162,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F(95151, "CONSTIT_ADDRESS", "DATE_ADDED", "Address Date Added", 'D');
             F(13576, "CONSTIT_ADDRESS", "SEASONAL", "Seasonal Address", 'B');
             F(131221, "QCONSTITPHONES2", "NUM", "Phone Number / E-mail Address", 'S');
-            T(131222, "QCONSTITPHONES2", "PHONETYPEID", "Phone Type");
+            T(131222, "QCONSTITPHONES2", "PHONETYPEID", "Phone Type", "PHONETYPE_DESCRIPTION");
             F(131224, "QCONSTITPHONES2", "INACTIVE", "Phone Inactive", 'B');
             F(71939, "CONSTITUENT_CODES", "CODE", "Constituency Description", 'S');
             F(2214, "CONSTITUENT_CODES", "DATE_FROM", "Constituency From Date", 'S');
@@ -194,7 +195,8 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F(1775, "ADDRESS", "COUNTRY", "Participant Country", 'N');
             F(98856, "ADDRESS", "NZCITY", "Participant NZ City", 'S');
             F(2286, "ADDRESS", "SUBURB", "Participant NZ Suburb", 'S');
-            F(27639, "PARTICIPANTFEES", "DESCRIPTION", "Registration Fee Unit", 'S');
+            // The fee's unit: its price's unit description (lower case: 001 Events puts its columns after "SELECT " and tests for "WHERE").
+            F(27639, "PARTICIPANTFEES", "(select TE.LONGDESCRIPTION from DBO.EVENTPRICES AS EP inner join DBO.TABLEENTRIES AS TE on TE.TABLEENTRIESID = EP.UNIT where EP.ID = PARTICIPANTFEES.EVENTPRICESID)", "Registration Fee Unit", 'S');
             F(27621, "PARTICIPANTFEES", "NUMBEROFUNITS", "Registration Fee Number of Units", 'N');
             F(27620, "PARTICIPANTFEES", "GIFTAMOUNT", "Registration Fee Gift Amount", 'N');
             F(27622, "PARTICIPANTFEES", "RECEIPTAMOUNT", "Registration Fee Receipt Amount", 'N');
@@ -340,7 +342,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F(13571, "PHONES", "NUM", "Phone Number", 'S');
             F(13572, "PHONES", "PHONETYPEID", "Phone Type", 'N');
             F(131378, "QRELATIONPHONES2", "NUM", "Business Phone Number", 'S');
-            T(131379, "QRELATIONPHONES2", "PHONETYPEID", "Business Phone Type");
+            T(131379, "QRELATIONPHONES2", "PHONETYPEID", "Business Phone Type", "PHONETYPE_DESCRIPTION");
             F(131381, "QRELATIONPHONES2", "INACTIVE", "Business Phone Inactive", 'B');
             // Attribute dates and type (no start/expiry dates on the stand-in's attributes) and 001's phone/e-mail and relationship lists.
             F((int)ESQLFields.cf_LEGACYID, "CONSTITUENTATTRIBUTES", "ATTRIBUTETYPESID", "Attribute Type", 'N');
@@ -348,24 +350,30 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             F((int)ESQLFields.cf_DATEEXPIRE, "CONSTITUENTATTRIBUTES", "(NULL)", "Attribute Expiry Date", 'D');
             F((int)ESQLFields.pl_ADDRESS_TYPE, "CONSTIT_ADDRESS", "TYPE", "Address Type", 'N');
             F((int)ESQLFields.pl_PHONE, "PHONES", "NUM", "Phone Number", 'S');
-            T((int)ESQLFields.pl_ACCOUNT_UI_TYPE, "PHONES", "PHONETYPEID", "Phone Type");
-            F((int)ESQLFields.pl_ACCOUNT_UI_ADDRESS, "PHONES", "NUM", "Phone Number / E-mail Address", 'S');
-            F((int)ESQLFields.pl_DONOTCONTACT, "PHONES", "DO_NOT_CALL", "Do Not Contact", 'B');
+            // 001's phone and e-mail lists (pl_ACCOUNT_UI_*): the constituent's phones view, which 001 narrows to phones or
+            // e-mails by its join; pl_IS_EMAIL_ADDRESS: an e-mail-only address, which the stand-in's addresses never are.
+            T((int)ESQLFields.pl_ACCOUNT_UI_TYPE, "QCONSTITPHONES2", "PHONETYPEID", "Phone Type", "PHONETYPE_DESCRIPTION");
+            F((int)ESQLFields.pl_ACCOUNT_UI_ADDRESS, "QCONSTITPHONES2", "NUM", "Phone Number / E-mail Address", 'S');
+            F((int)ESQLFields.pl_DONOTCONTACT, "QCONSTITPHONES2", "DO_NOT_CALL", "Do Not Contact", 'B');
             F((int)ESQLFields.pl_NUMBERNOEMAILS, "RECORDS", "NO_EMAIL", "Requests No E-mail", 'B');
-            F((int)ESQLFields.pl_IS_EMAIL_ADDRESS, "PHONES", "(CASE WHEN " + Describe("PHONES.PHONETYPEID") + " LIKE '%mail%' THEN -1 ELSE 0 END)", "Is E-mail Address", 'B');
-            F((int)ESQLFields.cx_PARTNERID, "CONSTIT_RELATIONSHIPS", "RELATION_ID", "Relationship System Record ID", 'N');
-            F((int)ESQLFields.cx_CONSTITNAME, "CONSTIT_RELATIONSHIPS", "NAME", "Relationship Name", 'S');
-            F((int)ESQLFields.cx_CONSTITFNAME, "CONSTIT_RELATIONSHIPS", "FIRST_NAME", "Relationship First Name", 'S');
-            F((int)ESQLFields.cx_ADDRESSEE, "CONSTIT_RELATIONSHIPS", "NAME", "Relationship Addressee", 'S');
-            F((int)ESQLFields.cx_CRINVIND, "CONSTIT_RELATIONSHIPS", "IS_CONSTITUENT", "Related Is a Constituent", 'B');
-            F((int)ESQLFields.q_CXBBTYPE, "CONSTIT_RELATIONSHIPS", "KIND", "Relationship Kind", 'S');
-            F((int)ESQLFields.q_CXINVCONSTITID, "CONSTIT_RELATIONSHIPS", "RELATION_ID", "Related System Record ID", 'N');
-            F((int)ESQLFields.q_CRINVCONSTITID, "CONSTIT_RELATIONSHIPS", "RELATION_ID", "Related System Record ID", 'N');
-            F((int)ESQLFields.q_CXINVRELTYPE, "CONSTIT_RELATIONSHIPS", "POSITION", "Reciprocal Relationship", 'S');
+            F((int)ESQLFields.pl_IS_EMAIL_ADDRESS, "QCONSTITPHONES2", "(0)", "Is E-mail Address", 'B');
+            // 001's solicitor lists (cx_PARTNERID, cx_CONSTITFNAME, q_CXBBTYPE), individual (INDRELATION) and organization relationships.
+            F((int)ESQLFields.cx_PARTNERID, "CONSTIT_SOLICITORS", "SOLICITOR_ID", "Solicitor System Record ID", 'N');
+            F((int)ESQLFields.cx_CONSTITNAME, "ORGRELATION", "NAME", "Relationship Name", 'S');
+            F((int)ESQLFields.cx_CONSTITFNAME, "SOLICITOR", SolicitorName, "Solicitor Name", 'S');
+            F((int)ESQLFields.cx_ADDRESSEE, "INDRELATION", "NAME", "Relationship Addressee", 'S');
+            F((int)ESQLFields.cx_CRINVIND, "INDRELATION", "IS_CONSTITUENT", "Related Is a Constituent", 'B');
+            T((int)ESQLFields.q_CXBBTYPE, "CONSTIT_SOLICITORS", "SOLICITOR_TYPE", "Solicitor Type");
+            F((int)ESQLFields.q_CXINVCONSTITID, "ORGRELATION", "RELATION_ID", "Related System Record ID", 'N');
+            F((int)ESQLFields.q_CRINVCONSTITID, "INDRELATION", "RELATION_ID", "Related System Record ID", 'N');
+            F((int)ESQLFields.q_CXINVRELTYPE, "INDRELATION", "POSITION", "Reciprocal Relationship", 'S');
             F((int)ESQLFields.cx_SCHOOLNAME, "CONSTIT_RELATIONSHIPS", "(NULL)", "School Name", 'S');   // no education records in the stand-in
             F((int)ESQLFields.q_CXSCHOOLTYPE, "CONSTIT_RELATIONSHIPS", "(NULL)", "School Type", 'S');
             F((int)ESQLFields.q_CXEDUCATIONID, "CONSTIT_RELATIONSHIPS", "(NULL)", "Education System Record ID", 'N');
-            F((int)ESQLFields.q_CDINVRELTYPE, "CONSTIT_RELATIONSHIPS", "POSITION", "Reciprocal Relationship", 'S');
+            F((int)ESQLFields.q_CDINVRELTYPE, "ORGRELATION", "POSITION", "Reciprocal Relationship", 'S');
+            F((int)ESQLFields.gi_IDNAME, "RECORDS", "(NULL)", "Fund Relationship Name", 'S');   // no fund relationships in the stand-in
+            F((int)ESQLFields.gi_ENTRYTYPE, "RECORDS", "(NULL)", "Fund Relationship Type", 'S');
+            F((int)ESQLFields.gi_FUNDID, "RECORDS", "(NULL)", "Fund System Record ID", 'N');
             // Participant amount paid (its registration fees' gift amounts); no seating or participant attributes in the stand-in.
             F(27623, "PARTICIPANTS", "(SELECT\nISNULL(SUM(PF.GIFTAMOUNT), 0) FROM DBO.PARTICIPANTFEES AS PF WHERE PF.PARTICIPANTSID = PARTICIPANTS.ID)", "Amount Paid", 'N');
             F(119784, "PARTICIPANTS", "(NULL)", "Seating Section", 'S');
@@ -446,7 +454,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
         internal static bool IsLookup(string table) => table == "TABLEENTRIES" || table == "ATTRIBUTETYPES" || table == "CAMPAIGN" || table == "QCONSTITPHONES2" || table == "QRELATIONPHONES2";
 
         /// <summary>The table a catalog table name stands for (SOLICITOR, SPOUSE: that person's own RECORDS row; BUSINESS: the primary business relationship; ORGRELATION: any organization relationship; FAV*: the user's favourites; SPECIAL_EVENT_EVENTPRICES: the event's EVENTPRICES).</summary>
-        internal static string RealTable(string table) => table == "SOLICITOR" || table == "SPOUSE" ? "RECORDS" : table == "BUSINESS" || table == "ORGRELATION" ? "CONSTIT_RELATIONSHIPS" : table.StartsWith("FAV") ? "USERFAVORITES" : table == "SPECIAL_EVENT_EVENTPRICES" ? "EVENTPRICES" : table == "RELATED" ? "RECORDS" : table == "SPOUSEBUSINESS" ? "CONSTIT_RELATIONSHIPS" : table;
+        internal static string RealTable(string table) => table == "SOLICITOR" || table == "SPOUSE" ? "RECORDS" : table == "BUSINESS" || table == "ORGRELATION" ? "CONSTIT_RELATIONSHIPS" : table.StartsWith("FAV") ? "USERFAVORITES" : table == "INDRELATION" ? "CONSTIT_RELATIONSHIPS" : table == "SPECIAL_EVENT_EVENTPRICES" ? "EVENTPRICES" : table == "RELATED" ? "RECORDS" : table == "SPOUSEBUSINESS" ? "CONSTIT_RELATIONSHIPS" : table;
 
         internal static string IdExpr(string table) => table + "." + (table == "QUERIES2" ? "QUERIESID" : "ID");
 
@@ -477,6 +485,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             new[] { "PARTICIPANTATTRIBUTES", "ATTRIBUTETYPES", "ATTRIBUTETYPES.ATTRIBUTETYPESID = PARTICIPANTATTRIBUTES.ATTRIBUTETYPESID", "" },
             new[] { "RECORDS", "BUSINESS", "BUSINESS.CONSTIT_ID = RECORDS.ID AND BUSINESS.KIND = 'O' AND BUSINESS.IS_PRIMARY <> 0", "" },
             new[] { "RECORDS", "ORGRELATION", "ORGRELATION.CONSTIT_ID = RECORDS.ID AND ORGRELATION.KIND = 'O'", "" },
+            new[] { "RECORDS", "INDRELATION", "INDRELATION.CONSTIT_ID = RECORDS.ID AND INDRELATION.KIND = 'I'", "" },
             new[] { "RECORDS", "FAVCONSTIT", "FAVCONSTIT.RECORDID = RECORDS.ID AND FAVCONSTIT.RECORDTYPE = 1 AND FAVCONSTIT.USERSID = {USER}", "" },
             new[] { "GIFT", "FAVGIFT", "FAVGIFT.RECORDID = GIFT.ID AND FAVGIFT.RECORDTYPE = 2 AND FAVGIFT.USERSID = {USER}", "" },
             new[] { "ACTIONS", "FAVACTION", "FAVACTION.RECORDID = ACTIONS.ID AND FAVACTION.RECORDTYPE = 3 AND FAVACTION.USERSID = {USER}", "" },

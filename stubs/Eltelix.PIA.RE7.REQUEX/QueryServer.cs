@@ -115,8 +115,9 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             var groupBy = stmt.Selects.Items.Any(f => f.Aggregate != bbqAGGREGATES.GRP_NONE)
                 ? stmt.Selects.Items.Where(f => f.Aggregate == bbqAGGREGATES.GRP_NONE).Select(f => Catalog.Field(f.FieldId).Expr).ToList() : new List<string>();
             sql.Append(select.Count == 0 ? Catalog.IdExpr(baseTable) : Aliased(string.Join(", ", exprs), aliases));
-            // Constituent and participant queries end with the record's ID (QRECID), which 001 Events reads after its fields.
-            if (select.Count > 0 && groupBy.Count == 0 && (header.QueryType == bbQueryTypes.bbQT_Participant || header.QueryType == bbQueryTypes.bbQT_Constituent))
+            // Constituent, constituent attribute and participant queries end with the record's ID (QRECID), which 001 reads
+            // after its fields (Events' participant ID; the relationship lists count it in FieldCount).
+            if (select.Count > 0 && groupBy.Count == 0 && (header.QueryType == bbQueryTypes.bbQT_Participant || header.QueryType == bbQueryTypes.bbQT_Constituent || header.QueryType == bbQueryTypes.bbQueryConstitAttr))
                 sql.Append(", ").Append(Catalog.IdExpr(baseTable)).Append(" AS QRECID");
             sql.Append(" FROM DBO.").Append(Catalog.RealTable(baseTable)).Append(" AS ").Append(baseTable).Append(joins);
 

@@ -303,6 +303,8 @@ Namespace BBREAPI
             Dim t As IBBTransactor = Host.SessionOf(_sc).Transactor
             t.BeginTrans()
             Try
+                ' The host records the user who adds a participant (only that user may remove it).
+                If ID = 0 AndAlso Column("USERIDFROMBVO") Is Nothing Then SetColumn("USERIDFROMBVO", Host.SessionOf(_sc).CurrentUserID)
                 MyBase.Save()
                 If _fees IsNot Nothing Then _fees.Save(ID)
                 t.Commit()

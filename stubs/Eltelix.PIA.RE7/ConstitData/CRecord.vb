@@ -73,7 +73,8 @@ Namespace ConstitData
             "#ISINDIVIDUAL=erIndividual,recIS_INDIVIDUAL;" &
             "#FULLNAME=Name,bbRECORDsFullName;" &
             "#SORTNAME=EServ_Strsort_59;" &
-            "#FULLADDRESS=bbRECORDsFullAddress")
+            "#FULLADDRESS=bbRECORDsFullAddress;" &
+            "RMID=RMID;PROSPECTCONTROL=ProspectControl")
 
         Private _addresses As CConstitAddresses
         Private _attributes As CAttributes

@@ -93,7 +93,7 @@ Namespace RELibB
             If Len(CStr(sAddressLines)) > 0 Then lines.Add(CStr(sAddressLines))
             If Len(CStr(sSuburb)) > 0 Then lines.Add(CStr(sSuburb))
             If Len(CStr(sNZCity)) > 0 Then lines.Add(CStr(sNZCity))
-            Dim last As String = CStr(sCity)
+            Dim last As String = If(CStr(sCity), "")
             If Len(CStr(sState)) > 0 Then last = If(last.Length > 0, last & ", ", "") & CStr(sState)
             If Len(CStr(sZip)) > 0 Then last = If(last.Length > 0, last & " ", "") & CStr(sZip)
             If last.Length > 0 Then lines.Add(last)
