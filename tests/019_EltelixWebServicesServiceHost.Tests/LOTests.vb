@@ -76,9 +76,15 @@ Public Class LOTests
         Dim types As JObject = Lo("GetAttributeTypes?recordType=1")
         Assert.Equal({"LO member number"}, types("attributeTypes").Select(Function(t) CStr(t("name"))).ToArray())
         Assert.Equal(1, Code(Lo("SetAttributeTypeMapping", New With {.attributeTypeIds = {typeId}})))
-        Dim phoneTypeId = CInt(Lo("GetPhoneTypes")("phoneTypes").First()("id"))
+        ' The try data's phone types: phones (PHONETYPE 1) are offered as phone types, e-mail (3) as e-mail types.
+        Dim phoneTypes = Lo("GetPhoneTypes")("phoneTypes")
+        Assert.Equal({"Business", "Home"}, phoneTypes.Select(Function(t) CStr(t("name"))).OrderBy(Function(n) n).ToArray())
+        Dim phoneTypeId = CInt(phoneTypes.Single(Function(t) CStr(t("name")) = "Home")("id"))
         Assert.Equal(1, Code(Lo("SetPhoneTypeMappings", New With {.phoneTypes = {New With {.id = phoneTypeId, .universalFieldName = "HomePhone"}}})))
         Assert.Equal("HomePhone", CStr(Lo("GetPhoneTypes")("phoneTypes").Single(Function(t) CInt(t("id")) = phoneTypeId)("universalFieldName")))
+        Dim emailTypeId = CInt(Lo("GetEmailTypes")("emailTypes").Single(Function(t) CStr(t("name")) = "Email")("id"))
+        Assert.Equal(1, Code(Lo("SetEmailTypeMappings", New With {.emailTypes = {New With {.id = emailTypeId, .universalFieldName = "PrimaryEmail"}}})))
+        Assert.Equal("PrimaryEmail", CStr(Lo("GetEmailTypes")("emailTypes").Single()("universalFieldName")))
     End Sub
 
     <Fact>
@@ -105,11 +111,16 @@ Public Class LOTests
     Public Sub RE9_Events_Prices_CampaignForEvent()
         Dim campaignId = _host.Scalar("insert into dbo.CAMPAIGN (CAMPAIGN_ID, DESCRIPTION, INACTIVE) values ('C-20', @p0, 0); select SCOPE_IDENTITY()", "Gala campaign")
         Dim eventId = _host.Scalar("insert into dbo.SPECIAL_EVENT (EVENTID, NAME, START_DATE, END_DATE, CAPACITY, INACTIVE, CAMPAIGN_ID) values ('E-19', @p0, @p1, @p1, 100, 0, @p2); select SCOPE_IDENTITY()", "Spring gala", DateTime.Today.AddDays(30), campaignId)
-        _host.Scalar("insert into dbo.SPECIAL_EVENT_EVENTPRICES (SPECIAL_EVENT_ID, PRICE, RECEIPTPRICE, COMMENT) values (@p0, 50, 40, 'Adult')", eventId)
+        For Each price In {New Object() {"Adult", 50D, 40D, 1}, New Object() {"Child", 20D, 15D, 2}}
+            Dim unit = _host.Scalar("insert into dbo.TABLEENTRIES (CODETABLESID, LONGDESCRIPTION, ACTIVE, SEQUENCE) values (5040, @p0, -1, @p1); select SCOPE_IDENTITY()", price(0), price(3))
+            _host.Scalar("insert into dbo.EventPrices (EventID, Unit, GiftAmount, ReceiptAmount, Sequence) values (@p0, @p1, @p2, @p3, @p4)", eventId, unit, price(1), price(2), price(3))
+        Next
         Dim events As JObject = Lo("GetEvents?name=&upcomingEvents=false&limit=10", user:="User3")
         Assert.Equal(1, Code(events))
         Assert.Contains("Spring gala", events("events").Select(Function(e) CStr(e("name"))))
-        Assert.Equal(1, Code(Lo("GetEventPrices?eventId=" & CInt(eventId) & "&includeParticipantCount=true", user:="User3")))
+        Dim prices As JObject = Lo("GetEventPrices?eventId=" & CInt(eventId) & "&includeParticipantCount=true", user:="User3")
+        Assert.Equal(1, Code(prices))
+        Assert.Equal({"Adult 50 1", "Child 20 1"}, prices("prices").Select(Function(p) CStr(p("unit")) & " " & CStr(p("giftAmount")) & " " & CStr(p("participantCount"))).OrderBy(Function(p) p).ToArray())
         Dim campaign As JObject = Lo("GetCampaignForEvent?eventId=" & CInt(eventId), user:="User3")
         Assert.Contains("Gala campaign", CStr(campaign("campaigns").Single()("description")))
     End Sub

@@ -26,6 +26,12 @@ Public Class RPEventsMobileTests
         Return id
     End Function
 
+    ''' <summary>A phone or e-mail of a phone type of the try data (code table 5014) on the record's preferred address.</summary>
+    Private Sub AddPhone(ByVal recordId As Integer, ByVal number As String, ByVal type As String)
+        _host.Scalar("insert into dbo.PHONES (NUM, PHONETYPEID) select @p0, TABLEENTRIESID from dbo.TABLEENTRIES where CODETABLESID = 5014 and LONGDESCRIPTION = @p1", number, type)
+        _host.Scalar("insert into dbo.CONSTIT_ADDRESS_PHONES (CONSTITADDRESSID, PHONESID, SEQUENCE) select CA.ID, (select max(PHONESID) from dbo.PHONES), 1 from dbo.CONSTIT_ADDRESS CA where CA.CONSTIT_ID = @p0 and CA.PREFERRED <> 0", recordId)
+    End Sub
+
     ''' <summary>The database has this product (as its installation leaves it).</summary>
     Private Sub WithProduct(ByVal productId As Integer)
         If CInt(_host.Scalar("select count(*) from dbo.PRODUCTS where PRODUCTID = @p0", productId)) = 0 Then _host.Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (@p0)", productId)
@@ -54,6 +60,18 @@ Public Class RPEventsMobileTests
         Assert.Equal("4 Tide Row", CStr(Assert.Single(addresses("addresses"))("address")))
         Dim info As JToken = _host.Post("EltelixRPService/GetIndividualInformation?individualId=" & id & "&fullDetails=true", _host.Creds())("individualInformation")
         Assert.Equal({"Quentin Zabriskie", "Beaufort", "40"}, {CStr(info("Name")), CStr(info("City")), CStr(info("Age"))})
+
+        ' A list of IDs (one comma-separated in-list), their search information, and the contact information.
+        Dim other As Integer = AddIndividual("Tobias", "Zabrowski", Nothing, "9 Mill St", "Aiken")
+        Dim ids As New Dictionary(Of String, Object)(_host.Creds()) From {{"constituentIds", {id, other}}}
+        Dim many As JObject = _host.Post("EltelixRPService/GetIndividualsInformation", ids)
+        Assert.Equal({"Aiken", "Beaufort"}, many("individualsInformation").Select(Function(i) CStr(i("City"))).OrderBy(Function(c) c).ToArray())
+        Dim search As JObject = _host.Post("EltelixRPService/GetIndividualsSearchInformation", ids)
+        Assert.Equal({"Quentin", "Tobias"}, search("ConstituentSearchInformation").Select(Function(i) CStr(i("CS_FNAME"))).OrderBy(Function(n) n).ToArray())
+        AddPhone(id, "843-555-0101", "Home")
+        AddPhone(id, "quentin@example.org", "Email")
+        Dim contact As JObject = _host.Post("EltelixRPService/GetIndividualContactInfo?constituentId=" & id & "&type=0&limit=10", _host.Creds())
+        Assert.Equal({"Email quentin@example.org", "Home 843-555-0101"}, contact("contactinfo").Select(Function(c) CStr(c("type")) & " " & CStr(c("details"))).OrderBy(Function(c) c).ToArray())
     End Sub
 
     <Fact>
@@ -77,13 +95,22 @@ Public Class RPEventsMobileTests
     Public Sub RE18_EventsList_Details_Settings()
         WithProduct(67)
         Dim id As Integer = CInt(_host.Scalar("insert into dbo.SPECIAL_EVENT (EVENTID, NAME, START_DATE, END_DATE, CAPACITY, INACTIVE, HIDDEN) values ('GALA19', @p0, @p1, @p1, 150, 0, 0); select SCOPE_IDENTITY()", "Harbor Lights Gala", DateTime.Today.AddDays(30)))
+        Dim unit = _host.Scalar("insert into dbo.TABLEENTRIES (CODETABLESID, LONGDESCRIPTION, ACTIVE, SEQUENCE) values (5040, 'Table of ten', -1, 1); select SCOPE_IDENTITY()")
+        _host.Scalar("insert into dbo.EventPrices (EventID, Unit, GiftAmount, ReceiptAmount, Sequence) values (@p0, @p1, 1000, 800, 1)", id, unit)
+        Dim setId = _host.Scalar("insert into dbo.FieldDefaultSets (Name, SetType) values ('Walk-in', 1); select SCOPE_IDENTITY()")
+        Assert.Equal(1, Code(_host.Post("EltelixEventsService/SetEventPriceParticipantCount?eventId=" & id & "&unit=Table%20of%20ten&count=10", EventsCreds())))
+        Assert.Equal(1, Code(_host.Post("EltelixEventsService/SetEventIndividualDefaultSet?eventId=" & id & "&defaultSetId=" & CInt(setId), EventsCreds())))
         Dim events As JObject = _host.Post("EltelixEventsService/GetEvents?name=&upcomingEvents=false&limit=100", EventsCreds())
         Assert.True(Code(events) = 1, events.ToString())
         Assert.Contains(events("events"), Function(e) CInt(e("eventId")) = id AndAlso CStr(e("name")) = "Harbor Lights Gala")
         Dim details As JObject = _host.Post("EltelixEventsService/GetEventDetails?eventId=" & id, EventsCreds())
+        Assert.True(Code(details) = 1, details.ToString())
         Assert.Equal(150, CInt(Assert.Single(details("details"))("capacity")))
+        Dim price As JToken = Assert.Single(details("details")(0)("prices"))
+        Assert.Equal({"Table of ten", "1000", "10"}, {CStr(price("unit")), CStr(price("giftAmount")), CStr(price("participantCount"))})
         Dim settings As JObject = _host.Post("EltelixEventsService/GetEventSettings?eventId=" & id, EventsCreds())
-        Assert.Equal(id, CInt(Assert.Single(settings("settings"))("eventId")))
+        Assert.Equal({CStr(id), "Walk-in"}, {CStr(Assert.Single(settings("settings"))("eventId")), CStr(settings("settings")(0)("individualDefaultSetName"))})
+        _host.Scalar("delete from dbo.FieldDefaultSets where FieldDefaultSetsId = @p0", setId)   ' RE-23 lists the database's sets
     End Sub
 
     <Fact>
@@ -134,6 +161,10 @@ Public Class RPEventsMobileTests
             Assert.Equal({"Prefers jazz", "User1", "Hortensia Blackwood"}, {CStr(note("description")), CStr(note("author")), CStr(note("name"))})
             Assert.Equal(New DateTime(2026, 11, 30), CDate(note("date")).Date)
         Next
+        ' The note is edited by the import ID it was given.
+        Dim importId As String = CStr(Assert.Single(_host.Post("EltelixMobileService/GetConstituentNotes?constituentId=" & id & "&favoritesOnly=false&limit=10", _host.Creds())("notes"))("importId"))
+        Assert.Equal(1, Code(_host.Post("EltelixMobileService/SetConstituentNote?constituentId=" & id & "&noteImportId=" & importId & "&type=0&title=Gala&date=2026-11-30&description=Prefers%20swing", _host.Creds())))
+        Assert.Equal("Prefers swing", CStr(Assert.Single(_host.Post("EltelixRPService/GetConstituentNotes?constituentId=" & id & "&favoritesOnly=false&limit=10", _host.Creds())("notes"))("description")))
     End Sub
 
     <Fact>
@@ -148,9 +179,19 @@ Public Class RPEventsMobileTests
         Assert.Equal(-1, CInt(_host.Scalar("select ATTENDED from dbo.PARTICIPANTS where ID = @p0", participant)))
         Dim hold As Integer = CInt(_host.Post("EltelixEventsService/GetParticipantHold?eventId=" & eventId, EventsCreds())("participantId"))
         Assert.Equal(eventId, CInt(_host.Scalar("select EVENTID from dbo.PARTICIPANTS where ID = @p0", hold)))
+        Assert.Equal(1, Code(_host.Post("EltelixEventsService/RemoveParticipantHold?participantId=" & hold & "&deleteRecord=true", EventsCreds())))
+        Assert.Equal(0, CInt(_host.Scalar("select count(*) from dbo.PARTICIPANTS where ID = @p0", hold)))
+
+        ' Search by name (the participant's search name), details, and a fee of the event's price.
+        Dim found As JObject = _host.Post("EltelixEventsService/GetParticipants?name=Ashg&eventId=" & eventId & "&limit=10", EventsCreds())
+        Assert.Equal({CStr(participant), "Ashgrove"}, {CStr(Assert.Single(found("participants"))("participantId")), CStr(found("participants")(0)("keyName"))})
+        Dim details As JObject = _host.Post("EltelixEventsService/GetParticipantDetails?participantId=" & participant & "&limit=10", EventsCreds())
+        Assert.Equal({CStr(participant), "Florian Ashgrove"}, {CStr(Assert.Single(details("details"))("participantId")), CStr(details("details")(0)("name"))})
+        Dim unit = _host.Scalar("insert into dbo.TABLEENTRIES (CODETABLESID, LONGDESCRIPTION, ACTIVE, SEQUENCE) values (5040, 'Runner', -1, 1); select SCOPE_IDENTITY()")
+        _host.Scalar("insert into dbo.EventPrices (EventID, Unit, GiftAmount, ReceiptAmount, Sequence) values (@p0, @p1, 25, 20, 1)", eventId, unit)
+        Assert.Equal(1, Code(_host.Post("EltelixEventsService/AddParticipantRegistrationFee?participantId=" & participant & "&unit=Runner&numberOfUnits=2&comments=pair", EventsCreds())))
         Dim fees As JObject = _host.Post("EltelixEventsService/GetParticipantRegistrationFees?participantId=" & participant & "&limit=10", EventsCreds())
-        Dim total As JToken = Assert.Single(fees("registrationFees"))
-        Assert.Equal({"Total", "0"}, {CStr(total("unit")), CStr(total("giftAmount"))})
+        Assert.Equal({"Runner 50 " & participant, "Total 50 " & participant}, fees("registrationFees").Select(Function(f) CStr(f("unit")) & " " & CStr(f("giftAmount")) & " " & CStr(f("participantId"))).ToArray())
     End Sub
 
     <Fact>
@@ -163,8 +204,23 @@ Public Class RPEventsMobileTests
         Dim action As JToken = Assert.Single(actions("actions"))
         Assert.Equal({CStr(id), "Sabine Marchbanks"}, {CStr(action("constituentId")), CStr(action("solicitors"))})
         Assert.Equal(New DateTime(2026, 12, 24), CDate(action("date")).Date)
-        ' The first commit's RemoveActionSolicitor answers "not done" (return code 0) and changes nothing.
-        Assert.Equal(0, Code(_host.Post("EltelixMobileService/RemoveActionSolicitor?solicitorId=" & solicitor & "&actionId=" & CInt(action("actionId")), _host.Creds())))
+        Dim actionId As Integer = CInt(action("actionId"))
+        Assert.Equal(1, Code(_host.Post("EltelixMobileService/SetConstituentAction?actionId=" & actionId & "&constituentId=" & id & "&category=1&type=0&solicitor=&complete=true&date=2026-12-24", _host.Creds())))
+        Assert.Equal(-1, CInt(_host.Scalar("select COMPLETED from dbo.ACTIONS where ID = @p0", actionId)))
+        Assert.Equal(1, Code(_host.Post("EltelixMobileService/RemoveActionSolicitor?solicitorId=" & solicitor & "&actionId=" & actionId, _host.Creds())))
+        Assert.Equal(0, CInt(_host.Scalar("select count(*) from dbo.ACTIONSOLICITORS where ACTIONID = @p0", actionId)))
+        Assert.Equal(0, Code(_host.Post("EltelixMobileService/RemoveActionSolicitor?solicitorId=" & solicitor & "&actionId=" & actionId, _host.Creds())))
+
+        ' Nearby actions: the coming week's actions of the user's own constituent record.
+        Dim tomorrow As String = DateTime.Today.AddDays(1).ToString("yyyy-MM-dd")
+        Assert.Equal(1, Code(_host.Post("EltelixMobileService/SetConstituentAction?actionId=0&constituentId=" & id & "&category=1&type=0&solicitor=" & solicitor & "&complete=false&date=" & tomorrow, _host.Creds())))
+        _host.Scalar("update dbo.USERS set CONSTITUENTID = @p0 where NAME = 'User1'", id)
+        Try
+            Dim nearby As JObject = _host.Post("EltelixMobileService/GetNearbyConstituentActions?futureActions=true&limit=10", _host.Creds())
+            Assert.Equal(DateTime.Today.AddDays(1), CDate(Assert.Single(nearby("actions"))("date")).Date)
+        Finally
+            _host.Scalar("update dbo.USERS set CONSTITUENTID = null where NAME = 'User1'")
+        End Try
     End Sub
 
     <Fact>
@@ -179,6 +235,30 @@ Public Class RPEventsMobileTests
         Assert.Equal(1, Code(_host.Post("EltelixMobileService/SetConstituentAsFavorite?constituentId=" & id & "&favorite=true", _host.Creds())))
         Dim favourites As JObject = _host.Post("EltelixMobileService/GetIndividuals?name=&queryId=0&favoritesOnly=true&limit=10", _host.Creds())
         Assert.Contains(favourites("individuals"), Function(i) CInt(i("individualId")) = id AndAlso CBool(i("isFavorite")))
+
+        ' Details, profile, attributes, phones, e-mails, solicitors and relationships of the individual.
+        Dim cousin As Integer = AddIndividual("Barnaby", "Vanderpool", "19700101", "2 Mill St", "Aiken")
+        _host.Scalar("update dbo.RECORDS set BIRTH_DATE = @p0, NICKNAME = 'Otty' where ID = @p1", (DateTime.Today.Year - 30).ToString() & "0101", id)
+        _host.Scalar("insert into dbo.CONSTIT_RELATIONSHIPS (CONSTIT_ID, RELATION_ID, KIND, NAME, POSITION) values (@p0, @p1, 'I', 'Barnaby Vanderpool', 'Cousin')", id, cousin)
+        _host.Scalar("insert into dbo.CONSTIT_SOLICITORS (CONSTIT_ID, SOLICITOR_ID, SOLICITOR_TYPE) values (@p0, @p1, 0)", id, cousin)
+        Dim typeId = _host.Scalar("insert into dbo.ATTRIBUTETYPES (DESCRIPTION, RECORDTYPE, TYPEOFDATA, SEQUENCE) values ('Favourite music', 1, 1, 3); select SCOPE_IDENTITY()")
+        _host.Scalar("insert into dbo.CONSTITUENTATTRIBUTES (PARENTID, ATTRIBUTETYPESID, TEXT, COMMENTS, ATTRIBUTEDATE) values (@p0, @p1, 'Jazz', 'at the gala', '2026-11-30')", id, typeId)
+        AddPhone(id, "803-555-0190", "Home")
+        AddPhone(id, "otty@example.org", "Email")
+        Dim mobile As Func(Of String, JObject) = Function(op) _host.Post("EltelixMobileService/" & op, _host.Creds())
+        Dim details As JToken = Assert.Single(mobile("GetIndividualDetails?individualId=" & id & "&favoritesOnly=false&limit=10")("details"))
+        Assert.Equal({"30", "Otty"}, {CStr(details("age")), CStr(details("nickname"))})
+        Assert.Equal("Ottoline", CStr(Assert.Single(mobile("GetIndividualProfile?individualId=" & id & "&favoritesOnly=false&limit=10")("profiles"))("firstName")))
+        Dim related As JToken = Assert.Single(mobile("GetIndividualRelationshipDetails?individualId=" & id & "&relationshipId=" & cousin & "&favoritesOnly=false&limit=10")("details"))
+        Assert.Equal({CStr(cousin), "Barnaby Vanderpool"}, {CStr(related("individualId")), CStr(related("name"))})
+        Dim attribute As JToken = Assert.Single(mobile("GetConstituentAttributes?constituentId=" & id & "&favoritesOnly=false")("attributes"))
+        Assert.Equal({"Favourite music", "at the gala", "Jazz"}, {CStr(attribute("category")), CStr(attribute("comments")), CStr(attribute("description"))})
+        Dim phone As JToken = Assert.Single(mobile("GetConstituentPhoneNumbers?constituentId=" & id & "&favoritesOnly=false&limit=10")("phoneNumbers"))
+        Assert.Equal("Home 803-555-0190", CStr(phone("type")) & " " & CStr(phone("phone")))
+        Assert.Equal("otty@example.org", CStr(Assert.Single(mobile("GetConstituentEmailAddresses?constituentId=" & id & "&favoritesOnly=false&limit=10")("emails"))("email")))
+        Assert.Equal("Barnaby Vanderpool", CStr(Assert.Single(mobile("GetConstituentSolicitors?constituentId=" & id & "&favoritesOnly=false&limit=10")("solicitors"))("name")))
+        Dim relationships As JObject = mobile("GetConstituentRelationship?constituentId=" & id & "&favoritesOnly=false&limit=10")
+        Assert.Equal({"Individual Cousin " & cousin, "Solicitor  " & cousin}, relationships("relationships").Select(Function(r) CStr(r("category")) & " " & CStr(r("relationship")) & " " & CStr(r("relationshipId"))).OrderBy(Function(r) r).ToArray())
     End Sub
 
     <Fact>
