@@ -117,7 +117,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             sql.Append(select.Count == 0 ? Catalog.IdExpr(baseTable) : Aliased(string.Join(", ", exprs), aliases));
             // Constituent, constituent attribute and participant queries end with the record's ID (QRECID), which 001 reads
             // after its fields (Events' participant ID; the relationship lists count it in FieldCount).
-            if (select.Count > 0 && groupBy.Count == 0 && (header.QueryType == bbQueryTypes.bbQT_Participant || header.QueryType == bbQueryTypes.bbQT_Constituent || header.QueryType == bbQueryTypes.bbQueryConstitAttr))
+            if (stmt.Selects.Items.Count > 0 && groupBy.Count == 0 && (header.QueryType == bbQueryTypes.bbQT_Participant || header.QueryType == bbQueryTypes.bbQT_Constituent || header.QueryType == bbQueryTypes.bbQueryConstitAttr))
                 sql.Append(", ").Append(Catalog.IdExpr(baseTable)).Append(" AS QRECID");
             sql.Append(" FROM DBO.").Append(Catalog.RealTable(baseTable)).Append(" AS ").Append(baseTable).Append(joins);
 

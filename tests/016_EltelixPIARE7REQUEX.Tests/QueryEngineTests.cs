@@ -32,7 +32,8 @@ namespace Eltelix.PIA.RE7.REQUEX.Tests
 
                 var rows = _db.Rows(sql, "Qsm%");
 
-                Assert.Equal(new[] { _db.RecordId("Q-2") + "|Q-2", _db.RecordId("Q-1") + "|Q-1" }, rows);
+                // A constituent query ends with the record's ID (QRECID).
+                Assert.Equal(new[] { _db.RecordId("Q-2") + "|Q-2|" + _db.RecordId("Q-2"), _db.RecordId("Q-1") + "|Q-1|" + _db.RecordId("Q-1") }, rows);
             }
         }
 
@@ -49,7 +50,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Tests
             {
                 q.LoadById(id);
 
-                Assert.Equal(new[] { "Q-4|Qsmith Works", "Q-3|Cid Qjones", "Q-2|Bob Qsmythe", "Q-1|Ann Qsmith" }, _db.Rows(q.GetSql()));
+                Assert.Equal(new[] { "Q-4|Qsmith Works|" + _db.RecordId("Q-4"), "Q-3|Cid Qjones|" + _db.RecordId("Q-3"), "Q-2|Bob Qsmythe|" + _db.RecordId("Q-2"), "Q-1|Ann Qsmith|" + _db.RecordId("Q-1") }, _db.Rows(q.GetSql()));
             }
         }
 
@@ -86,7 +87,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Tests
                 q.LoadById(snapshot);
                 q.SqlStmt.SelectFields.add(425);
                 q.SqlStmt.SortFields.add(425);
-                Assert.Equal(new[] { "Q-1", "Q-2" }, _db.Rows(q.GetSql()));
+                Assert.Equal(new[] { "Q-1|" + _db.RecordId("Q-1"), "Q-2|" + _db.RecordId("Q-2") }, _db.Rows(q.GetSql()));
             }
         }
 
