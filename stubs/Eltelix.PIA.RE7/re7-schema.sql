@@ -16,11 +16,11 @@ create table dbo.TXTBLOCK (ID int identity(1,1) primary key, TXTSTREAMID int not
 GO
 create table dbo.TABLEENTRIES (TABLEENTRIESID int identity(1,1) primary key, CODETABLESID int not null, LONGDESCRIPTION varchar(100), SHORTDESCRIPTION varchar(20), ACTIVE smallint default -1, SEQUENCE int, PARENTID int, DATATYPE varchar(20), FORMAT int, PHONETYPE int, GLOBALCHANGE smallint, CATEGORY int, USERDEFINED smallint, ADDEDBYID int, LASTCHANGEDBYID int, SYSTEMENTRY smallint default 0)
 GO
-create table dbo.RECORDS (ID int identity(1,1) primary key, CONSTITUENT_ID varchar(20), IMPORT_ID varchar(20), KEY_INDICATOR char(1), IS_CONSTITUENT smallint default -1, ORG_NAME varchar(100), FIRST_NAME varchar(50), MIDDLE_NAME varchar(50), LAST_NAME varchar(100), MAIDEN_NAME varchar(100), NICKNAME varchar(50), TITLE_1 int, TITLE_2 int, SUFFIX_1 int, SUFFIX_2 int, MARITAL_STATUS int, ETHNICITY int, RELIGION int, PRIMARY_SALUTATION_ID int, PRIMARY_SALUTATION varchar(255), PRIMARY_SALUTATION_EDITABLE smallint, PRIMARY_ADDRESSEE_ID int, PRIMARY_ADDRESSEE varchar(255), PRIMARY_ADDRESSEE_EDITABLE smallint, INACTIVE smallint default 0, BIRTH_DATE varchar(8), BIRTH_DATE_SEARCH int, BIRTH_DATE_ENCRYPTED varchar(50), SSNO varchar(20), SEX int, DECEASED smallint default 0, DECEASED_DATE varchar(8), NO_EMAIL smallint default 0, SOLICITOR_FLAG smallint default 0, SPOUSE_ID int, CONSTITUENT_CODE int, DATE_ADDED datetime, DATE_LAST_CHANGED datetime, INTEGRATION_ID varchar(50))
+create table dbo.RECORDS (ID int identity(1,1) primary key, CONSTITUENT_ID varchar(20), IMPORT_ID varchar(20), KEY_INDICATOR char(1), IS_CONSTITUENT smallint default -1, ORG_NAME varchar(100), FIRST_NAME varchar(50), MIDDLE_NAME varchar(50), LAST_NAME varchar(100), MAIDEN_NAME varchar(100), NICKNAME varchar(50), TITLE_1 int, TITLE_2 int, SUFFIX_1 int, SUFFIX_2 int, MARITAL_STATUS int, ETHNICITY int, RELIGION int, PRIMARY_SALUTATION_ID int, PRIMARY_SALUTATION varchar(255), PRIMARY_SALUTATION_EDITABLE smallint, PRIMARY_ADDRESSEE_ID int, PRIMARY_ADDRESSEE varchar(255), PRIMARY_ADDRESSEE_EDITABLE smallint, INACTIVE smallint default 0, BIRTH_DATE varchar(8), BIRTH_DATE_SEARCH int, BIRTH_DATE_ENCRYPTED varchar(50), SSNO varchar(20), SEX int, DECEASED smallint default 0, DECEASED_DATE varchar(8), NO_EMAIL smallint default 0, SOLICITOR_FLAG smallint default 0, SPOUSE_ID int, CONSTITUENT_CODE int, DATE_ADDED datetime, DATE_LAST_CHANGED datetime, INTEGRATION_ID varchar(50), RMID int, PROSPECTCONTROL datetime)
 GO
 create table dbo.ADDRESS (ID int identity(1,1) primary key, ADDRESS_BLOCK varchar(255), CITY varchar(60), STATE varchar(10), POST_CODE varchar(20), COUNTY int, COUNTRY int, SUBURB varchar(60), NZCITY varchar(60), DATE_ADDED datetime, DATE_LAST_CHANGED datetime)
 GO
-create table dbo.CONSTIT_ADDRESS (ID int identity(1,1) primary key, CONSTIT_ID int not null, ADDRESS_ID int not null, IMPORT_ID varchar(20), TYPE int, PREFERRED smallint default 0, INDICATOR int, DATE_FROM datetime, DATE_TO datetime, SEASONAL smallint default 0, SEND_MAIL smallint default -1, SEQUENCE int, DATE_ADDED datetime, DATE_LAST_CHANGED datetime)
+create table dbo.CONSTIT_ADDRESS (ID int identity(1,1) primary key, CONSTIT_ID int not null, ADDRESS_ID int not null, IMPORT_ID varchar(20), TYPE int, PREFERRED smallint default 0, INDICATOR int, DATE_FROM datetime, DATE_TO datetime, SEASONAL smallint default 0, SEND_MAIL smallint default -1, SEQUENCE int, DATE_ADDED datetime, DATE_LAST_CHANGED datetime, DNMAIL_SALES smallint default 0, FORMERADDR smallint default 0)
 GO
 create table dbo.PHONES (PHONESID int identity(1,1) primary key, NUM varchar(100), PHONETYPEID int, DO_NOT_CALL smallint default 0, INACTIVE smallint default 0, DATE_LAST_CHANGED datetime)
 GO
@@ -66,11 +66,11 @@ create table dbo.ACTIONSOLICITORS (ID int identity(1,1) primary key, ACTIONID in
 GO
 create table dbo.GIFT (ID int identity(1,1) primary key, CONSTIT_ID int not null, AMOUNT money, DTE datetime, POST_DATE datetime, REF varchar(255), TYPE int, PAYMENTMETHOD int, APPEALID int, CAMPAIGNID int, FUNDID int, PACKAGEID int, BACKOFFICEID int, PLEDGEID int, ANONYMOUS smallint default 0, BALANCE money, ACKNOWLEDGE int, ACKNOWLEDGEDATE datetime, DATECHANGED datetime)
 GO
-create table dbo.ACTIONS (ID int identity(1,1) primary key, RECORDS_ID int not null, DTE datetime, CATEGORY int, TYPE int, DESCRIPTION varchar(255), COMPLETED smallint default 0, COMPLETED_DATE datetime, FUNDRAISING smallint default 0, FAVORITE smallint default 0, DATE_ADDED datetime, DATE_LAST_CHANGED datetime)
+create table dbo.ACTIONS (ID int identity(1,1) primary key, RECORDS_ID int not null, DTE datetime, CATEGORY int, TYPE int, DESCRIPTION varchar(255), COMPLETED smallint default 0, COMPLETED_DATE datetime, FUNDRAISING smallint default 0, DEPARTMENT varchar(50), FAVORITE smallint default 0, DATE_ADDED datetime, DATE_LAST_CHANGED datetime)
 GO
-create table dbo.PARTICIPANTS (ID int identity(1,1) primary key, RECORDSID int, EVENTID int, REGISTRATION int, ISPARTICIPANT smallint default -1, ATTENDED smallint default 0, NOTES varchar(255), DISCOUNTAMT money, GUESTOF int, PARTYQUANTITY int, CREATIONDATE datetime, INVITATION int, ISGUEST smallint default 0, KEYNAME varchar(100), NAME varchar(100), USERIDFROMBVO varchar(50))
+create table dbo.PARTICIPANTS (ID int identity(1,1) primary key, RECORDSID int, EVENTID int, REGISTRATION int, ISPARTICIPANT smallint default -1, ATTENDED smallint default 0, NOTES varchar(255), DISCOUNTAMT money, GUESTOF int, PARTYQUANTITY int, CREATIONDATE datetime, INVITATION int, ISGUEST smallint default 0, KEYNAME varchar(100), NAME varchar(100), USERIDFROMBVO int)
 GO
-create table dbo.FIELDDEFAULTS (ID int identity(1,1) primary key, FIELDDEFAULTSETSID int not null, FIELDID int not null, VALUE varchar(255))
+create table dbo.FIELDDEFAULTS (ID int identity(1,1) primary key, FIELDDEFAULTSETSID int not null, METAOBJECTID int, FIELDNUMBER int not null, DEFAULTVALUE varchar(255))
 GO
 create table dbo.BATCHFIELDS (ID int identity(1,1) primary key, BATCHID int, METAOBJECTID int, FIELDNUMBER int, DEFAULTDATA varchar(255), HIDDEN smallint default 0, SEQUENCE int)
 GO
@@ -102,15 +102,13 @@ create table dbo.QUERY_FILTERFIELDS (ID int identity(1,1) primary key, QUERIESID
 GO
 create table dbo.QUERY_SORTFIELDS (ID int identity(1,1) primary key, QUERIESID int not null, SEQUENCE int, FIELDID int not null, DIRECTION int default 1)
 GO
-create table dbo.SPECIAL_EVENT (ID int identity(1,1) primary key, EVENTID varchar(20), NAME varchar(100), START_DATE datetime, END_DATE datetime, START_TIME varchar(10), END_TIME varchar(10), CAPACITY int, INACTIVE smallint default 0, HIDDEN smallint default 0, USER1 varchar(255), EST_ATTENDANCE int, EST_REGISTRANTS int, CAMPAIGN_ID int)
+create table dbo.SPECIAL_EVENT (ID int identity(1,1) primary key, EVENTID varchar(20), NAME varchar(100), START_DATE datetime, END_DATE datetime, START_TIME varchar(10), END_TIME varchar(10), CAPACITY int, INACTIVE smallint default 0, HIDDEN smallint default 0, USER1 varchar(255), EST_ATTENDANCE int, EST_REGISTRANTS int, CAMPAIGN_ID int, GiftDefaultsID int)
 GO
 create table dbo.CAMPAIGN (ID int identity(1,1) primary key, CAMPAIGN_ID varchar(20), DESCRIPTION varchar(100), INACTIVE smallint default 0, LIMITAPPEALS smallint default 0, LIMITFUNDS smallint default 0)
 GO
-create table dbo.SPECIAL_EVENT_EVENTPRICES (ID int identity(1,1) primary key, SPECIAL_EVENT_ID int not null, TABLEENTRIESID int, PRICE money, RECEIPTPRICE money, COMMENT varchar(255))
-GO
 create table dbo.CONSTIT_SOLICITORS (ID int identity(1,1) primary key, CONSTIT_ID int not null, SOLICITOR_ID int not null, SOLICITOR_TYPE int, DATE_FROM datetime, DATE_TO datetime, DATE_LAST_CHANGED datetime)
 GO
-create table dbo.EVENTPRICES (ID int identity(1,1) primary key, EVENTID int not null, UNIT int, GIFTAMOUNT money, RECEIPTAMOUNT money, SEQUENCE int)
+create table dbo.EVENTPRICES (ID int identity(1,1) primary key, EVENTID int not null, UNIT int, GIFTAMOUNT money, RECEIPTAMOUNT money, SEQUENCE int, COMMENT varchar(255))
 GO
 create table dbo.CONSTITUENT (ID int identity(1,1) primary key, RECORDS_ID int, KEY_INDICATOR varchar(1), KEY_NAME varchar(100), FIRST_NAME varchar(50), MIDDLE_NAME varchar(50), ALIAS_NAME varchar(100), ALIAS_TYPE int, SEQUENCE int, SPOUSENAME varchar(100), SPOUSE_ID int)
 GO
@@ -151,3 +149,22 @@ GO
 create table dbo.BatchParticipantGifts (ID int identity(1,1) primary key, BatchGiftID int, ParticipantsID int, AppliedAmount money, [Type] int)
 GO
 create view dbo.QBUSINESS as select R.*, (select top 1 CA.ID from dbo.CONSTIT_ADDRESS CA where CA.CONSTIT_ID = R.RELATION_ID and CA.PREFERRED <> 0) as CONSTIT_ADDRESS_ID from dbo.CONSTIT_RELATIONSHIPS R where R.KIND = 'O' and R.IS_PRIMARY <> 0
+
+GO
+create view dbo.QSPOUSE as select * from dbo.RECORDS
+GO
+create view dbo.SEARCHNAME as select ID as RECORDS_ID, KEY_INDICATOR, case when KEY_INDICATOR = 'O' then isnull(ORG_NAME, LAST_NAME) else LAST_NAME end as KEY_NAME, FIRST_NAME, MIDDLE_NAME from dbo.RECORDS
+GO
+create view dbo.QUERY_ORG_RELATIONSHIPS as select R.*, (select top 1 CA.ID from dbo.CONSTIT_ADDRESS CA where CA.CONSTIT_ID = R.RELATION_ID and CA.PREFERRED <> 0) as CONSTIT_ADDRESS_ID from dbo.CONSTIT_RELATIONSHIPS R where R.KIND = 'O'
+GO
+create function dbo.BuildFullName3(@last varchar(100), @first varchar(50), @middle varchar(50), @org varchar(100), @key char(1)) returns varchar(255) as begin if @key = 'O' return isnull(@org, @last) return ltrim(isnull(@first, '') + ' ' + isnull(@last, '')) end
+GO
+create view dbo.QCONSTITPHONES2 as select P.*, CA.CONSTIT_ID, TE.LONGDESCRIPTION as PHONETYPE_DESCRIPTION, TE.PHONETYPE from dbo.PHONES P inner join dbo.CONSTIT_ADDRESS_PHONES CAP on CAP.PHONESID = P.PHONESID inner join dbo.CONSTIT_ADDRESS CA on CA.ID = CAP.CONSTITADDRESSID left join dbo.TABLEENTRIES TE on TE.TABLEENTRIESID = P.PHONETYPEID
+GO
+create view dbo.QRELATIONPHONES2 as select P.*, B.CONSTIT_ID, TE.LONGDESCRIPTION as PHONETYPE_DESCRIPTION, TE.PHONETYPE from dbo.QBUSINESS B inner join dbo.CONSTIT_ADDRESS_PHONES CAP on CAP.CONSTITADDRESSID = B.CONSTIT_ADDRESS_ID inner join dbo.PHONES P on P.PHONESID = CAP.PHONESID left join dbo.TABLEENTRIES TE on TE.TABLEENTRIESID = P.PHONETYPEID
+GO
+create table dbo.PARTICIPANTATTRIBUTES (ID int identity(1,1) primary key, PARENTID int not null, ATTRIBUTETYPESID int not null, TEXT varchar(255), NUM float, DATETIME datetime, TABLEENTRIESID int, BOOLEAN smallint, CURRENCY money, CONSTITID int, ATTRIBUTEDATE datetime, COMMENTS varchar(255), SEQUENCE int)
+GO
+create view dbo.CONSTIT_PREFERRED_PHONES as select PHONESID, CONSTIT_ID from dbo.QCONSTITPHONES2 where isnull(PHONETYPE, 0) <> 3
+GO
+create view dbo.CONSTIT_PREFERRED_EMAILS as select PHONESID, CONSTIT_ID from dbo.QCONSTITPHONES2 where PHONETYPE = 3

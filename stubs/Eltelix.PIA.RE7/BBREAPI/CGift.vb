@@ -303,6 +303,8 @@ Namespace BBREAPI
             Dim t As IBBTransactor = Host.SessionOf(_sc).Transactor
             t.BeginTrans()
             Try
+                ' The host records the user who adds a participant (only that user may remove it).
+                If ID = 0 AndAlso Column("USERIDFROMBVO") Is Nothing Then SetColumn("USERIDFROMBVO", Host.SessionOf(_sc).CurrentUserID)
                 MyBase.Save()
                 If _fees IsNot Nothing Then _fees.Save(ID)
                 t.Commit()
@@ -423,7 +425,7 @@ Namespace BBREAPI
             "DTE=EACTIONFields_DATE,eaActionDate,eaActionsActionDate;CATEGORY=EACTIONFields_ACTION_CATEGORY,eaActionCategoryCode,eaActionsActionCategoryDescription;" &
             "TYPE=EACTIONFields_ACTION,eaActionTypeCode,eaActionsActionTypeDescription;DESCRIPTION=eaActionsActionDescription;" &
             "COMPLETED=EACTIONFields_ACTION_COMPLETED,eaActionCompleted,eaActionsCompleted;COMPLETED_DATE=EACTIONFields_COMPLETED_DATE,eaActionCompletedOnDate;" &
-            "FUNDRAISING=eaActionFundraisingDepartment,eaActionsDeptFundraisingFlag;FAVORITE=eaActionsFavorite;#SOLICITORNAMES=eaActionsSolicitorNames")
+            "FUNDRAISING=eaActionsDeptFundraisingFlag;DEPARTMENT=eaActionFundraisingDepartment;FAVORITE=eaActionsFavorite;#SOLICITORNAMES=eaActionsSolicitorNames")
 
         Private _solicitors As CActionSolicitors
 

@@ -73,7 +73,8 @@ Namespace ConstitData
             "#ISINDIVIDUAL=erIndividual,recIS_INDIVIDUAL;" &
             "#FULLNAME=Name,bbRECORDsFullName;" &
             "#SORTNAME=EServ_Strsort_59;" &
-            "#FULLADDRESS=bbRECORDsFullAddress")
+            "#FULLADDRESS=bbRECORDsFullAddress;" &
+            "RMID=RMID;PROSPECTCONTROL=ProspectControl")
 
         Private _addresses As CConstitAddresses
         Private _attributes As CAttributes
@@ -342,6 +343,8 @@ Namespace ConstitData
             "#A:STATE=ADDRESS_STATE,POSTSTATE,CONSTIT_ADDRESS_fld_STATE,ECONSTIT_ADDRESSFields_STATE,addrSTATE,kFieldState;" &
             "#A:POST_CODE=ADDRESS_ZIP,POSTZIP,CONSTIT_ADDRESS_fld_ZIP,ECONSTIT_ADDRESSFields_POST_CODE,addrZIPCODE,kFieldPostcode;" &
             "#A:COUNTRY@5001=BILLINGCOUNTRY,CONSTIT_ADDRESS_fld_COUNTRY,ECONSTIT_ADDRESSFields_COUNTRY,addrCOUNTRY,kFieldCountry;" &
+            "#A:COUNTY@5003=CONSTIT_ADDRESS_fld_COUNTY,ECONSTIT_ADDRESSFields_COUNTY;#A:STATE=CONSTIT_ADDRESS_fld_STATPROVDSCR;" &
+            "SEND_MAIL=CONSTIT_ADDRESS_fld_USE_IMAIL;DNMAIL_SALES=CONSTIT_ADDRESS_fld_DNMAIL_SALES;FORMERADDR=CONSTIT_ADDRESS_fld_FORMERADDR;" &
             "ADDRESS_ID=CONSTIT_ADDRESS_fld_LINK_GROUP")
 
         Private _address As CAddressRow
