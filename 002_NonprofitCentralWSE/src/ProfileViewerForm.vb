@@ -73,6 +73,20 @@ Friend Partial Class ProfileViewerForm
     End Sub
 
     ''' <summary>
+    ''' The service is called on a background thread, so the busy message stays up; the viewer
+    ''' reports back through HtmlRetrieved or ExceptionOccurred.
+    ''' </summary>
+    Private Sub RetrieveProfile()
+        _profileViewer = New ProfileViewer(_sessionContext, _dataobject)
+        _profileViewer.EnableEvents = True
+        Dim worker As New Threading.Thread(AddressOf _profileViewer.RetrieveProfileBackground)
+        worker.IsBackground = True
+        ' The viewer may open the options dialog on this thread.
+        worker.SetApartmentState(Threading.ApartmentState.STA)
+        worker.Start()
+    End Sub
+
+    ''' <summary>
     ''' Every Refresh also pumps messages, so the browser repaints between the blocking steps in
     ''' Shown. Errors are swallowed.
     ''' </summary>
