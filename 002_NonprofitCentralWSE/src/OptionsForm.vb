@@ -100,7 +100,7 @@ Partial Friend Class OptionsForm : Inherits Form : Implements System.Net.ICreden
         End While
         rstEIN.closeDS()
         ' The COM record set is released after it is closed.
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(rstEIN)
+        If System.Runtime.InteropServices.Marshal.IsComObject(rstEIN) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rstEIN)
         ' With no rows, setting index 0 on the empty list throws ArgumentOutOfRangeException.
         attributeCombo.SelectedIndex = idx
     End Sub

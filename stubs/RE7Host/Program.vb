@@ -57,6 +57,9 @@ Imports WSECore
                 main.Show()
                 Dim hwnd As Integer = main.Handle.ToInt32()
 
+                ' The plug-in's own libraries are found in its folder (its resource reader among them).
+                Dim pluginFolder As String = Path.GetDirectoryName(Path.GetFullPath(pluginPath))
+                AddHandler AppDomain.CurrentDomain.AssemblyResolve, Function(sender, e) PluginLibrary(pluginFolder, e.Name)
                 Dim asm As Assembly = Assembly.LoadFrom(Path.GetFullPath(pluginPath))
                 Dim ext As IBBWebServiceExtension = CreatePlugin(asm.GetType(className, True), sc)
                 Console.WriteLine("plug-in: {0} {1} ({2}), type {3}, menus {4}, configuration {5}, usage {6}",
@@ -94,6 +97,12 @@ Imports WSECore
             Dim withSession As ConstructorInfo = t.GetConstructors().FirstOrDefault(Function(c) c.GetParameters().Length = 1 AndAlso c.GetParameters()(0).ParameterType.IsInstanceOfType(sc))
             If withSession IsNot Nothing Then Return DirectCast(withSession.Invoke({sc}), IBBWebServiceExtension)
             Return DirectCast(Activator.CreateInstance(t), IBBWebServiceExtension)
+        End Function
+
+        ''' <summary>An assembly of the plug-in's folder by its simple name; Nothing when it has none.</summary>
+        Private Function PluginLibrary(ByVal folder As String, ByVal name As String) As Assembly
+            Dim file As String = Path.Combine(folder, New AssemblyName(name).Name & ".dll")
+            Return If(IO.File.Exists(file), Assembly.LoadFrom(file), Nothing)
         End Function
 
         ''' <summary>For a plug-in with an HtmlFileName, the host's page document of that file;

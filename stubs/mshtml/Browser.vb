@@ -1,7 +1,8 @@
 ' Stands in for the SHDocVw browser interface and the AxSHDocVw.AxWebBrowser control (the Internet
 ' Explorer control on a form): it navigates to about:blank, a file or an http(s) page, holds the
 ' loaded document (an mshtml.HTMLDocumentClass) and raises BeforeNavigate2 and DocumentComplete,
-' once for each frame and then for the page, during Navigate2. It draws nothing.
+' once for each frame and then for the page, during Navigate2. It draws only the page's text, a line
+' for each block.
 Option Strict On
 Imports System.ComponentModel
 Imports System.Windows.Forms
@@ -93,6 +94,47 @@ Namespace AxSHDocVw
             _document = doc
             doc.LoadFrames()
             RaiseEvent DocumentComplete(Me, New DWebBrowserEvents2_DocumentCompleteEvent(Me, address))
+            Invalidate()
+        End Sub
+
+        ''' <summary>Draws the page's text as it is now: a line for each block, table cells side by
+        ''' side, headings in bold. No styles, images or script.</summary>
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            If _document Is Nothing OrElse _document.body Is Nothing Then Return
+            Dim page As New HtmlAgilityPack.HtmlDocument()
+            page.LoadHtml(_document.body.innerHTML)
+            Dim lines As New List(Of KeyValuePair(Of String, Boolean)), line As New System.Text.StringBuilder(), bold As Boolean = False
+            Dim flush = Sub()
+                            Dim text = Net.WebUtility.HtmlDecode(line.ToString()).Trim()
+                            If text <> "" Then lines.Add(New KeyValuePair(Of String, Boolean)(text, bold))
+                            line.Clear()
+                            bold = False
+                        End Sub
+            Dim walk As Action(Of HtmlAgilityPack.HtmlNode) = Nothing
+            walk = Sub(node)
+                       For Each child In node.ChildNodes
+                           If child.NodeType = HtmlAgilityPack.HtmlNodeType.Text Then
+                               line.Append(System.Text.RegularExpressions.Regex.Replace(child.InnerText, "\s+", " "))
+                               Continue For
+                           End If
+                           Dim block = {"div", "p", "tr", "table", "br", "li", "ul", "h1", "h2", "h3", "h4", "h5", "h6"}.Contains(child.Name)
+                           If block Then flush()
+                           If child.Name.Length = 2 AndAlso child.Name(0) = "h"c AndAlso Char.IsDigit(child.Name(1)) Then bold = True
+                           walk(child)
+                           If child.Name = "td" OrElse child.Name = "th" Then line.Append("    ")
+                           If block Then flush()
+                       Next
+                   End Sub
+            walk(page.DocumentNode)
+            flush()
+            Dim y As Single = 8
+            For Each l In lines
+                Using f As New Drawing.Font(Font.FontFamily, Font.Size * If(l.Value, 1.5F, 1.0F), If(l.Value, Drawing.FontStyle.Bold, Drawing.FontStyle.Regular))
+                    e.Graphics.DrawString(l.Key, f, Drawing.Brushes.Black, 8, y)
+                    y += f.GetHeight(e.Graphics) + 4
+                End Using
+            Next
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
