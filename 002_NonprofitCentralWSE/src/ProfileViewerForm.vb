@@ -31,6 +31,8 @@ Friend Partial Class ProfileViewerForm
         _sessionContext = sessionContext
         _dataobject = dataobject
         Me.Text = My.Resources.Content.WebServiceName
+        ' PreFilterMessage sees the browser's messages only while the form has it registered.
+        Application.AddMessageFilter(Me)
     End Sub
 
 #Region "Private Methods"
@@ -172,6 +174,7 @@ Friend Partial Class ProfileViewerForm
     ''' The viewer owns a property bag, so it is disposed with the form.
     ''' </summary>
     Private Sub ProfileViewerForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        Application.RemoveMessageFilter(Me)
         If _profileViewer IsNot Nothing Then
             _profileViewer.Dispose()
         End If
