@@ -31,6 +31,8 @@ Friend Partial Class ProfileViewerForm
         _sessionContext = sessionContext
         _dataobject = dataobject
         Me.Text = My.Resources.Content.WebServiceName
+        ' PreFilterMessage sees the browser's messages only while the form has it registered.
+        Application.AddMessageFilter(Me)
     End Sub
 
 #Region "Private Methods"
@@ -70,6 +72,20 @@ Friend Partial Class ProfileViewerForm
         sb.Append("</div>")
 
         Me._document.body.innerHTML = sb.ToString()
+    End Sub
+
+    ''' <summary>
+    ''' The service is called on a background thread, so the busy message stays up; the viewer
+    ''' reports back through HtmlRetrieved or ExceptionOccurred.
+    ''' </summary>
+    Private Sub RetrieveProfile()
+        _profileViewer = New ProfileViewer(_sessionContext, _dataobject)
+        _profileViewer.EnableEvents = True
+        Dim worker As New Threading.Thread(AddressOf _profileViewer.RetrieveProfileBackground)
+        worker.IsBackground = True
+        ' The viewer may open the options dialog on this thread.
+        worker.SetApartmentState(Threading.ApartmentState.STA)
+        worker.Start()
     End Sub
 
     ''' <summary>
@@ -158,6 +174,7 @@ Friend Partial Class ProfileViewerForm
     ''' The viewer owns a property bag, so it is disposed with the form.
     ''' </summary>
     Private Sub ProfileViewerForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        Application.RemoveMessageFilter(Me)
         If _profileViewer IsNot Nothing Then
             _profileViewer.Dispose()
         End If
