@@ -57,6 +57,13 @@ Imports WSECore
                 main.Show()
                 Dim hwnd As Integer = main.Handle.ToInt32()
 
+                ' Libraries named by name at run time (a resource reader type) are found in the plug-in's folder too.
+                Dim pluginDir As String = Path.GetDirectoryName(Path.GetFullPath(pluginPath))
+                AddHandler AppDomain.CurrentDomain.AssemblyResolve,
+                    Function(s, e)
+                        Dim f As String = Path.Combine(pluginDir, New AssemblyName(e.Name).Name & ".dll")
+                        Return If(File.Exists(f), Assembly.LoadFrom(f), Nothing)
+                    End Function
                 Dim asm As Assembly = Assembly.LoadFrom(Path.GetFullPath(pluginPath))
                 Dim ext As IBBWebServiceExtension = CreatePlugin(asm.GetType(className, True), sc)
                 Console.WriteLine("plug-in: {0} {1} ({2}), type {3}, menus {4}, configuration {5}, usage {6}",

@@ -55,4 +55,6 @@ echo "WORKGROUP:$(id -un):standin" > "$ENV_DATA/ntlm_users"
 
 # RE7 host tables in the RE7 database and, when it is empty, the try data
 NTLM_USER_FILE="$ENV_DATA/ntlm_users" MONO_IOMAP=all mono "$ROOT/stubs/RE7Host/bin/Debug/net48/RE7Host.exe" --setup "$DB_NUMBER"
+# The mobile plug-in (011) finds the provisioning service under its own value name
+mono "$SQL_EXE" --registry-value 'SOFTWARE\Eltelix\Raisers Edge\7.0' MobileProvisioningUrl "http://127.0.0.1:$REMOTE_PORT/WSProvisioning/Service.svc"
 echo "For integrated logins run programs with: export NTLM_USER_FILE=$ENV_DATA/ntlm_users"

@@ -110,6 +110,10 @@ Namespace PIA.RE7.RELibB
         GENINFO_fld_BBPS_CCU_ENDPOINT
         EGENINFO_COUNTRY = GENINFO_fld_COUNTRY
         FGI_DEFAULT_COUNTRY_NAME = 91
+        giTblGenInfo_strOrganization = GENINFO_fld_ORGANIZATION_NAME
+        giTblGenInfo_lMaxUsers = GENINFO_fld_NumUsersAllowed
+        giTblGenInfo_SerialNumber = GENINFO_fld_SERIAL_NUMBER
+        gInternalISDID = GENINFO_fld_SERIAL_NUMBER
     End Enum
 End Namespace
 #End Region
