@@ -13,15 +13,15 @@ Public Class FeatureForm
     Private ReadOnly _feature As Features.Feature
     Private ReadOnly lblDescription As New Label
     Private ReadOnly lblStatusCaption As New Label With {.Text = "Status:"}
-    Friend ReadOnly lblStatus As New Label
+    Friend ReadOnly lblStatus As New Label With {.Name = "lblStatus"}
     Private ReadOnly lblKeyCaption As New Label With {.Text = "Key:"}
-    Friend ReadOnly lblKey As New Label
-    Friend WithEvents lnkInstall As New LinkLabel With {.Text = "Install"}
-    Friend WithEvents lnkUninstall As New LinkLabel With {.Text = "Uninstall"}
-    Friend WithEvents lnkActivate As New LinkLabel With {.Text = "Activate"}
-    Friend WithEvents lnkCopyKey As New LinkLabel With {.Text = "Copy key"}
-    Friend WithEvents lnkEmailKey As New LinkLabel With {.Text = "Email key"}
-    Private WithEvents btnOK As New Button With {.Text = "OK", .DialogResult = DialogResult.OK}
+    Friend ReadOnly lblKey As New Label With {.Name = "lblKey"}
+    Friend WithEvents lnkInstall As New LinkLabel With {.Name = "lnkInstall", .Text = "Install"}
+    Friend WithEvents lnkUninstall As New LinkLabel With {.Name = "lnkUninstall", .Text = "Uninstall"}
+    Friend WithEvents lnkActivate As New LinkLabel With {.Name = "lnkActivate", .Text = "Activate"}
+    Friend WithEvents lnkCopyKey As New LinkLabel With {.Name = "lnkCopyKey", .Text = "Copy key"}
+    Friend WithEvents lnkEmailKey As New LinkLabel With {.Name = "lnkEmailKey", .Text = "Email key"}
+    Private WithEvents btnOK As New Button With {.Name = "btnOK", .Text = "OK", .DialogResult = DialogResult.OK}
 
     Public Sub New(ByVal service As Application)
         _service = service

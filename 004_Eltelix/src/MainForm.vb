@@ -43,6 +43,7 @@ Public Class MainForm
         pnlFeatures.FlowDirection = FlowDirection.TopDown
         pnlFeatures.WrapContents = False
 
+        btnOK.Name = "btnOK"
         btnOK.Text = "OK"
         btnOK.SetBounds(473, 292, 75, 25)
         btnOK.DialogResult = DialogResult.OK

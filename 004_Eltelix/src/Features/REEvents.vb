@@ -63,7 +63,7 @@ Namespace WebServices.WSE.RE.Features
       ' garbage collection. Both must stay after the ProductIs call, since it needs the live
       ' object.
       cmn.CloseDown()
-      Runtime.InteropServices.Marshal.ReleaseComObject(cmn)
+      If Runtime.InteropServices.Marshal.IsComObject(cmn) Then Runtime.InteropServices.Marshal.ReleaseComObject(cmn)
 
       If Not hasEvents Then
         MessageBox.Show("You must have the RE:Events module in order to activate """ & Name & """.", Name, MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -1,0 +1,134 @@
+Imports Eltelix.WebServices.Adapter.RE
+Imports Eltelix.WebServices.WSE.RE
+Imports Eltelix.WebServices.WSE.RE.Setup
+
+''' <summary>
+''' The plug-in started as the RE7 host starts it (ServiceExtension.Invoke with the session), its
+''' dialogs driven as a user drives them.
+''' </summary>
+<Collection("RE7 plug-in")>
+Public Class PluginTests
+    Private ReadOnly _db As PluginFixture
+
+    Public Sub New(ByVal db As PluginFixture)
+        _db = db
+    End Sub
+
+    Private Shared Function Key(ByVal app As Application, ByVal value As String) As KeyValuePair(Of Application, String)
+        Return New KeyValuePair(Of Application, String)(app, value)
+    End Function
+
+    ''' <summary>Starts the plug-in on the database; the dialogs run the steps.</summary>
+    Private Function Invoke(ByVal dialogs As Dialogs) As Boolean
+        Dim result As Boolean
+        Dim sc = _db.Session()
+        Try
+            dialogs.Run(Sub() result = New ServiceExtension().Invoke(0, sc))
+        Finally
+            sc.CloseDown()
+        End Try
+        Return result
+    End Function
+
+    ''' <summary>The feature rows of the main dialog, in order: Mobile, LO, Events, RP.</summary>
+    Private Shared Function Features(ByVal f As Form) As List(Of FeatureControl)
+        Return Dialogs.All(f).OfType(Of FeatureControl)().ToList()
+    End Function
+
+    ''' <summary>Opens the feature dialog of this row of the main dialog.</summary>
+    Private Shared Sub OpenFeature(ByVal f As Form, ByVal row As Integer)
+        Dialogs.ClickLink(Features(f)(row), "lnkName")
+    End Sub
+
+    Private Shared Sub CancelWizard(ByVal d As Dialogs)
+        d.On(Of SetupForm)(Sub(w) Dialogs.Click(w, "Cancel")).Answer("Yes")
+    End Sub
+
+    <Fact>
+    Public Sub W4_1_TheDialogShowsEachFeatureByItsKeyAndOpensTheFeature()
+        _db.SetKeys(Key(Application.REMobile, "KEY-MOBILE-41"), Key(Application.RERP, "KEY-RP-41"))
+        Dim statuses As List(Of String) = Nothing
+        Dim shownKey As String = Nothing, activateShown As Boolean = True
+        Dim d As New Dialogs
+        d.On(Of MainForm)(Sub(f)
+                              statuses = Features(f).Select(Function(c) Dialogs.Find(c, "lblStatus").Text).ToList()
+                              OpenFeature(f, 0)
+                          End Sub)
+        d.On(Of FeatureForm)(Sub(f)
+                                 shownKey = Dialogs.Find(f, "lblKey").Text
+                                 activateShown = Dialogs.Find(f, "lnkActivate").Visible
+                                 Dialogs.Click(f, "OK")
+                             End Sub)
+        d.On(Of MainForm)(Sub(f) Dialogs.Click(f, "OK"))
+
+        Assert.True(Invoke(d))
+        Assert.Equal({"Active", "Inactive", "Inactive", "Active"}, statuses)
+        Assert.Equal("KEY-MOBILE-41", shownKey)
+        Assert.False(activateShown)
+    End Sub
+
+    <Fact>
+    Public Sub W4_1_TheSampleDatabaseIsRefused()
+        _db.Scalar("update dbo.GENERAL_INFORMATION set SERIAL_NUMBER = 'WRE11111'")
+        Try
+            Dim d As New Dialogs
+            d.Answer("OK")
+            Assert.False(Invoke(d))
+            Assert.Equal({"The web services cannot be used with the sample database."}, d.Messages)
+        Finally
+            _db.Scalar("update dbo.GENERAL_INFORMATION set SERIAL_NUMBER = @p0", PluginFixture.CustomerSerial)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub W4_2_ActivationIsRefusedByTheProvisioningServiceAndNoKeyIsKept()
+        _db.SetKeys()
+        Dim d As New Dialogs
+        d.On(Of MainForm)(Sub(f) OpenFeature(f, 1))
+        d.On(Of FeatureForm)(Sub(f) Dialogs.ClickLink(f, "lnkActivate"))
+        d.On(Of SetupForm)(Sub(w)
+                               Dialogs.Find(w, "txtSiteID").Text = "1041"
+                               Dialogs.Find(w, "txtEmail").Text = "admin@example.org"
+                               Dialogs.Click(w, "Finish")
+                           End Sub)
+        d.Answer("OK")
+        CancelWizard(d)
+        d.On(Of FeatureForm)(Sub(f) Dialogs.Click(f, "OK"))
+        d.On(Of MainForm)(Sub(f) Dialogs.Click(f, "OK"))
+
+        Invoke(d)
+        Assert.Contains("The Site ID and email address could not be validated. Check them and try again.", d.Messages)
+        Assert.True(_db.Keys().Values.All(Function(k) String.IsNullOrEmpty(k)))
+    End Sub
+
+    <Fact>
+    Public Sub W4_2_EventsActivateOnlyWithTheREEventsModule()
+        _db.SetKeys()
+        Dim product As Integer = CInt(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.bbPRODUCT_RE_EVENT)
+        _db.Scalar("delete from dbo.PRODUCTS where PRODUCTID = @p0", product)
+        Dim wizardOpened As Boolean
+        Dim d As New Dialogs
+        d.On(Of MainForm)(Sub(f) OpenFeature(f, 2))
+        d.On(Of FeatureForm)(Sub(f) Dialogs.ClickLink(f, "lnkActivate"))
+        d.Answer("OK")
+        d.On(Of FeatureForm)(Sub(f)
+                                 _db.Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (@p0)", product)
+                                 Dialogs.ClickLink(f, "lnkActivate")
+                             End Sub)
+        d.On(Of SetupForm)(Sub(w)
+                               wizardOpened = True
+                               Dialogs.Click(w, "Cancel")
+                           End Sub).Answer("Yes")
+        d.On(Of FeatureForm)(Sub(f) Dialogs.Click(f, "OK"))
+        d.On(Of MainForm)(Sub(f) Dialogs.Click(f, "OK"))
+
+        Try
+            Invoke(d)
+        Finally
+            _db.Scalar("delete from dbo.PRODUCTS where PRODUCTID = @p0", product)
+        End Try
+        Assert.Equal("You must have the RE:Events module in order to activate ""Mobile Event Management"".", d.Messages(0))
+        Assert.True(wizardOpened)
+    End Sub
+
+End Class
