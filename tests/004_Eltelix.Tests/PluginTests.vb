@@ -131,4 +131,77 @@ Public Class PluginTests
         Assert.True(wizardOpened)
     End Sub
 
+    <Fact>
+    Public Sub W4_2_TheKeyGoesIntoTheMailAndMonoHasNoMailHandler()
+        _db.SetKeys(Key(Application.RERP, "KEY-RP-41"))
+        Dim lines As String() = Nothing
+        Dim d As New Dialogs
+        d.On(Of MainForm)(Sub(f) OpenFeature(f, 3))
+        d.On(Of FeatureForm)(Sub(f)
+                                 lines = Eltelix.WebServices.WSE.RE.Features.Feature.Get(Application.RERP).EmailLines
+                                 Dialogs.ClickLink(f, "lnkEmailKey")
+                             End Sub)
+        d.Answer("OK")
+        d.On(Of FeatureForm)(Sub(f) Dialogs.Click(f, "OK"))
+        d.On(Of MainForm)(Sub(f) Dialogs.Click(f, "OK"))
+
+        Invoke(d)
+        Assert.Contains("3. Enter your RE7 database key: KEY-RP-41", lines)
+        ' Mono starts no handler for a mailto: address; the plug-in says so and offers the copy link.
+        Assert.Equal({"Unable to launch email client. Please copy the key using the link provided and manually distribute it to your users."}, d.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub W4_2_AnActivatedFeatureGetsItsQueryCategoryOnce()
+        _db.Scalar("delete from dbo.QUERYCATEGORIES")
+        Dim d As New Dialogs
+        d.On(Of MainForm)(Sub(f)
+                              For Each app In {Application.REMobile, Application.REMobile, Application.RELO, Application.RERP, Application.REEvents}
+                                  Eltelix.WebServices.WSE.RE.Features.Feature.Get(app).OnAfterActivate()
+                              Next
+                              Dialogs.Click(f, "OK")
+                          End Sub)
+
+        Invoke(d)
+        Assert.Equal(1, CInt(_db.Scalar("select count(*) from dbo.QUERYCATEGORIES where NAME = 'Mobile'")))
+        Assert.Equal(1, CInt(_db.Scalar("select count(*) from dbo.QUERYCATEGORIES where NAME = 'Luminate'")))
+        Assert.Equal(2, CInt(_db.Scalar("select count(*) from dbo.QUERYCATEGORIES")))
+    End Sub
+
+    <Fact>
+    Public Sub W4_2_UninstallAndDeactivateClearsEveryKeyBeforeTheWindowsSteps()
+        _db.SetKeys(Key(Application.REMobile, "KEY-MOBILE-41"), Key(Application.RELO, "KEY-LO-41"))
+        ' The state an install leaves: the service registered with its executable.
+        Dim exe As String = IO.Path.Combine(IO.Path.GetTempPath(), "svc-" & Guid.NewGuid().ToString("N"), "Eltelix.WebServices.ServiceHost.exe")
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(exe))
+        IO.File.WriteAllText(exe, "")
+        Const serviceKey As String = "HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\Eltelix Web Services"
+        SyncLock GetType(Microsoft.Win32.Registry)
+            Microsoft.Win32.Registry.SetValue(serviceKey, "ImagePath", exe)
+        End SyncLock
+        Dim d As New Dialogs
+        d.On(Of MainForm)(Sub(f) OpenFeature(f, 0))
+        d.On(Of FeatureForm)(Sub(f) Dialogs.ClickLink(f, "lnkUninstall"))
+        d.On(Of SetupForm)(Sub(w)
+                               DirectCast(Dialogs.Find(w, "chkDeactivate"), CheckBox).Checked = True
+                               Dialogs.Click(w, "Uninstall")
+                           End Sub)
+        d.Answer("OK")
+        CancelWizard(d)
+        d.On(Of FeatureForm)(Sub(f) Dialogs.Click(f, "OK"))
+        d.On(Of MainForm)(Sub(f) Dialogs.Click(f, "OK"))
+
+        Try
+            Invoke(d)
+        Finally
+            SyncLock GetType(Microsoft.Win32.Registry)
+                Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("SYSTEM\CurrentControlSet\Services\Eltelix Web Services", False)
+            End SyncLock
+        End Try
+        Assert.True(_db.Keys().Values.All(Function(k) String.IsNullOrEmpty(k)))
+        ' Mono has no service control manager: the wizard stops at the Windows step and says so.
+        Assert.Contains(d.Messages, Function(m) m.Contains("advapi32"))
+        Assert.True(IO.File.Exists(exe))
+    End Sub
+
 End Class

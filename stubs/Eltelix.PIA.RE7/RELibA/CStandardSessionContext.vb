@@ -151,10 +151,16 @@ Namespace RELibA
             Dim t As Type = SearchProgIdType(progid)
             If t IsNot Nothing Then Return t
             ' The library's assembly may not be loaded yet (016's query engine: Eltelix.PIA.RE7.REQUEX).
+            Dim libName As String = "Eltelix.PIA.RE7." & progid.Split("."c)(0).TrimEnd("0"c, "1"c, "2"c, "3"c, "4"c, "5"c, "6"c, "7"c, "8"c, "9"c)
             Try
-                Assembly.Load("Eltelix.PIA.RE7." & progid.Split("."c)(0).TrimEnd("0"c, "1"c, "2"c, "3"c, "4"c, "5"c, "6"c, "7"c, "8"c, "9"c))
+                Assembly.Load(libName)
             Catch ex As IO.IOException
-                Return Nothing
+                ' The ProgID's spelling (REQuEx7) and the file's (REQUEX) differ in case.
+                Try
+                    Assembly.Load(libName.ToUpperInvariant().Replace("ELTELIX.PIA.RE7.", "Eltelix.PIA.RE7."))
+                Catch ex2 As IO.IOException
+                    Return Nothing
+                End Try
             End Try
             Return SearchProgIdType(progid)
         End Function
