@@ -102,6 +102,39 @@ Public Class PluginTests
     End Sub
 
     <Fact>
+    Public Sub W4_2_InstallCopiesTheServiceAndRollsBackWhereMonoCannotRegisterIt()
+        _db.SetKeys()
+        ' Windows with .NET 4 installed: the install wizard checks for it first.
+        Microsoft.Win32.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\NET Framework Setup\NDP\v4\Full", "Install", 1)
+        Dim baseDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "re-install-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(baseDir)
+        Dim summary As String = Nothing
+        Dim d As New Dialogs
+        d.On(Of MainForm)(Sub(f) OpenFeature(f, 0))
+        d.On(Of FeatureForm)(Sub(f) Dialogs.ClickLink(f, "lnkInstall"))
+        d.On(Of SetupForm)(Sub(w)
+                               Dialogs.Find(w, "txtPath").Text = baseDir
+                               Dialogs.Click(w, "Next")
+                           End Sub)
+        d.On(Of SetupForm)(Sub(w)
+                               summary = Dialogs.Find(w, "lblPathValue").Text
+                               Dialogs.Click(w, "Install")
+                           End Sub)
+        d.Answer("OK")
+        CancelWizard(d)
+        d.On(Of FeatureForm)(Sub(f) Dialogs.Click(f, "OK"))
+        d.On(Of MainForm)(Sub(f) Dialogs.Click(f, "OK"))
+
+        Invoke(d)
+        Assert.Equal(IO.Path.Combine(baseDir, "Web Services"), summary)
+        ' The service files were copied, then the registration (the service control manager,
+        ' which Mono lacks) failed and the copy was rolled back.
+        Assert.Contains(d.Messages, Function(m) m.Contains("advapi32"))
+        Assert.Empty(IO.Directory.GetFileSystemEntries(baseDir))
+        Assert.True(_db.Keys().Values.All(Function(k) String.IsNullOrEmpty(k)))
+    End Sub
+
+    <Fact>
     Public Sub W4_2_EventsActivateOnlyWithTheREEventsModule()
         _db.SetKeys()
         Dim product As Integer = CInt(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.bbPRODUCT_RE_EVENT)
