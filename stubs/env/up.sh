@@ -57,6 +57,8 @@ echo "WORKGROUP:$(id -un):standin" > "$ENV_DATA/ntlm_users"
 NTLM_USER_FILE="$ENV_DATA/ntlm_users" MONO_IOMAP=all mono "$ROOT/stubs/RE7Host/bin/Debug/net48/RE7Host.exe" --setup "$DB_NUMBER"
 # 002 finds the AppFx (NonprofitCentral) stand-in through NPCURL
 mono "$SQL_EXE" --registry-value 'Software\Eltelix\Raisers Edge\7.0' NPCURL "http://127.0.0.1:$REMOTE_PORT/appfx/AppFxWebService.asmx"
+# The mobile plug-in (011) finds the provisioning service under its own value name
+mono "$SQL_EXE" --registry-value 'SOFTWARE\Eltelix\Raisers Edge\7.0' MobileProvisioningUrl "http://127.0.0.1:$REMOTE_PORT/WSProvisioning/Service.svc"
 echo "For integrated logins run programs with: export NTLM_USER_FILE=$ENV_DATA/ntlm_users"
 
 # EE host folder: 022 (the plug-in updater) reads the host's SystemPath from the key its frmMain names, and
