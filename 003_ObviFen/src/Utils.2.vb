@@ -196,6 +196,29 @@ Module Utils
         End If
     End Function
 
+    ' Copies the result row whose FULLHASH the clicked copy link carries into a new financial
+    '   information record of oRec, through the panel's transfer; the link then turns into the
+    '   View Raiser's Edge Record link of the new record.  A failed copy throws with its reason.
+    Private Sub doCopyToRE(ByVal oTran As IRETransfer, ByVal oEl As Object, ByVal oSC As IBBSessionContext, ByVal oRec As CRecord)
+        Dim oHandler As CREIntegrationUtils
+        Dim sMsg As String = ""
+        Dim iREID As Integer = 0
+
+        oHandler = New CREIntegrationUtils(oTran, oSC, oRec, CStr(getSafeAttr(oEl, "fullhash", gsaTypeConvs.gsa_String)))
+        Try
+            If Not oHandler.addREFinancialInfoRecord(oTran, sMsg, iREID) Then Throw New Exception(sMsg)
+        Finally
+            oHandler.closeDown()
+        End Try
+
+        With oEl
+            .setAttribute("RETran", 0)
+            .setAttribute("INRE", 1)
+            .setAttribute("reid", CStr(iREID))
+            .innerText = "View Raiser's Edge Record"
+        End With
+    End Sub
+
     ' Adds html to display a Copy To Raiser's Edge Button.  The Button is displayed only if we don't
     '   already have a record matching the hash code.
     Public Sub addCopyToREButton(ByVal sb As StringBuilder, ByVal oRec As CRecord, ByVal oRow As DataRow, ByVal oSC As IBBSessionContext)

@@ -190,7 +190,7 @@ Friend Class frmCopyRE
                     ' Rows whose FullHash already has a financial info record are skipped, so
                     ' running the copy again does not add duplicates. Appending "" turns a DBNull
                     ' hash into an empty string.
-                    If (Not Utils.REFinancialInfoRecordExists(moSC, moRec, oRow.Item("FullHash") & "")) Then
+                    If (Not Utils.REFinancialInfoRecordExists(moSC, moRec, oRow.Item("FullHash") & "", x)) Then
 
                         If (Utils.matchCodeValid(oRow.Item("MC"), lFilter) = True) Then
 

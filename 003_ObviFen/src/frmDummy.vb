@@ -33,7 +33,7 @@ Friend Class frmDummy
 
     moRec = oRec
     miView = views.viewMap
-    getAddressFromConstit(oRec)
+    getAddressFromConstit(oRec.PreferredAddress)
     mapIt()
   End Sub
 

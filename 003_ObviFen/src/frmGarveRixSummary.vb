@@ -849,7 +849,7 @@ Partial Friend Class frmGarveRixSummary
   ''' 2,1. The black copy sits 2px down and right behind the white one as a shadow.
   ''' </summary>
   Private Sub addTitleDiv(ByVal sContainerID As String, ByVal sTit As String)
-    Dim sb As New System.Text.StringBuilder(moDoc.all.item(sContainerID).innerHTML())
+    Dim sb As New System.Text.StringBuilder(CStr(moDoc.all.item(sContainerID).innerHTML()))
 
     With sb
       .Append("<DIV style=""position:relative;height:20px;font-size:11pt;color:white;font-weight:bold;font-family:Arial;width:100%;filter:progid:DXImageTransform.Microsoft.gradient(GradientType='0', startColorstr='green', endColorstr='black')"">")

@@ -79,7 +79,7 @@ Namespace PIA.RE7.BBInterfaces
         ADDRESS = 11
         POSTCITY = 12
         POSTSTATE = 13
-        POSTZIP = 14
+        POSTZIP = 65
         PREFERREDADDRESS = 15
         MAROUTINGINFO = 16
         FROMDATE = 17
@@ -87,14 +87,14 @@ Namespace PIA.RE7.BBInterfaces
         SAVEEXISTINGADD = 19
         MISSINGPOSTAL = 20
         INVALIDADDRESS = 21
-        DONOTMAIL = 22
+        DONOTMAIL = 66
         DONOTMAILCODE = 23
-        ADDRESSVERIFIED = 24
+        ADDRESSVERIFIED = 67
         VERIFICATIONDATE = 25
         V7FREEFORMLINE5 = 26
-        ADDEDBY = 27
+        ADDEDBY = 68
         LASTDESIGNATIONLOOKUP = 28
-        DATEADDED = 29
+        DATEADDED = 69
         PENDING = 30
         BILLINGCOUNTRY = 31
         ECONSTIT_ADDRESSFields_TYPE = 32
@@ -125,11 +125,11 @@ Namespace PIA.RE7.BBInterfaces
         CONSTIT_ADDRESS_fld_LINK_GROUP = 57
         CONSTIT_ADDRESS_fld_DNMAIL_SALES = 58
         ADDRESS_ID = 59
-        ADDRESS_TYPE = 60
-        ADDRESS_LINE_1 = 61
-        ADDRESS_CITY = 62
-        ADDRESS_STATE = 63
-        ADDRESS_ZIP = 64
+        ADDRESS_TYPE = 14
+        ADDRESS_LINE_1 = 22
+        ADDRESS_CITY = 24
+        ADDRESS_STATE = 29
+        ADDRESS_ZIP = 27
     End Enum
 
     Public Enum ECodeTableNumbers
@@ -291,6 +291,11 @@ Namespace PIA.RE7.BBInterfaces
         e_typeID = 190
         Name = 191
         kERECORDSFieldsFULLHASH = 192
+        EServ_Birth_Date_4 = 4
+        EServ_First_Name_11 = 11
+        EServ_Last_Name_22 = 22
+        EServ_Middle_Name_30 = 30
+        EServ_Spouse_ID_51 = 51
     End Enum
 
     Public Enum EReR_FieldNames

@@ -169,8 +169,8 @@ Namespace PIA.RE7.BBInterfaces
     Public Interface IBBMediaObjectHandler
         Sub Init(ByRef oSessionContext As IBBSessionContext)
         Sub CloseDown()
-        Function GetOleObjectString(ByVal oMedia As Object) As String
-        Sub SaveToOleFile(ByVal oMedia As Object, ByVal sFileName As String)
+        Function GetOleObjectString(ByVal sFileName As String, ByVal sReturn As String, ByVal lPageCount As Integer, ByVal lTotalPages As Integer) As String
+        Function SaveToOleFile(ByVal sSourceFile As String, ByRef sFileName As String, ByRef sReturn As String, ByRef lPageCount As Integer, ByRef lTotalPages As Integer) As Boolean
     End Interface
 
     Public Interface IBBPayCloud

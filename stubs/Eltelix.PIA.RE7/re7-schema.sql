@@ -151,3 +151,9 @@ GO
 create table dbo.BatchParticipantGifts (ID int identity(1,1) primary key, BatchGiftID int, ParticipantsID int, AppliedAmount money, [Type] int)
 GO
 create view dbo.QBUSINESS as select R.*, (select top 1 CA.ID from dbo.CONSTIT_ADDRESS CA where CA.CONSTIT_ID = R.RELATION_ID and CA.PREFERRED <> 0) as CONSTIT_ADDRESS_ID from dbo.CONSTIT_RELATIONSHIPS R where R.KIND = 'O' and R.IS_PRIMARY <> 0
+GO
+create table dbo.FINANCIALINFORMATION (ID int identity(1,1) primary key, RECORDS_ID int not null, AMOUNT money, LAST_UPDATED varchar(20), SOURCE_CODE varchar(100), PARTIAL_HASH varchar(100), INFO_TYPE varchar(100), NOTES text, SOURCE varchar(100))
+GO
+create table dbo.OTHERGIFTS (ID int identity(1,1) primary key, RECORDS_ID int not null, ORGANIZATION varchar(100), GIFT_DATE varchar(20), AMOUNT money, NOTES text, AUX_INFO varchar(100), PARTIAL_HASH varchar(100))
+GO
+create table dbo.MEDIA (ID int identity(1,1) primary key, RECORDS_ID int not null, TITLE varchar(50), DESCRIPTION varchar(255), MEDIA_TYPE varchar(100), MEDIA_DATE varchar(20), OBJECT text)

@@ -38,7 +38,7 @@ Namespace ConstitData
         Friend Const PhoneTypes As Integer = 5014
     End Module
 
-    Public Class _CRecord
+    Partial Public Class _CRecord
         Inherits Host.CDataObject
         Implements IBBTopObject, IBBPhonesParent
 
@@ -50,18 +50,18 @@ Namespace ConstitData
 
         Private Shared ReadOnly Map As New Host.FieldMap("ERECORDSFields",
             "ID=RECORD_fld_ID,bbRECORDsID,recRECORDS_ID,EServ_Recordid_14,IntID;" &
-            "CONSTITUENT_ID=ERECORDSFields_ConstitID,ERECORDSFields_KEY;" &
-            "FIRST_NAME=ERECORDSFields_FIRST_NAME,FIRST_NAME,RECORDS_fld_FIRST_NAME,RECORD_fld_FIRST_NAME,kFieldFirstName;" &
-            "MIDDLE_NAME=ERECORDSFields_MIDDLE_NAME,MIDDLE_NAME,RECORDS_fld_MIDDLE_NAME,RECORD_fld_MIDDLE_NAME,kFieldMiddleName;" &
-            "LAST_NAME=ERECORDSFields_LAST_NAME,LAST_OR_GROUP_NAME,RECORDS_fld_LAST_NAME,RECORD_fld_LAST_NAME,kFieldLastName,recKEY_NAME,EServ_Namece_5;" &
+            "CONSTITUENT_ID=ERECORDSFields_ConstitID,ERECORDSFields_KEY,kERECORDSFieldsFULLHASH;" &
+            "FIRST_NAME=ERECORDSFields_FIRST_NAME,FIRST_NAME,RECORDS_fld_FIRST_NAME,RECORD_fld_FIRST_NAME,kFieldFirstName,EServ_First_Name_11;" &
+            "MIDDLE_NAME=ERECORDSFields_MIDDLE_NAME,MIDDLE_NAME,RECORDS_fld_MIDDLE_NAME,RECORD_fld_MIDDLE_NAME,kFieldMiddleName,EServ_Middle_Name_30;" &
+            "LAST_NAME=ERECORDSFields_LAST_NAME,LAST_OR_GROUP_NAME,RECORDS_fld_LAST_NAME,RECORD_fld_LAST_NAME,kFieldLastName,recKEY_NAME,EServ_Namece_5,EServ_Last_Name_22;" &
             "MAIDEN_NAME=RECORDS_fld_CONSTIT_MAIDEN_NAME,RECORD_fld_MAIDEN_NAME,kFieldMaidenName;" &
             "NICKNAME=RECORDS_fld_NICKNAME,RECORD_fld_NICKNAME,nickname_ID;" &
             "ORG_NAME=RECORD_fld_ORG_NAME;" &
-            "BIRTH_DATE=RECORDS_fld_BirthDate_DATE,RECORD_fld_BIRTH_DATE,kFieldDateOfBirth,DATE_OF_BIRTH_FUZZY;" &
+            "BIRTH_DATE=RECORDS_fld_BirthDate_DATE,RECORD_fld_BIRTH_DATE,kFieldDateOfBirth,DATE_OF_BIRTH_FUZZY,EServ_Birth_Date_4;" &
             "SSNO=kFieldSSN;" &
             "DECEASED=RECORDS_fld_Deceased_yn,RECORD_fld_DECEASED;" &
             "NO_EMAIL=ERECORDSFields_No_Email_Flag,ConstitNoEMailFlag,RECORDS_fld_RequestsNoEmail_YN;" &
-            "SPOUSE_ID=RECORDS_fld_SPOUSE_ID;" &
+            "SPOUSE_ID=RECORDS_fld_SPOUSE_ID,EServ_Spouse_ID_51;" &
             "IS_CONSTITUENT=RECORD_fld_IS_CONSTITUENT;" &
             "TITLE_1@5007=RECORD_fld_TITLE1,recTITLE1;TITLE_2@5007=recTITLE2;" &
             "SUFFIX_1@5008=RECORDS_fld_SUFFIX,RECORD_fld_SUFFIX1,recSUF_TITLE1;SUFFIX_2@5008=RECORD_fld_SUFFIX2,recSUF_TITLE2;" &
@@ -261,6 +261,8 @@ Namespace ConstitData
                 If _notepads IsNot Nothing Then _notepads.Save(ID)
                 If _ratings IsNot Nothing Then _ratings.Save(ID)
                 If _codes IsNot Nothing Then _codes.Save(ID)
+                If _prospect IsNot Nothing Then _prospect.Save(ID)
+                If _media IsNot Nothing Then _media.Save(ID)
                 t.Commit()
             Catch
                 t.Rollback()

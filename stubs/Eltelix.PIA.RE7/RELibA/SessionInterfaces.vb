@@ -74,6 +74,10 @@ Namespace RELibA
             Return AccessToDashboards(lAccess)
         End Function
 
+        Private Function IBBSecurityAccess_AccessToConstituent(ByVal lSector As Integer, ByVal lAccess As Integer, ByVal lRecordID As Integer) As Integer Implements IBBSecurityAccess.AccessToConstituent
+            Return AccessToConstituent(lSector, lAccess, lRecordID)
+        End Function
+
     End Class
 
     Partial Friend Class CTransactor

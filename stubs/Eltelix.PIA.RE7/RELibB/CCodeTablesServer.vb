@@ -26,10 +26,10 @@ Namespace RELibB
         eTableEntryShortDesc = 4
         bbTEF_Active = 5
         eTableEntryActive = 5
-        bbTEF_SortOrder = 6
+        bbTEF_SortOrder = 14
         TE_Parent = 7
-        TE_Display_IN = 8
-        bbTEF_DataType = 8
+        TE_Display_IN = 15
+        bbTEF_DataType = 15
         bbTEF_Format = 9
         TABLEENTRY_fld_SYSTEM_TYPE = 10
         ETableEntryFields_GLOBAL_CHANGE = 11
@@ -181,8 +181,8 @@ Namespace RELibB
 
         Private Shared ReadOnly Columns As New Dictionary(Of Integer, String) From {
             {1, "TABLEENTRIESID"}, {2, "CODETABLESID"}, {3, "LONGDESCRIPTION"}, {4, "SHORTDESCRIPTION"}, {5, "ACTIVE"},
-            {6, "SEQUENCE"}, {7, "PARENTID"}, {8, "DATATYPE"}, {9, "FORMAT"}, {10, "PHONETYPE"}, {11, "GLOBALCHANGE"},
-            {12, "CATEGORY"}, {13, "USERDEFINED"}}
+            {6, "CODETABLESID"}, {7, "PARENTID"}, {8, "LONGDESCRIPTION"}, {9, "FORMAT"}, {10, "PHONETYPE"}, {11, "GLOBALCHANGE"},
+            {12, "CATEGORY"}, {13, "USERDEFINED"}, {14, "SEQUENCE"}, {15, "DATATYPE"}}
 
         Public Sub New()
             MyBase.New("TABLEENTRIES", "TABLEENTRIESID", Columns)

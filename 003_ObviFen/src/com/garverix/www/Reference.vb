@@ -414,4 +414,74 @@ Namespace com.garverix.www
             End Get
         End Property
     End Class
+    
+    ''' <summary>
+    ''' SOAP client of the GarveRix service: the operations the plug-in calls, each a document/literal
+    ''' call in the service's namespace. The callers set Url from the WPURL registry value.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.42"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Web.Services.WebServiceBindingAttribute(Name:="GarveRixSoap", [Namespace]:="http://tempuri.org/DES/GarveRix")>  _
+    Partial Public Class GarveRix
+        Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
+        
+        Public Sub New()
+            MyBase.New
+            Me.Url = "https://service.example/des/lookup.asmx"
+        End Sub
+        
+        <SoapDocumentMethodAttribute("http://tempuri.org/DES/GarveRix/Ping", RequestNamespace:="http://tempuri.org/DES/GarveRix", ResponseNamespace:="http://tempuri.org/DES/GarveRix", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Wrapped)>  _
+        Public Function Ping() As Boolean
+            Dim results() As Object = Me.Invoke("Ping", New Object(-1) {})
+            Return CType(results(0),Boolean)
+        End Function
+        
+        <SoapDocumentMethodAttribute("http://tempuri.org/DES/GarveRix/AuthenticateSerialNo", RequestNamespace:="http://tempuri.org/DES/GarveRix", ResponseNamespace:="http://tempuri.org/DES/GarveRix", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Wrapped)>  _
+        Public Function AuthenticateSerialNo(ByVal userName As String, ByVal password As String, ByVal sourceApplication As SourceApplication, ByVal serialNo As String, ByVal applicationUserName As String) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("AuthenticateSerialNo", New Object() {userName, password, sourceApplication, serialNo, applicationUserName})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
+        <SoapDocumentMethodAttribute("http://tempuri.org/DES/GarveRix/GetSiteInformation", RequestNamespace:="http://tempuri.org/DES/GarveRix", ResponseNamespace:="http://tempuri.org/DES/GarveRix", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Wrapped)>  _
+        Public Function GetSiteInformation(ByVal siteId As String) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("GetSiteInformation", New Object() {siteId})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
+        <SoapDocumentMethodAttribute("http://tempuri.org/DES/GarveRix/Search", RequestNamespace:="http://tempuri.org/DES/GarveRix", ResponseNamespace:="http://tempuri.org/DES/GarveRix", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Wrapped)>  _
+        Public Function Search(ByVal ds As System.Data.DataSet) As String
+            Dim results() As Object = Me.Invoke("Search", New Object() {ds})
+            Return CType(results(0),String)
+        End Function
+        
+        <SoapDocumentMethodAttribute("http://tempuri.org/DES/GarveRix/GetRequestStatus", RequestNamespace:="http://tempuri.org/DES/GarveRix", ResponseNamespace:="http://tempuri.org/DES/GarveRix", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Wrapped)>  _
+        Public Function GetRequestStatus(ByVal requestId As Integer) As String
+            Dim results() As Object = Me.Invoke("GetRequestStatus", New Object() {requestId})
+            Return CType(results(0),String)
+        End Function
+        
+        <SoapDocumentMethodAttribute("http://tempuri.org/DES/GarveRix/GetRequestClientDataId", RequestNamespace:="http://tempuri.org/DES/GarveRix", ResponseNamespace:="http://tempuri.org/DES/GarveRix", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Wrapped)>  _
+        Public Function GetRequestClientDataId(ByVal requestId As Integer) As String
+            Dim results() As Object = Me.Invoke("GetRequestClientDataId", New Object() {requestId})
+            Return CType(results(0),String)
+        End Function
+        
+        <SoapDocumentMethodAttribute("http://tempuri.org/DES/GarveRix/GetRequest", RequestNamespace:="http://tempuri.org/DES/GarveRix", ResponseNamespace:="http://tempuri.org/DES/GarveRix", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Wrapped)>  _
+        Public Function GetRequest(ByVal requestId As Integer) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("GetRequest", New Object() {requestId})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
+        <SoapDocumentMethodAttribute("http://tempuri.org/DES/GarveRix/GetPDF", RequestNamespace:="http://tempuri.org/DES/GarveRix", ResponseNamespace:="http://tempuri.org/DES/GarveRix", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Wrapped)>  _
+        Public Function GetPDF(ByVal clientRequestId As Integer, ByVal requestDataId As Integer) As System.Data.DataSet
+            Dim results() As Object = Me.Invoke("GetPDF", New Object() {clientRequestId, requestDataId})
+            Return CType(results(0),System.Data.DataSet)
+        End Function
+        
+        <SoapDocumentMethodAttribute("http://tempuri.org/DES/GarveRix/Abandon", RequestNamespace:="http://tempuri.org/DES/GarveRix", ResponseNamespace:="http://tempuri.org/DES/GarveRix", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=SoapParameterStyle.Wrapped)>  _
+        Public Sub Abandon()
+            Me.Invoke("Abandon", New Object(-1) {})
+        End Sub
+    End Class
 End Namespace

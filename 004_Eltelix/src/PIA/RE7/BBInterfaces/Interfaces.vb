@@ -22,6 +22,7 @@ Namespace PIA.RE7.BBInterfaces
         Function AccessToCodeTables(ByVal lTable As Integer, ByVal lSpecific As Integer) As Boolean
         Function AccessToReports(ByVal lProduct As Integer, ByVal lGroup As Integer, Optional ByVal lReport As Integer = 0, Optional ByVal lSpecific As Integer = 0) As Boolean
         Function AccessToDashboards(ByVal lAccess As Integer) As Boolean
+        Function AccessToConstituent(ByVal lSector As Integer, ByVal lAccess As Integer, ByVal lRecordID As Integer) As Integer
     End Interface
 
     <System.Runtime.InteropServices.ComImport(), System.Runtime.InteropServices.Guid("DEF4E461-4E47-11D2-BCC0-00E0290E1347")> _

@@ -110,6 +110,7 @@ Namespace PIA.RE7.RELibB
         GENINFO_fld_BBPS_CCU_ENDPOINT
         EGENINFO_COUNTRY = GENINFO_fld_COUNTRY
         FGI_DEFAULT_COUNTRY_NAME = 91
+        geiRESerialNumber = GENINFO_fld_SERIAL_NUMBER
     End Enum
 End Namespace
 #End Region
