@@ -232,7 +232,7 @@ Class CFECHandler
             ' The formatter is a COM object. It is shut down and released as soon as the date
             ' and note are formatted.
             oFormater.CloseDown()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oFormater)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oFormater) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oFormater)
             oFormater = Nothing
 
             .Fields(EOTHER_GIFTFields.OTHER_GIFT_fld_GIFT_NUMBER) = GetStringValue(oRow, "FullHash")

@@ -385,7 +385,7 @@ Retry:
             .CloseDown()
         End With
 
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(oRE)
+        If System.Runtime.InteropServices.Marshal.IsComObject(oRE) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oRE)
         oRE = Nothing
 
     End Sub
@@ -435,7 +435,7 @@ Retry:
         End If
 
         oDS.closeDS()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(oDS)
+        If System.Runtime.InteropServices.Marshal.IsComObject(oDS) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oDS)
         oDS = Nothing
         oSD = Nothing
 

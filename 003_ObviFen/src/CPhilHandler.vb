@@ -123,7 +123,7 @@ Friend Class CPhilHandler
 
 #Region "Html Element Events"
 
-	Private Function moDiv_onclick() As Boolean
+	Private Function moDiv_onclick() As Boolean Handles moDiv.onclick
 
 		Dim oSrc As Object
 		Dim iRow As Integer
@@ -239,7 +239,7 @@ Friend Class CPhilHandler
         ofo = Utils.SafeComNew(moSC, "RELibA7.CFieldFormater", True)
 		oOtherGift.Fields(EOTHER_GIFTFields.Year) = ofo.FormatField(Eltelix.PIA.RE7.BBInterfaces.EFormatDescriptors.EF_FUZZY_DATE, Utils.GetStringValue(dr, "GiftYear"))
 		ofo.CloseDown()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(ofo)
+        If System.Runtime.InteropServices.Marshal.IsComObject(ofo) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(ofo)
         ofo = Nothing
 		oOtherGift.Fields(EOTHER_GIFTFields.FULL_HASH) = Utils.GetStringValue(dr, "FullHash")
 		oOtherGift.Fields(EOTHER_GIFTFields.PARTIAL_HASH) = Utils.GetStringValue(dr, "PartialHash")

@@ -53,7 +53,7 @@ Friend Class CREIntegrationUtils
         ' The server is set to Nothing after release, so a second call does not touch it again.
         If moCodeTableServer IsNot Nothing Then
             moCodeTableServer.CloseDown()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(moCodeTableServer)
+            If System.Runtime.InteropServices.Marshal.IsComObject(moCodeTableServer) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(moCodeTableServer)
             moCodeTableServer = Nothing
         End If
         moRec = Nothing
@@ -141,11 +141,11 @@ Friend Class CREIntegrationUtils
 
             ' The COM wrappers are released here even on failure, in the reverse order they were
             ' obtained.
-            If oRE IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oRE)
+            If oRE IsNot Nothing Then If System.Runtime.InteropServices.Marshal.IsComObject(oRE) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oRE)
             oRE = Nothing
-            If oFinancialInfoRecords IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oFinancialInfoRecords)
+            If oFinancialInfoRecords IsNot Nothing Then If System.Runtime.InteropServices.Marshal.IsComObject(oFinancialInfoRecords) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oFinancialInfoRecords)
             oFinancialInfoRecords = Nothing
-            If oReProspect IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oReProspect)
+            If oReProspect IsNot Nothing Then If System.Runtime.InteropServices.Marshal.IsComObject(oReProspect) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oReProspect)
             oReProspect = Nothing
 
         End Try
@@ -208,7 +208,7 @@ Friend Class CREIntegrationUtils
 
             If NewTableEntry IsNot Nothing Then
                 NewTableEntry.CloseDown()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(NewTableEntry)
+                If System.Runtime.InteropServices.Marshal.IsComObject(NewTableEntry) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(NewTableEntry)
                 NewTableEntry = Nothing
             End If
 
@@ -257,7 +257,7 @@ Friend Class CREIntegrationUtils
         objCLic.Init(moSC)
         bResult = objCLic.ProductIs(EBBProductTypes.bbprodRESearch)
         objCLic.CloseDown()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(objCLic)
+        If System.Runtime.InteropServices.Marshal.IsComObject(objCLic) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(objCLic)
         objCLic = Nothing
         If bResult Then
             Return Utils.RESearchFlag.resRESearchInstalled

@@ -195,7 +195,7 @@ Friend Class CSECHandler
 
     End Sub
 
-    Private Function moDiv_onclick() As Boolean
+    Private Function moDiv_onclick() As Boolean Handles moDiv.onclick
         standardREClickHandler(moDoc, Me, moSC, moRec)
     End Function
 

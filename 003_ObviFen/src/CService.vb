@@ -239,7 +239,7 @@ Public NotInheritable Class CService
         oCC.Init(oSC)
         USSystem = oCC.ProductIs(20)
         oCC.CloseDown()
-        Runtime.InteropServices.Marshal.ReleaseComObject(oCC)
+        If Runtime.InteropServices.Marshal.IsComObject(oCC) Then Runtime.InteropServices.Marshal.ReleaseComObject(oCC)
         oCC = Nothing
     End Function
 

@@ -215,7 +215,7 @@ Public Class CWealthFinderPropertyBag
         On Error Resume Next
 
         If moStreams Is Nothing = False Then
-            Runtime.InteropServices.Marshal.ReleaseComObject(moStreams)
+            If Runtime.InteropServices.Marshal.IsComObject(moStreams) Then Runtime.InteropServices.Marshal.ReleaseComObject(moStreams)
             moStreams = Nothing
         End If
 

@@ -351,7 +351,7 @@ Module Utils
                 oFinInfoForm.CloseDown()
                 ' Releases the COM object created through SafeComNew now, rather than leaving it
                 ' for the garbage collector.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(oFinInfoForm)
+                If System.Runtime.InteropServices.Marshal.IsComObject(oFinInfoForm) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oFinInfoForm)
                 oFinInfoForm = Nothing
                 gbFinInfoFormIsVisible = False
             End If

@@ -72,6 +72,8 @@ Friend Class frmDummy
   Private Sub AxWebBrowser1_DocumentComplete(ByVal sender As System.Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_DocumentCompleteEvent) Handles AxWebBrowser1.DocumentComplete
     ' Setting mbLoaded ends the wait loop in mapIt.
     moDoc = CType(AxWebBrowser1.Document, mshtml.HTMLDocument)
+    ' The page's document-level click handler, as document.onclick.
+    moDoc.onclick = New Func(Of Boolean)(AddressOf moDoc_onclick)
     mbLoaded = True
   End Sub
 
@@ -413,7 +415,7 @@ Friend Class frmDummy
   ''' miView is set before the click so the toggle caption matches the new view. Clicking the map's
   ''' own link changes the view without loading the page again.
   ''' </summary>
-  Private Function moToggle_onclick() As Boolean
+  Private Function moToggle_onclick() As Boolean Handles moToggle.onclick
     If miView = views.viewMap Then
       miView = views.viewSat
       moSat.click()
@@ -425,7 +427,7 @@ Friend Class frmDummy
     updateToggleCap()
   End Function
 
-  Private Function moMarker_onclick() As Boolean
+  Private Function moMarker_onclick() As Boolean Handles moMarker.onclick
     ' The bubble is built again on a marker click, so the value is applied again.
     updateCaptionBubble()
   End Function

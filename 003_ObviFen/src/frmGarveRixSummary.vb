@@ -241,7 +241,7 @@ Partial Friend Class frmGarveRixSummary
 
     Finally
       oPrimaryBiz.CloseDown()
-      System.Runtime.InteropServices.Marshal.ReleaseComObject(oPrimaryBiz)
+      If System.Runtime.InteropServices.Marshal.IsComObject(oPrimaryBiz) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oPrimaryBiz)
       oPrimaryBiz = Nothing
     End Try
 
@@ -298,7 +298,7 @@ Partial Friend Class frmGarveRixSummary
         Exit For
       End If
     Next oPhone
-    System.Runtime.InteropServices.Marshal.ReleaseComObject(oFoundationAddress)
+    If System.Runtime.InteropServices.Marshal.IsComObject(oFoundationAddress) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oFoundationAddress)
     oFoundationAddress = Nothing
 
     'Retrieve date of birth.
@@ -319,7 +319,7 @@ Partial Friend Class frmGarveRixSummary
       Call conditionalCritAdd(dr, oSpouseBio, 22, "SP_LN")
 
       oSpouseBio.CloseDown()
-      System.Runtime.InteropServices.Marshal.ReleaseComObject(oSpouseBio)
+      If System.Runtime.InteropServices.Marshal.IsComObject(oSpouseBio) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oSpouseBio)
       oSpouseBio = Nothing
     End If
 
@@ -641,19 +641,19 @@ Partial Friend Class frmGarveRixSummary
       End Try
 
       If Not oMedia Is Nothing Then
-        Runtime.InteropServices.Marshal.ReleaseComObject(oMedia)
+        If Runtime.InteropServices.Marshal.IsComObject(oMedia) Then Runtime.InteropServices.Marshal.ReleaseComObject(oMedia)
         oMedia = Nothing
       End If
 
       If Not oMediaHandler Is Nothing Then
         oMediaHandler.CloseDown()
-        Runtime.InteropServices.Marshal.ReleaseComObject(oMediaHandler)
+        If Runtime.InteropServices.Marshal.IsComObject(oMediaHandler) Then Runtime.InteropServices.Marshal.ReleaseComObject(oMediaHandler)
         oMediaHandler = Nothing
       End If
 
       If Not oCFormatter Is Nothing Then
         oCFormatter.CloseDown()
-        Runtime.InteropServices.Marshal.ReleaseComObject(oCFormatter)
+        If Runtime.InteropServices.Marshal.IsComObject(oCFormatter) Then Runtime.InteropServices.Marshal.ReleaseComObject(oCFormatter)
         oCFormatter = Nothing
       End If
     End Try
@@ -690,13 +690,13 @@ Partial Friend Class frmGarveRixSummary
       '/Release ASAP....
       If Not oTableEntry Is Nothing Then
         oTableEntry.CloseDown()
-        Runtime.InteropServices.Marshal.ReleaseComObject(oTableEntry)
+        If Runtime.InteropServices.Marshal.IsComObject(oTableEntry) Then Runtime.InteropServices.Marshal.ReleaseComObject(oTableEntry)
         oTableEntry = Nothing
       End If
 
       If Not oCodeTables Is Nothing Then
         oCodeTables.CloseDown()
-        Runtime.InteropServices.Marshal.ReleaseComObject(oCodeTables)
+        If Runtime.InteropServices.Marshal.IsComObject(oCodeTables) Then Runtime.InteropServices.Marshal.ReleaseComObject(oCodeTables)
         oCodeTables = Nothing
       End If
 
@@ -839,7 +839,7 @@ Partial Friend Class frmGarveRixSummary
     'Release the moRec COM proxy...
     On Error Resume Next
     If Not moRec Is Nothing Then
-			System.Runtime.InteropServices.Marshal.ReleaseComObject(moRec)
+			If System.Runtime.InteropServices.Marshal.IsComObject(moRec) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(moRec)
 			moRec = Nothing
 		End If
 	End Sub
@@ -1263,7 +1263,7 @@ Partial Friend Class frmGarveRixSummary
   ''' Also reached through renderPanel and showSummaryPanel. It relies on hideAllPanels to set
   ''' mbBusy and clears it itself.
   ''' </summary>
-  Private Function moGeneral_onclick() As Boolean
+  Private Function moGeneral_onclick() As Boolean Handles moGeneral.onclick
 		If Not mbBusy Then
 			hideAllPanels()
 
@@ -1287,7 +1287,7 @@ Partial Friend Class frmGarveRixSummary
   ''' Each source panel follows the same pattern: its handler is built on the first click and
   ''' reused, and Finally always hides WaitPanel and clears mbBusy.
   ''' </summary>
-  Private Function moSEC_onclick() As Boolean
+  Private Function moSEC_onclick() As Boolean Handles moSEC.onclick
     If Not mbBusy Then
       Try
         hideAllPanels()
@@ -1318,7 +1318,7 @@ Partial Friend Class frmGarveRixSummary
 
   End Function
 
-  Private Function moDandB_onclick() As Boolean
+  Private Function moDandB_onclick() As Boolean Handles moDandB.onclick
     If Not mbBusy Then
       Try
         hideAllPanels()
@@ -1345,7 +1345,7 @@ Partial Friend Class frmGarveRixSummary
     End If
   End Function
 
-  Private Function moRealestate_onclick() As Boolean
+  Private Function moRealestate_onclick() As Boolean Handles moRealestate.onclick
     If Not mbBusy Then
       Try
         hideAllPanels()
@@ -1373,7 +1373,7 @@ Partial Friend Class frmGarveRixSummary
     End If
   End Function
 
-  Private Function moFEC_onclick() As Boolean
+  Private Function moFEC_onclick() As Boolean Handles moFEC.onclick
     If Not mbBusy Then
       Try
         mbBusy = True
@@ -1401,7 +1401,7 @@ Partial Friend Class frmGarveRixSummary
     End If
   End Function
 
-  Private Function moGS_onclick() As Boolean
+  Private Function moGS_onclick() As Boolean Handles moGS.onclick
     If Not mbBusy Then
       Try
         mbBusy = True
@@ -1428,7 +1428,7 @@ Partial Friend Class frmGarveRixSummary
     End If
   End Function
 
-  Private Function moMG_onclick() As Boolean
+  Private Function moMG_onclick() As Boolean Handles moMG.onclick
     If Not mbBusy Then
       Try
         mbBusy = True
@@ -1455,7 +1455,7 @@ Partial Friend Class frmGarveRixSummary
     End If
   End Function
 
-  Private Function moPhil_onclick() As Boolean
+  Private Function moPhil_onclick() As Boolean Handles moPhil.onclick
     If Not mbBusy Then
       Try
         mbBusy = True
@@ -1482,7 +1482,7 @@ Partial Friend Class frmGarveRixSummary
     End If
   End Function
 
-  Private Function moWho_onclick() As Boolean
+  Private Function moWho_onclick() As Boolean Handles moWho.onclick
     If Not mbBusy Then
       Try
         mbBusy = True
@@ -1509,7 +1509,7 @@ Partial Friend Class frmGarveRixSummary
     End If
   End Function
 
-  Private Function moLark_onclick() As Boolean
+  Private Function moLark_onclick() As Boolean Handles moLark.onclick
     If Not mbBusy Then
       Try
         mbBusy = True
@@ -1536,7 +1536,7 @@ Partial Friend Class frmGarveRixSummary
     End If
   End Function
 
-  Private Function moFoundation_onclick() As Boolean
+  Private Function moFoundation_onclick() As Boolean Handles moFoundation.onclick
     If Not mbBusy Then
       Try
         mbBusy = True
@@ -1568,7 +1568,7 @@ Partial Friend Class frmGarveRixSummary
   ''' so new summary links need a case here. Income compensation opens the MG panel and
   ''' contributions open the FEC panel; other ids are ignored.
   ''' </summary>
-  Private Function moSink_onclick() As Boolean
+  Private Function moSink_onclick() As Boolean Handles moSink.onclick
     Dim src As Object  'Source element.
     Dim sID As String
 
@@ -1626,7 +1626,7 @@ Partial Friend Class frmGarveRixSummary
       Finally
         If Not oBiz Is Nothing Then
           oBiz.CloseDown()
-          System.Runtime.InteropServices.Marshal.ReleaseComObject(oBiz)
+          If System.Runtime.InteropServices.Marshal.IsComObject(oBiz) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oBiz)
           oBiz = Nothing
         End If
       End Try
@@ -1682,7 +1682,7 @@ Partial Friend Class frmGarveRixSummary
 
   End Sub
 
-  Private Function moOptions_onclick() As Boolean
+  Private Function moOptions_onclick() As Boolean Handles moOptions.onclick
     If mbBusy Then Exit Function
     Dim oOptions As New frmOptions(moSC, False)
     oOptions.ShowDialog(Me)
@@ -1695,7 +1695,7 @@ Partial Friend Class frmGarveRixSummary
   ''' Refuses while the financial information window is open and when CanBeSaved fails, showing the
   ''' reason it returns. Afterwards the active panel is re-rendered so it reflects anything copied.
   ''' </summary>
-  Private Function moCopyAllToRE_onclick() As Boolean
+  Private Function moCopyAllToRE_onclick() As Boolean Handles moCopyAllToRE.onclick
     If mbBusy Then Exit Function
 
     Dim lvalidate As Long, sReason As String
@@ -1730,7 +1730,7 @@ Partial Friend Class frmGarveRixSummary
   ''' hideAllPanels sets mbBusy; Finally clears it and restores a panel whether or not the PDF was
   ''' written. The PDF opens with the shell's default handler.
   ''' </summary>
-  Private Function moProfile_onclick() As Boolean
+  Private Function moProfile_onclick() As Boolean Handles moProfile.onclick
     If mbBusy Then Exit Function
     hideAllPanels()
     Dim fstream As System.IO.FileStream = Nothing
@@ -1819,7 +1819,7 @@ Partial Friend Class frmGarveRixSummary
     moGeneral_onclick()
   End Sub
 
-  Private Function moUsage_onclick() As Boolean
+  Private Function moUsage_onclick() As Boolean Handles moUsage.onclick
     Dim tx As New frmUsage(moSC)
     tx.ShowDialog()
   End Function
@@ -1828,7 +1828,7 @@ Partial Friend Class frmGarveRixSummary
 	''' The static flag stops a second help dialog while one is open. The extracted file is deleted
 	''' once the dialog closes.
 	''' </summary>
-	Private Function moHelp_onclick() As Boolean
+	Private Function moHelp_onclick() As Boolean Handles moHelp.onclick
     Static mbHelpVisible As Boolean
     On Error Resume Next
 

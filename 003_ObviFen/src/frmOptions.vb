@@ -196,7 +196,7 @@ Friend Class frmOptions
                 .CloseDown()
             End With
             ' The COM object is released right after CloseDown rather than left to the finalizer.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(ci)
+            If System.Runtime.InteropServices.Marshal.IsComObject(ci) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(ci)
             ci = Nothing
 
             '_userName
@@ -216,7 +216,7 @@ Friend Class frmOptions
             End If
 
             ds.closeDS()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(ds)
+            If System.Runtime.InteropServices.Marshal.IsComObject(ds) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(ds)
             ds = Nothing
             sd = Nothing
         End If

@@ -55,4 +55,6 @@ echo "WORKGROUP:$(id -un):standin" > "$ENV_DATA/ntlm_users"
 
 # RE7 host tables in the RE7 database and, when it is empty, the try data
 NTLM_USER_FILE="$ENV_DATA/ntlm_users" MONO_IOMAP=all mono "$ROOT/stubs/RE7Host/bin/Debug/net48/RE7Host.exe" --setup "$DB_NUMBER"
+# 003's wealth service (GarveRix stand-in in the remote services): HKLM\Software\Eltelix\Raisers Edge\7.0 WPURL
+mono "$SQL_EXE" --registry-value 'Software\Eltelix\Raisers Edge\7.0' WPURL "http://127.0.0.1:$REMOTE_PORT/des/lookup.asmx"
 echo "For integrated logins run programs with: export NTLM_USER_FILE=$ENV_DATA/ntlm_users"
