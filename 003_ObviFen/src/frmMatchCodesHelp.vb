@@ -11,6 +11,7 @@ Friend Class frmMatchCodesHelp
         MyBase.New()
         AxWebBrowser1 = New AxSHDocVw.AxWebBrowser With {.Dock = DockStyle.Fill}
         Me.Controls.Add(AxWebBrowser1)
+        Me.Name = "frmMatchCodesHelp"
         Me.Text = Utils.getAppTitle
         Me.ClientSize = New System.Drawing.Size(480, 400)
         Me.StartPosition = FormStartPosition.CenterParent

@@ -206,7 +206,7 @@ namespace RemoteServices
         private void AddPeople(HttpListenerContext context)
         {
             var ds = new DataSet();
-            using (var reader = new StreamReader(context.Request.InputStream, Encoding.UTF8)) ds.ReadXml(new StringReader(reader.ReadToEnd()), XmlReadMode.ReadSchema);
+            using (var reader = new StreamReader(context.Request.InputStream, Encoding.UTF8)) ds.ReadXml(new StringReader(reader.ReadToEnd()), XmlReadMode.Auto);
             var people = ds.Tables["PERSON"];
             lock (_people)
             {
