@@ -168,3 +168,9 @@ GO
 create view dbo.CONSTIT_PREFERRED_PHONES as select PHONESID, CONSTIT_ID from dbo.QCONSTITPHONES2 where isnull(PHONETYPE, 0) <> 3
 GO
 create view dbo.CONSTIT_PREFERRED_EMAILS as select PHONESID, CONSTIT_ID from dbo.QCONSTITPHONES2 where PHONETYPE = 3
+GO
+create table dbo.FINANCIALINFORMATION (ID int identity(1,1) primary key, RECORDS_ID int not null, AMOUNT money, LAST_UPDATED varchar(20), SOURCE_CODE varchar(100), PARTIAL_HASH varchar(100), INFO_TYPE varchar(100), NOTES text, SOURCE varchar(100))
+GO
+create table dbo.OTHERGIFTS (ID int identity(1,1) primary key, RECORDS_ID int not null, ORGANIZATION varchar(100), GIFT_DATE varchar(20), AMOUNT money, NOTES text, AUX_INFO varchar(100), PARTIAL_HASH varchar(100))
+GO
+create table dbo.MEDIA (ID int identity(1,1) primary key, RECORDS_ID int not null, TITLE varchar(50), DESCRIPTION varchar(255), MEDIA_TYPE varchar(100), MEDIA_DATE varchar(20), OBJECT text)

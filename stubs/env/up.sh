@@ -59,6 +59,8 @@ NTLM_USER_FILE="$ENV_DATA/ntlm_users" MONO_IOMAP=all mono "$ROOT/stubs/RE7Host/b
 mono "$SQL_EXE" --registry-value 'Software\Eltelix\Raisers Edge\7.0' NPCURL "http://127.0.0.1:$REMOTE_PORT/appfx/AppFxWebService.asmx"
 # The mobile plug-in (011) finds the provisioning service under its own value name
 mono "$SQL_EXE" --registry-value 'SOFTWARE\Eltelix\Raisers Edge\7.0' MobileProvisioningUrl "http://127.0.0.1:$REMOTE_PORT/WSProvisioning/Service.svc"
+# 003's wealth service (GarveRix stand-in in the remote services): HKLM\Software\Eltelix\Raisers Edge\7.0 WPURL
+mono "$SQL_EXE" --registry-value 'Software\Eltelix\Raisers Edge\7.0' WPURL "http://127.0.0.1:$REMOTE_PORT/des/lookup.asmx"
 echo "For integrated logins run programs with: export NTLM_USER_FILE=$ENV_DATA/ntlm_users"
 
 # EE host folder: 022 (the plug-in updater) reads the host's SystemPath from the key its frmMain names, and

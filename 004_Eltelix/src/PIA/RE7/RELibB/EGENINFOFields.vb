@@ -114,6 +114,7 @@ Namespace PIA.RE7.RELibB
         giTblGenInfo_lMaxUsers = GENINFO_fld_NumUsersAllowed
         giTblGenInfo_SerialNumber = GENINFO_fld_SERIAL_NUMBER
         gInternalISDID = GENINFO_fld_SERIAL_NUMBER
+        geiRESerialNumber = GENINFO_fld_SERIAL_NUMBER
     End Enum
 End Namespace
 #End Region
