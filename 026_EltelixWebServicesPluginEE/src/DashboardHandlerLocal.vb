@@ -50,7 +50,7 @@ Partial Public Class DashboardHandler
               ' Enum.Parse throws if data-app is not an Application value. The Catch below shows
               ' that as an error box.
               Dim intApp As Application = CType([Enum].Parse(GetType(Application), strApp), Application)
-              Dim mdlFeature As New Modal.FeatureModal(intApp, _usageFactory.FeatureUsage, moPlugin.SessionContext)
+              Dim mdlFeature As New FeatureModal(intApp, _usageFactory.FeatureUsage, moPlugin.SessionContext)
               Dim modalHandlers = SetModal("dlgFeature", mdlFeature.Build())
               _customHandlers.AddRange(modalHandlers)
               ShowModal("dlgFeature")
@@ -87,7 +87,7 @@ Partial Public Class DashboardHandler
 
             Case "CONFIGURE_SERVICE"
               'triggers configuration modal
-              Dim mdlConfig As New Modal.ConfigurationModal
+              Dim mdlConfig As New ConfigurationModal
               Dim modalHandlers = SetModal("dlgConfiguration", mdlConfig.Build())
               _customHandlers.AddRange(modalHandlers)
               ShowModal("dlgConfiguration")
@@ -206,7 +206,7 @@ Partial Public Class DashboardHandler
       vendorCfg = GetVendorAccessDetails(vendorInfo.Select(Function(info) CType(info, FeatureVendorAccess)))
     End If
 
-    Dim mdlFeature As New Modal.FeatureModal(app, vendorInfo.ToList)
+    Dim mdlFeature As New FeatureModal(app, vendorInfo.ToList)
 
     Dim tr = <tr>
                  <td>

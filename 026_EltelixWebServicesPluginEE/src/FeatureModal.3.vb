@@ -7,7 +7,7 @@ Imports Eltelix.WebServices.Plugin.EE.Setup.Wizard
 ''' Dialog for one application. It shows the active or inactive status, a button that toggles
 ''' it, and, only for an active EECustom, the vendor checkboxes and the connection snippet.
 ''' </summary>
-Public Class FeatureModal
+Partial Public Class FeatureModal
     Inherits Modal
 
     Public Event FeatureUpdated()

@@ -2,7 +2,7 @@ Imports System.Net
 Imports System.Net.Http
 Imports System.Net.Http.Headers
 
-Public Class FeatureModal
+Partial Public Class FeatureModal
     Inherits Modal
 
     Private Async Sub DeleteToken(token As String, pia As PIAConfiguration)

@@ -120,10 +120,10 @@ Friend Class FeatureVendorAccess
         Dim vendors As New List(Of FeatureVendorAccess)
         ' Failures are swallowed, and the vendors gathered so far are returned.
         Try
-            Dim vds As VendorDataSource()
+            Dim vds As Provisioning.VendorDataSource()
             vds = Common.ProvisioningService.GetVendorDataSources(Common.SerialNumber, Features.Feature.Get(CommonComponents.Application.EECustom).ProvisioningApplication, True, Common.ProvisioningSDLK)
             If vds IsNot Nothing Then
-                For Each vd As VendorDataSource In vds
+                For Each vd As Provisioning.VendorDataSource In vds
                     ' The DTO keeps VendorID as its Id, while vd.Id separately decides access
                     ' below.
                     Dim dtoVendor As New DTO.Provisioning.Vendor With {.Name = vd.Name, .Id = vd.VendorID}

@@ -30,7 +30,7 @@ Public Class PluginMain
     Public Const RELEASECOMOBJECT As Boolean = True
 
     Private moEEHost As BBShell.IBBHostedApp
-    Private moDoc As HTMLDocument
+    Private moDoc As mshtml.HTMLDocument
     Private WithEvents _currentDashboard As FormHandlerLocal
     Private _htmlDocumentName As String = "html\WapiHome.html"
     Private moSC As AFNInterfaces.IBBSessionContext
@@ -50,7 +50,7 @@ Public Class PluginMain
         End Get
     End Property
 
-    ReadOnly Property DocumentName() As String
+    ReadOnly Property DocumentName() As String Implements EEWebServicesPluginHostBase.IWebServicesPluginMain.DocumentName
         Get
             Return PageBuilder.DocPath(_htmlDocumentName)
         End Get
@@ -66,7 +66,7 @@ Public Class PluginMain
                     oSys = moEEHost.System
                     moSC = DirectCast(oSys.SessionContext, AFNInterfaces.IBBSessionContext)
                 Finally
-                    If oSys IsNot Nothing Then Marshal.ReleaseComObject(oSys)
+                    If oSys IsNot Nothing AndAlso Marshal.IsComObject(oSys) Then Marshal.ReleaseComObject(oSys)
                     oSys = Nothing
                 End Try
             End If
@@ -143,7 +143,7 @@ Public Class PluginMain
         End If
 
         ' Only the first non-null document is kept. Later OnLoad calls keep using it.
-        If oDoc Is Nothing = False AndAlso moDoc Is Nothing Then moDoc = CType(oDoc, HTMLDocument)
+        If oDoc Is Nothing = False AndAlso moDoc Is Nothing Then moDoc = CType(oDoc, mshtml.HTMLDocument)
         Application.DoEvents()
 
         ' Make sure the .NET Framework 4 is installed
@@ -156,7 +156,7 @@ Public Class PluginMain
         SetHelpKeys()
     End Sub
 
-    Public Function UpdateIsAvailable() As Boolean
+    Public Function UpdateIsAvailable() As Boolean Implements EEWebServicesPluginHostBase.IWebServicesPluginMain.UpdateIsAvailable
         ' The result is cached only when the check succeeds. After a failure it stays Nothing,
         ' so the next call tries again, and the failure is reported as no update.
         If mblnUpdateCheck Is Nothing Then
@@ -386,7 +386,7 @@ Public Class PluginMain
             oSys = moEEHost.System
             oSys.Host.DocumentRequest(BBShell.eBBHostedDocRequests.ebbHelpDocumentRequest, AFNInterfaces.ESBHelpContextIDs.Eltelix_ShortcutKeys)
         Finally
-            If oSys IsNot Nothing Then Marshal.ReleaseComObject(oSys)
+            If oSys IsNot Nothing AndAlso Marshal.IsComObject(oSys) Then Marshal.ReleaseComObject(oSys)
             oSys = Nothing
         End Try
     End Sub

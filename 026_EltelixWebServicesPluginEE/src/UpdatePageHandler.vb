@@ -175,7 +175,7 @@ Public Class UpdatePageHandler
     ''' Notes are appended each time this runs, so a second call would show them twice.
     ''' </summary>
     Private Sub DisplayWhatsNew()
-        Dim whatsNewPath As String = _vm.WhatsNew(_vm.NewestAvailableVersion.ToString)
+        Dim whatsNewPath As String = _vm.WhatsNewHtmlPath(_vm.NewestAvailableVersion.ToString)
 
         If File.Exists(whatsNewPath) Then
 

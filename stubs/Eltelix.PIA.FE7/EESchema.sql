@@ -3,7 +3,8 @@
 -- only when object_id(<name>) is null.
 -- object: dbo.Users
 create table dbo.Users (UsersID int identity(1,1) primary key, NAME varchar(50), Password varchar(255), INACTIVE smallint default 0,
-  USEEEFE7AUTHENTICATION smallint default -1, SID varchar(255), HasSupervisorRights smallint default 0, Logon varchar(255))
+  USEEEFE7AUTHENTICATION smallint default -1, SID varchar(255), HasSupervisorRights smallint default 0, Logon varchar(255),
+  UseWindowsAuthentication smallint default 0)
 GO
 -- object: dbo.SECURITYGROUPS7
 create table dbo.SECURITYGROUPS7 (SECURITYGROUPS7ID int identity(1,1) primary key, NAME varchar(100), DateChanged datetime)

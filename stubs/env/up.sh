@@ -69,3 +69,7 @@ EE_HOST_KEY=$(grep -o 'APP_TO_UPDATE_REGISTRY_KEY_EE As String = "[^"]*"' "$ROOT
 mkdir -p "$ENV_DATA/ee-host/Custom/EEWebServicesPlugin"
 mono "$SQL_EXE" --registry-value "SOFTWARE\\Wow6432Node$EE_HOST_KEY" SystemPath "$ENV_DATA/ee-host"
 mono "$ROOT/stubs/RegAsm/bin/Debug/net48/regasm.exe" --install
+# EE shell (stubs/EEShell): the .NET Framework 4 key the EE plug-in checks (Mono is the framework here) and,
+# in an empty EE database, the try data (users Supervisor, with supervisor rights, and User1)
+mono "$SQL_EXE" --registry-value 'SOFTWARE\Microsoft\NET Framework Setup\NDP\v4\Full' Install 1
+MONO_IOMAP=all mono "$ROOT/stubs/EEShell/bin/Debug/net48/FE7Shell.exe" --setup "$DB_NUMBER"

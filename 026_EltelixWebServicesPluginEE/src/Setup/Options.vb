@@ -11,7 +11,7 @@ Public Class Options
     ''' Defaults to Program Files\Eltelix; a 32-bit process on 64-bit Windows gets the x86 Program
     ''' Files folder here.
     ''' </summary>
-    Private _installBasePath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles), "Eltelix")
+    Private _installBasePath As String = Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles), "Eltelix")
 
     ''' <summary>
     ''' Install is value 0, so a new Options starts with Action = Install.

@@ -36,6 +36,7 @@ Public Class SetupForm
 
                         Dim problem As New ErrorControl
                         problem.ErrorDescriptionControls.Add(New DotNetFrameworkRequiredControl())
+                        Return problem
                 End Select
 
 

@@ -201,14 +201,11 @@ Public Class SetupSteps
         Get
             Dim _files() As String = {"Eltelix.WebServices.WinService.exe",
                                       "Eltelix.WebServices.EE.Adapter.dll",
-                                      "Eltelix.WebServices.EE.Adapter.xml",
                                       "Eltelix.WebServices.Common.dll",
-                                      "Eltelix.WebServices.Common.xml",
                                       "Eltelix.WebServices.EE.DTO.dll",
                                       "Eltelix.WebServices.EE.DTO.xml",
                                       "Eltelix.WebServices.EE.ServiceLibrary.dll",
                                       "Eltelix.WebServices.EE.ServiceLibrary.xml",
-                                      "Microsoft.ServiceBus.dll",
                                       "Newtonsoft.Json.dll",
                                       "System.Net.Http.Formatting.dll",
                                       "System.Web.Http.dll",
@@ -221,7 +218,9 @@ Public Class SetupSteps
                                       "Eltelix.WebServices.HelpPage.dll",
                                       "Castle.Core.dll",
                                       "Castle.Windsor.dll",
-                                      "Antlr4.Runtime.net45.dll",
+                                      "Antlr4.Runtime.dll",
+                                      "Eltelix.Mobile.Common.dll",
+                                      "Eltelix.PIA.FE7.dll",
                                       "Eltelix.ServiceStatus.Contracts.dll",
                                       "Eltelix.ServiceStatus.dll"}
             Return New List(Of String)(_files)
