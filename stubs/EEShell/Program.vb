@@ -1,5 +1,6 @@
 ' The example EE (FE7) desktop shell, the host's part and no more:
-'   FE7Shell.exe <dbNumber> [--user NAME] [--plugin PATH]      (FE7Shell.exe --setup <dbNumber>: try data)
+'   FE7Shell.exe [<dbNumber> [--user NAME] [--plugin PATH]]      (FE7Shell.exe --setup <dbNumber>: try data)
+' (no arguments: database 1, as 022 starts the shell again after an update)
 ' opens an FE7 session on the database (HKLM\Software\Eltelix\AFNINI_<dbNumber>\General DSN) for the user, loads
 ' 031's PluginHost (default: Custom\EEWebServicesPlugin\EEWebServicesPluginHost.dll beside this exe), calls
 ' OnInit, navigates the browser stand-in to the plug-in's URL, calls OnLoad with the document, shows the page in
@@ -10,10 +11,7 @@ Public Module Program
 
     <STAThread>
     Public Function Main(ByVal args() As String) As Integer
-        If args.Length = 0 Then
-            Console.Error.WriteLine("usage: FE7Shell.exe <dbNumber> [--user NAME] [--plugin PATH]")
-            Return 2
-        End If
+        If args.Length = 0 Then args = {"1"}
         If args(0) = "--setup" Then
             If HostedApp.CreateTryData(CInt(args(1))) Then Return 0
             Console.Error.WriteLine("No DSN for database " & args(1))

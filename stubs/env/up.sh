@@ -63,13 +63,16 @@ mono "$SQL_EXE" --registry-value 'SOFTWARE\Eltelix\Raisers Edge\7.0' MobileProvi
 mono "$SQL_EXE" --registry-value 'Software\Eltelix\Raisers Edge\7.0' WPURL "http://127.0.0.1:$REMOTE_PORT/des/lookup.asmx"
 echo "For integrated logins run programs with: export NTLM_USER_FILE=$ENV_DATA/ntlm_users"
 
-# EE host folder: 022 (the plug-in updater) reads the host's SystemPath from the key its frmMain names, and
+# EE host folder (the example shell's): 022 (the plug-in updater) reads the host's SystemPath from the key its frmMain names, and
 # runs regasm from the runtime's folder: the regasm stand-in goes there.
 EE_HOST_KEY=$(grep -o 'APP_TO_UPDATE_REGISTRY_KEY_EE As String = "[^"]*"' "$ROOT/022_EltelixWebServicesPluginUpdaterE/src/frmMain.vb" | cut -d'"' -f2)
-mkdir -p "$ENV_DATA/ee-host/Custom/EEWebServicesPlugin"
-mono "$SQL_EXE" --registry-value "SOFTWARE\\Wow6432Node$EE_HOST_KEY" SystemPath "$ENV_DATA/ee-host"
+mono "$SQL_EXE" --registry-value "SOFTWARE\\Wow6432Node$EE_HOST_KEY" SystemPath "$ROOT/stubs/EEShell/bin/Debug/net48"
 mono "$ROOT/stubs/RegAsm/bin/Debug/net48/regasm.exe" --install
 # EE shell (stubs/EEShell): the .NET Framework 4 key the EE plug-in checks (Mono is the framework here) and,
 # in an empty EE database, the try data (users Supervisor, with supervisor rights, and User1)
 mono "$SQL_EXE" --registry-value 'SOFTWARE\Microsoft\NET Framework Setup\NDP\v4\Full' Install 1
 MONO_IOMAP=all mono "$ROOT/stubs/EEShell/bin/Debug/net48/FE7Shell.exe" --setup "$DB_NUMBER"
+# The shell as a native program named FE7Shell (mkbundle, from mono-devel): 022 finds the shell by that process
+# name and starts it again from its image path, which for "mono FE7Shell.exe" would be the runtime.
+(cd "$ROOT/stubs/EEShell/bin/Debug/net48" && mkbundle --simple -o FE7Shell FE7Shell.exe --deps \
+  --machine-config /etc/mono/4.5/machine.config --config /etc/mono/config >/dev/null && echo "EE shell: $PWD/FE7Shell")
