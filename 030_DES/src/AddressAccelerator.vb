@@ -180,7 +180,7 @@ Friend Class AddressAccelerator : Inherits Service
 			reUpdateAddressReport.CloseDown()
 			' ReleaseComObject drops the runtime wrapper's reference now rather than at
 			' garbage collection, so the report object does not outlive this call.
-			Runtime.InteropServices.Marshal.ReleaseComObject(reUpdateAddressReport)
+			Marshal.ReleaseComObject(reUpdateAddressReport)
 			reUpdateAddressReport = Nothing
 			Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
 			' The exception is held until CloseDown, ReleaseComObject and the cursor reset
@@ -273,7 +273,7 @@ Friend Class AddressAccelerator : Inherits Service
 			excp = ex
 		Finally
 			reUpdateAddresses.CloseDown()
-			Runtime.InteropServices.Marshal.ReleaseComObject(reUpdateAddresses)
+			Marshal.ReleaseComObject(reUpdateAddresses)
 			reUpdateAddresses = Nothing
 			Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
 			' A caught error is rethrown before the cancel check, so a real failure takes

@@ -185,7 +185,7 @@ Friend Class AddressFinder
 
             If updateReportInstance IsNot Nothing Then
                 updateReportInstance.CloseDown()
-                Runtime.InteropServices.Marshal.ReleaseComObject(updateReportInstance)
+                Marshal.ReleaseComObject(updateReportInstance)
             End If
             updateReportInstance = Nothing
 
@@ -345,7 +345,7 @@ Friend Class AddressFinder
 
             If updateReportInstance IsNot Nothing Then
                 updateReportInstance.CloseDown()
-                Runtime.InteropServices.Marshal.ReleaseComObject(updateReportInstance)
+                Marshal.ReleaseComObject(updateReportInstance)
             End If
             updateReportInstance = Nothing
 

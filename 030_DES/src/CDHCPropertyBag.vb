@@ -122,7 +122,7 @@ Imports Eltelix.PIA.RE7
                    stream.CloseDown()
                    ' Each opened stream is closed and its COM reference released on every path,
                    ' including failures.
-                   System.Runtime.InteropServices.Marshal.ReleaseComObject(stream)
+                   Marshal.ReleaseComObject(stream)
                    stream = Nothing
                End If
            End Try
@@ -161,7 +161,7 @@ Imports Eltelix.PIA.RE7
            Finally
                If Not stream Is Nothing Then
                    stream.CloseDown()
-                   System.Runtime.InteropServices.Marshal.ReleaseComObject(stream)
+                   Marshal.ReleaseComObject(stream)
                    stream = Nothing
                End If
            End Try
@@ -176,12 +176,12 @@ Imports Eltelix.PIA.RE7
                End If
                If Not _streams Is Nothing Then
                    _streams.CloseDown()
-                   System.Runtime.InteropServices.Marshal.ReleaseComObject(_streams)
+                   Marshal.ReleaseComObject(_streams)
                    _streams = Nothing
                End If
                If Not _DOH Is Nothing Then
                    _DOH.CloseDown()
-                   System.Runtime.InteropServices.Marshal.ReleaseComObject(_DOH)
+                   Marshal.ReleaseComObject(_DOH)
                    _DOH = Nothing
                End If
                _context = Nothing

@@ -1196,7 +1196,7 @@ Friend Module Common
                 ' CloseDown must run before the COM reference is released. Calling into the
                 ' object after ReleaseComObject fails.
                 _ProgressForm.CloseDown()
-                Runtime.InteropServices.Marshal.ReleaseComObject(_ProgressForm)
+                Marshal.ReleaseComObject(_ProgressForm)
                 _ProgressForm = Nothing
             End If
         End Try
@@ -1215,7 +1215,7 @@ Friend Module Common
         If Not qa.Create(bbSearchTypes.bbSearchTypeConstituent, "Data Health Center", Nothing, description, 0, name, _
                                     True, True, False) Then
             qa.CloseDown()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(qa)
+            Marshal.ReleaseComObject(qa)
             qa = Nothing
             Exit Function
         End If
@@ -1231,7 +1231,7 @@ Friend Module Common
             End If
 
             query.CloseDown()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(query)
+            Marshal.ReleaseComObject(query)
             ' The caller's variable is set to Nothing, so a second call with it does nothing.
             query = Nothing
         End If

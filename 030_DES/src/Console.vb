@@ -8,6 +8,7 @@ Imports Eltelix.PIA.RE7.RELibA
 <System.CLSCompliant(False)> Public NotInheritable Class Console
     Inherits MarshalByRefObject
     Implements WSECore.IBBWebServiceExtension
+    Implements WSECore.IBBWebServiceExtensionPage
     Implements System.Windows.Forms.IWin32Window
 
 #Region " PRIVATE FIELDS "
@@ -63,7 +64,7 @@ Imports Eltelix.PIA.RE7.RELibA
         ccode.Init(_sc)
         _enterprise = ccode.ProductIs(40)
         ccode.CloseDown()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(ccode)
+        Marshal.ReleaseComObject(ccode)
         ccode = Nothing
 
         ' Versions from 782 up keep the help file, HTML pages and extracted resources in the image
@@ -92,13 +93,13 @@ Imports Eltelix.PIA.RE7.RELibA
         _initialized = True
     End Sub
 
-    Public ReadOnly Property HelpFileName() As String Implements WSECore.IBBWebServiceExtension.HelpFileName
+    Public ReadOnly Property HelpFileName() As String Implements WSECore.IBBWebServiceExtensionPage.HelpFileName
         Get
             Return g_helpFile
         End Get
     End Property
 
-    Public ReadOnly Property HtmlFileName() As String Implements WSECore.IBBWebServiceExtension.HtmlFileName
+    Public ReadOnly Property HtmlFileName() As String Implements WSECore.IBBWebServiceExtensionPage.HtmlFileName
         Get
             Dim _htmlFile As String = Nothing
             ' Plain concatenation, so pathString must already end with a path separator.
@@ -136,7 +137,7 @@ Imports Eltelix.PIA.RE7.RELibA
 
         Try
             If (Not _sl Is Nothing) Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(_sl)
+                Marshal.ReleaseComObject(_sl)
             End If
         Catch ex As Exception
             'eat it
@@ -145,7 +146,7 @@ Imports Eltelix.PIA.RE7.RELibA
         End Try
         Try
             If (Not _paths Is Nothing) Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(_paths)
+                Marshal.ReleaseComObject(_paths)
             End If
         Catch ex As Exception
             'eat it
@@ -155,7 +156,7 @@ Imports Eltelix.PIA.RE7.RELibA
 
         Try
             If (Not m_doc Is Nothing) Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_doc)
+                Marshal.ReleaseComObject(m_doc)
             End If
         Catch ex As Exception
         Finally
@@ -327,7 +328,7 @@ Imports Eltelix.PIA.RE7.RELibA
         Return "Various services provided to maintain the health and completeness of your Raiser's Edge database."
     End Function
 
-    Public Function Version() As String
+    Public Function Version() As String Implements WSECore.IBBWebServiceExtension.Version
         Return System.Reflection.Assembly.GetExecutingAssembly.GetName.Version.ToString
     End Function
 

@@ -204,12 +204,12 @@ Friend Class CreditCardUpdater
       ' including a failure partway through setup.
       If payCloudService IsNot Nothing Then
         payCloudService.CloseDown()
-        Runtime.InteropServices.Marshal.ReleaseComObject(payCloudService)
+        Marshal.ReleaseComObject(payCloudService)
       End If
       payCloudService = Nothing
       If ccuReport IsNot Nothing Then
         ccuReport.CloseDown()
-        Runtime.InteropServices.Marshal.ReleaseComObject(ccuReport)
+        Marshal.ReleaseComObject(ccuReport)
       End If
       ccuReport = Nothing
 

@@ -168,7 +168,7 @@ Friend Class DeceasedRecordFinder
       ' The record is released whether the row succeeded or failed.
       If cons IsNot Nothing Then
         CType(cons, ConstitData._CRecord).CloseDown()
-        Runtime.InteropServices.Marshal.ReleaseComObject(cons)
+        Marshal.ReleaseComObject(cons)
         cons = Nothing
       End If
     End Try

@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class ExportForm
 
     ' CCommonCode is needed only for these two reads, so it is closed and released at once.
     x.CloseDown()
-    System.Runtime.InteropServices.Marshal.ReleaseComObject(x)
+    Marshal.ReleaseComObject(x)
     x = Nothing
 
     SetupControls()
@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class ExportForm
     Try
       If Not _customTabs Is Nothing Then
         _customTabs.RemoveAll()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(_customTabs)
+        Marshal.ReleaseComObject(_customTabs)
       End If
     Catch ex As Exception
     Finally
@@ -120,7 +120,7 @@ Partial Friend NotInheritable Class ExportForm
     Try
       If Not _fd Is Nothing Then
         _fd.CloseDown()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(_fd)
+        Marshal.ReleaseComObject(_fd)
       End If
     Catch ex As Exception
     Finally
@@ -130,7 +130,7 @@ Partial Friend NotInheritable Class ExportForm
     Try
       If Not _helper Is Nothing Then
         _helper.CloseDown()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(_helper)
+        Marshal.ReleaseComObject(_helper)
       End If
     Catch ex As Exception
     Finally
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class ExportForm
 
     Try
       If Not _docEmail Is Nothing Then
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(_docEmail)
+        Marshal.ReleaseComObject(_docEmail)
       End If
     Catch ex As Exception
     Finally
@@ -184,14 +184,14 @@ Partial Friend NotInheritable Class ExportForm
         If (_service.KeyIndicatorMask And 8) = 8 Then
           oTab = _helper.GetTabDefinition("&Individuals", iKey, 6)
           _customTabs.Add(oTab, "K" & 6, iKey)
-          System.Runtime.InteropServices.Marshal.ReleaseComObject(oTab)
+          Marshal.ReleaseComObject(oTab)
           oTab = Nothing
           iKey = iKey + 1
         End If
         If (_service.KeyIndicatorMask And 4) = 4 Then
           oTab = _helper.GetTabDefinition("&Organizations", iKey, 7)
           _customTabs.Add(oTab, "K" & 7, iKey)
-          System.Runtime.InteropServices.Marshal.ReleaseComObject(oTab)
+          Marshal.ReleaseComObject(oTab)
           oTab = Nothing
         End If
       End If
@@ -518,10 +518,10 @@ Partial Friend NotInheritable Class ExportForm
 
         ' Both lookup objects are released on every path, whether or not a query was chosen.
         ql.CloseDown()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(ql)
+        Marshal.ReleaseComObject(ql)
         ql = Nothing
         qs.CloseDown()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(qs)
+        Marshal.ReleaseComObject(qs)
         qs = Nothing
 
 #End Region
@@ -562,7 +562,7 @@ Partial Friend NotInheritable Class ExportForm
           SetSpecificProperty(_ri, RepBo18.EReR_DESIntegration_SpecificParams.FctDESIntegration_IncludeAllAddresses, BBInterfaces.EReR_ParameterValuesFields.FldRI_BooleanValue, True)
         End If
         cpf.CloseDown()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(cpf)
+        Marshal.ReleaseComObject(cpf)
         cpf = Nothing
     End Select
 
@@ -779,7 +779,7 @@ Partial Friend NotInheritable Class ExportForm
         path = pathApi.BBPath(RELibA.bbPaths.ePath_SystemShare)
       End If
 
-      System.Runtime.InteropServices.Marshal.ReleaseComObject(pathApi)
+      Marshal.ReleaseComObject(pathApi)
       pathApi = Nothing
 
       NavigateTo(path & "deshtml\des_email.htm")
@@ -1070,7 +1070,7 @@ Partial Friend NotInheritable Class ExportForm
       wbiSummary.PictureFile = pathApi.BBPath(RELibA.bbPaths.ePath_SystemShare) & "desHtml\img\des_main.jpg"
     End If
 
-    System.Runtime.InteropServices.Marshal.ReleaseComObject(pathApi)
+    Marshal.ReleaseComObject(pathApi)
     pathApi = Nothing
 
     txtContactName.BackColor = _requiredColor

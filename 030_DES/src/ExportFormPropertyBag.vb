@@ -76,7 +76,7 @@ Public Class ExportFormPropertyBag
         _ctable.CloseDown()
         ' Only the two IDs are needed, so the code-table server is released before the address is
         ' built.
-        Runtime.InteropServices.Marshal.ReleaseComObject(_ctable)
+        Marshal.ReleaseComObject(_ctable)
         _ctable = Nothing
         '
         Dim _address As String
@@ -95,7 +95,7 @@ Public Class ExportFormPropertyBag
         OrgPhone = _phone
         '
         _cc.CloseDown()
-        Runtime.InteropServices.Marshal.ReleaseComObject(_cc)
+        Marshal.ReleaseComObject(_cc)
         _cc = Nothing
     End Sub
     '

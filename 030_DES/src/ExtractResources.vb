@@ -34,7 +34,7 @@ Public Class ExtractResources
     ''' chosen by its extension. pathString must end with a path separator, because folder names are
     ''' appended to it directly.
     ''' </summary>
-    Public Sub ExtractResources(ByVal pathString As String)
+    Public Sub Extract(ByVal pathString As String)
 
         ' The parent folder is created before its subfolders.
         Me.CreateDirectoryIfNotExist(pathString & PATH_DES_HTML)

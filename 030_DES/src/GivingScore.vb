@@ -115,7 +115,7 @@ Friend Class GivingScore
         ' it is released. Releasing it here frees the COM object now instead of waiting for
         ' garbage collection.
         reportInstance.CloseDown()
-        Runtime.InteropServices.Marshal.ReleaseComObject(reportInstance)
+        Marshal.ReleaseComObject(reportInstance)
         reportInstance = Nothing
     End Sub
 

@@ -122,7 +122,7 @@ Partial Friend Class PhoneFinder
           ' The matched item leaves the loop unreleased because phoneRec still holds it; the
           ' Finally block releases it. Each non-matching item is released here.
           If Not phoneRec Is Nothing Then Exit For
-          Runtime.InteropServices.Marshal.ReleaseComObject(item)
+          Marshal.ReleaseComObject(item)
         Next item
       End If
 
@@ -169,18 +169,18 @@ Partial Friend Class PhoneFinder
     Finally
       ' Child COM objects are released before the record is closed down and released.
       If Not phoneRec Is Nothing Then
-        Runtime.InteropServices.Marshal.ReleaseComObject(phoneRec)
+        Marshal.ReleaseComObject(phoneRec)
         phoneRec = Nothing
       End If
 
       If Not addRec Is Nothing Then
-        Runtime.InteropServices.Marshal.ReleaseComObject(addRec)
+        Marshal.ReleaseComObject(addRec)
         addRec = Nothing
       End If
 
       If Not rec Is Nothing Then
         rec.CloseDown()
-        Runtime.InteropServices.Marshal.ReleaseComObject(rec)
+        Marshal.ReleaseComObject(rec)
         rec = Nothing
       End If
 

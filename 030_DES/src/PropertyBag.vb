@@ -33,7 +33,7 @@ Public MustInherit Class PropertyBag
         Try
             If _streams IsNot Nothing Then
                 _streams.CloseDown()
-                Runtime.InteropServices.Marshal.ReleaseComObject(_streams)
+                Marshal.ReleaseComObject(_streams)
             End If
         Catch ex As Exception
         Finally
@@ -73,7 +73,7 @@ Public MustInherit Class PropertyBag
 
             If _tsm IsNot Nothing Then
                 _tsm.CloseDown()
-                Runtime.InteropServices.Marshal.ReleaseComObject(_tsm)
+                Marshal.ReleaseComObject(_tsm)
                 _tsm = Nothing
             End If
         End Try
@@ -102,7 +102,7 @@ Public MustInherit Class PropertyBag
             m_sc.Transactor.Commit()
             If _tsm IsNot Nothing Then
                 _tsm.CloseDown()
-                Runtime.InteropServices.Marshal.ReleaseComObject(_tsm)
+                Marshal.ReleaseComObject(_tsm)
                 _tsm = Nothing
             End If
         End Try

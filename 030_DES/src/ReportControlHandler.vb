@@ -18,7 +18,7 @@ Class ReportControlHandler
     ''' </summary>
     Public Value As Integer
     Private _rmd As IBBReportMetaData
-    Private _do As IBBDataObject
+    Private _do As Object
     '
     Public Sub New(ByVal rmd As IBBReportMetaData, ByVal reportControl As Control, ByVal reportParameter As EReR_FormatParameters)
         _rmd = rmd

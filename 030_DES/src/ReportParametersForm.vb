@@ -333,7 +333,7 @@ Partial Friend Class ReportParametersForm
         wbiSummary.PictureFile = cpaths.BBPath(CType(7, Eltelix.PIA.RE7.RELibA.bbPaths)) & "images\MailCenter_Pre-Process.jpg"
 
         ' Release unmanaged resources
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(cpaths)
+        Marshal.ReleaseComObject(cpaths)
         cpaths = Nothing
 
         ' Remove "Format" tab

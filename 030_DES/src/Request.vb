@@ -27,6 +27,8 @@ Partial Friend Class Request
         ReadyRemote = 2
         ReadyLocal = 3
         Complete = 4
+        Submitted = Pending
+        rsPending = Unknown
     End Enum
 #End Region
 
@@ -400,7 +402,7 @@ Partial Friend Class Request
             Dim paths As CPaths = CreateInSameApartment(Service.SessionContext, "RELibA7.CPaths")
             _systemDatabase = paths.BBFile(bbFiles.UserDatabase)
             ' The COM object is released as soon as the path has been read.
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(paths)
+            Marshal.ReleaseComObject(paths)
             paths = Nothing
         End If
 

@@ -222,7 +222,7 @@ Partial Friend Class UpdateParametersForm
         Finally
             If Not cct Is Nothing Then
                 cct.CloseDown()
-                Runtime.InteropServices.Marshal.ReleaseComObject(cct)
+                Marshal.ReleaseComObject(cct)
             End If
             cct = Nothing
             If Not ex Is Nothing Then
@@ -294,7 +294,7 @@ Partial Friend Class UpdateParametersForm
         wbiGeneral.PictureFile = CStr(paths.BBPath(RELibA.bbPaths.bbpBBRoot) & "images\MailCenter_Pre-Process.jpg")
         wbiSummary.PictureFile = CStr(paths.BBPath(RELibA.bbPaths.bbpBBRoot) & "images\MailCenter_Pre-Process.jpg")
         ' The COM object is released right after the image paths are read.
-        Runtime.InteropServices.Marshal.ReleaseComObject(paths)
+        Marshal.ReleaseComObject(paths)
         paths = Nothing
         Common.LocalizeControlCaptions(_sc, Me)
     End Sub

@@ -361,6 +361,8 @@ Namespace PIA.RE7.BBInterfaces
         espSelect = 17
         espPrintControlReport = 18
         EReR_ProcessOption_Default = 19
+        EReR_ProcessOptions_PRINTUI = 20
+        EReR_ProcessOptions_PRINTUI_NOPREVIEW = 21
     End Enum
 
     Public Enum EReR_ProcessSelectedFromSetup
@@ -985,5 +987,47 @@ Namespace PIA.RE7.BBInterfaces
         ' The yes value of the RE7 flag fields (-1).
         Public Const CBLTrue As Integer = -1
     End Module
+
+End Namespace
+
+' Enums and constants 030 names (stand-in, written from its callers).
+Namespace PIA.RE7.BBInterfaces
+
+    Public Enum ERDT_Table_Callid
+        ER_TABLEID_GENERAL = 4
+    End Enum
+
+    Public Enum ERDT_GenTable_Callid
+        GN_ACTION_TYPE_CD = 3
+        GD_REPORT_ACTION_TYPE_CD = 2
+    End Enum
+
+    Public Enum EST_AttribDataType
+        adtText = 1
+        adtNumber = 2
+        adtDate = 3
+        adtYesNo = 4
+        adtTableEntry = 6
+    End Enum
+
+    Public Enum bbInstalledCountries
+        bbicUS = 0
+        bbicCanada = 1
+        bbicUK = 2
+        bbicAustralia = 3
+        bbicNewZealand = 4
+    End Enum
+
+    Public Module BBConstants030
+        ''' <summary>Phone type category of an e-mail address.</summary>
+        Public Const bbctEmail As Integer = 2
+    End Module
+
+    ''' <summary>Report security groups.</summary>
+    Public Class GrpReportBase
+        Public Enum SecureGroupId
+            rgNeighbors = 27
+        End Enum
+    End Class
 
 End Namespace

@@ -134,7 +134,7 @@ Namespace PIA.RE7.BBInterfaces
 
     Public Interface IBBSortedCollection
         Inherits IEnumerable
-        Sub Add(ByVal Item As Object, Optional ByVal Key As Object = Nothing)
+        Sub Add(ByVal Item As Object, Optional ByVal Key As Object = Nothing, Optional ByVal SortKey As Object = Nothing)
         ReadOnly Property Count As Integer
         Function Exists(ByVal Key As Object) As Boolean
         Function Keys() As Object
@@ -146,14 +146,14 @@ Namespace PIA.RE7.BBInterfaces
     End Interface
 
     Public Interface IBBDataObjectHelper
-        Sub Init(ByRef oSessionContext As IBBSessionContext)
+        Sub Init(ByRef oSessionContext As IBBSessionContext, Optional ByVal bReadOnly As Boolean = False)
         Sub CloseDown()
-        Function FormatDataSecurityField(ByVal oDataObject As Object, ByVal lFieldConstant As Integer, ByVal vValue As Object) As Object
+        Function FormatDataSecurityField(ByVal oDataObject As Object, ByVal lFieldConstant As Integer, ByVal vValue As Object, Optional ByVal bForDisplay As Boolean = True, Optional ByVal bMask As Boolean = True) As Object
         Function EncryptDataSecurityField(ByVal oDataObject As Object, ByVal lFieldConstant As Integer, ByVal vValue As Object) As Object
     End Interface
 
     Public Interface IBBFormMetaData
-        Sub Init(ByRef oSessionContext As IBBSessionContext)
+        Sub Init(ByRef oSessionContext As IBBSessionContext, Optional ByVal oReport As Object = Nothing)
         Sub CloseDown()
     End Interface
 
@@ -174,13 +174,33 @@ Namespace PIA.RE7.BBInterfaces
     End Interface
 
     Public Interface IBBPayCloud
-        Sub Init(ByRef oSessionContext As IBBSessionContext)
+        Sub Init(ByRef oSessionContext As IBBSessionContext, ParamArray ByVal vArgs() As Object)
         Sub CloseDown()
         Function CreditCardUpdaterNumRegistered() As Integer
         Function CreditCardUpdaterNumDeregistered() As Integer
     End Interface
 
     Public Interface IBBProcessCallback
+        Sub ItemProcessed(Optional ByVal lItems As Integer = 1, Optional ByRef bCancel As Boolean = False)
+    End Interface
+
+    ''' <summary>A host window's position and size in pixels.</summary>
+    Public Interface IBBPixelGeometry
+        ReadOnly Property Left As Single
+        ReadOnly Property Top As Single
+        ReadOnly Property Width As Single
+        ReadOnly Property Height As Single
+    End Interface
+
+    ''' <summary>Loading of chosen fields only on a collection.</summary>
+    Public Interface IBBFieldDefer
+        Sub DeferFields()
+        Sub RequestException(ByVal lField As Object)
+    End Interface
+
+    Public Interface IBBProgressForm
+        Property TooltipCaption As String
+        Property NoMaximumInTooltipCaption As Boolean
     End Interface
 
     Public Interface IBBProgressClient

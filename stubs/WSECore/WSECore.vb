@@ -39,3 +39,14 @@ Namespace WSECore
     End Interface
 
 End Namespace
+
+Namespace WSECore
+
+    ''' <summary>The page a plug-in with an HTML console gives the host (030): its help file and the
+    ''' HTML file the host shows and hands to Invoke as the document.</summary>
+    Public Interface IBBWebServiceExtensionPage
+        ReadOnly Property HelpFileName() As String
+        ReadOnly Property HtmlFileName() As String
+    End Interface
+
+End Namespace

@@ -526,7 +526,7 @@ Partial Public Class DesServicesHandler
                     .style.visibility = ""
                 End With
 
-            Case Request.ResponseStatus.ReadyLocal
+            Case Request.ResponseStatus.ReadyRemote
                 SetLinkElementEnabled("Service" & CType(service, Integer).ToString() & "ReportLinkDivId", False)
                 SetLinkElementEnabled("Service" & CType(service, Integer).ToString() & "UpdateLinkDivId", True)
 
@@ -543,7 +543,7 @@ Partial Public Class DesServicesHandler
                     .style.visibility = ""
                 End With
 
-            Case Request.ResponseStatus.Complete
+            Case Request.ResponseStatus.ReadyLocal
                 Dim enableReport As Boolean = True
                 ' GivingScore reports also need ReportAvailable and report access to the
                 ' rgNeighbors group, while other services enable their report on Complete alone.

@@ -36,7 +36,7 @@ Public Class ScorecardPropertyBag : Implements IDisposable
             ' A failed COM release doesn't escape Dispose.
             On Error Resume Next
             If moStreams IsNot Nothing Then
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(moStreams)
+                Marshal.ReleaseComObject(moStreams)
                 moStreams = Nothing
             End If
         End If

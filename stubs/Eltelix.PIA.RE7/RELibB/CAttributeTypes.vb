@@ -47,7 +47,7 @@ Namespace RELibB
         Private _sc As Object
         Private ReadOnly _new As New List(Of CAttributeType)
 
-        Public Sub Init(ByVal oSessionContext As Object)
+        Public Sub Init(ByVal oSessionContext As Object, Optional ByVal lRecordType As Object = Nothing)
             _sc = oSessionContext
         End Sub
 
@@ -90,7 +90,7 @@ Namespace RELibB
     Public Class CAttributeTypeServer
         Private _sc As Object
 
-        Public Sub Init(ByVal oSessionContext As Object)
+        Public Sub Init(ByVal oSessionContext As Object, Optional ByVal lRecordType As Object = Nothing)
             _sc = oSessionContext
         End Sub
 

@@ -110,6 +110,18 @@ Namespace PIA.RE7.RELibB
         GENINFO_fld_BBPS_CCU_ENDPOINT
         EGENINFO_COUNTRY = GENINFO_fld_COUNTRY
         FGI_DEFAULT_COUNTRY_NAME = 91
+        ' 030's names of the same fields
+        efGenInfo_OrgName = GENINFO_fld_ORGANIZATION_NAME
+        efGenInfo_AddrLine1 = GENINFO_fld_ADDRESS_BLOCK
+        efGenInfo_AddrLine2 = GENINFO_fld_ADDRESS_BLOCK
+        efGenInfo_AddrLine3 = GENINFO_fld_ADDRESS_BLOCK
+        efGenInfo_City = GENINFO_fld_CITY
+        efGenInfo_State = GENINFO_fld_STATE
+        efGenInfo_Country = GENINFO_fld_COUNTRY
+        efGenInfo_Five_Three_Digit_Zip = GENINFO_fld_POST_CODE
+        efGenInfo_Plus_Four_Zip = GENINFO_fld_POST_CODE
+        efGenInfo_PhoneNumber = GENINFO_fld_PHONE
+        geiSerialNumber = GENINFO_fld_SERIAL_NUMBER
     End Enum
 End Namespace
 #End Region
