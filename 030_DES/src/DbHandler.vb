@@ -751,7 +751,7 @@ Friend Class DbHandler : Implements IBBProgressClient
     With conn
       ' Pooling is off, so the session options and application role set below belong to this
       ' connection alone.
-      .ConnectionString = "Data Source=" & _server & ";Integrated Security='False';User Id=" & SqlReUsername & ";Password=" & SqlReAuthorization(False) & ";Persist Security Info='True';Pooling='False';Connection Reset='False';Initial Catalog=" & _database
+      .ConnectionString = "Data Source=" & _server & ";Integrated Security='False';User Id=" & SqlReUsername & ";Password=" & SqlReAuthorization(False) & ";Persist Security Info='True';Pooling='False';Initial Catalog=" & _database
       Try
         .Open()
       Catch sqlEx As SqlException
@@ -770,7 +770,7 @@ Friend Class DbHandler : Implements IBBProgressClient
         Throw ex
       End Try
       If sqlRole Then
-        .ConnectionString = "Data Source=" & _server & ";Integrated Security=SSPI;Pooling='False';Connection Reset='False';Initial Catalog=" & _database
+        .ConnectionString = "Data Source=" & _server & ";Integrated Security=SSPI;Pooling='False';Initial Catalog=" & _database
         Try
           .Open()
         Catch ex As Exception

@@ -371,7 +371,7 @@ Partial Friend NotInheritable Class ExportForm
     EnableNavigationButtons()
   End Sub
 
-  Private Sub tabContact_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub tabContact_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabContact.VisibleChanged
     EnableNavigationButtons()
   End Sub
 

@@ -42,6 +42,7 @@ Friend Class ScorecardLoadingForm
     Protected Overridable Sub Load_()
         Utils.ScorecardParser.GetScorecardData(_sc)
         Dim loader As Utils.HtmlLoader = Utils.HtmlLoader.GetInstance(_sc, _doc)
+        loader.LoadNavbar()
         Dim parser As New Utils.ScorecardParser(_sc)
         If parser.ScorecardNames IsNot Nothing AndAlso parser.ScorecardNames.Count > 0 Then
             loader.LoadPage(Utils.HtmlLoader.SCORECARD_PAGE)

@@ -151,3 +151,7 @@ GO
 create table dbo.BatchParticipantGifts (ID int identity(1,1) primary key, BatchGiftID int, ParticipantsID int, AppliedAmount money, [Type] int)
 GO
 create view dbo.QBUSINESS as select R.*, (select top 1 CA.ID from dbo.CONSTIT_ADDRESS CA where CA.CONSTIT_ID = R.RELATION_ID and CA.PREFERRED <> 0) as CONSTIT_ADDRESS_ID from dbo.CONSTIT_RELATIONSHIPS R where R.KIND = 'O' and R.IS_PRIMARY <> 0
+GO
+-- 030's data services requests: one row per request sent, with its zip files
+create table dbo.DES_REQUESTS (REQUEST_ID int identity(1,1) primary key, SERVICE_ID int not null, REQUEST_FILENAME varchar(255), REQUEST_PARAMETERS varchar(255), STATUS smallint default 0, DATE_ADDED datetime default getdate(), DATE_LAST_UPDATE_RUN datetime, LAST_UPDATE_CANCELED smallint default 0, REQUEST_FILE image, RESPONSE_FILE image, RESPONSE_TIMESTAMP datetime)
+GO

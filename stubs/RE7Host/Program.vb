@@ -11,7 +11,7 @@ Imports WSECore
 
         Private Const Usage As String =
             "RE7Host.exe --setup DBNUMBER" & vbLf &
-            "RE7Host.exe DBNUMBER PLUGIN.dll CLASS [invoke|config|usage] [--record ID] [--menu TAG] [--user NAME]"
+            "RE7Host.exe DBNUMBER PLUGIN.dll CLASS [invoke|config|usage] [--record ID] [--menu TAG] [--user NAME] [--click ELEMENTID]... [--activated]"
 
         Public Function Main(ByVal args() As String) As Integer
             Try
@@ -30,17 +30,21 @@ Imports WSECore
                     Return 2
                 End If
                 Dim action As String = "invoke", recordId As Integer = 0, menuTag As String = "", user As String = "Supervisor"
+                Dim clicks As New List(Of String)
+                Dim activated As Boolean = False
                 Dim i As Integer = 3
                 While i < args.Length
                     Select Case args(i)
                         Case "--record" : i += 1 : recordId = CInt(args(i))
                         Case "--menu" : i += 1 : menuTag = args(i)
                         Case "--user" : i += 1 : user = args(i)
+                        Case "--click" : i += 1 : clicks.Add(args(i))
+                        Case "--activated" : activated = True
                         Case Else : action = args(i)
                     End Select
                     i += 1
                 End While
-                Return Run(CInt(args(0)), args(1), args(2), action, recordId, menuTag, user)
+                Return Run(CInt(args(0)), args(1), args(2), action, recordId, menuTag, user, clicks, activated)
             Catch ex As Exception
                 Console.Error.WriteLine("RE7Host: " & ex.ToString())
                 Return 1
@@ -48,7 +52,7 @@ Imports WSECore
         End Function
 
         Private Function Run(ByVal dbNumber As Integer, ByVal pluginPath As String, ByVal className As String, ByVal action As String,
-                             ByVal recordId As Integer, ByVal menuTag As String, ByVal user As String) As Integer
+                             ByVal recordId As Integer, ByVal menuTag As String, ByVal user As String, Optional ByVal clicks As List(Of String) = Nothing, Optional ByVal activated As Boolean = False) As Integer
             Application.EnableVisualStyles()
             Dim sc = StandIn.OpenSession(dbNumber, user)
             Console.WriteLine("session: {0}, user {1} (id {2})", sc.RegRoot, user, sc.CurrentUserID)
@@ -58,6 +62,7 @@ Imports WSECore
                 Dim hwnd As Integer = main.Handle.ToInt32()
 
                 Dim asm As Assembly = Assembly.LoadFrom(Path.GetFullPath(pluginPath))
+                If activated Then Activate(asm, sc)
                 Dim ext As IBBWebServiceExtension = CreatePlugin(asm.GetType(className, True), sc)
                 Console.WriteLine("plug-in: {0} {1} ({2}), type {3}, menus {4}, configuration {5}, usage {6}",
                                   ext.Name(), ext.Version(), ext.ID(), ext.ExtensionType(), ext.MenuItemCount(), ext.SupportsConfiguration(), ext.SupportsUsageStatistics())
@@ -79,6 +84,15 @@ Imports WSECore
                         If menuTag = "" AndAlso ext.MenuItemCount() > 0 Then menuTag = ext.MenuTag(1)
                         Dim doc As Object = PageDocument(ext)
                         result = ext.Invoke(hwnd, sc, record, menuTag, doc)
+                        If doc IsNot Nothing Then ShowPage(doc)
+                        For Each id As String In If(clicks, New List(Of String))
+                            ' the user's click on an element of the page the host shows
+                            Dim el = doc.getElementById(id)
+                            If el Is Nothing Then Console.WriteLine("click {0}: no such element", id) : Continue For
+                            Console.WriteLine("click {0}", id)
+                            el.click()
+                            ShowPage(doc)
+                        Next
                         If record IsNot Nothing Then record.CloseDown()
                 End Select
                 Console.WriteLine("{0} returned {1}", action, result)
@@ -94,6 +108,33 @@ Imports WSECore
             Dim withSession As ConstructorInfo = t.GetConstructors().FirstOrDefault(Function(c) c.GetParameters().Length = 1 AndAlso c.GetParameters()(0).ParameterType.IsInstanceOfType(sc))
             If withSession IsNot Nothing Then Return DirectCast(withSession.Invoke({sc}), IBBWebServiceExtension)
             Return DirectCast(Activator.CreateInstance(t), IBBWebServiceExtension)
+        End Function
+
+        ''' <summary>The state an activation of the plug-in leaves in the host: the host's SuperData
+        ''' also held under the access key the plug-in presents for it (computed by the plug-in's own
+        ''' Common.ReAuthorization; the key is not read or kept anywhere else).</summary>
+        Private Sub Activate(ByVal asm As Assembly, ByVal sc As Eltelix.PIA.RE7.RELibA.CStandardSessionContext)
+            Dim common As Type = asm.GetTypes().FirstOrDefault(Function(t) t.Name = "Common" AndAlso t.GetMethod("ReAuthorization", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing) IsNot Nothing)
+            If common Is Nothing Then Throw New InvalidOperationException("The plug-in presents no access key.")
+            Dim key As String = CStr(common.GetMethod("ReAuthorization", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing).Invoke(Nothing, Nothing))
+            sc.SetSuperData(key, sc.SuperData(StandIn.SuperDataKey))
+            Console.WriteLine("plug-in activated")
+        End Sub
+
+        ''' <summary>Prints the text the page shows (elements hidden by display:none left out).</summary>
+        Private Sub ShowPage(ByVal doc As mshtml.HTMLDocumentClass)
+            Console.WriteLine("page text: {0}", System.Text.RegularExpressions.Regex.Replace(VisibleText(doc.body), "\s+", " ").Trim())
+        End Sub
+
+        Private Function VisibleText(ByVal el As mshtml.IHTMLElement) As String
+            If el Is Nothing OrElse String.Equals(el.style.display, "none", StringComparison.OrdinalIgnoreCase) Then Return ""
+            Dim children = CType(el.children, IEnumerable).Cast(Of mshtml.IHTMLElement)().ToList()
+            If children.Count = 0 Then Return " " & el.innerText
+            Dim own As String = el.innerText
+            For Each c In children
+                If Not String.IsNullOrEmpty(c.innerText) Then own = own.Replace(c.innerText, " ")
+            Next
+            Return String.Concat(children.Select(Function(c) VisibleText(c))) & " " & own
         End Function
 
         ''' <summary>For a plug-in with an HtmlFileName, the host's page document of that file;

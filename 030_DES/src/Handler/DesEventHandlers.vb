@@ -50,7 +50,7 @@ Namespace Handler
             servicesButtonEvent = Nothing
         End Sub
 
-        Private Function ScorecardClickEvent() As Boolean
+        Private Function ScorecardClickEvent() As Boolean Handles scorecardButtonEvent.onclick
             Logger.Log("redirect to scorecard link")
 
             Dim loader As HtmlLoader = HtmlLoader.GetInstance(_sc, _doc)
@@ -59,7 +59,7 @@ Namespace Handler
             Return True
         End Function
 
-        Private Function ServicesClickEvent() As Boolean
+        Private Function ServicesClickEvent() As Boolean Handles servicesButtonEvent.onclick
             Logger.Log("redirect to services link")
 
             Dim loader As HtmlLoader = HtmlLoader.GetInstance(_sc, _doc)
@@ -68,7 +68,7 @@ Namespace Handler
             Return True
         End Function
 
-        Private Function DataHealthCenterClickEvent() As Boolean
+        Private Function DataHealthCenterClickEvent() As Boolean Handles dataHealthCenterButtonEvent.onclick
             Logger.Log("redirect to services link")
 
             Dim loader As HtmlLoader = HtmlLoader.GetInstance(_sc, _doc)
@@ -174,7 +174,7 @@ Namespace Handler
             chatWithSalesLink = handlerUtils.GetAnchorElementForEvents("chat-with-sales-link")
         End Sub
 
-        Private Function ChatWithSalesClickEvent() As Boolean
+        Private Function ChatWithSalesClickEvent() As Boolean Handles chatWithSalesLink.onclick
             Try
                 handlerUtils.OpenLinkInExternalBrowser("https://www.vendor.example/chat-sales")
             Catch ex As Exception
@@ -229,7 +229,7 @@ Namespace Handler
             Return PAGE_NAME
         End Function
 
-        Private Function CaseCentralClickEvent() As Boolean
+        Private Function CaseCentralClickEvent() As Boolean Handles caseCentralElement.onclick
             ' This opens the address through the shell, usually in the default browser.
             System.Diagnostics.Process.Start("https://www.vendor.example/casecentral/createacase.aspx")
         End Function

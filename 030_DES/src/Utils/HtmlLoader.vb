@@ -131,6 +131,8 @@ Public Class HtmlLoader
 
 
             handlerClass.InitializeEvents()
+            lastHandler = handlerClass
+            registry.Register(handlerClass)
 
             Logger.Debug("PageLoader: Finished Loading Page -> " & pageName)
 

@@ -73,7 +73,7 @@ Namespace PIA.RE7.BBInterfaces
         ''' Item is passed ByRef, so the callee may replace the caller's variable.
         ''' </summary>
         Sub Add(ByRef Item As Object, ByVal Key As String)
-        Property Item(ByVal Index As Object) As Object
+        Default Property Item(ByVal Index As Object) As Object
         ReadOnly Property Count As Integer
         Function Exists(ByVal Key As Object) As Boolean
         Sub RemoveAll()

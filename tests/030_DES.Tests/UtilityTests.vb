@@ -1,0 +1,51 @@
+Imports System.IO
+
+''' <summary>The console's utilities: FTP credentials and diagnostics.</summary>
+<Collection("DES")>
+Public Class UtilityTests
+
+    Private ReadOnly _f As DesFixture
+
+    Public Sub New(ByVal fixture As DesFixture)
+        _f = fixture
+    End Sub
+
+    Private Shared Function Credentials(ByVal user As String, ByVal password As String) As Action(Of Form)
+        Return Sub(form)
+                   Driver.Field(Of TextBox)(form, "txtUser").Text = user
+                   Driver.Field(Of TextBox)(form, "txtPwd").Text = password
+                   Driver.Click(form, "lblOK")
+               End Sub
+    End Function
+
+    Private Shared Function RunDiagnostics(ByVal results As List(Of String), ByVal viewPending As Boolean, ByVal resend As Boolean) As Action(Of Form)
+        Return Sub(form)
+                   Driver.Field(Of CheckBox)(form, "chkFtpConnectivity").Checked = True
+                   Driver.Field(Of CheckBox)(form, "chkViewPendingRequests").Checked = viewPending
+                   Driver.Field(Of CheckBox)(form, "chkResendPendingRequests").Checked = resend
+                   Driver.Click(form, "btnRun")
+                   results.Add(Driver.Field(Of TextBox)(form, "txtResults").Text)
+                   form.Close()
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub FtpCredentialsAreSavedAndDiagnosticsConnectAndTransfer()
+        Dim results As New List(Of String)
+        Dim d As New Driver()
+        d.Answer("FtpCredentialsForm", Credentials(DesFixture.SftpUser, _f.SftpPassword))
+        d.Answer("DiagnosticsForm", RunDiagnostics(results, False, False))
+        File.Delete(Path.Combine(_f.SftpDirectory, "PING.sem"))
+        d.Run(Sub()
+                  Using c As New HostedConsole(_f)
+                      c.Click("FtpCredsLinkDivId")
+                      c.Click("DiagnosticsLinkDivId")
+                  End Using
+              End Sub)
+        Assert.Equal(1, results.Count)
+        Assert.Contains("FTP connection: OK", results(0))
+        Assert.Contains("FTP transfer: OK", results(0))
+        Assert.Equal("PING", File.ReadAllText(Path.Combine(_f.SftpDirectory, "PING.sem")))
+    End Sub
+
+End Class
