@@ -361,6 +361,8 @@ Namespace mshtml
         End Function
 
         Public Sub setAttribute(strAttributeName As String, AttributeValue As Object, Optional lFlags As Integer = 1) Implements IHTMLElement.setAttribute
+            ' An enum value reaches the page as its number, as through COM.
+            If AttributeValue IsNot Nothing AndAlso AttributeValue.GetType().IsEnum Then AttributeValue = Convert.ChangeType(AttributeValue, [Enum].GetUnderlyingType(AttributeValue.GetType()), Globalization.CultureInfo.InvariantCulture)
             SetAttr(strAttributeName, If(AttributeValue Is Nothing, "", Convert.ToString(AttributeValue, Globalization.CultureInfo.InvariantCulture)))
         End Sub
 

@@ -21,7 +21,8 @@ Partial Public Class DesServicesHandler
     ''' <summary>Downloads the service's results; True when the page must show the new status.</summary>
     Private Function DownloadResponse(ByVal service As ServiceId) As Boolean
         Try
-            Return GetService(service).DownloadResponse()
+            GetService(service).DownloadResponse()
+            Return True
         Catch ex As ProcessCanceledException
         Catch ex As Exception
             MessageBox.Show("Unable to download response: " & vbCrLf & ex.Message, _sc.MsgBoxCaption, _

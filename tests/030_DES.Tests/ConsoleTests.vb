@@ -1,0 +1,82 @@
+Imports System.IO
+
+''' <summary>Job W30-1 through the console page as the host shows it.</summary>
+<Collection("DES")>
+Public Class ConsoleTests
+
+    Private ReadOnly _f As DesFixture
+
+    Public Sub New(ByVal fixture As DesFixture)
+        _f = fixture
+    End Sub
+
+    Private Function Credentials() As Action(Of Form)
+        Return Sub(form)
+                   Driver.Field(Of TextBox)(form, "txtUser").Text = DesFixture.SftpUser
+                   Driver.Field(Of TextBox)(form, "txtPwd").Text = _f.SftpPassword
+                   Driver.Click(form, "lblOK")
+               End Sub
+    End Function
+
+    ''' <summary>A driver that gives the FTP credentials when asked.</summary>
+    Private Function NewDriver() As Driver
+        Dim d As New Driver()
+        For i As Integer = 1 To 3
+            d.Answer("FtpCredentialsForm", Credentials())
+        Next
+        Return d
+    End Function
+
+    <Fact>
+    Public Sub ConsoleListsServicesWithTheirRequestStatus()
+        _f.Scalar("delete from dbo.DES_REQUESTS where SERVICE_ID = 2")
+        Dim emailId As Integer = Seed(_f, 8, "EF_100_Org_Contact_1201100000_u_REQ.txt", 1)
+        Dim phoneId As Integer = Seed(_f, 12, "PF_100_Org_Contact_1201100000_u_REQ.txt", 1)
+        File.WriteAllText(Path.Combine(_f.SftpDirectory, "PF_100_Org_Contact_1201100000_u_RES_0412.zip"), "results")
+        Dim texts As New Dictionary(Of String, String)
+        NewDriver().Run(Sub()
+                            Using c As New HostedConsole(_f)
+                                For Each id In {"Service2InfoLinkDivId", "Service2SubmitLinkDivId", "Service8UpdateLinkDivId", "Service8AcceptLinkDivId", "Service12UpdateLinkDivId", "Service15InfoLinkDivId"}
+                                    texts(id) = c.Text(id)
+                                Next
+                                texts("download action") = c.Attribute("Service12UpdateLinkDivId", "action")
+                            End Using
+                        End Sub)
+        Assert.Equal("Submit Your Data...", texts("Service2SubmitLinkDivId"))
+        Assert.Equal("Giving Score", texts("Service15InfoLinkDivId"))
+        Assert.Equal("Awaiting Update Results", texts("Service8UpdateLinkDivId"))
+        Assert.Equal("(Manual Data Return)", texts("Service8AcceptLinkDivId"))
+        ' the results of the phone request are on the server: ready to download
+        Assert.Equal("Download Update Results", texts("Service12UpdateLinkDivId"))
+        Assert.Equal("download", texts("download action"))
+        Assert.Equal(2, Status(_f, phoneId))
+        Assert.Equal(1, Status(_f, emailId))
+    End Sub
+
+    <Fact>
+    Public Sub DownloadFetchesTheResultsIntoTheDatabase()
+        Dim id As Integer = Seed(_f, 12, "PF_200_Org_Contact_1202100000_u_REQ.txt", 1)
+        Dim texts As New Dictionary(Of String, String)
+        Dim d As Driver = NewDriver()
+        d.Run(Sub()
+                            ' the vendor's results on the server
+                            Dim sc = _f.OpenSession()
+                            Dim zipPath As String = MakeZip(sc, ResponseFile("PF_200_Org_Contact_1202100000_u_RES.txt", "12,Hernandez,555-0100"))
+                            sc.CloseDown()
+                            File.Copy(zipPath, Path.Combine(_f.SftpDirectory, "PF_200_Org_Contact_1202100000_u_RES_0412.zip"), True)
+                            File.Delete(zipPath)
+                            File.Delete(Path.ChangeExtension(zipPath, ".txt"))
+                            Using c As New HostedConsole(_f)
+                                texts("before") = c.Text("Service12UpdateLinkDivId")
+                                c.Click("Service12UpdateLinkDivId")
+                                texts("after") = c.Text("Service12UpdateLinkDivId")
+                            End Using
+                        End Sub)
+        Assert.Equal("Download Update Results", texts("before"))
+        Assert.True(3 = Status(_f, id), String.Join(" | ", d.Seen))
+        Assert.True(CInt(_f.Scalar("select DATALENGTH(RESPONSE_FILE) from dbo.DES_REQUESTS where REQUEST_ID = @p0", id)) > 0)
+        Assert.Equal("DOWNLOADED", File.ReadAllText(Path.Combine(_f.SftpDirectory, "PF_200_Org_Contact_1202100000_u_RES_0412.sem")))
+        Assert.Equal("Update Data", texts("after"))
+    End Sub
+
+End Class
