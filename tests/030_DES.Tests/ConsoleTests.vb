@@ -79,4 +79,43 @@ Public Class ConsoleTests
         Assert.Equal("Update Data", texts("after"))
     End Sub
 
+    <Fact>
+    Public Sub ManualReturnStoresTheGivenResultsFile()
+        Dim id As Integer = Seed(_f, 8, "EF_300_Org_Contact_1203100000_u_REQ.txt", 1)
+        Dim texts As New Dictionary(Of String, String)
+        Dim d As Driver = NewDriver()
+        Dim received As String = Path.Combine(Path.GetTempPath(), "received-" & id & ".zip")
+        d.Answer("MessageBox", AddressOf Driver.Ok)
+        d.Answer("SneakerNetTransferProtocolForm", Sub(form)
+                                                      Driver.Field(Of Control)(form, "sedFileLocation").GetType().GetProperty("CtlText").SetValue(Driver.Field(Of Control)(form, "sedFileLocation"), received.Replace("/", "\"), Nothing)
+                                                      Driver.Click(form, "btnOK")
+                                                  End Sub)
+        d.Run(Sub()
+                  Dim sc = _f.OpenSession()
+                  Dim zipPath As String = MakeZip(sc, ResponseFile("EF_300_Org_Contact_1203100000_u_RES.txt", "8,Hernandez,rh@example.org"))
+                  sc.CloseDown()
+                  File.Copy(zipPath, received, True)
+                  Using c As New HostedConsole(_f)
+                      c.Click("Service8AcceptLinkDivId")
+                      texts("after") = c.Text("Service8UpdateLinkDivId")
+                  End Using
+              End Sub)
+        Assert.True(3 = Status(_f, id), String.Join(" | ", d.Seen))
+        Assert.Equal(CInt(New FileInfo(received).Length), CInt(_f.Scalar("select DATALENGTH(RESPONSE_FILE) from dbo.DES_REQUESTS where REQUEST_ID = @p0", id)))
+        Assert.Equal("Update Data", texts("after"))
+    End Sub
+
+    <Fact>
+    Public Sub SecondCheckupInOneYearIsRefused()
+        Seed(_f, 4, "CK_400_Org_Contact_0101100000_u_REQ.txt", 1, Date.Today)
+        Dim d As Driver = NewDriver()
+        d.Run(Sub()
+                  Using c As New HostedConsole(_f)
+                      c.Click("CheckupLinkDivId")
+                  End Using
+              End Sub)
+        Assert.DoesNotContain("ExportForm", d.Seen)
+        Assert.Contains(d.Seen, Function(s) s.Contains("You have used up your free checkup"))
+    End Sub
+
 End Class

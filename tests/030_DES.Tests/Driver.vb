@@ -36,7 +36,7 @@ Public Class Driver
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
-        If Not t.Join(TimeSpan.FromSeconds(180)) Then Throw New TimeoutException("The console did not finish; windows seen: " & String.Join(" | ", Seen))
+        If Not t.Join(TimeSpan.FromSeconds(90)) Then Throw New TimeoutException("The console did not finish; windows seen: " & String.Join(" | ", Seen))
         If failure IsNot Nothing Then Throw New Exception("The action failed; windows seen: " & String.Join(" | ", Seen), failure)
     End Sub
 

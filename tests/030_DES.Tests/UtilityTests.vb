@@ -48,4 +48,23 @@ Public Class UtilityTests
         Assert.Equal("PING", File.ReadAllText(Path.Combine(_f.SftpDirectory, "PING.sem")))
     End Sub
 
+    <Fact>
+    Public Sub WrongFtpCredentialsAreReportedAsInvalid()
+        Dim results As New List(Of String)
+        Dim d As New Driver()
+        d.Answer("FtpCredentialsForm", Credentials(DesFixture.SftpUser, "not-the-password"))
+        ' asked again after the refused login: the user gives up
+        d.Answer("FtpCredentialsForm", Sub(form) Driver.Click(form, "lblCancel"))
+        d.Answer("DiagnosticsForm", RunDiagnostics(results, False, False))
+        d.Run(Sub()
+                  Using c As New HostedConsole(_f)
+                      c.Click("FtpCredsLinkDivId")
+                      c.Click("DiagnosticsLinkDivId")
+                  End Using
+              End Sub)
+        Assert.Equal({"FtpCredentialsForm", "DiagnosticsForm", "FtpCredentialsForm"}, d.Seen)
+        Assert.Contains("FTP test: invalid user name or password", results(0))
+        Assert.DoesNotContain("FTP connection: OK", results(0))
+    End Sub
+
 End Class
