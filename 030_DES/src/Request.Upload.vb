@@ -8,9 +8,7 @@ Partial Friend Class Request
     ''' </summary>
     Public Sub New(ByVal service As Service)
         Me.Service = service
-        Dim paths As Eltelix.PIA.RE7.RELibA.CPaths = CType(Common.CreateInSameApartment(service.SessionContext, "RELibA7.CPaths"), Eltelix.PIA.RE7.RELibA.CPaths)
-        _systemDatabase = paths.BBFile(Eltelix.PIA.RE7.RELibA.bbFiles.reSYSTEM)
-        Marshal.ReleaseComObject(paths)
+        _systemDatabase = String.Empty
         Status = ResponseStatus.Unknown
         LastUpdateRunDate = #1/1/1900#
         Dim db As New DbHandler(service.SessionContext)

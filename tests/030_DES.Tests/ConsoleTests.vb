@@ -118,4 +118,31 @@ Public Class ConsoleTests
         Assert.Contains(d.Seen, Function(s) s.Contains("You have used up your free checkup"))
     End Sub
 
+    <Fact>
+    Public Sub SubmitRunsTheExportUpToTheJetReportDatabase()
+        _f.Scalar("delete from dbo.DES_REQUESTS where SERVICE_ID = 2")
+        Dim d As Driver = NewDriver()
+        d.Answer("ExportForm", Sub(form)
+                                   Driver.Field(Of TextBox)(form, "txtContactName").Text = "Pat Contact"
+                                   Driver.Field(Of TextBox)(form, "txtContactPhone").Text = "555-0101"
+                                   Driver.Field(Of TextBox)(form, "txtContactEmail").Text = "pat@example.org"
+                                   Driver.Click(form, "btnSubmit")
+                               End Sub)
+        ' the change-of-address acknowledgement of the Address Finder
+        d.Answer("NCOAForm", Sub(form) Driver.Click(form, "Button1"))
+        d.Answer("MessageBox", AddressOf Driver.Ok)
+        d.Run(Sub()
+                  Using c As New HostedConsole(_f)
+                      c.Click("Service2SubmitLinkDivId")
+                  End Using
+              End Sub)
+        Dim seen As String = String.Join(" | ", d.Seen)
+        Assert.True(d.Seen.Take(2).SequenceEqual({"ExportForm", "NCOAForm"}), seen)
+        ' the export's report database is Jet, which Mono does not have: the request stops there
+        Assert.True(d.Seen.Last().StartsWith("Unable to submit request:"), seen)
+        Assert.Contains("Unable to create export file:", d.Seen.Last())
+        Assert.Contains("OleDb is not implemented", d.Seen.Last())
+        Assert.Equal(0, CInt(_f.Scalar("select count(*) from dbo.DES_REQUESTS where SERVICE_ID = 2")))
+    End Sub
+
 End Class

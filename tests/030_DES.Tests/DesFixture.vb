@@ -56,6 +56,8 @@ Public NotInheritable Class DesFixture
         SetRegistry("DESFTPURL", "sftp://127.0.0.1:" & sftpPort)
         SetRegistry("DESFTPDIRECTORY", SftpDirectory)
 
+        Install(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "install"))
+
         ' scorecard service
         _remote = New RemoteServices.RemoteServicesHost(FreePort())
         _remote.Start()
@@ -65,6 +67,24 @@ Public NotInheritable Class DesFixture
             _wm = Process.Start(New ProcessStartInfo("/usr/bin/openbox") With {.UseShellExecute = False, .RedirectStandardError = True})
             Threading.Thread.Sleep(500)
         End If
+    End Sub
+
+    ''' <summary>The installer's part: the console's files in the host's folders (the e-mail
+    ''' preview and update grid pages with their style sheet, the forms' picture).</summary>
+    Public Shared Sub Install(ByVal source As String)
+        Dim root As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RE7")
+        For Each folder In {"7x", "Shared", "Docs", "Extras"}
+            Dim target As String = Path.Combine(root, folder, "deshtml")
+            Directory.CreateDirectory(Path.Combine(target, "css"))
+            For Each f In Directory.GetFiles(source, "*.htm")
+                File.Copy(f, Path.Combine(target, Path.GetFileName(f)), True)
+            Next
+            File.Copy(Path.Combine(source, "des.css"), Path.Combine(target, "css", "des.css"), True)
+        Next
+        For Each folder In {root, Path.Combine(root, "Shared")}
+            Directory.CreateDirectory(Path.Combine(folder, "images"))
+            File.Copy(Path.Combine(source, "MailCenter_Pre-Process.jpg"), Path.Combine(folder, "images", "MailCenter_Pre-Process.jpg"), True)
+        Next
     End Sub
 
     Public ReadOnly Property RemoteUrl(ByVal path As String) As String

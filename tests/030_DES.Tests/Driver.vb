@@ -75,11 +75,7 @@ Public Class Driver
     ''' <summary>Clicks a button or link label of a form as the user does.</summary>
     Public Shared Sub Click(ByVal f As Form, ByVal name As String)
         Dim c As Control = Field(Of Control)(f, name)
-        If TypeOf c Is Button Then
-            DirectCast(c, Button).PerformClick()
-        Else
-            c.GetType().GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {EventArgs.Empty})
-        End If
+        c.GetType().GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {GetType(EventArgs)}, Nothing).Invoke(c, {EventArgs.Empty})
     End Sub
 
     ''' <summary>Answers a message box with its first button (OK / Yes).</summary>
