@@ -135,6 +135,7 @@ Namespace PIA.RE7.BBInterfaces
     Public Interface IBBSortedCollection
         Inherits IEnumerable
         Sub Add(ByVal Item As Object, Optional ByVal Key As Object = Nothing, Optional ByVal SortKey As Object = Nothing)
+        Default ReadOnly Property Item(ByVal Key As Object) As Object
         ReadOnly Property Count As Integer
         Function Exists(ByVal Key As Object) As Boolean
         Function Keys() As Object

@@ -145,4 +145,63 @@ Public Class ConsoleTests
         Assert.Equal(0, CInt(_f.Scalar("select count(*) from dbo.DES_REQUESTS where SERVICE_ID = 2")))
     End Sub
 
+    <Fact>
+    Public Sub FirstCheckupOfTheYearOpensTheExport()
+        ' last year's checkup does not count against this year
+        Seed(_f, 4, "CK_450_Org_Contact_1201100000_u_REQ.txt", 1, New Date(Date.Today.Year - 1, 12, 1))
+        Dim d As Driver = NewDriver()
+        d.Answer("ExportForm", Sub(form) Driver.Click(form, "btnCancel"))
+        d.Run(Sub()
+                  Using c As New HostedConsole(_f)
+                      c.Click("CheckupLinkDivId")
+                  End Using
+              End Sub)
+        Assert.True({"ExportForm"}.SequenceEqual(d.Seen.Where(Function(s) s <> "FtpCredentialsForm")), String.Join(" | ", d.Seen))
+    End Sub
+
+    ''' <summary>A line of the Deceased Record Finder's fixed-width results.</summary>
+    Private Shared Function DeceasedLine(ByVal name As String, ByVal importId As String, ByVal matchCode As String, ByVal deceasedDate As String) As String
+        Return name.PadRight(50) & "".PadRight(50) & "12 Harbor Rd".PadRight(50) & "".PadRight(50) & "Springfield".PadRight(28) & "IL" & "62701" &
+            importId.PadRight(65) & "A" & "P" & " " & "".PadRight(7) & matchCode & "19600412" & deceasedDate & vbCrLf
+    End Function
+
+    <Fact>
+    Public Sub BatchUpdateRecordsTheDeathsFoundOnTheConstituents()
+        Dim found As Integer = CInt(_f.Scalar("insert into dbo.RECORDS (CONSTITUENT_ID, IMPORT_ID, KEY_INDICATOR, FIRST_NAME, LAST_NAME, DATE_ADDED, DATE_LAST_CHANGED) values ('701', 'DR-701', 'I', 'Ann', 'Lee', getdate(), getdate()); select SCOPE_IDENTITY()"))
+        Dim notMatched As Integer = CInt(_f.Scalar("insert into dbo.RECORDS (CONSTITUENT_ID, IMPORT_ID, KEY_INDICATOR, FIRST_NAME, LAST_NAME, DATE_ADDED, DATE_LAST_CHANGED) values ('702', 'DR-702', 'I', 'Bo', 'Lee', getdate(), getdate()); select SCOPE_IDENTITY()"))
+        Dim id As Integer = Seed(_f, 7, "DR_700_Org_Contact_1207100000_u_REQ.txt", 3)
+        _f.Scalar("update dbo.DES_REQUESTS set RESPONSE_TIMESTAMP = getdate() where REQUEST_ID = @p0", id)
+        Dim d As Driver = NewDriver()
+        d.Answer("UpdateParametersForm", Sub(form)
+                                             Driver.Field(Of RadioButton)(form, "optBatch").Checked = True
+                                             Driver.Field(Of CheckBox)(form, "chkCreateControlReport").Checked = False
+                                             Driver.Field(Of CheckBox)(form, "chkCreateOutputQuery").Checked = False
+                                             Driver.Field(Of CheckBox)(form, "chkCreateExceptionQuery").Checked = False
+                                             Driver.Click(form, "btnSubmit")
+                                         End Sub)
+        Dim finished As String = Nothing
+        d.Answer("FinishedForm", Sub(form)
+                                     finished = Driver.Field(Of Label)(form, "lblSummary").Text
+                                     form.Close()
+                                 End Sub)
+        d.Run(Sub()
+                  ' the downloaded results, in the temporary folder as a download leaves them
+                  Dim sc = _f.OpenSession()
+                  Dim txt As String = ResponseFile("DR_700_Org_Contact_1207100000_u_RES.txt", DeceasedLine("Ann Lee", "DR-701", "B1", "20240301") & DeceasedLine("Bo Lee", "DR-702", "A2", "20240302"))
+                  MakeZip(sc, txt)
+                  File.Delete(txt)
+                  sc.CloseDown()
+                  Using c As New HostedConsole(_f)
+                      c.Click("Service7UpdateLinkDivId")
+                  End Using
+              End Sub)
+        Dim seen As String = String.Join(" | ", d.Seen)
+        Assert.True(finished IsNot Nothing, seen)
+        Assert.Contains("Records processed: 1", finished)
+        Assert.True(finished.Contains("Records updated: 1"), finished & " / " & seen)
+        ' the matched constituent gets the death as an attribute of the service's type; the other row is not a match
+        Assert.Equal("Death Certificate", CStr(_f.Scalar("select A.TEXT from dbo.CONSTITUENTATTRIBUTES A join dbo.ATTRIBUTETYPES T on T.ATTRIBUTETYPESID = A.ATTRIBUTETYPESID where A.PARENTID = @p0 and T.DESCRIPTION = @p1", found, "DeceasedRecordFinder")))
+        Assert.Equal(0, CInt(_f.Scalar("select count(*) from dbo.CONSTITUENTATTRIBUTES where PARENTID = @p0", notMatched)))
+    End Sub
+
 End Class

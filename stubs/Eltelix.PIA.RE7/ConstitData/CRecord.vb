@@ -61,7 +61,7 @@ Namespace ConstitData
             "SSNO=kFieldSSN;" &
             "DECEASED=RECORDS_fld_Deceased_yn,RECORD_fld_DECEASED;" &
             "NO_EMAIL=ERECORDSFields_No_Email_Flag,ConstitNoEMailFlag,RECORDS_fld_RequestsNoEmail_YN;" &
-            "SPOUSE_ID=RECORDS_fld_SPOUSE_ID;" &
+            "SPOUSE_ID=RECORDS_fld_SPOUSE_ID,EServ_Bequestid_64;" &
             "IS_CONSTITUENT=RECORD_fld_IS_CONSTITUENT;" &
             "TITLE_1@5007=RECORD_fld_TITLE1,recTITLE1;TITLE_2@5007=recTITLE2;" &
             "SUFFIX_1@5008=RECORDS_fld_SUFFIX,RECORD_fld_SUFFIX1,recSUF_TITLE1;SUFFIX_2@5008=RECORD_fld_SUFFIX2,recSUF_TITLE2;" &

@@ -54,14 +54,16 @@ Namespace RepBo18
                 Return 0
             End Get
         End Property
-        ''' <summary>The code table the parameter's values come from (none here).</summary>
+        ''' <summary>The code table the parameter's values come from (0: none).</summary>
+        Public Property TableNumber As Integer
+
         Public Function FieldTableNumber(ByVal field As Object) As Integer
-            Return 0
+            Return TableNumber
         End Function
     End Class
 
     Public MustInherit Class CReportInstance
-        Implements IBBReportInstance, IBBReportMetaData
+        Implements IBBReportInstance, IBBReportMetaData, IBBStaticDataServer
 
         Protected _sc As IBBSessionContext
         Private ReadOnly _params As New Dictionary(Of String, CParameterValue)(StringComparer.OrdinalIgnoreCase)
@@ -103,7 +105,25 @@ Namespace RepBo18
         End Function
 
         Public Function PropertyMetaData(ByVal lOffset As EReR_ParameterTypeOffSets, ByVal lProperty As Integer, Optional ByVal vSelection As Object = Nothing) As Object Implements IBBReportMetaData.PropertyMetaData
-            Return PropertyDataObject(lOffset, lProperty, 1, vSelection)
+            Dim p As CParameterValue = DirectCast(PropertyDataObject(lOffset, lProperty, 1, vSelection), CParameterValue)
+            p.TableNumber = ParameterTable(lProperty)
+            Return p
+        End Function
+
+        ''' <summary>The code table a report-specific parameter takes its values from (0: none).</summary>
+        Protected Overridable Function ParameterTable(ByVal lProperty As Integer) As Integer
+            Return 0
+        End Function
+
+        ''' <summary>The entries (id, description) of a code table, one row each.</summary>
+        Public Function StaticGetTableDataArray(ByVal StaticTableNum As Integer) As Object Implements IBBStaticDataServer.StaticGetTableDataArray
+            Dim t As DataTable = Host.Query(_sc, "SELECT TABLEENTRIESID, LONGDESCRIPTION FROM TABLEENTRIES WHERE CODETABLESID = @p0 AND ACTIVE <> 0 ORDER BY SEQUENCE, TABLEENTRIESID", StaticTableNum)
+            Dim a(t.Rows.Count - 1, 1) As Object
+            For i As Integer = 0 To t.Rows.Count - 1
+                a(i, 0) = t.Rows(i)(0)
+                a(i, 1) = If(t.Rows(i)(1) Is DBNull.Value, "", t.Rows(i)(1))
+            Next
+            Return a
         End Function
 
         Public Sub RemovePropertyValues(ByVal lOffset As EReR_ParameterTypeOffSets, ByVal lProperty As Integer, Optional ByVal vSelection As Object = Nothing) Implements IBBReportMetaData.RemovePropertyValues
@@ -218,6 +238,12 @@ Namespace RepBo18
 
         Public Sub CreateDatabase()
         End Sub
+
+        ''' <summary>The phone and e-mail type parameters take the host's phone types.</summary>
+        Protected Overrides Function ParameterTable(ByVal lProperty As Integer) As Integer
+            If lProperty = EReR_DESIntegration_SpecificParams.FctDESIntegration_PhoneType OrElse lProperty = EReR_DESIntegration_SpecificParams.FctDESIntegration_EmailType Then Return RELibB.CCodeTablesServer.PhoneTypesTable
+            Return 0
+        End Function
 
         Public Overrides Function Process(ParamArray ByVal vArgs() As Object) As Object
             Dim report As Object = Me
