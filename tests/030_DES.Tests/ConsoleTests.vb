@@ -204,4 +204,47 @@ Public Class ConsoleTests
         Assert.Equal(0, CInt(_f.Scalar("select count(*) from dbo.CONSTITUENTATTRIBUTES where PARENTID = @p0", notMatched)))
     End Sub
 
+    <Fact>
+    Public Sub CreditCardUpdaterReportsTheCardsThePayServiceUpdated()
+        Eltelix.PIA.RE7.RELibB.CPayCloud.Registered = 3
+        Eltelix.PIA.RE7.RELibB.CPayCloud.Deregistered = 1
+        Dim printed As Integer = Eltelix.PIA.RE7.RepBo18.CReportInstance.Printed.Count
+        Dim d As Driver = NewDriver()
+        d.Answer("CreditCardUpdaterForm", Sub(form)
+                                              Driver.Field(Of CheckBox)(form, "chkCCUCreateControlReport").Checked = True
+                                              Driver.Field(Of RadioButton)(form, "optCCUPreview").Checked = True
+                                              Driver.Click(form, "btnSubmit")
+                                          End Sub)
+        Try
+            d.Run(Sub()
+                      Using c As New HostedConsole(_f)
+                          c.Click("Service16UpdateLinkDivId")
+                      End Using
+                  End Sub)
+        Finally
+            Eltelix.PIA.RE7.RELibB.CPayCloud.Registered = 0
+            Eltelix.PIA.RE7.RELibB.CPayCloud.Deregistered = 0
+        End Try
+        Dim runs = Eltelix.PIA.RE7.RepBo18.CReportInstance.Printed.Skip(printed).ToList()
+        Assert.True(runs.Count = 1, String.Join(" | ", d.Seen) & " / " & String.Join(" | ", runs))
+        Assert.StartsWith("CCreditCardUpdaterReport", runs(0))
+        Assert.Contains("2=3,3=1", runs(0))
+    End Sub
+
+    <Fact>
+    Public Sub AddressAcceleratorReportRunsWhereTheProductIsInstalled()
+        ' the address-update product, as its installation leaves it
+        If CInt(_f.Scalar("select count(*) from dbo.PRODUCTS where PRODUCTID = 71")) = 0 Then _f.Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (71)")
+        Dim printed As Integer = Eltelix.PIA.RE7.RepBo18.CReportInstance.Printed.Count
+        Dim d As Driver = NewDriver()
+        d.Run(Sub()
+                  Using c As New HostedConsole(_f)
+                      c.Click("Service1ReportLinkDivId")
+                  End Using
+              End Sub)
+        Dim runs = Eltelix.PIA.RE7.RepBo18.CReportInstance.Printed.Skip(printed).ToList()
+        Assert.True(runs.Count >= 1, String.Join(" | ", d.Seen) & " / " & String.Join(" | ", runs))
+        Assert.StartsWith("CMEUpdateAddressReport", runs(0))
+    End Sub
+
 End Class

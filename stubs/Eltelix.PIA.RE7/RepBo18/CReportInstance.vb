@@ -1,7 +1,8 @@
 ' Stand-in for the RE7 host's report objects (RepBo18): a report instance keeps its parameters
 ' (format, query and report-specific ones) as parameter value objects keyed by offset, property and
 ' selection, as the callers read and write them; Process runs the report's action. There is no
-' printed report here: Process records what was asked and reports the run as processed.
+' printer here: Process puts the run (report, option, its report-specific values) on the Printed
+' list and reports it as processed.
 Imports System.Runtime.InteropServices
 
 Namespace RepBo18
@@ -77,8 +78,18 @@ Namespace RepBo18
             _sc = oSessionContext
         End Sub
 
+        ''' <summary>The reports run in this process, oldest first.</summary>
+        Public Shared ReadOnly Printed As New List(Of String)
+
         Public Overridable Function Process(ParamArray ByVal vArgs() As Object) As Object Implements IBBReportInstance.Process
             ProcessCalls.Add(If(vArgs.Length > 0, vArgs(0), Nothing))
+            Dim values As New List(Of String)
+            For Each kv In _specific.OrderBy(Function(x) x.Key)
+                values.Add(kv.Key & "=" & CStr(kv.Value))
+            Next
+            SyncLock Printed
+                Printed.Add(Me.GetType().Name & " " & CStr(If(vArgs.Length > 0, vArgs(0), "")) & " " & String.Join(",", values))
+            End SyncLock
             _processSelected = EReR_ProcessSelectedValues.eReR_Processed
             Return True
         End Function
