@@ -51,6 +51,35 @@ Namespace Handler
             Return PAGE_NAME
         End Function
 
+        ''' <summary>
+        ''' The page's body, then the findings of the scorecard chosen last (the first one when
+        ''' none was): each count with the share of similar organizations. Reading it makes it the
+        ''' current scorecard, which the available services page prices from.
+        ''' </summary>
+        Public Overrides Sub InitializeHtml()
+            MyBase.InitializeHtml()
+            Dim parser As New ScorecardParser(_sc)
+            Dim names As List(Of String) = parser.ScorecardNames
+            If names.Count = 0 Then
+                handlerUtils.SetElementHtmlById("scorecard-content", "No scorecard is available for your database.")
+                Return
+            End If
+            Dim name As String = parser.GetCurrentFilterType()
+            If String.IsNullOrEmpty(name) OrElse Not names.Contains(name) Then name = names(0)
+            Dim data As Dictionary(Of String, Dictionary(Of String, String)) = parser.FilteredScorecardData(name)
+            Dim html As New Text.StringBuilder()
+            html.Append("<h3 id=""scorecard-name"">" & Web.HttpUtility.HtmlEncode(name) & "</h3><table id=""scorecard-findings"">")
+            For Each key As String In data.Keys
+                If key = "Metadata" OrElse Not data(key).ContainsKey("count") Then Continue For
+                Dim similar As String = Nothing
+                data(key).TryGetValue("similarOrgPercent", similar)
+                html.Append("<tr><td>" & Web.HttpUtility.HtmlEncode(key) & "</td><td>" & Web.HttpUtility.HtmlEncode(data(key)("count")) & "</td><td>" &
+                            If(String.IsNullOrEmpty(similar), "", Web.HttpUtility.HtmlEncode(similar) & "% of similar organizations") & "</td></tr>")
+            Next
+            html.Append("</table>")
+            handlerUtils.SetElementHtmlById("scorecard-content", html.ToString())
+        End Sub
+
         Public Overrides Sub InitializeEvents()
         End Sub
 

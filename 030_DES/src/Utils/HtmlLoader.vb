@@ -131,7 +131,8 @@ Public Class HtmlLoader
 
 
             handlerClass.InitializeEvents()
-            lastHandler = handlerClass
+            ' The navigation bar stays joined while the pages under it change.
+            If pageName <> TOP_NAVBAR Then lastHandler = handlerClass
             registry.Register(handlerClass)
 
             Logger.Debug("PageLoader: Finished Loading Page -> " & pageName)
@@ -174,7 +175,7 @@ Public Class HtmlLoader
     Public Sub AppendSnippet(ByVal htmlDoc As HTMLDocument, ByVal containerId As String, ByVal snippetFile As String, ByVal metadata As Dictionary(Of String, String), Optional ByVal appendType As String = INSERT_BEFORE_END)
         ' Windows paths are case-insensitive, so "desHtml" reaches the "deshtml" folder that
         ' ExtractResources creates.
-        snippetFile = Me.PathString & "desHtml\snippets\" & snippetFile
+        snippetFile = Me.PathString & "deshtml\snippets\" & snippetFile
         Dim doc = CType(htmlDoc, DispHTMLDocument)
         Dim insertHere As IHTMLElement = doc.getElementById(containerId)
         ' A missing container is skipped without error.
