@@ -55,6 +55,9 @@ Public NotInheritable Class DesFixture
         WaitForPort(sftpPort)
         SetRegistry("DESFTPURL", "sftp://127.0.0.1:" & sftpPort)
         SetRegistry("DESFTPDIRECTORY", SftpDirectory)
+        ' not a hosted install, until a test says so (the key written as the console reads it: Mono
+        ' keeps the values of "KEY" and "KEY\" apart)
+        SqlServerStandIn.Program.Main({"--registry-value", "SOFTWARE\Eltelix\REINI\", "BBHOSTING", "0"})
 
         Install(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "install"))
 

@@ -25,7 +25,7 @@ Public Class ScorecardTests
         ' the console's scorecard service setting points at the stand-in
         Dim settings As Object = GetType(DES.Console).Assembly.GetType("DES.My.MySettings").GetProperty("Default", BindingFlags.Static Or BindingFlags.Public).GetValue(Nothing, Nothing)
         CallByName(settings, "Item", CallType.Let, "Eltelix_WSE_DES_ScorecardGeneratorReference_ScorecardService", _f.RemoteUrl("/ScorecardService"))
-        SqlServerStandIn.Program.Main({"--registry-value", "SOFTWARE\Eltelix\REINI", "BBHOSTING", "-1"})
+        SqlServerStandIn.Program.Main({"--registry-value", "SOFTWARE\Eltelix\REINI\", "BBHOSTING", "-1"})
         Dim texts As New Dictionary(Of String, String)
         Dim d As New Driver()
         d.Answer("ScorecardLoadingForm", Sub(form)
@@ -40,7 +40,7 @@ Public Class ScorecardTests
                       End Using
                   End Sub)
         Finally
-            SqlServerStandIn.Program.Main({"--registry-value", "SOFTWARE\Eltelix\REINI", "BBHOSTING", "0"})
+            SqlServerStandIn.Program.Main({"--registry-value", "SOFTWARE\Eltelix\REINI\", "BBHOSTING", "0"})
         End Try
         Assert.Equal("All Active Records", texts("name"))
         Assert.Contains("wrongAddressCount240", texts("findings").Replace(" ", ""))
