@@ -247,4 +247,27 @@ Public Class ConsoleTests
         Assert.StartsWith("CMEUpdateAddressReport", runs(0))
     End Sub
 
+    <Fact>
+    Public Sub UpdateReportRunsUpToTheJetReportDatabase()
+        Dim id As Integer = Seed(_f, 7, "DR_800_Org_Contact_1208100000_u_REQ.txt", 3)
+        _f.Scalar("update dbo.DES_REQUESTS set RESPONSE_TIMESTAMP = getdate() where REQUEST_ID = @p0", id)
+        Dim d As Driver = NewDriver()
+        d.Answer("ReportParametersForm", Sub(form) Driver.Click(form, "btnSubmit"))
+        d.Answer("MessageBox", AddressOf Driver.Ok)
+        d.Run(Sub()
+                  Dim sc = _f.OpenSession()
+                  Dim txt As String = ResponseFile("DR_800_Org_Contact_1208100000_u_RES.txt", DeceasedLine("Ann Lee", "DR-801", "B1", "20240301"))
+                  MakeZip(sc, txt)
+                  File.Delete(txt)
+                  sc.CloseDown()
+                  Using c As New HostedConsole(_f)
+                      c.Click("Service7ReportLinkDivId")
+                  End Using
+              End Sub)
+        Dim seen As String = String.Join(" | ", d.Seen)
+        ' the control report's database is Jet, which Mono does not have: the report stops there
+        Assert.True(d.Seen.Contains("ReportParametersForm"), seen)
+        Assert.True(d.Seen.Last().StartsWith("Unable to create report:") AndAlso d.Seen.Last().Contains("OleDb is not implemented"), seen)
+    End Sub
+
 End Class

@@ -67,4 +67,29 @@ Public Class UtilityTests
         Assert.DoesNotContain("FTP connection: OK", results(0))
     End Sub
 
+    <Fact>
+    Public Sub DiagnosticsListAndResendThePendingRequests()
+        Dim id As Integer = Seed(_f, 12, "PF_900_Org_Contact_1209100000_u_REQ.txt", 1)
+        Dim results As New List(Of String)
+        Dim d As New Driver()
+        d.Answer("FtpCredentialsForm", Credentials(DesFixture.SftpUser, _f.SftpPassword))
+        d.Answer("DiagnosticsForm", RunDiagnostics(results, True, True))
+        d.Run(Sub()
+                  ' the request file as the submission stored it
+                  Dim sc = _f.OpenSession()
+                  Dim zipPath As String = MakeZip(sc, ResponseFile("PF_900_Org_Contact_1209100000_u_REQ.txt", "12,Hernandez,555-0100"))
+                  sc.CloseDown()
+                  _f.Scalar("update dbo.DES_REQUESTS set REQUEST_FILE = @p1 where REQUEST_ID = @p0", id, File.ReadAllBytes(zipPath))
+                  File.Delete(zipPath)
+                  Using c As New HostedConsole(_f)
+                      c.Click("FtpCredsLinkDivId")
+                      c.Click("DiagnosticsLinkDivId")
+                  End Using
+              End Sub)
+        Assert.Contains("PhoneFinder: PF_900_Org_Contact_1209100000_u_REQ.txt", results(0))
+        Assert.Contains("PhoneFinder: resent PF_900_Org_Contact_1209100000_u_REQ.txt", results(0))
+        Assert.True(File.Exists(Path.Combine(_f.SftpDirectory, "PF_900_Org_Contact_1209100000_u_REQ.zip")), results(0))
+        Assert.Equal("UPLOADED", File.ReadAllText(Path.Combine(_f.SftpDirectory, "PF_900_Org_Contact_1209100000_u_REQ.sem")))
+    End Sub
+
 End Class
