@@ -270,4 +270,57 @@ Public Class ConsoleTests
         Assert.True(d.Seen.Last().StartsWith("Unable to create report:") AndAlso d.Seen.Last().Contains("OleDb is not implemented"), seen)
     End Sub
 
+    <Fact>
+    Public Sub InteractiveUpdateAppliesOnlyTheApprovedRows()
+        Dim approved As Integer = CInt(_f.Scalar("insert into dbo.RECORDS (CONSTITUENT_ID, IMPORT_ID, KEY_INDICATOR, FIRST_NAME, LAST_NAME, DATE_ADDED, DATE_LAST_CHANGED) values ('711', 'DR-711', 'I', 'Cy', 'Ray', getdate(), getdate()); select SCOPE_IDENTITY()"))
+        Dim left As Integer = CInt(_f.Scalar("insert into dbo.RECORDS (CONSTITUENT_ID, IMPORT_ID, KEY_INDICATOR, FIRST_NAME, LAST_NAME, DATE_ADDED, DATE_LAST_CHANGED) values ('712', 'DR-712', 'I', 'Di', 'Ray', getdate(), getdate()); select SCOPE_IDENTITY()"))
+        Dim id As Integer = Seed(_f, 7, "DR_710_Org_Contact_1207110000_u_REQ.txt", 3)
+        _f.Scalar("update dbo.DES_REQUESTS set RESPONSE_TIMESTAMP = getdate() where REQUEST_ID = @p0", id)
+        Dim d As Driver = NewDriver()
+        d.Answer("UpdateParametersForm", Sub(form)
+                                             Driver.Field(Of RadioButton)(form, "optInteractive").Checked = True
+                                             Driver.Field(Of CheckBox)(form, "chkCreateControlReport").Checked = False
+                                             Driver.Field(Of CheckBox)(form, "chkCreateOutputQuery").Checked = False
+                                             Driver.Field(Of CheckBox)(form, "chkCreateExceptionQuery").Checked = False
+                                             Driver.Click(form, "btnSubmit")
+                                         End Sub)
+        Dim rows As Integer = -1
+        ' in the grid: approve the first row only, then Update Now
+        d.Answer("UpdateForm", Sub(form)
+                                   Dim t As New Timer With {.Interval = 200}
+                                   AddHandler t.Tick, Sub()
+                                                          Dim data As Object = Driver.Field(Of Object)(form, "_docData")
+                                                          If data Is Nothing Then Return
+                                                          t.Stop()
+                                                          Dim boxes = CType(data, mshtml.IHTMLDocument2).getElementsByTagName("input").Cast(Of mshtml.IHTMLElement)().ToList()
+                                                          rows = boxes.Count
+                                                          boxes.First(Function(b) CStr(b.getAttribute("itemId")) = "DR-711").checked = True
+                                                          CType(Driver.Field(Of Object)(form, "btnSubmit"), mshtml.IHTMLElement).click()
+                                                      End Sub
+                                   t.Start()
+                               End Sub)
+        Dim finished As String = Nothing
+        d.Answer("FinishedForm", Sub(form)
+                                     finished = Driver.Field(Of Label)(form, "lblSummary").Text
+                                     form.Close()
+                                 End Sub)
+        d.Run(Sub()
+                  Dim sc = _f.OpenSession()
+                  Dim txt As String = ResponseFile("DR_710_Org_Contact_1207110000_u_RES.txt", DeceasedLine("Cy Ray", "DR-711", "B1", "20240401") & DeceasedLine("Di Ray", "DR-712", "B1", "20240402"))
+                  MakeZip(sc, txt)
+                  File.Delete(txt)
+                  sc.CloseDown()
+                  Using c As New HostedConsole(_f)
+                      c.Click("Service7UpdateLinkDivId")
+                  End Using
+              End Sub)
+        Dim seen As String = String.Join(" | ", d.Seen)
+        Assert.True(rows = 2, seen)
+        Assert.True(finished IsNot Nothing, seen)
+        Assert.Contains("Records updated: 1", finished)
+        Assert.Contains("Records skipped: 1", finished)
+        Assert.Equal(1, CInt(_f.Scalar("select count(*) from dbo.CONSTITUENTATTRIBUTES where PARENTID = @p0", approved)))
+        Assert.Equal(0, CInt(_f.Scalar("select count(*) from dbo.CONSTITUENTATTRIBUTES where PARENTID = @p0", left)))
+    End Sub
+
 End Class

@@ -1,12 +1,12 @@
-' Stand-in for the RE7 host's keyed collection (BBCor7.CBBStandardCollection): items by key, kept
-' in the order of their sort keys (then of adding).
+' Stand-in for the RE7 host's keyed collection (BBCor7.CBBStandardCollection, as IBBSortedCollection
+' and IBBStandardCollection): items by key, kept in the order of their sort keys (then of adding).
 Imports System.Runtime.InteropServices
 
 Namespace BBCor
 
     <ProgId("BBCor7.CBBStandardCollection")>
     Public Class CBBStandardCollection
-        Implements IBBSortedCollection
+        Implements IBBSortedCollection, IBBStandardCollection
 
         Private ReadOnly _items As New List(Of Tuple(Of String, Object, Object))
 
@@ -44,6 +44,31 @@ Namespace BBCor
 
         Public Sub RemoveAll() Implements IBBSortedCollection.RemoveAll
             _items.Clear()
+        End Sub
+
+        ' The same collection through the host's standard collection interface.
+        Private Sub IBBStandardCollection_Add(ByRef Item As Object, ByVal Key As String) Implements IBBStandardCollection.Add
+            Add(Item, Key)
+        End Sub
+        Private Property IBBStandardCollection_Item(ByVal Index As Object) As Object Implements IBBStandardCollection.Item
+            Get
+                Return Item(Index)
+            End Get
+            Set(ByVal value As Object)
+                Dim i As Integer = If(TypeOf Index Is String, _items.FindIndex(Function(t) String.Equals(t.Item1, CStr(Index), StringComparison.OrdinalIgnoreCase)), _items.IndexOf(Sorted()(CInt(Index) - 1)))
+                _items(i) = Tuple.Create(_items(i).Item1, value, _items(i).Item3)
+            End Set
+        End Property
+        Private ReadOnly Property IBBStandardCollection_Count As Integer Implements IBBStandardCollection.Count
+            Get
+                Return Count
+            End Get
+        End Property
+        Private Function IBBStandardCollection_Exists(ByVal Key As Object) As Boolean Implements IBBStandardCollection.Exists
+            Return Exists(Key)
+        End Function
+        Private Sub IBBStandardCollection_RemoveAll() Implements IBBStandardCollection.RemoveAll
+            RemoveAll()
         End Sub
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
