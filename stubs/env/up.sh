@@ -56,3 +56,32 @@ echo "WORKGROUP:$(id -un):standin" > "$ENV_DATA/ntlm_users"
 # RE7 host tables in the RE7 database and, when it is empty, the try data
 NTLM_USER_FILE="$ENV_DATA/ntlm_users" MONO_IOMAP=all mono "$ROOT/stubs/RE7Host/bin/Debug/net48/RE7Host.exe" --setup "$DB_NUMBER"
 echo "For integrated logins run programs with: export NTLM_USER_FILE=$ENV_DATA/ntlm_users"
+
+# 030 (data services): its SFTP server, Debian's sshd on 127.0.0.1:$SFTP_PORT with its own
+# configuration and host key in $ENV_DATA/sshd and a user of its own (dessftp, password
+# $SFTP_PASSWORD, files in $ENV_DATA/sftp); DESFTPURL and DESFTPDIRECTORY point at it (needs root).
+# Then the console's install files go into the host's folders (as its installer puts them).
+SFTP_PORT="${SFTP_PORT:-2222}"; SFTP_PASSWORD="${SFTP_PASSWORD:-des-sftp}"
+if [ -x /usr/sbin/sshd ] && [ "$(id -u)" = 0 ]; then
+  id dessftp >/dev/null 2>&1 || useradd --system --no-create-home --shell /usr/sbin/nologin dessftp
+  echo "dessftp:$SFTP_PASSWORD" | chpasswd
+  mkdir -p "$ENV_DATA/sshd" "$ENV_DATA/sftp" /run/sshd && chown dessftp "$ENV_DATA/sftp"
+  [ -f "$ENV_DATA/sshd/host_key" ] || ssh-keygen -q -t ed25519 -N '' -f "$ENV_DATA/sshd/host_key"
+  printf '%s\n' "Port $SFTP_PORT" "ListenAddress 127.0.0.1" "HostKey $ENV_DATA/sshd/host_key" "PidFile $ENV_DATA/sshd.pid" \
+    "UsePAM yes" "PasswordAuthentication yes" "KbdInteractiveAuthentication no" "PubkeyAuthentication no" \
+    "AllowUsers dessftp" "StrictModes no" "Subsystem sftp internal-sftp" "ForceCommand internal-sftp" > "$ENV_DATA/sshd/sshd_config"
+  if [ -f "$ENV_DATA/sshd.pid" ] && kill -0 "$(cat "$ENV_DATA/sshd.pid")" 2>/dev/null; then
+    echo "SFTP server already running (pid $(cat "$ENV_DATA/sshd.pid"))"
+  else
+    /usr/sbin/sshd -f "$ENV_DATA/sshd/sshd_config" -E "$ENV_DATA/sshd.log" && echo "SFTP server on 127.0.0.1:$SFTP_PORT (user dessftp)"
+  fi
+  mono "$SQL_EXE" --registry-value 'SOFTWARE\Eltelix\Raisers Edge\7.0' DESFTPURL "sftp://127.0.0.1:$SFTP_PORT"
+  mono "$SQL_EXE" --registry-value 'SOFTWARE\Eltelix\Raisers Edge\7.0' DESFTPDIRECTORY "$ENV_DATA/sftp"
+else
+  echo "SFTP server for 030 not started (needs root and openssh-server)" >&2
+fi
+DES_INSTALL="$ROOT/030_DES/src/bin/Debug/net48/install"; RE7_ROOT=/usr/share/RE7
+for d in 7x Shared Docs Extras; do
+  mkdir -p "$RE7_ROOT/$d/deshtml/css" && cp "$DES_INSTALL"/*.htm "$RE7_ROOT/$d/deshtml/" && cp "$DES_INSTALL/des.css" "$RE7_ROOT/$d/deshtml/css/"
+done
+for d in "$RE7_ROOT" "$RE7_ROOT/Shared"; do mkdir -p "$d/images" && cp "$DES_INSTALL/MailCenter_Pre-Process.jpg" "$d/images/"; done
