@@ -85,3 +85,4 @@ for d in 7x Shared Docs Extras; do
   mkdir -p "$RE7_ROOT/$d/deshtml/css" && cp "$DES_INSTALL"/*.htm "$RE7_ROOT/$d/deshtml/" && cp "$DES_INSTALL/des.css" "$RE7_ROOT/$d/deshtml/css/"
 done
 for d in "$RE7_ROOT" "$RE7_ROOT/Shared"; do mkdir -p "$d/images" && cp "$DES_INSTALL/MailCenter_Pre-Process.jpg" "$d/images/"; done
+for d in 7x Shared; do mkdir -p "$RE7_ROOT/$d/desHtml/img" && cp "$DES_INSTALL/des_main.jpg" "$RE7_ROOT/$d/desHtml/img/"; done

@@ -73,7 +73,7 @@ Public NotInheritable Class DesFixture
     End Sub
 
     ''' <summary>The installer's part: the console's files in the host's folders (the e-mail
-    ''' preview and update grid pages with their style sheet, the forms' picture).</summary>
+    ''' preview and update grid pages with their style sheet, the forms' pictures).</summary>
     Public Shared Sub Install(ByVal source As String)
         Dim root As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "RE7")
         For Each folder In {"7x", "Shared", "Docs", "Extras"}
@@ -87,6 +87,10 @@ Public NotInheritable Class DesFixture
         For Each folder In {root, Path.Combine(root, "Shared")}
             Directory.CreateDirectory(Path.Combine(folder, "images"))
             File.Copy(Path.Combine(source, "MailCenter_Pre-Process.jpg"), Path.Combine(folder, "images", "MailCenter_Pre-Process.jpg"), True)
+        Next
+        For Each folder In {"7x", "Shared"}
+            Directory.CreateDirectory(Path.Combine(root, folder, "desHtml", "img"))
+            File.Copy(Path.Combine(source, "des_main.jpg"), Path.Combine(root, folder, "desHtml", "img", "des_main.jpg"), True)
         Next
     End Sub
 
