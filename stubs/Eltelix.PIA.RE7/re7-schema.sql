@@ -174,3 +174,7 @@ GO
 create table dbo.OTHERGIFTS (ID int identity(1,1) primary key, RECORDS_ID int not null, ORGANIZATION varchar(100), GIFT_DATE varchar(20), AMOUNT money, NOTES text, AUX_INFO varchar(100), PARTIAL_HASH varchar(100))
 GO
 create table dbo.MEDIA (ID int identity(1,1) primary key, RECORDS_ID int not null, TITLE varchar(50), DESCRIPTION varchar(255), MEDIA_TYPE varchar(100), MEDIA_DATE varchar(20), OBJECT text)
+GO
+-- 030's data services requests: one row per request sent, with its zip files
+create table dbo.DES_REQUESTS (REQUEST_ID int identity(1,1) primary key, SERVICE_ID int not null, REQUEST_FILENAME varchar(255), REQUEST_PARAMETERS varchar(255), STATUS smallint default 0, DATE_ADDED datetime default getdate(), DATE_LAST_UPDATE_RUN datetime, LAST_UPDATE_CANCELED smallint default 0, REQUEST_FILE image, RESPONSE_FILE image, RESPONSE_TIMESTAMP datetime)
+GO

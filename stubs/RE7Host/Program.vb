@@ -11,7 +11,7 @@ Imports WSECore
 
         Private Const Usage As String =
             "RE7Host.exe --setup DBNUMBER" & vbLf &
-            "RE7Host.exe DBNUMBER PLUGIN.dll CLASS [invoke|config|usage] [--record ID] [--menu TAG] [--user NAME]"
+            "RE7Host.exe DBNUMBER PLUGIN.dll CLASS [invoke|config|usage] [--record ID] [--menu TAG] [--user NAME] [--click ELEMENTID]..."
 
         Public Function Main(ByVal args() As String) As Integer
             Try
@@ -30,17 +30,19 @@ Imports WSECore
                     Return 2
                 End If
                 Dim action As String = "invoke", recordId As Integer = 0, menuTag As String = "", user As String = "Supervisor"
+                Dim clicks As New List(Of String)
                 Dim i As Integer = 3
                 While i < args.Length
                     Select Case args(i)
                         Case "--record" : i += 1 : recordId = CInt(args(i))
                         Case "--menu" : i += 1 : menuTag = args(i)
                         Case "--user" : i += 1 : user = args(i)
+                        Case "--click" : i += 1 : clicks.Add(args(i))
                         Case Else : action = args(i)
                     End Select
                     i += 1
                 End While
-                Return Run(CInt(args(0)), args(1), args(2), action, recordId, menuTag, user)
+                Return Run(CInt(args(0)), args(1), args(2), action, recordId, menuTag, user, clicks)
             Catch ex As Exception
                 Console.Error.WriteLine("RE7Host: " & ex.ToString())
                 Return 1
@@ -48,7 +50,7 @@ Imports WSECore
         End Function
 
         Private Function Run(ByVal dbNumber As Integer, ByVal pluginPath As String, ByVal className As String, ByVal action As String,
-                             ByVal recordId As Integer, ByVal menuTag As String, ByVal user As String) As Integer
+                             ByVal recordId As Integer, ByVal menuTag As String, ByVal user As String, Optional ByVal clicks As List(Of String) = Nothing) As Integer
             Application.EnableVisualStyles()
             Dim sc = StandIn.OpenSession(dbNumber, user)
             Console.WriteLine("session: {0}, user {1} (id {2})", sc.RegRoot, user, sc.CurrentUserID)
@@ -82,6 +84,15 @@ Imports WSECore
                         If menuTag = "" AndAlso ext.MenuItemCount() > 0 Then menuTag = ext.MenuTag(1)
                         Dim doc As Object = PageDocument(ext)
                         result = ext.Invoke(hwnd, sc, record, menuTag, doc)
+                        If doc IsNot Nothing Then ShowPage(doc)
+                        For Each id As String In If(clicks, New List(Of String))
+                            ' the user's click on an element of the page the host shows
+                            Dim el = doc.getElementById(id)
+                            If el Is Nothing Then Console.WriteLine("click {0}: no such element", id) : Continue For
+                            Console.WriteLine("click {0}", id)
+                            el.click()
+                            ShowPage(doc)
+                        Next
                         If record IsNot Nothing Then record.CloseDown()
                 End Select
                 Console.WriteLine("{0} returned {1}", action, result)
@@ -103,6 +114,22 @@ Imports WSECore
         Private Function PluginLibrary(ByVal folder As String, ByVal name As String) As Assembly
             Dim file As String = Path.Combine(folder, New AssemblyName(name).Name & ".dll")
             Return If(IO.File.Exists(file), Assembly.LoadFrom(file), Nothing)
+        End Function
+
+        ''' <summary>Prints the text the page shows (elements hidden by display:none left out).</summary>
+        Private Sub ShowPage(ByVal doc As mshtml.HTMLDocumentClass)
+            Console.WriteLine("page text: {0}", System.Text.RegularExpressions.Regex.Replace(VisibleText(doc.body), "\s+", " ").Trim())
+        End Sub
+
+        Private Function VisibleText(ByVal el As mshtml.IHTMLElement) As String
+            If el Is Nothing OrElse String.Equals(el.style.display, "none", StringComparison.OrdinalIgnoreCase) Then Return ""
+            Dim children = CType(el.children, IEnumerable).Cast(Of mshtml.IHTMLElement)().ToList()
+            If children.Count = 0 Then Return " " & el.innerText
+            Dim own As String = el.innerText
+            For Each c In children
+                If Not String.IsNullOrEmpty(c.innerText) Then own = own.Replace(c.innerText, " ")
+            Next
+            Return String.Concat(children.Select(Function(c) VisibleText(c))) & " " & own
         End Function
 
         ''' <summary>For a plug-in with an HtmlFileName, the host's page document of that file;
