@@ -51,6 +51,11 @@ Namespace RELibB
             _sc = oSessionContext
         End Sub
 
+        ''' <summary>018 opens the types of one record type; the new types carry it themselves.</summary>
+        Public Sub Init(ByVal oSessionContext As Object, ByVal lRecordType As Object)
+            Init(oSessionContext)
+        End Sub
+
         Public ReadOnly Property Count As Integer
             Get
                 Return CInt(Host.Scalar(_sc, "SELECT COUNT(*) FROM ATTRIBUTETYPES")) + _new.Count

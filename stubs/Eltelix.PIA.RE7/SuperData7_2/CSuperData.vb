@@ -117,6 +117,7 @@ Namespace SuperData7_2
         ''' <summary>A data set over the rows of this SQL, already open.</summary>
         Public Function Add(ByVal SQL As String, Optional ByVal Type As sudRecordsetFlags = sudRecordsetFlags.sudRecordsetFlags_None, Optional ByVal Key As String = "", Optional ByVal lMaxRecords As Integer = 0, Optional ByVal vParameters As Object = Nothing) As CDataSet
             Dim ds As New CDataSet(_sd, SQL)
+            ds.Parameters = vParameters
             ds.OpenDataSet()
             Return ds
         End Function
@@ -134,9 +135,19 @@ Namespace SuperData7_2
             _sql = sql
         End Sub
 
+        ''' <summary>Values of the SQL's @p0, @p1, ... (an array), or Nothing.</summary>
+        Friend Property Parameters As Object
+
         ''' <summary>Runs the SQL (again) and stands on the first row.</summary>
         Public Sub OpenDataSet()
             Using cmd As SqlCommand = _sd.NewCommand(_sql)
+                If Parameters IsNot Nothing Then
+                    Dim i As Integer = 0
+                    For Each v As Object In CType(Parameters, IEnumerable)
+                        cmd.Parameters.AddWithValue("@p" & i, If(v, DBNull.Value))
+                        i += 1
+                    Next
+                End If
                 Using r As SqlDataReader = cmd.ExecuteReader()
                     _table = New DataTable()
                     _table.Load(r)

@@ -110,6 +110,8 @@ Namespace PIA.RE7.RELibB
         GENINFO_fld_BBPS_CCU_ENDPOINT
         EGENINFO_COUNTRY = GENINFO_fld_COUNTRY
         FGI_DEFAULT_COUNTRY_NAME = 91
+        giOrgName = GENINFO_fld_ORGANIZATION_NAME
+        giSerialNumber = GENINFO_fld_SERIAL_NUMBER
     End Enum
 End Namespace
 #End Region
