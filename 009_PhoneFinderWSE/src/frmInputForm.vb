@@ -2,6 +2,7 @@ Option Strict On
 Option Explicit On 
 
 Imports PhoneFinderWSE.PhoneFinder
+Imports CPhoneFinder = PhoneFinderWSE.CPhoneFinderClass
 Imports Eltelix.PIA.RE7.REAPI
 Imports Eltelix.PIA.RE7.ConstitData
 Imports Eltelix.PIA.RE7.BBInterfaces
@@ -443,14 +444,14 @@ Friend Class frmInputForm
     Private Sub frmInputForm_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         If (Not moCTS Is Nothing) Then
             moCTS.CloseDown()
-            Runtime.InteropServices.Marshal.ReleaseComObject(moCTS)
+            If Runtime.InteropServices.Marshal.IsComObject(moCTS) Then Runtime.InteropServices.Marshal.ReleaseComObject(moCTS)
         End If
         If (Not moCommon Is Nothing) Then
             moCommon.CloseDown()
-            Runtime.InteropServices.Marshal.ReleaseComObject(moCommon)
+            If Runtime.InteropServices.Marshal.IsComObject(moCommon) Then Runtime.InteropServices.Marshal.ReleaseComObject(moCommon)
         End If
         If (Not moMatchingAddress Is Nothing) Then
-            Runtime.InteropServices.Marshal.ReleaseComObject(moMatchingAddress)
+            If Runtime.InteropServices.Marshal.IsComObject(moMatchingAddress) Then Runtime.InteropServices.Marshal.ReleaseComObject(moMatchingAddress)
         End If
         If (Not moPhoneWebService Is Nothing) Then
             moPhoneWebService.Dispose()

@@ -315,6 +315,16 @@ Partial Friend Class frmSearchResultForm
         End If
         oPhone = Nothing
     End Sub
+    Private Sub AddNew_New(ByVal sItemId As String)
+        Dim oPhone As IBBDataObject
+        oPhone = CType(CType(moRecord, IBBPhonesParent).Phones.Add, IBBDataObject)
+        oPhone.Fields(2) = sItemId
+        oPhone.Fields(3) = msOutputFieldsArray(9)
+        If chkAddDNC.Checked = True Then
+            oPhone.Fields(8) = (String.Compare(msDNC, "Yes") = 0)
+        End If
+        oPhone = Nothing
+    End Sub
     Private Sub Replace_Old(ByVal sItemId As String)
         Dim oPhone As CConstitAddressPhone
         For Each oPhone In moMatchingAddress.Phones
@@ -461,15 +471,15 @@ Partial Friend Class frmSearchResultForm
     Private Sub frmSearchResultForm_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         If Not moCTS Is Nothing Then
             moCTS.CloseDown()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(moCTS)
+            If System.Runtime.InteropServices.Marshal.IsComObject(moCTS) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(moCTS)
         End If
         If Not moCommon Is Nothing Then
             moCommon.CloseDown()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(moCommon)
+            If System.Runtime.InteropServices.Marshal.IsComObject(moCommon) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(moCommon)
         End If
         If Not moFF Is Nothing Then
             moFF.CloseDown()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(moFF)
+            If System.Runtime.InteropServices.Marshal.IsComObject(moFF) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(moFF)
         End If
     End Sub
 End Class

@@ -50,7 +50,7 @@ Friend Class CPeopleFinderClass
             msSerial = CStr(.GenInfo_GetField(RELibB.EGENINFOFields.giSerialNumber))
             .CloseDown()
         End With
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(oCommonCode)
+        If System.Runtime.InteropServices.Marshal.IsComObject(oCommonCode) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oCommonCode)
         oCommonCode = Nothing
     End Sub
 
@@ -195,7 +195,7 @@ Friend Class CPeopleFinderClass
             sUser = oDS2.FastFields(0)
         End If
         Call oDS2.closeDS()
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(oDS2)
+        If System.Runtime.InteropServices.Marshal.IsComObject(oDS2) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oDS2)
         oDS2 = Nothing
         oSD = Nothing
         Return sUser

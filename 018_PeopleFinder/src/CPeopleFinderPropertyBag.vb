@@ -99,7 +99,7 @@ Public Class CPeopleFinderPropertyBag
         'This is essential!
         On Error Resume Next
         If Not moStreams Is Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(moStreams)
+            If System.Runtime.InteropServices.Marshal.IsComObject(moStreams) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(moStreams)
             moStreams = Nothing
         End If
     End Sub

@@ -78,7 +78,7 @@ Partial Friend Module ModHelper
                 AddType.Rows.Add(NewRow)
                 rsSC.MoveNext()
             Loop
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(rsSC)
+            If System.Runtime.InteropServices.Marshal.IsComObject(rsSC) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rsSC)
             rsSC = Nothing
             moSuperDB = Nothing
         End If

@@ -173,7 +173,7 @@ Public NotInheritable Class CService
         USSystem = oCC.ProductIs(EBBProductTypes.kPIF)
         oCC.CloseDown()
 
-        Runtime.InteropServices.Marshal.ReleaseComObject(oCC)
+        If Runtime.InteropServices.Marshal.IsComObject(oCC) Then Runtime.InteropServices.Marshal.ReleaseComObject(oCC)
         oCC = Nothing
     End Function
 

@@ -286,7 +286,7 @@ Friend Class frmInputInfoForm
       ' This must run after DataSource is set, because selection needs the bound rows.
       SetPreferredAddressType()
       If Not oAddress Is Nothing Then
-         Runtime.InteropServices.Marshal.ReleaseComObject(oAddress)
+         If Runtime.InteropServices.Marshal.IsComObject(oAddress) Then Runtime.InteropServices.Marshal.ReleaseComObject(oAddress)
       End If
    End Sub
 
@@ -332,7 +332,7 @@ Friend Class frmInputInfoForm
             .SelectedValue = lID
          End With
 
-         Runtime.InteropServices.Marshal.ReleaseComObject(oBestAddress)
+         If Runtime.InteropServices.Marshal.IsComObject(oBestAddress) Then Runtime.InteropServices.Marshal.ReleaseComObject(oBestAddress)
       End If
    End Sub
 
@@ -428,15 +428,15 @@ Friend Class frmInputInfoForm
    Private Sub frmInputInfoForm_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
       If Not moCTS Is Nothing Then
          moCTS.CloseDown()
-         Runtime.InteropServices.Marshal.ReleaseComObject(moCTS)
+         If Runtime.InteropServices.Marshal.IsComObject(moCTS) Then Runtime.InteropServices.Marshal.ReleaseComObject(moCTS)
       End If
       If Not moCommon Is Nothing Then
          moCommon.CloseDown()
-         Runtime.InteropServices.Marshal.ReleaseComObject(moCommon)
+         If Runtime.InteropServices.Marshal.IsComObject(moCommon) Then Runtime.InteropServices.Marshal.ReleaseComObject(moCommon)
       End If
 
       If Not moMatchingAddress Is Nothing Then
-         Runtime.InteropServices.Marshal.ReleaseComObject(moMatchingAddress)
+         If Runtime.InteropServices.Marshal.IsComObject(moMatchingAddress) Then Runtime.InteropServices.Marshal.ReleaseComObject(moMatchingAddress)
       End If
 
       If Not moPeopleFinderWS Is Nothing Then

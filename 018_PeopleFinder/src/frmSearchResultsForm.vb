@@ -256,7 +256,7 @@ Partial Friend Class frmSearchResultsForm
             mExistingAddTable.Rows.Add(odr)
         Next
 
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(oCA)
+        If System.Runtime.InteropServices.Marshal.IsComObject(oCA) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oCA)
         oCA = Nothing
 
     End Sub
@@ -488,7 +488,7 @@ Partial Friend Class frmSearchResultsForm
                             oCA = Nothing
                             ' oRecordAddress was fetched separately from oCA, so it is released
                             ' once both are done with.
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(oRecordAddress)
+                            If System.Runtime.InteropServices.Marshal.IsComObject(oRecordAddress) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oRecordAddress)
                             oRecordAddress = Nothing
 
                         Case IGNORE
@@ -740,7 +740,7 @@ Partial Friend Class frmSearchResultsForm
                 .Save()
                 .CloseDown()
             End With
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oATs)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oATs) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oATs)
             oATs = Nothing
         End If
     End Sub
@@ -1068,7 +1068,7 @@ Partial Friend Class frmSearchResultsForm
             Me.dgAddresses.CurrentCell = New DataGridCell(iCurID, 6)
             mbFocusChanging = False
 
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(oCA)
+            If System.Runtime.InteropServices.Marshal.IsComObject(oCA) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oCA)
             oCA = Nothing
         End With
 
@@ -1197,14 +1197,14 @@ Partial Friend Class frmSearchResultsForm
         'close down com objects
         If Not moCTS Is Nothing Then
             moCTS.CloseDown()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(moCTS)
+            If System.Runtime.InteropServices.Marshal.IsComObject(moCTS) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(moCTS)
         End If
         If Not moCommon Is Nothing Then
             moCommon.CloseDown()
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(moCommon)
+            If System.Runtime.InteropServices.Marshal.IsComObject(moCommon) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(moCommon)
         End If
         If Not moATS Is Nothing Then
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(moATS)
+            If System.Runtime.InteropServices.Marshal.IsComObject(moATS) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(moATS)
         End If
     End Sub
 

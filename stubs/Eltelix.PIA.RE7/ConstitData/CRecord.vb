@@ -44,7 +44,7 @@ Namespace ConstitData
 
         Private ReadOnly Property IBBPhonesParent_Phones As Object Implements IBBPhonesParent.Phones
             Get
-                Return Phones
+                Return If(Phones Is Nothing, Nothing, New CRecordPhones(Phones))
             End Get
         End Property
 
