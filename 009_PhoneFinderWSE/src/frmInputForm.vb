@@ -330,7 +330,7 @@ Friend Class frmInputForm
             sAddressType = CStr(prefAddress.Fields(ECONSTIT_ADDRESSFields.ECONSTIT_ADDRESSFields_TYPE))
             lAddressID = CType(prefAddress.Fields(ECONSTIT_ADDRESSFields.ECONSTIT_ADDRESSFields_ID), Int64)
             With cboAddressType
-                .SelectedItem = sAddressType
+                If .Items.IndexOf(sAddressType) > -1 Then .SelectedItem = sAddressType ' as on .NET: Mono deselects for an item not listed
                 .SelectedValue = lAddressID
             End With
             safeCOMRelease(prefAddress)

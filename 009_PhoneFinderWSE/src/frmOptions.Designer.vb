@@ -41,22 +41,20 @@ Partial Class frmOptions
         Me.lblOK.Font = New System.Drawing.Font("Arial", 9.0!)
         Me.lblOK.Location = New System.Drawing.Point(380, 140)
         Me.lblOK.Name = "lblOK"
-        Me.lblOK.Size = New System.Drawing.Size(80, 20)
+        Me.lblOK.AutoSize = True
         Me.lblOK.TabIndex = 3
         Me.lblOK.TabStop = True
         Me.lblOK.Text = "OK"
-        Me.lblOK.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'lblCancel
         '
         Me.lblCancel.Font = New System.Drawing.Font("Arial", 9.0!)
         Me.lblCancel.Location = New System.Drawing.Point(470, 140)
         Me.lblCancel.Name = "lblCancel"
-        Me.lblCancel.Size = New System.Drawing.Size(80, 20)
+        Me.lblCancel.AutoSize = True
         Me.lblCancel.TabIndex = 4
         Me.lblCancel.TabStop = True
         Me.lblCancel.Text = "Cancel"
-        Me.lblCancel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'GroupBox1
         '

@@ -326,7 +326,7 @@ Friend Class frmInputInfoForm
          sType = oBestAddress.Fields(ECONSTIT_ADDRESSFields.kFieldType)
          lID = oBestAddress.Fields(ECONSTIT_ADDRESSFields.kFieldID)
          With cboAddressType
-            .SelectedItem = sType
+            If .Items.IndexOf(sType) > -1 Then .SelectedItem = sType ' as on .NET: Mono deselects for an item not listed
             ' Selecting by ID fires SelectedIndexChanged, which fills the address fields and
             ' txtAddress.
             .SelectedValue = lID

@@ -20,7 +20,7 @@ create table dbo.RECORDS (ID int identity(1,1) primary key, CONSTITUENT_ID varch
 GO
 create table dbo.ADDRESS (ID int identity(1,1) primary key, ADDRESS_BLOCK varchar(255), CITY varchar(60), STATE varchar(10), POST_CODE varchar(20), COUNTY int, COUNTRY int, SUBURB varchar(60), NZCITY varchar(60), DATE_ADDED datetime, DATE_LAST_CHANGED datetime)
 GO
-create table dbo.CONSTIT_ADDRESS (ID int identity(1,1) primary key, CONSTIT_ID int not null, ADDRESS_ID int not null, IMPORT_ID varchar(20), TYPE int, PREFERRED smallint default 0, INDICATOR int, DATE_FROM datetime, DATE_TO datetime, SEASONAL smallint default 0, SEND_MAIL smallint default -1, SEQUENCE int, DATE_ADDED datetime, DATE_LAST_CHANGED datetime)
+create table dbo.CONSTIT_ADDRESS (ID int identity(1,1) primary key, CONSTIT_ID int not null, ADDRESS_ID int not null, IMPORT_ID varchar(20), TYPE int, PREFERRED smallint default 0, INDICATOR int, DATE_FROM datetime, DATE_TO datetime, SEASONAL smallint default 0, SEND_MAIL smallint default -1, SEQUENCE int, DATE_ADDED datetime, DATE_LAST_CHANGED datetime, MA_ROUTING_INFO varchar(100), SAVE_EXISTING smallint default 0, MISSING_POSTAL smallint default 0, INVALID_ADDRESS smallint default 0, DO_NOT_MAIL smallint default 0, DO_NOT_MAIL_CODE int, ADDRESS_VERIFIED smallint default 0, VERIFICATION_DATE datetime, FREEFORM_LINE5 varchar(255), ADDED_BY int, LAST_DESIGNATION_LOOKUP datetime, PENDING smallint default 0)
 GO
 create table dbo.PHONES (PHONESID int identity(1,1) primary key, NUM varchar(100), PHONETYPEID int, DO_NOT_CALL smallint default 0, INACTIVE smallint default 0, DATE_LAST_CHANGED datetime)
 GO

@@ -55,4 +55,8 @@ echo "WORKGROUP:$(id -un):standin" > "$ENV_DATA/ntlm_users"
 
 # RE7 host tables in the RE7 database and, when it is empty, the try data
 NTLM_USER_FILE="$ENV_DATA/ntlm_users" MONO_IOMAP=all mono "$ROOT/stubs/RE7Host/bin/Debug/net48/RE7Host.exe" --setup "$DB_NUMBER"
+# People- and phone-finder stand-ins (018's PEFURL, 009's PHFURL); their accounts and people are PUT to <url>/../data
+mono "$SQL_EXE" --registry-value 'SOFTWARE\Eltelix\Raisers Edge\7.0' PEFURL "http://127.0.0.1:$REMOTE_PORT/peoplefinder/peoplefinder.asmx"
+mono "$SQL_EXE" --registry-value 'SOFTWARE\Eltelix\Raisers Edge\7.0' PHFURL "http://127.0.0.1:$REMOTE_PORT/phonefinder/phonefinder.asmx"
+
 echo "For integrated logins run programs with: export NTLM_USER_FILE=$ENV_DATA/ntlm_users"
