@@ -248,7 +248,7 @@ Friend Class frmInputForm
         dr = Nothing
         col = New DataColumn("Type", GetType(System.String))
         dt.Columns.Add(col)
-        col = New DataColumn("ID", GetType(System.Int32))
+        col = New DataColumn("ID", GetType(System.Int64)) ' the type SetPreferredAddressType selects by (Mono matches values by type)
         dt.Columns.Add(col)
 
         'Filling the DataTable columns with Address Type and ID values
