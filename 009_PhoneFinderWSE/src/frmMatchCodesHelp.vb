@@ -16,7 +16,7 @@ Friend Class frmMatchCodesHelp
         txtHelp.BackColor = Color.White
         txtHelp.Font = New Font("Arial", 9.0!)
         txtHelp.Dock = DockStyle.Fill
-        Dim oDoc As mshtml.HTMLDocumentClass = mshtml.HTMLDocumentClass.Open(sFileName)
+        Dim oDoc As New mshtml.HTMLDocumentClass(IO.File.ReadAllText(sFileName), sFileName)
         txtHelp.Text = oDoc.body.innerText.Replace(vbLf, vbCrLf)
         Me.Controls.Add(txtHelp)
         Me.ClientSize = New Size(560, 420)
