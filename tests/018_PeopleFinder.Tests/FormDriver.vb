@@ -116,6 +116,9 @@ Public NotInheritable Class FormDriver
         If _windowManager IsNot Nothing OrElse String.IsNullOrEmpty(Environment.GetEnvironmentVariable("DISPLAY")) Then Return
         Try
             _windowManager = Process.Start(New ProcessStartInfo("openbox") With {.UseShellExecute = False})
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                                If Not _windowManager.HasExited Then _windowManager.Kill()
+                                                            End Sub
             Thread.Sleep(1000)
         Catch ex As ComponentModel.Win32Exception
             ' No openbox: the progress forms then wait for an activation that doesn't come.
