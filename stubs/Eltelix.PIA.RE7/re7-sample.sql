@@ -47,3 +47,16 @@ GO
 insert into dbo.SECURITYSECTOR (SECURITYGROUP_ID, TYPE, SETTING_ID, RIGHTS) values (1, 1, 1, 15)
 GO
 insert into dbo.SECURITYSECTOR (SECURITYGROUP_ID, TYPE, SETTING_ID, RIGHTS) values (1, 1, 18, 15)
+GO
+-- the users' data-entry colours (Win32 BGR values; light yellow), which the plug-in forms paint their name and address fields with
+insert into dbo.USERPREFERENCES (USER_ID, FIELDID, VALUE) values (1, 1, '14745599')
+GO
+insert into dbo.USERPREFERENCES (USER_ID, FIELDID, VALUE) values (1, 2, '14745599')
+GO
+insert into dbo.USERPREFERENCES (USER_ID, FIELDID, VALUE) values (1, 3, '14745599')
+GO
+insert into dbo.USERPREFERENCES (USER_ID, FIELDID, VALUE) values (2, 1, '14745599')
+GO
+insert into dbo.USERPREFERENCES (USER_ID, FIELDID, VALUE) values (2, 2, '14745599')
+GO
+insert into dbo.USERPREFERENCES (USER_ID, FIELDID, VALUE) values (2, 3, '14745599')
