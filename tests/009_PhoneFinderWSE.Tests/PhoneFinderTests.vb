@@ -157,22 +157,36 @@ Public Class PhoneFinderTests
     End Sub
 
     <Fact>
-    Public Sub Usage_and_help_open_from_the_search_form()
-        Dim id As Integer = _f.AddConstituent("Ann", "Whitfield", "12 Elm Street", "Columbia", "SC", "29201")
+    Public Sub Usage_shows_the_accounts_searches_and_what_is_left()
         _f.ServiceHolds(Data("<account name='acme' password='pw1' serial='WRE11111' validFrom='2026-01-01' validTo='2099-12-31' searches='7'/>"))
         _f.UserAccount("acme", "pw1")
         Dim usage As String() = Nothing
+        Dim driver As New FormDriver()
+        driver.Then("frmUsage", Sub(f)
+                                     usage = {FormDriver.Field(Of Label)(f, "lblSearches").Text, FormDriver.Field(Of Label)(f, "lblAvailable").Text, FormDriver.Field(Of Label)(f, "lblEndDate").Text}
+                                     f.Close()
+                                 End Sub)
+        driver.Run(Function(hwnd)
+                       Dim sc = _f.OpenSession()
+                       Dim r As Boolean = New PhoneFinderWSE.CService().InvokeUsageStatistics(hwnd, sc)
+                       sc.CloseDown()
+                       Return r
+                   End Function)
+
+        Assert.Equal({"7", "7", FormatDateTime(New DateTime(2099, 12, 31), DateFormat.ShortDate)}, usage)
+    End Sub
+
+    <Fact>
+    Public Sub Help_opens_the_search_page_from_the_search_form()
+        Dim id As Integer = _f.AddConstituent("Ann", "Whitfield", "12 Elm Street", "Columbia", "SC", "29201")
+        _f.ServiceHolds(Data(PaidAccount))
+        _f.UserAccount("acme", "pw1")
         Dim help As String = Nothing
         Dim driver As New FormDriver()
         driver.Then("frmInputForm", Sub(f)
-                                         FormDriver.ClickLink(f, "LinkUsage")
                                          FormDriver.ClickLink(f, "linkInfo")
                                          FormDriver.Click(f, "cmdCancel")
                                      End Sub) _
-              .Then("frmUsage", Sub(f)
-                                     usage = {FormDriver.Field(Of Label)(f, "lblSearches").Text, FormDriver.Field(Of Label)(f, "lblAvailable").Text}
-                                     f.Close()
-                                 End Sub) _
               .Then("frmMatchCodesHelp", Sub(f)
                                               help = FormDriver.Field(Of TextBox)(f, "txtHelp").Text
                                               f.Close()
@@ -180,7 +194,6 @@ Public Class PhoneFinderTests
         Invoke(driver, id)
 
         Assert.True(driver.StepsLeft = 0, String.Join(" | ", driver.Messages))
-        Assert.Equal({"7", "7"}, usage)
         Assert.Contains("The last name is required, and either the street, city and state, or the ZIP code.", help.Replace(vbCr, "").Replace(vbLf, " ").Replace("  ", " "))
     End Sub
 End Class

@@ -101,10 +101,16 @@ Public NotInheritable Class FormDriver
             _focused.Add(top)
             top.Activate()
         End If
-        If top Is _lastHandled OrElse _steps.Count = 0 OrElse _steps.Peek().Key <> top.GetType().Name Then Return
+        If top Is _lastHandled OrElse Not top.IsHandleCreated OrElse _steps.Count = 0 OrElse _steps.Peek().Key <> top.GetType().Name Then Return
         _lastHandled = top
         Dim stepAction As Action(Of Form) = _steps.Dequeue().Value
-        top.BeginInvoke(New MethodInvoker(Sub() stepAction(top)))
+        top.BeginInvoke(New MethodInvoker(Sub()
+                                              Try
+                                                  stepAction(top)
+                                              Catch ex As Exception
+                                                  Messages.Add("STEP FAILED on " & top.GetType().Name & ": " & ex.ToString())
+                                              End Try
+                                          End Sub))
     End Sub
 
     ''' <summary>Shows the form again to the next step of its type (after "search again").</summary>
