@@ -2,6 +2,7 @@ Option Strict On
 Option Explicit On 
 
 Imports PhoneFinderWSE.PhoneFinder
+Imports CPhoneFinder = PhoneFinderWSE.CPhoneFinderClass
 Imports Eltelix.PIA.RE7.REAPI
 Imports Eltelix.PIA.RE7.ConstitData
 Imports Eltelix.PIA.RE7.BBInterfaces
@@ -247,7 +248,7 @@ Friend Class frmInputForm
         dr = Nothing
         col = New DataColumn("Type", GetType(System.String))
         dt.Columns.Add(col)
-        col = New DataColumn("ID", GetType(System.Int32))
+        col = New DataColumn("ID", GetType(System.Int64)) ' the type SetPreferredAddressType selects by (Mono matches values by type)
         dt.Columns.Add(col)
 
         'Filling the DataTable columns with Address Type and ID values
@@ -329,7 +330,7 @@ Friend Class frmInputForm
             sAddressType = CStr(prefAddress.Fields(ECONSTIT_ADDRESSFields.ECONSTIT_ADDRESSFields_TYPE))
             lAddressID = CType(prefAddress.Fields(ECONSTIT_ADDRESSFields.ECONSTIT_ADDRESSFields_ID), Int64)
             With cboAddressType
-                .SelectedItem = sAddressType
+                If .Items.IndexOf(sAddressType) > -1 Then .SelectedItem = sAddressType ' as on .NET: Mono deselects for an item not listed
                 .SelectedValue = lAddressID
             End With
             safeCOMRelease(prefAddress)
@@ -443,14 +444,14 @@ Friend Class frmInputForm
     Private Sub frmInputForm_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         If (Not moCTS Is Nothing) Then
             moCTS.CloseDown()
-            Runtime.InteropServices.Marshal.ReleaseComObject(moCTS)
+            If Runtime.InteropServices.Marshal.IsComObject(moCTS) Then Runtime.InteropServices.Marshal.ReleaseComObject(moCTS)
         End If
         If (Not moCommon Is Nothing) Then
             moCommon.CloseDown()
-            Runtime.InteropServices.Marshal.ReleaseComObject(moCommon)
+            If Runtime.InteropServices.Marshal.IsComObject(moCommon) Then Runtime.InteropServices.Marshal.ReleaseComObject(moCommon)
         End If
         If (Not moMatchingAddress Is Nothing) Then
-            Runtime.InteropServices.Marshal.ReleaseComObject(moMatchingAddress)
+            If Runtime.InteropServices.Marshal.IsComObject(moMatchingAddress) Then Runtime.InteropServices.Marshal.ReleaseComObject(moMatchingAddress)
         End If
         If (Not moPhoneWebService Is Nothing) Then
             moPhoneWebService.Dispose()

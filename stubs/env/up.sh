@@ -61,6 +61,10 @@ mono "$SQL_EXE" --registry-value 'Software\Eltelix\Raisers Edge\7.0' NPCURL "htt
 mono "$SQL_EXE" --registry-value 'SOFTWARE\Eltelix\Raisers Edge\7.0' MobileProvisioningUrl "http://127.0.0.1:$REMOTE_PORT/WSProvisioning/Service.svc"
 # 003's wealth service (GarveRix stand-in in the remote services): HKLM\Software\Eltelix\Raisers Edge\7.0 WPURL
 mono "$SQL_EXE" --registry-value 'Software\Eltelix\Raisers Edge\7.0' WPURL "http://127.0.0.1:$REMOTE_PORT/des/lookup.asmx"
+# People- and phone-finder stand-ins (018's PEFURL, 009's PHFURL); their accounts and people are PUT to <url>/../data
+mono "$SQL_EXE" --registry-value 'SOFTWARE\Eltelix\Raisers Edge\7.0' PEFURL "http://127.0.0.1:$REMOTE_PORT/peoplefinder/peoplefinder.asmx"
+mono "$SQL_EXE" --registry-value 'SOFTWARE\Eltelix\Raisers Edge\7.0' PHFURL "http://127.0.0.1:$REMOTE_PORT/phonefinder/phonefinder.asmx"
+
 echo "For integrated logins run programs with: export NTLM_USER_FILE=$ENV_DATA/ntlm_users"
 
 # EE host folder (the example shell's): 022 (the plug-in updater) reads the host's SystemPath from the key its frmMain names, and

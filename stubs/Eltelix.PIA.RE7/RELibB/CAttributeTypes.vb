@@ -47,6 +47,7 @@ Namespace RELibB
         Private _sc As Object
         Private ReadOnly _new As New List(Of CAttributeType)
 
+        ''' <summary>018 opens the types of one record type; the new types carry it themselves.</summary>
         Public Sub Init(ByVal oSessionContext As Object, Optional ByVal lRecordType As Object = Nothing)
             _sc = oSessionContext
         End Sub

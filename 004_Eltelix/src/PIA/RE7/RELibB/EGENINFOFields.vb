@@ -127,6 +127,8 @@ Namespace PIA.RE7.RELibB
         efGenInfo_Plus_Four_Zip = GENINFO_fld_POST_CODE
         efGenInfo_PhoneNumber = GENINFO_fld_PHONE
         geiSerialNumber = GENINFO_fld_SERIAL_NUMBER
+        giOrgName = GENINFO_fld_ORGANIZATION_NAME
+        giSerialNumber = GENINFO_fld_SERIAL_NUMBER
     End Enum
 End Namespace
 #End Region
