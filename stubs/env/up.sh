@@ -76,10 +76,10 @@ mono "$ROOT/stubs/RegAsm/bin/Debug/net48/regasm.exe" --install
 # in an empty EE database, the try data (users Supervisor, with supervisor rights, and User1)
 mono "$SQL_EXE" --registry-value 'SOFTWARE\Microsoft\NET Framework Setup\NDP\v4\Full' Install 1
 MONO_IOMAP=all mono "$ROOT/stubs/EEShell/bin/Debug/net48/FE7Shell.exe" --setup "$DB_NUMBER"
-# The shell as a native program named FE7Shell (mkbundle, from mono-devel): 022 finds the shell by that process
-# name and starts it again from its image path, which for "mono FE7Shell.exe" would be the runtime.
-(cd "$ROOT/stubs/EEShell/bin/Debug/net48" && mkbundle --simple -o FE7Shell FE7Shell.exe --deps \
-  --machine-config /etc/mono/4.5/machine.config --config /etc/mono/config >/dev/null && echo "EE shell: $PWD/FE7Shell")
+# The shell's native executable FE7Shell (stubs/EEShell/FE7Shell.c, which starts FE7Shell.exe under Mono):
+# 022 finds the shell by that process name and starts it again from its image path, which for
+# "mono FE7Shell.exe" would be the runtime.
+cc -O2 -o "$ROOT/stubs/EEShell/bin/Debug/net48/FE7Shell" "$ROOT/stubs/EEShell/FE7Shell.c" && echo "EE shell: $ROOT/stubs/EEShell/bin/Debug/net48/FE7Shell"
 # 030 (data services): its SFTP server, Debian's sshd on 127.0.0.1:$SFTP_PORT with its own
 # configuration and host key in $ENV_DATA/sshd and a user of its own (dessftp, password
 # $SFTP_PASSWORD, files in $ENV_DATA/sftp); DESFTPURL and DESFTPDIRECTORY point at it (needs root).

@@ -33,8 +33,8 @@ Public Class UpdaterTests
         ' Installed version: an assembly of a known version under the host DLL's name.
         File.Copy(Path.Combine(BuildDir, "ICSharpCode.SharpZipLib.dll"), Path.Combine(_plugin, "EEWebServicesPluginHost.dll"))
         File.WriteAllText(Path.Combine(_plugin, "plugin.txt"), "installed")
-        For Each name In {"Eltelix.WebServices.PluginUpdater.EE.exe", "Eltelix.WebServices.PluginUpdater.EE.exe.config", "ICSharpCode.SharpZipLib.dll",
-                          "System.Resources.Extensions.dll", "System.Memory.dll", "System.Buffers.dll", "System.Runtime.CompilerServices.Unsafe.dll", "System.Numerics.Vectors.dll"}
+        ' Only the files 026's VersionManager unpacks beside the package: the updater and SharpZipLib.
+        For Each name In {"Eltelix.WebServices.PluginUpdater.EE.exe", "ICSharpCode.SharpZipLib.dll"}
             File.Copy(Path.Combine(BuildDir, name), Path.Combine(_download, name))
         Next
         Run(Path.Combine(BuildDir, "regasm.exe"), "--install", Nothing).WaitForExit()
