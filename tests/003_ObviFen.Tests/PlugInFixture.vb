@@ -4,7 +4,7 @@ Imports System.Net
 
 ''' <summary>
 ''' What 003 meets in the RE7 host: the SQL Server stand-in with the RE7 tables and try data of
-''' database number 43 (record 1, Robert Hernandez), RE Search installed, the remote services with
+''' database number 43 (record 1, Robert Hernandez), the search product installed, the remote services with
 ''' the GarveRix stand-in on a free port (WPURL points at it) holding that person's findings, and a
 ''' window manager on the display (Mono raises Form.Activated, where the search starts, only under
 ''' one). Accounts and the plug-in's account settings are each test's own.
