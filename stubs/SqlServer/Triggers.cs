@@ -49,8 +49,7 @@ namespace SqlServerStandIn
             {
                 string row = events[k] == "DELETE" ? "OLD" : "NEW";
                 string Rows(string prefix) => "(SELECT " + string.Join(", ", columns.Select(cn => prefix + ".\"" + cn + "\" AS \"" + cn + "\"")) + ")";
-                var b = sql.Select(q => ReplaceWord(ReplaceWord(q, "inserted", Rows(row == "OLD" ? "NEW" : row)), "deleted", Rows("OLD")));
-                if (events[k] == "INSERT") b = b.Select(q => ReplaceWord(q, "deleted", "(SELECT NULL WHERE 0)"));
+                var b = sql.Select(q => ReplaceWord(ReplaceWord(q, "inserted", Rows(row == "OLD" ? "NEW" : row)), "deleted", events[k] == "INSERT" ? "(SELECT * FROM \"" + table + "\" WHERE 0)" : Rows("OLD")));
                 Raw("CREATE TRIGGER \"" + m.Name + (k == 0 ? "" : "#" + (k + 1)) + "\" AFTER " + events[k] + " ON \"" + table + "\" FOR EACH ROW BEGIN " + string.Join("; ", b) + "; END");
             }
         }

@@ -54,6 +54,10 @@ Public Class LOTests
     Public Sub RE11_FirstRequestRunsTheLORevisions()
         Assert.Equal(1, Code(Lo("GetPhoneTypes")))
         Assert.NotEqual(0, CInt(_host.Scalar("select count(*) from dbo.LuminateRecord where RecordID = @p0", 1)))
+        ' The revisions' relationship trigger: an added primary relationship marks the record changed.
+        _host.Scalar("update dbo.LuminateRecord set Dirty = 0 where RecordID = @p0", 1)
+        _host.Scalar("insert into dbo.CONSTIT_RELATIONSHIPS (CONSTIT_ID, RELATION_ID, KIND, NAME, IS_PRIMARY) values (@p0, @p1, 'O', 'Harbor Food Bank', -1)", 1, 2)
+        Assert.Equal(1, CInt(_host.Scalar("select count(*) from dbo.LuminateRecord where RecordID = @p0 and Dirty = 1", 1)))
     End Sub
 
     <Fact>
