@@ -18,6 +18,27 @@ Friend Class WrappedJsonWebHttpBehavior
         Return New WrappedJsonRequestFormatter(MyBase.GetRequestDispatchFormatter(operationDescription, endpoint), operationDescription, endpoint.Address.Uri, GetQueryStringConverter(operationDescription))
     End Function
 
+    ''' <summary>Mono's own handler answers only an unknown address; its fault for a query value that does not convert can't be written and ends the process.</summary>
+    Protected Overrides Sub AddServerErrorHandlers(endpoint As ServiceEndpoint, endpointDispatcher As EndpointDispatcher)
+        MyBase.AddServerErrorHandlers(endpoint, endpointDispatcher)
+        endpointDispatcher.ChannelDispatcher.ErrorHandlers.Add(New BadRequestErrorHandler())
+    End Sub
+
+    ''' <summary>Answers a query value that does not convert with 400 Bad Request, as WCF does.</summary>
+    Private Class BadRequestErrorHandler
+        Implements IErrorHandler
+
+        Public Sub ProvideFault([error] As Exception, version As MessageVersion, ByRef fault As Message) Implements IErrorHandler.ProvideFault
+            If Not TypeOf [error] Is FormatException Then Return
+            fault = Message.CreateMessage(version, CStr(Nothing), [error].Message)
+            fault.Properties.Add(HttpResponseMessageProperty.Name, New HttpResponseMessageProperty With {.StatusCode = Net.HttpStatusCode.BadRequest, .StatusDescription = [error].Message})
+        End Sub
+
+        Public Function HandleError([error] As Exception) As Boolean Implements IErrorHandler.HandleError
+            Return False
+        End Function
+    End Class
+
     Private Class WrappedJsonRequestFormatter
         Implements IDispatchMessageFormatter
 

@@ -200,6 +200,9 @@ Public Class RPEventsMobileTests
         Dim solicitor As Integer = AddIndividual("Sabine", "Marchbanks", Nothing, "6 Dock St", "Lexington")
         Dim added As JObject = _host.Post("EltelixMobileService/SetConstituentAction?actionId=0&constituentId=" & id & "&category=1&type=0&solicitor=" & solicitor & "&complete=false&date=2026-12-24", _host.Creds())
         Assert.Equal(1, Code(added))
+        ' An empty date does not convert: a bad request, and the host serves the next request.
+        Dim bad = Assert.Throws(Of Net.WebException)(Function() _host.Post("EltelixMobileService/SetConstituentAction?actionId=0&constituentId=" & id & "&category=1&type=0&solicitor=&complete=false&date=", _host.Creds()))
+        Assert.Equal(Net.HttpStatusCode.BadRequest, CType(bad.Response, Net.HttpWebResponse).StatusCode)
         Dim actions As JObject = _host.Post("EltelixMobileService/GetConstituentActions?constituentId=" & id & "&favoritesOnly=false&limit=10", _host.Creds())
         Dim action As JToken = Assert.Single(actions("actions"))
         Assert.Equal({CStr(id), "Sabine Marchbanks"}, {CStr(action("constituentId")), CStr(action("solicitors"))})
