@@ -190,6 +190,7 @@ Partial Friend Class OptionsForm : Inherits Form : Implements System.Net.ICreden
     End Sub
 
     Private Sub lblOK_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles lblOK.MouseEnter
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Return ' Mono: a new border recreates the label's window and loses the click
         lblOK.BorderStyle = BorderStyle.FixedSingle
         lblCancel.BorderStyle = BorderStyle.None
     End Sub
@@ -204,6 +205,7 @@ Partial Friend Class OptionsForm : Inherits Form : Implements System.Net.ICreden
     End Sub
 
     Private Sub lblCancel_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles lblCancel.MouseEnter
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Return ' Mono: a new border recreates the label's window and loses the click
         lblOK.BorderStyle = BorderStyle.None
         lblCancel.BorderStyle = BorderStyle.FixedSingle
     End Sub

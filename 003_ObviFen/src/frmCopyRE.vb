@@ -113,6 +113,7 @@ Friend Class frmCopyRE
     ''' Entering one link also clears the other's border so only one is outlined at a time.
     ''' </summary>
     Private Sub lblOK_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblOK.MouseEnter
+        If System.Type.GetType("Mono.Runtime") IsNot Nothing Then Return ' Mono: a new border recreates the label's window and loses the click
         Me.lblOK.BorderStyle = BorderStyle.FixedSingle
         Me.lblCancel.BorderStyle = BorderStyle.None
     End Sub
@@ -122,6 +123,7 @@ Friend Class frmCopyRE
     End Sub
 
     Private Sub lblCancel_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblCancel.MouseEnter
+        If System.Type.GetType("Mono.Runtime") IsNot Nothing Then Return ' Mono: a new border recreates the label's window and loses the click
         Me.lblOK.BorderStyle = BorderStyle.None
         Me.lblCancel.BorderStyle = BorderStyle.FixedSingle
     End Sub

@@ -135,6 +135,7 @@ Friend Class frmOptions
     End Sub
 
     Private Sub lblOK_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblOK.MouseEnter
+        If System.Type.GetType("Mono.Runtime") IsNot Nothing Then Return ' Mono: a new border recreates the label's window and loses the click
         lblOK.BorderStyle = BorderStyle.FixedSingle
         lblCancel.BorderStyle = BorderStyle.None
     End Sub
@@ -148,6 +149,7 @@ Friend Class frmOptions
     End Sub
 
     Private Sub lblCancel_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles lblCancel.MouseEnter
+        If System.Type.GetType("Mono.Runtime") IsNot Nothing Then Return ' Mono: a new border recreates the label's window and loses the click
         lblOK.BorderStyle = BorderStyle.None
         lblCancel.BorderStyle = BorderStyle.FixedSingle
     End Sub

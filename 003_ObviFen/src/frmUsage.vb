@@ -57,6 +57,7 @@ Friend Class frmUsage
     End Sub
 
     Private Sub lblOK_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblOK.MouseEnter
+        If System.Type.GetType("Mono.Runtime") IsNot Nothing Then Return ' Mono: a new border recreates the label's window and loses the click
 
         lblOK.BorderStyle = BorderStyle.FixedSingle
 
