@@ -12,6 +12,7 @@ Public Class OptionsTests
     Public Sub W2_2_OptionsAreSavedToTheTextStreamReadBackAndTheConnectionIsTested()
         Dim taxId As Integer = CInt(_npc.Scalar("insert into dbo.ATTRIBUTETYPES (DESCRIPTION, RECORDTYPE, TYPEOFDATA, SEQUENCE) values (@p0, 1, 1, 2); select SCOPE_IDENTITY()", "Tax ID"))
         Dim messages As New List(Of String)
+        Dim clicked As DateTime = Nothing
         Dim saved As Boolean = Host.Run("User1", 0, True,
             Sub(f)
                 If IsMessageBox(f) Then
@@ -19,12 +20,20 @@ Public Class OptionsTests
                     f.Close()
                     Return
                 End If
+                If clicked <> Nothing Then
+                    Assert.True(DateTime.Now - clicked < TimeSpan.FromSeconds(10), "the mouse click on OK was lost")
+                    Return
+                End If
                 Member(f, "txtUser").Text = "npc-paid"
                 Member(f, "txtPwd").Text = "paid-pw"
                 Dim combo As ComboBox = Member(f, "attributeCombo")
                 combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = "Tax ID")
                 Raise(f, "LinkLabel1_LinkClicked", New LinkLabelLinkClickedEventArgs(Nothing))
-                Raise(f, "lblOK_Click", EventArgs.Empty)
+                ' OK clicked with the mouse (X events, through the label's MouseEnter) as a user does.
+                Dim ok As Control = Member(f, "lblOK")
+                Dim p As Drawing.Point = ok.PointToScreen(New Drawing.Point(ok.Width \ 2, ok.Height \ 2))
+                Diagnostics.Process.Start("xdotool", "mousemove " & p.X & " " & p.Y & " sleep 1 click 1")
+                clicked = DateTime.Now
             End Sub)
         Assert.True(saved)
         Assert.Contains("succeeded", Assert.Single(messages))
