@@ -111,7 +111,7 @@ Public Class FeatureForm
 
     Private Sub lnkUninstall_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkUninstall.LinkClicked
         If Not Common.HasRights() Then Return
-        If RunWizard(Setup.Options.ActionType.Uninstall) Is Nothing Then Return
+        RunWizard(Setup.Options.ActionType.Uninstall) ' its deactivation may have cleared the keys, OK or not
         ShowState()
         RaiseEvent FeatureUpdated()
     End Sub

@@ -212,6 +212,7 @@ Public Class PluginTests
         SyncLock GetType(Microsoft.Win32.Registry)
             Microsoft.Win32.Registry.SetValue(serviceKey, "ImagePath", exe)
         End SyncLock
+        Dim shown As New List(Of String)
         Dim d As New Dialogs
         d.On(Of MainForm)(Sub(f) OpenFeature(f, 0))
         d.On(Of FeatureForm)(Sub(f) Dialogs.ClickLink(f, "lnkUninstall"))
@@ -221,8 +222,14 @@ Public Class PluginTests
                            End Sub)
         d.Answer("OK")
         CancelWizard(d)
-        d.On(Of FeatureForm)(Sub(f) Dialogs.Click(f, "OK"))
-        d.On(Of MainForm)(Sub(f) Dialogs.Click(f, "OK"))
+        d.On(Of FeatureForm)(Sub(f)
+                                 shown.Add(Dialogs.Find(f, "lblStatus").Text & "|" & Dialogs.Find(f, "lblKey").Text)
+                                 Dialogs.Click(f, "OK")
+                             End Sub)
+        d.On(Of MainForm)(Sub(f)
+                              shown.AddRange(Features(f).Select(Function(c) Dialogs.Find(c, "lblStatus").Text))
+                              Dialogs.Click(f, "OK")
+                          End Sub)
 
         Try
             Invoke(d)
@@ -232,6 +239,8 @@ Public Class PluginTests
             End SyncLock
         End Try
         Assert.True(_db.Keys().Values.All(Function(k) String.IsNullOrEmpty(k)))
+        ' Both dialogs show what the stream holds after the deactivation.
+        Assert.Equal({"Inactive|", "Inactive", "Inactive", "Inactive", "Inactive"}, shown)
         ' Mono has no service control manager: the wizard stops at the Windows step and says so.
         Assert.Contains(d.Messages, Function(m) m.Contains("advapi32"))
         Assert.True(IO.File.Exists(exe))
