@@ -579,6 +579,7 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub lblOK_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles lblOK.MouseEnter
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then Return ' Mono: a new border recreates the label's window and loses the click
         Me.lblOK.BorderStyle = Windows.Forms.BorderStyle.FixedSingle
 
     End Sub
