@@ -116,7 +116,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             // Constituent attributes (001 ConstituentRequest, bbQueryConstitAttr; 001 adds its own columns on the
             // joined tables' aliases T_1 = CONSTITUENTATTRIBUTES, T_2 = ATTRIBUTETYPES).
             F((int)ESQLFields.cf_CONSTITID, "RECORDS", "ID", "Constituent System Record ID", 'N');
-            F((int)ESQLFields.cf_CONSTIT_ATTRIBUTEID, "CONSTITUENTATTRIBUTES", "ID", "Attribute System Record ID", 'N');
+            F((int)ESQLFields.cf_CONSTIT_ATTRIBUTEID, "CONSTITUENTATTRIBUTES", "CAST(CONSTITUENTATTRIBUTES.ID AS varchar(12))", "Attribute System Record ID", 'S');   // 001 reads it as text
             // (001 reads its attribute list's select fields cf_VALUE, cf_TYPEOFDATA, cf_TABLEENTRIESID as category, comments, date)
             F((int)ESQLFields.cf_VALUE, "ATTRIBUTETYPES", "DESCRIPTION", "Attribute Category", 'S');
             F((int)ESQLFields.cf_TABLEENTRIESID, "CONSTITUENTATTRIBUTES", "ATTRIBUTEDATE", "Attribute Date", 'D');

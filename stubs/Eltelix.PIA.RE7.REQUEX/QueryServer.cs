@@ -105,6 +105,9 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
             // 001 Events reads a participant's search name (KEY_NAME) by the alias "Participants_SearchName".
             if (baseTable == "PARTICIPANTS")
                 joins.Append(" LEFT OUTER JOIN DBO.SEARCHNAME AS Participants_SearchName ON Participants_SearchName.RECORDS_ID = PARTICIPANTS.RECORDSID");
+            // and sorts constituents (its potential participants) on KEY_NAME too (lower case: it puts columns after every "SELECT ").
+            if (baseTable == "RECORDS" && header.QueryType == bbQueryTypes.bbQT_Constituent)
+                joins.Append(" LEFT OUTER JOIN (select RECORDS_ID, KEY_NAME from DBO.SEARCHNAME) AS Records_SearchName ON Records_SearchName.RECORDS_ID = RECORDS.ID");
 
             var sql = new StringBuilder("SELECT ");
             if (header.SuppressDups) sql.Append("DISTINCT ");

@@ -22,6 +22,11 @@ insert into dbo.TABLEENTRIES (CODETABLESID, LONGDESCRIPTION, SHORTDESCRIPTION, A
 GO
 insert into dbo.ATTRIBUTETYPES (DESCRIPTION, RECORDTYPE, TYPEOFDATA, SEQUENCE) values ('EIN', 1, 1, 1)
 GO
+-- the host's static table of event registration statuses (REGISTRATION_STATUS, 9), whose items participants keep
+insert into dbo.STATICTABLEENTRIES (TABLENUMBER, ITEMID, DESCRIPTION) values (9, 1, 'Registered')
+GO
+insert into dbo.STATICTABLEENTRIES (TABLENUMBER, ITEMID, DESCRIPTION) values (9, 2, 'Do Not Register')
+GO
 insert into dbo.RECORDS (CONSTITUENT_ID, KEY_INDICATOR, FIRST_NAME, LAST_NAME, BIRTH_DATE, DATE_ADDED, DATE_LAST_CHANGED) values ('1', 'I', 'Robert', 'Hernandez', '19600412', '2024-01-15', '2024-01-15')
 GO
 insert into dbo.RECORDS (CONSTITUENT_ID, KEY_INDICATOR, ORG_NAME, LAST_NAME, DATE_ADDED, DATE_LAST_CHANGED) values ('2', 'O', 'Harbor Food Bank', 'Harbor Food Bank', '2024-01-15', '2024-01-15')

@@ -261,7 +261,7 @@ Namespace BBREAPI
         Inherits Host.CDataObject
 
         Private Shared ReadOnly Map As New Host.FieldMap("EParticipantsFields",
-            "ID=ParticipantsId;RECORDSID=ParticipantsRecordsid;EVENTID=ParticipantsEventid;REGISTRATION=ParticipantsRegistration;" &
+            "ID=ParticipantsId;RECORDSID=ParticipantsRecordsid;EVENTID=ParticipantsEventid;REGISTRATION@-9=ParticipantsRegistration;" &
             "ISPARTICIPANT=ParticipantsParticipation;NOTES=ParticipantsNotes;GUESTOF=ParticipantsGuestOf;PARTYQUANTITY=ParticipantsPartyQuantity;" &
             "CREATIONDATE=ParticipantsCreationdate;INVITATION=Participant_Invitation;ISGUEST=ParticipantIsGuest;KEYNAME=ParticipantsKeyName;" &
             "NAME=ParticipantsParticipantName;USERIDFROMBVO=Useridframbvo")

@@ -25,7 +25,7 @@ Namespace Host
         End Sub
 
         ''' <summary>columnOf: the column of a field ("COL", "COL@table" for a code table entry
-        ''' shown as its description, "#NAME" for a field the object computes).</summary>
+        ''' shown as its description, "COL@-table" for a static table's item, "#NAME" for a field the object computes).</summary>
         Friend Sub New(ByVal table As String, ByVal idColumn As String, ByVal columnOf As Func(Of Object, String))
             _table = table
             _idColumn = idColumn
@@ -126,6 +126,7 @@ Namespace Host
             End If
             Dim v As Object = Column(col)
             If v Is Nothing Then Return If(table <> 0 OrElse IsTextColumn(col), "", Nothing)
+            If table < 0 Then Return If(Host.Scalar(_sc, "SELECT DESCRIPTION FROM STATICTABLEENTRIES WHERE TABLENUMBER = @p0 AND ITEMID = @p1 AND LOCALTABLE = 0", -table, CInt(v)), "")
             If table <> 0 Then Return If(Host.Scalar(_sc, "SELECT LONGDESCRIPTION FROM TABLEENTRIES WHERE TABLEENTRIESID = @p0", CInt(v)), "")
             Return v
         End Function
@@ -139,7 +140,8 @@ Namespace Host
                 Dim table As Integer = CInt(col.Split("@"c)(1))
                 col = col.Split("@"c)(0)
                 If value IsNot Nothing AndAlso Not IsNumeric(value) AndAlso CStr(value) <> "" Then
-                    Dim id As Object = Host.Scalar(_sc, "SELECT TABLEENTRIESID FROM TABLEENTRIES WHERE CODETABLESID = @p0 AND LONGDESCRIPTION = @p1", table, CStr(value))
+                    Dim id As Object = If(table < 0, Host.Scalar(_sc, "SELECT ITEMID FROM STATICTABLEENTRIES WHERE TABLENUMBER = @p0 AND DESCRIPTION = @p1 AND LOCALTABLE = 0", -table, CStr(value)),
+                                          Host.Scalar(_sc, "SELECT TABLEENTRIESID FROM TABLEENTRIES WHERE CODETABLESID = @p0 AND LONGDESCRIPTION = @p1", table, CStr(value)))
                     If id Is Nothing Then Throw New ArgumentException("'" & CStr(value) & "' is not an entry of code table " & table & ".")
                     value = id
                 ElseIf CStr(value) = "" Then
