@@ -5,6 +5,8 @@
 ' 031's PluginHost (default: Custom\EEWebServicesPlugin\EEWebServicesPluginHost.dll beside this exe), calls
 ' OnInit, navigates the browser stand-in to the plug-in's URL, calls OnLoad with the document, shows the page in
 ' a window and, when the window closes, unloads the plug-in (OnQueryUnload, OnClosedown) and the session.
+' A close request (022's Process.CloseMainWindow, under Mono a SIGTERM, passed on by the native launcher
+' FE7Shell.c) closes the window as its user would.
 Imports System.IO
 
 Public Module Program
@@ -30,6 +32,7 @@ Public Module Program
 
         Application.EnableVisualStyles()
         Using form As New ShellForm(host, plugin)
+            AddHandler form.Shown, Sub() CloseOnRequest(form)
             Application.Run(form)
         End Using
         Return 0
@@ -40,6 +43,17 @@ Public Module Program
         Dim exeFolder = Path.GetDirectoryName(GetType(Program).Assembly.Location)
         Return Path.Combine(exeFolder, "Custom", "EEWebServicesPlugin", "EEWebServicesPluginHost.dll")
     End Function
+
+    Private Sub CloseOnRequest(form As Form)
+        Dim request As New Mono.Unix.UnixSignal(Mono.Unix.Native.Signum.SIGTERM)
+        Dim watcher As New Threading.Thread(Sub()
+                                               Do While request.WaitOne()
+                                                   request.Reset()
+                                                   form.BeginInvoke(New MethodInvoker(AddressOf form.Close))
+                                               Loop
+                                           End Sub) With {.IsBackground = True}
+        watcher.Start()
+    End Sub
 
     Private Function OptionValue(args() As String, name As String, defaultValue As String) As String
         Dim i = Array.IndexOf(args, name)
