@@ -108,6 +108,92 @@ Public Class UpdaterTests
         Assert.Equal("installed", File.ReadAllText(Path.Combine(_plugin, "plugin.txt")))
     End Sub
 
+    <Fact>
+    Public Sub WaitsUntilTheShellItAskedToCloseHasEndedThenStartsOneShell()
+        ' The host: the EE example shell's build output (the plug-in as built) on database 1 of the SQL Server
+        ' stand-in, started through its native launcher FE7Shell, the process the updater asks to close.
+        Dim sql As New SqlServerStandIn.Server(Path.Combine(_root, "sql"), 0)
+        SqlServerStandIn.Program.Main({"--registry", "1", "EE", "127.0.0.1," & sql.Start(), "EE", "ee"})
+        sql.Create("EE")
+        Dim here As New DirectoryInfo(BuildDir.TrimEnd("/"c)) ' tests/<this>/bin/<cfg>/<tfm>
+        Dim root = here.Parent.Parent.Parent.Parent.Parent.FullName
+        Dim shellBuild = Path.Combine(root, "stubs", "EEShell", "bin", here.Parent.Name, here.Name)
+        Dim host = Path.GetDirectoryName(Path.GetDirectoryName(_plugin))
+        Dim exe = Path.Combine(host, "FE7Shell.exe")
+        Try
+            Assert.True(New Eltelix.PIA.FE7.AFNSuperData.CSuperData().Init("EE", "sa", "standin", Nothing))
+            Assert.True(EEShell.HostedApp.CreateTryData(1))
+            Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\NET Framework Setup\NDP\v4\Full", "Install", 1)
+            For Each f In Directory.GetFiles(shellBuild, "*", SearchOption.AllDirectories).Where(Function(n) Not n.Contains("Updates"))
+                Directory.CreateDirectory(Path.GetDirectoryName(host & f.Substring(shellBuild.Length)))
+                File.Copy(f, host & f.Substring(shellBuild.Length), True)
+            Next
+            Using cc = Process.Start(New ProcessStartInfo("cc", String.Format("-o ""{0}"" ""{1}""", Path.Combine(host, "FE7Shell"), Path.Combine(root, "stubs", "EEShell", "FE7Shell.c"))) With {.UseShellExecute = False})
+                cc.WaitForExit()
+            End Using
+            ' The plug-in's own function trace, in the plug-in folder that the update backs up first.
+            Dim trace = Path.Combine(_plugin, "trace.log")
+            Dim config = Path.Combine(host, "FE7Shell.exe.config")
+            File.WriteAllText(config, File.ReadAllText(config).Replace("""WSDisableUpdateCheck"" value=""""", """WSDisableUpdateCheck"" value=""true""").Replace("<startup>",
+                "<system.diagnostics><switches><add name=""FunctionTraceSwitch"" value=""4"" /></switches><trace autoflush=""true""><listeners>" &
+                "<add name=""file"" type=""System.Diagnostics.TextWriterTraceListener"" initializeData=""" & trace & """ /></listeners></trace></system.diagnostics><startup>"))
+            Dim start As New ProcessStartInfo(Path.Combine(host, "FE7Shell")) With {.UseShellExecute = False}
+            start.EnvironmentVariables("MONO_IOMAP") = "all"
+            start.EnvironmentVariables("MONO_REGISTRY_PATH") = _registry
+            Dim launcher = Process.Start(start)
+            Dim waited = Stopwatch.StartNew()
+            While Not (File.Exists(trace) AndAlso File.ReadAllText(trace).Contains("PluginHost.OnLoad:Exit")) AndAlso waited.Elapsed.TotalSeconds < 60
+                Threading.Thread.Sleep(200)
+            End While
+            Dim first = Shells(exe).Single()
+            Using zip = ZipFile.Open(Path.Combine(_download, "2.1.0.0.zip"), ZipArchiveMode.Create)
+                Using w As New StreamWriter(zip.CreateEntry("plugin.txt").Open()) : w.Write("2.1") : End Using
+            End Using
+            Using p = Updater(Nothing)
+                Assert.True(p.WaitForExit(120000), "the updater did not close")
+            End Using
+
+            ' The shell had closed as its user closes it, unloading the plug-in, before the install began.
+            Assert.True(launcher.HasExited)
+            Using backup = ZipFile.OpenRead(Directory.GetFiles(Path.Combine(_plugin, "Updates"), "*.zip", SearchOption.AllDirectories).Single())
+                Using r As New StreamReader(backup.Entries.Single(Function(e) e.Name = "trace.log").Open())
+                    Assert.Contains("PluginHost.OnClosedown:Exit", r.ReadToEnd())
+                End Using
+            End Using
+            Assert.Equal("2.1", File.ReadAllText(Path.Combine(_plugin, "plugin.txt")))
+            ' Afterwards one shell runs: the one the updater started again.
+            waited.Restart()
+            While Shells(exe).All(Function(pid) pid = first) AndAlso waited.Elapsed.TotalSeconds < 30
+                Threading.Thread.Sleep(200)
+            End While
+            Assert.NotEqual(first, Shells(exe).Single())
+        Finally
+            ' The shells left end, their launchers with them (the next test's updater would wait for one).
+            For Each pid In Shells(exe)
+                Dim launcher = "/proc/" & File.ReadAllText("/proc/" & pid & "/stat").Split(" "c)(3)
+                Process.GetProcessById(pid).Kill()
+                Dim gone = Stopwatch.StartNew()
+                While Directory.Exists(launcher) AndAlso gone.Elapsed.TotalSeconds < 10
+                    Threading.Thread.Sleep(100)
+                End While
+            Next
+            sql.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>The shells (mono FE7Shell.exe, each under its launcher) running this exe, by process id.</summary>
+    Private Shared Function Shells(exe As String) As List(Of Integer)
+        Dim found As New List(Of Integer)
+        For Each d In Directory.GetDirectories("/proc")
+            Dim pid As Integer
+            Try
+                If Integer.TryParse(Path.GetFileName(d), pid) AndAlso File.ReadAllText(Path.Combine(d, "cmdline")).Contains(exe) Then found.Add(pid)
+            Catch ex As IOException
+            End Try
+        Next
+        Return found
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Try
             Directory.Delete(_root, True)
