@@ -1,7 +1,8 @@
 // Stands in for the plug-in update service (SOAP GetLatestVersion, and the download of the package it names): the
-// newest version is the EE plug-in's own build output (026's folder) with a higher version than the built DLL, packed
+// newest version is the plug-in build it holds, with that build's version (its Eltelix.WebServices.Plugin.EE.dll), packed
 // as the update package the plug-in downloads: the plug-in files with the host shim (031), the updater (022's exe) with SharpZipLib, and
-// html/whatsnew.html. The plug-in folder is $PLUGIN_UPDATE_SOURCE, else 026's build output beside this build.
+// html/whatsnew.html; 031 and 022 come from their build output beside this build where the plug-in folder lacks them.
+// The plug-in folder is $PLUGIN_UPDATE_SOURCE (e.g. a build with a higher -p:Version=), else 026's build output beside this build.
 using System;
 using System.IO;
 using System.IO.Compression;
@@ -29,7 +30,7 @@ namespace RemoteServices
                 Soap.Fault(context.Response, "No plug-in build in " + source + ".");
                 return;
             }
-            var version = NextVersion(AssemblyName.GetAssemblyName(System.IO.Path.Combine(source, PluginDll)).Version);
+            var version = AssemblyName.GetAssemblyName(System.IO.Path.Combine(source, PluginDll)).Version;
             if (request.HttpMethod == "GET" && request.Url.AbsolutePath.EndsWith(".zip", StringComparison.OrdinalIgnoreCase))
             {
                 var bytes = Package(source, version);
@@ -56,14 +57,15 @@ namespace RemoteServices
         {
             var folder = Environment.GetEnvironmentVariable("PLUGIN_UPDATE_SOURCE");
             if (!string.IsNullOrEmpty(folder)) return folder;
-            var here = new DirectoryInfo(System.IO.Path.GetDirectoryName(typeof(PluginUpdateService).Assembly.Location)); // stubs/RemoteServices/bin/<cfg>/<tfm>
-            var root = here.Parent.Parent.Parent.Parent.Parent.FullName;
-            return System.IO.Path.Combine(root, "026_EltelixWebServicesPluginEE", "src", "bin", here.Parent.Name, here.Name);
+            return BuildOutput("026_EltelixWebServicesPluginEE");
         }
 
-        private static Version NextVersion(Version v)
+        /// <summary>A part's build output beside this build (stubs/RemoteServices/bin/&lt;cfg&gt;/&lt;tfm&gt;).</summary>
+        private static string BuildOutput(string part)
         {
-            return new Version(v.Major, v.Minor, Math.Max(v.Build, 0) + 1, Math.Max(v.Revision, 0));
+            var here = new DirectoryInfo(System.IO.Path.GetDirectoryName(typeof(PluginUpdateService).Assembly.Location));
+            var root = here.Parent.Parent.Parent.Parent.Parent.FullName;
+            return System.IO.Path.Combine(root, part, "src", "bin", here.Parent.Name, here.Name);
         }
 
         private static string ReleaseNotes(Version version)
@@ -82,18 +84,16 @@ namespace RemoteServices
                     {
                         zip.CreateEntryFromFile(file, file.Substring(source.Length).TrimStart('/', '\\').Replace('\\', '/'));
                     }
-                    var build = System.IO.Path.Combine(new DirectoryInfo(source).Parent.Name, new DirectoryInfo(source).Name);
-                    var root = System.IO.Path.Combine(source, "..", "..", "..", "..", "..");
                     // The host shim (031) beside the plug-in, as it is deployed, and its icons.
-                    var host = System.IO.Path.Combine(root, "031_EEWebServicesPluginHost", "src", "bin", build);
-                    if (Directory.Exists(host))
+                    var host = BuildOutput("031_EEWebServicesPluginHost");
+                    if (Directory.Exists(host) && !File.Exists(System.IO.Path.Combine(source, "EEWebServicesPluginHost.dll")))
                     {
                         foreach (var file in Directory.GetFiles(host, "EEWebServicesPluginHost.*").Concat(Directory.GetFiles(host, "*.ico", SearchOption.AllDirectories)))
                         {
                             zip.CreateEntryFromFile(file, file.Substring(host.Length).TrimStart('/', '\\').Replace('\\', '/'));
                         }
                     }
-                    var updater = System.IO.Path.Combine(root, "022_EltelixWebServicesPluginUpdaterE", "src", "bin", build, UpdaterExe);
+                    var updater = System.IO.Path.Combine(BuildOutput("022_EltelixWebServicesPluginUpdaterE"), UpdaterExe);
                     if (File.Exists(updater) && !File.Exists(System.IO.Path.Combine(source, UpdaterExe)))
                     {
                         zip.CreateEntryFromFile(updater, UpdaterExe);

@@ -59,8 +59,8 @@ Public Class PluginJobTests
                       Assert.Contains("| Service version | Not installed", page)
                       Assert.Contains("[Install the service]", page)
                       Assert.Empty(dialogs.Messages)
-                      ' The update stand-in offers a newer build: the shell's caption says so.
-                      Assert.Equal("Web Services Update!", DirectCast(shell.Plugin, IBBHeaderInfo).Caption)
+                      ' The update stand-in holds the shell's own build: no update is offered.
+                      Assert.Equal("Web Services", DirectCast(shell.Plugin, IBBHeaderInfo).Caption)
                       Assert.Equal({"ebbHelpDocumentRequest:Eltelix_ShortcutKeys"}, host.DocumentRequests)
                   End Sub)
         ' EE-12: 027's revisions, run by the plug-in, made the web-services objects; EP-6: the settings were saved.
@@ -81,16 +81,35 @@ Public Class PluginJobTests
     End Sub
 
     <Fact>
-    Public Sub ANewerPluginIsDownloadedForTheUpdater()
+    Public Sub ANewerBuildIsDownloadedAndTheUpdaterAppliesIt()
         Dim db = _f.NewDatabase()
         Dim installed = Reflection.AssemblyName.GetAssemblyName(Path.Combine(Path.GetDirectoryName(_f.PluginPath), "Eltelix.WebServices.Plugin.EE.dll")).Version
-        Dim newer = New Version(installed.Major, installed.Minor, installed.Build + 1, installed.Revision).ToString()
+        Dim newer = New Version(installed.Major, installed.Minor, installed.Build + 1, 0).ToString()
+        ' The update stand-in holds 026 built once more with a higher version (031 and 026's libraries with it).
+        Dim source = Path.Combine(_f.Folder, "newer")
+        Dim project = Path.Combine(ShellFixture.BuildOutput("026_EltelixWebServicesPluginEE/src"), "..", "..", "..", "EltelixWebServicesPluginEE.vbproj")
+        Using build = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("dotnet", String.Format("build ""{0}"" -p:Version={1} -o ""{2}"" -nodeReuse:false -p:UseSharedCompilation=false", project, newer, source)) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim output = build.StandardOutput.ReadToEnd()
+            build.WaitForExit()
+            Assert.True(build.ExitCode = 0, output)
+        End Using
+        ' 022 registers the host DLL with regasm from the runtime's folder: the stand-in goes there.
+        Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "regasm.exe") & """ --install") With {.UseShellExecute = False}).WaitForExit()
+        ' The host folder 022 updates (the registry's SystemPath): a copy of the shell's plug-in folder.
+        Dim installedFolder = Path.GetDirectoryName(_f.PluginPath)
+        Dim target = Path.Combine(_f.Folder, "host", "Custom", "EEWebServicesPlugin")
+        For Each file In Directory.GetFiles(installedFolder, "*", SearchOption.AllDirectories)
+            Directory.CreateDirectory(Path.GetDirectoryName(target & file.Substring(installedFolder.Length)))
+            IO.File.Copy(file, target & file.Substring(installedFolder.Length))
+        Next
         Dim downloads = Path.Combine(Path.GetTempPath(), "EEWebServicesPlugin\updates\" & newer)
         If Directory.Exists(downloads) Then Directory.Delete(downloads, True)
+        Environment.SetEnvironmentVariable("PLUGIN_UPDATE_SOURCE", source)
         ShellFixture.SetAppSetting("WSDisableUpdateCheck", "false")
         Try
             WithShell(db, "Supervisor", AddressOf Dialogs.Accept,
                       Sub(shell, host, dialogs)
+                          Assert.Equal("Web Services Update!", DirectCast(shell.Plugin, IBBHeaderInfo).Caption)
                           ' The update page replaced the dashboard and downloads the package in the background.
                           Dim restart = shell.Document.getElementById("btnUpdateNow")
                           Dim deadline = DateTime.Now.AddSeconds(60)
@@ -105,16 +124,32 @@ Public Class PluginJobTests
                           Assert.Contains("Version " & newer, page) ' the package's release notes
                           Assert.DoesNotContain("Revision ID | 640", page)
                           Assert.Empty(dialogs.Messages)
+                          ' "Restart Now" starts the updater unpacked beside the package (022), which reads the host's
+                          ' folder from the registry key it names.
+                          Dim updater = Reflection.Assembly.LoadFile(Path.Combine(downloads, "Eltelix.WebServices.PluginUpdater.EE.exe"))
+                          Dim hostKey = CStr(updater.GetType("Eltelix.WebServices.PluginUpdater.EE.frmMain").GetField("APP_TO_UPDATE_REGISTRY_KEY_EE", BindingFlags.NonPublic Or BindingFlags.Static).GetRawConstantValue())
+                          Using key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(If(IntPtr.Size = 8, "SOFTWARE\Wow6432Node", "SOFTWARE") & hostKey)
+                              key.SetValue("SystemPath", Path.Combine(_f.Folder, "host"))
+                              key.Flush() ' Mono writes its registry files a few seconds later unless flushed
+                          End Using
+                          shell.ClickElement(restart)
                       End Sub)
         Finally
+            Environment.SetEnvironmentVariable("PLUGIN_UPDATE_SOURCE", Nothing)
             ShellFixture.SetAppSetting("WSDisableUpdateCheck", "true")
         End Try
-        ' What the updater is handed: the package, and the release notes taken out of it.
-        Using zip = IO.Compression.ZipFile.OpenRead(Path.Combine(downloads, newer & ".zip"))
-            Assert.Contains(zip.Entries, Function(e) e.FullName = "Eltelix.WebServices.Plugin.EE.dll")
-            Assert.Contains(zip.Entries, Function(e) e.FullName = "EEWebServicesPluginHost.dll")
-        End Using
-        Assert.True(File.Exists(Path.Combine(downloads, "html\whatsnew.html")))
+        ' 022 (no shell process to wait for here) backs the folder up, unpacks the package over it and registers 031.
+        Dim log = Path.Combine(target, "update.log")
+        Dim closeBy = DateTime.Now.AddSeconds(120)
+        While Not (File.Exists(log) AndAlso Text.RegularExpressions.Regex.IsMatch(File.ReadAllText(log), "Update (successful|failed)")) AndAlso DateTime.Now < closeBy
+            Thread.Sleep(200)
+        End While
+        Dim logText = If(File.Exists(log), File.ReadAllText(log), "no update.log")
+        Assert.True(logText.Contains("Update successful."), logText)
+        Assert.Contains("Version to install: " & newer, logText)
+        Assert.Contains("Version currently installed: " & installed.ToString(), logText)
+        Assert.Equal(newer, Reflection.AssemblyName.GetAssemblyName(Path.Combine(target, "Eltelix.WebServices.Plugin.EE.dll")).Version.ToString())
+        Assert.True(File.Exists(Path.Combine(target, "Updates", installed.ToString(), installed.ToString() & ".zip")))
         Directory.Delete(downloads, True)
     End Sub
 

@@ -53,7 +53,7 @@ Public Class ShellFixture
     End Property
 
     ''' <summary>A project's build output (same configuration and framework as this one).</summary>
-    Private Shared Function BuildOutput(projectFolder As String) As String
+    Public Shared Function BuildOutput(projectFolder As String) As String
         Dim here = New DirectoryInfo(Path.GetDirectoryName(New Uri(GetType(ShellFixture).Assembly.CodeBase).LocalPath)) ' tests/<this>/bin/<cfg>/<tfm> (not the shadow copy)
         Dim root = here.Parent.Parent.Parent.Parent.Parent.FullName
         Return Path.Combine(root, projectFolder, "bin", here.Parent.Name, here.Name)
