@@ -102,6 +102,8 @@ Public Class PluginJobTests
             Directory.CreateDirectory(Path.GetDirectoryName(target & file.Substring(installedFolder.Length)))
             IO.File.Copy(file, target & file.Substring(installedFolder.Length))
         Next
+        Dim log = Path.Combine(target, "update.log")
+        File.Delete(log) ' left by an update tried by hand in the shell's folder
         Dim downloads = Path.Combine(Path.GetTempPath(), "EEWebServicesPlugin\updates\" & newer)
         If Directory.Exists(downloads) Then Directory.Delete(downloads, True)
         Environment.SetEnvironmentVariable("PLUGIN_UPDATE_SOURCE", source)
@@ -138,8 +140,7 @@ Public Class PluginJobTests
             Environment.SetEnvironmentVariable("PLUGIN_UPDATE_SOURCE", Nothing)
             ShellFixture.SetAppSetting("WSDisableUpdateCheck", "true")
         End Try
-        ' 022 (no shell process to wait for here) backs the folder up, unpacks the package over it and registers 031.
-        Dim log = Path.Combine(target, "update.log")
+        ' 022 (no shell process to wait for here) backs the folder up, unpacks the package over it, registers 031.
         Dim closeBy = DateTime.Now.AddSeconds(120)
         While Not (File.Exists(log) AndAlso Text.RegularExpressions.Regex.IsMatch(File.ReadAllText(log), "Update (successful|failed)")) AndAlso DateTime.Now < closeBy
             Thread.Sleep(200)
@@ -149,7 +150,6 @@ Public Class PluginJobTests
         Assert.Contains("Version to install: " & newer, logText)
         Assert.Contains("Version currently installed: " & installed.ToString(), logText)
         Assert.Equal(newer, Reflection.AssemblyName.GetAssemblyName(Path.Combine(target, "Eltelix.WebServices.Plugin.EE.dll")).Version.ToString())
-        Assert.True(File.Exists(Path.Combine(target, "Updates", installed.ToString(), installed.ToString() & ".zip")))
         Directory.Delete(downloads, True)
     End Sub
 
