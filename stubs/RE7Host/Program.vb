@@ -1,6 +1,6 @@
 ' Example RE7 host (stand-in for the RE7 desktop host's part in running a web-service-extension
 ' plug-in): opens a session on a database number, loads the plug-in class named on the command line
-' and calls it as the host does: Invoke with the open record (and, for an HTML plug-in, the page
+' and, where the products it requires are installed, calls it as the host does: Invoke with the open record (and, for an HTML plug-in, the page
 ' document of its HtmlFileName), InvokeConfiguration, InvokeUsageStatistics, then CloseDown.
 Imports System.IO
 Imports System.Reflection
@@ -67,6 +67,17 @@ Imports WSECore
                 Console.WriteLine("plug-in: {0} {1} ({2}), type {3}, menus {4}, configuration {5}, usage {6}",
                                   ext.Name(), ext.Version(), ext.ID(), ext.ExtensionType(), ext.MenuItemCount(), ext.SupportsConfiguration(), ext.SupportsUsageStatistics())
 
+                ' RE7 runs a plug-in only where the products it requires are installed.
+                Dim cc As New Eltelix.PIA.RE7.RELibB.CCommonCode()
+                cc.Init(sc)
+                Dim missing As List(Of Integer) = Enumerable.Range(1, ext.ProductIsRequirementCount()).Select(Function(n) ext.ProductIsRequirement(n)).Where(Function(p) Not cc.ProductIs(p)).ToList()
+                cc.CloseDown()
+                If missing.Count > 0 Then
+                    Console.WriteLine("the plug-in requires product {0}, which is not installed: not called", String.Join(", ", missing))
+                    sc.CloseDown()
+                    Return 3
+                End If
+
                 Dim result As Boolean
                 Select Case action
                     Case "config"
@@ -87,6 +98,7 @@ Imports WSECore
                         If doc IsNot Nothing Then ShowPage(doc)
                         For Each id As String In If(clicks, New List(Of String))
                             ' the user's click on an element of the page the host shows
+                            If doc Is Nothing Then Console.WriteLine("click {0}: the plug-in has no host page", id) : Continue For
                             Dim el = doc.getElementById(id)
                             If el Is Nothing Then Console.WriteLine("click {0}: no such element", id) : Continue For
                             Console.WriteLine("click {0}", id)
