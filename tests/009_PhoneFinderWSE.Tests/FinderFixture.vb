@@ -5,7 +5,8 @@ Imports Eltelix.PIA.RE7.ConstitData
 
 ''' <summary>
 ''' The host side of the plug-in: the SQL Server stand-in on a free port with the RE7 tables of
-''' database number 109 (a US installation: product kPIF), the remote services stand-in on a free
+''' database number 109 (a US installation: product kPIF; and kPRE, the product the plug-in
+''' requires, as a purchase leaves it), the remote services stand-in on a free
 ''' port with the registry value PHFURL pointing at its phone finder, and a session of user
 ''' Supervisor (ID 1) as the RE7 host opens it.
 ''' </summary>
@@ -28,6 +29,7 @@ Public NotInheritable Class FinderFixture
         SqlServerStandIn.Program.Main({"--registry", DatabaseNumber.ToString(), "RE7Phone", "127.0.0.1," & port, "RE7Phone", "re"})
         Eltelix.PIA.RE7.Host.StandIn.OpenSession(DatabaseNumber, "Supervisor", True).CloseDown()
         Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (66)")
+        Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (65)")
 
         Dim listener As New Sockets.TcpListener(IPAddress.Loopback, 0)
         listener.Start()

@@ -177,6 +177,40 @@ Public Class PhoneFinderTests
     End Sub
 
     <Fact>
+    Public Sub The_example_host_calls_the_plugin_only_with_the_product_it_requires()
+        _f.ServiceHolds(Data(PaidAccount))
+        _f.UserAccount("acme", "pw1")
+        Dim runHost = Function(driver As FormDriver) As String
+                          Dim out As New IO.StringWriter()
+                          Dim console As IO.TextWriter = System.Console.Out
+                          System.Console.SetOut(out)
+                          Try
+                              driver.Run(Function(hwnd) RE7Host.Program.Main({FinderFixture.DatabaseNumber.ToString(), GetType(PhoneFinderWSE.CService).Assembly.Location, "PhoneFinderWSE.CService", "config"}))
+                          Finally
+                              System.Console.SetOut(console)
+                          End Try
+                          Return out.ToString()
+                      End Function
+        Dim refused As New FormDriver()
+        refused.Then("frmOptions", Sub(f) FormDriver.Click(f, "lblCancel"))
+        _f.Scalar("delete from dbo.PRODUCTS where PRODUCTID = 65")
+        Dim output As String
+        Try
+            output = runHost(refused)
+        Finally
+            _f.Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (65)")
+        End Try
+        Assert.Equal(1, refused.StepsLeft)
+        Assert.Contains("requires product 65, which is not installed", output)
+
+        Dim called As New FormDriver()
+        called.Then("frmOptions", Sub(f) FormDriver.Click(f, "lblCancel"))
+        output = runHost(called)
+        Assert.Equal(0, called.StepsLeft)
+        Assert.Contains("config returned False", output)
+    End Sub
+
+    <Fact>
     Public Sub Help_opens_the_search_page_from_the_search_form()
         Dim id As Integer = _f.AddConstituent("Ann", "Whitfield", "12 Elm Street", "Columbia", "SC", "29201")
         _f.ServiceHolds(Data(PaidAccount))
