@@ -1,7 +1,8 @@
 ' Example RE7 host (stand-in for the RE7 desktop host's part in running a web-service-extension
 ' plug-in): opens a session on a database number, loads the plug-in class named on the command line
-' and, where the products it requires are installed, calls it as the host does: Invoke with the open record (and, for an HTML plug-in, the page
-' document of its HtmlFileName), InvokeConfiguration, InvokeUsageStatistics, then CloseDown.
+' and, where the products it requires are installed, calls it as the host does: Invoke with the open
+' record (and, for an HTML plug-in, the page document of its HtmlFileName), InvokeConfiguration,
+' InvokeUsageStatistics, then CloseDown.
 Imports System.IO
 Imports System.Reflection
 Imports Eltelix.PIA.RE7.Host
