@@ -178,3 +178,7 @@ GO
 -- 030's data services requests: one row per request sent, with its zip files
 create table dbo.DES_REQUESTS (REQUEST_ID int identity(1,1) primary key, SERVICE_ID int not null, REQUEST_FILENAME varchar(255), REQUEST_PARAMETERS varchar(255), STATUS smallint default 0, DATE_ADDED datetime default getdate(), DATE_LAST_UPDATE_RUN datetime, LAST_UPDATE_CANCELED smallint default 0, REQUEST_FILE image, RESPONSE_FILE image, RESPONSE_TIMESTAMP datetime)
 GO
+-- the REApp application role of the RE7 install; its password is not in this repository (001 and 030 name it by
+-- different placeholders), so the role is kept without one and activates with any
+if not exists (select name from dbo.sysusers where name = 'REApp') exec sp_addapprole 'REApp', NULL
+GO

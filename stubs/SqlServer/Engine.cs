@@ -66,7 +66,10 @@ namespace SqlServerStandIn
             db.Open();
             using (var c = db.CreateCommand())
             {
-                c.CommandText = "PRAGMA busy_timeout=10000; CREATE TABLE IF NOT EXISTS __modules(name TEXT PRIMARY KEY COLLATE NOCASE, kind TEXT, body TEXT);" + Catalogs;
+                // logins are the server's (in master's file, attached as srv); users and application roles the catalog's
+                c.CommandText = "PRAGMA busy_timeout=10000; ATTACH DATABASE @master AS srv; CREATE TABLE IF NOT EXISTS __modules(name TEXT PRIMARY KEY COLLATE NOCASE, kind TEXT, body TEXT);" +
+                    "CREATE TABLE IF NOT EXISTS main.__users(name TEXT PRIMARY KEY COLLATE NOCASE, kind TEXT, password TEXT); CREATE TABLE IF NOT EXISTS srv.__logins(name TEXT PRIMARY KEY COLLATE NOCASE, password TEXT);" + Catalogs;
+                c.Parameters.AddWithValue("@master", _server.DbPath("master"));
                 c.ExecuteNonQuery();
             }
             _db?.Dispose(); _db = db; Catalog = catalog;
@@ -76,7 +79,7 @@ namespace SqlServerStandIn
         const string Catalogs = @"
 CREATE TEMP VIEW sysobjects AS
   SELECT rowid AS id, name COLLATE NOCASE AS name, CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' WHEN 'index' THEN 'IX' ELSE 'TR' END AS xtype,
-         CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' WHEN 'index' THEN 'IX' ELSE 'TR' END AS type, 0 AS parent_obj FROM main.sqlite_master WHERE name NOT LIKE 'sqlite%' AND name <> '__modules'
+         CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' WHEN 'index' THEN 'IX' ELSE 'TR' END AS type, 0 AS parent_obj FROM main.sqlite_master WHERE name NOT LIKE 'sqlite%' AND name NOT IN ('__modules', '__users')
   UNION ALL SELECT 1000000 + rowid, name, CASE kind WHEN 'PROCEDURE' THEN 'P' WHEN 'FUNCTION' THEN 'FN' ELSE 'TR' END, CASE kind WHEN 'PROCEDURE' THEN 'P' WHEN 'FUNCTION' THEN 'FN' ELSE 'TR' END, 0 FROM main.__modules;
 CREATE TEMP VIEW sys_objects AS SELECT id AS object_id, name, type FROM sysobjects;
 CREATE TEMP VIEW sys_tables AS SELECT id AS object_id, name FROM sysobjects WHERE xtype = 'U';
@@ -87,8 +90,8 @@ CREATE TEMP VIEW sys_triggers AS SELECT m.name AS name, (SELECT t.rowid FROM mai
 CREATE TEMP VIEW sys_check_constraints AS SELECT NULL AS name, NULL AS parent_object_id WHERE 0;
 CREATE TEMP VIEW sysobjtypes AS SELECT id AS objid, xtype AS objxtype FROM sysobjects;
 CREATE TEMP VIEW sysindexes AS SELECT object_id AS id, name FROM sys_indexes;
-CREATE TEMP VIEW sysusers AS SELECT 'dbo' AS name;
-CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
+CREATE TEMP VIEW sysusers AS SELECT 'dbo' AS name UNION ALL SELECT name FROM main.__users;
+CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name UNION ALL SELECT name FROM srv.__logins;";
 
         // ---- transactions ----
         void Raw(string sql) { if (TdsSession.Trace) Console.Error.WriteLine("   sqlite: " + sql); using (var c = _db.CreateCommand()) { c.CommandText = sql; c.ExecuteNonQuery(); } }
@@ -597,6 +600,7 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
                 else if (v.Count == 1 && v[0].Is("DEFAULT")) continue;
                 else if (v.Count == 1 && v[0].Is("NULL")) arg.Value = null;
                 else if (v.Count == 1 && v[0].Kind == K.Word) arg.Value = v[0].Text; // bare word = string constant
+                else if (v[0].IsOp("{")) arg.Value = v.Last(x => x.Kind == K.Str).Text;   // ODBC {Encrypt N'password'}: the password
                 else if (!noop) arg.Value = Eval(v, scope);
                 args.Add(arg);
             }
@@ -605,11 +609,20 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
             if (rcVar != null) Assign(scope, rcVar, rc);
         }
 
-        // Security and locking procedures: logins, users, roles and application roles have no meaning in the stand-in.
+        // Security and locking procedures with no meaning in the stand-in (permissions are not kept; no caller drops a login or role).
         static readonly HashSet<string> Noops = new HashSet<string>(StringComparer.OrdinalIgnoreCase) {
-            "sp_setapprole", "sp_unsetapprole", "sp_getapplock", "sp_releaseapplock", "sp_addapprole", "sp_dropapprole", "sp_approlepassword",
-            "sp_addlogin", "sp_droplogin", "sp_password", "sp_grantdbaccess", "sp_revokedbaccess", "sp_adduser", "sp_dropuser",
+            "sp_unsetapprole", "sp_getapplock", "sp_releaseapplock", "sp_dropapprole", "sp_approlepassword", "sp_droplogin", "sp_adduser", "sp_dropuser",
             "sp_addrolemember", "sp_droprolemember", "sp_addrole", "sp_droprole", "sp_change_users_login", "sp_defaultdb", "sp_grantlogin" };
+
+        // The logins (name, password) and the catalog's users and application roles kept: each procedure's parameters in order, and its statement.
+        static readonly Dictionary<string, (string[] Params, string Sql)> Principals = new Dictionary<string, (string[], string)>(StringComparer.OrdinalIgnoreCase) {
+            ["sp_addlogin"] = (new[] { "@loginame", "@passwd" }, "INSERT INTO srv.__logins (name, password) VALUES (@loginame, @passwd)"),
+            ["sp_password"] = (new[] { "@old", "@new", "@loginame" }, "UPDATE srv.__logins SET password = @new WHERE name = @loginame"),
+            ["sp_grantdbaccess"] = (new[] { "@loginame", "@name_in_db" }, "INSERT INTO main.__users (name, kind) VALUES (coalesce(@name_in_db, @loginame), 'U')"),
+            ["sp_revokedbaccess"] = (new[] { "@name_in_db" }, "DELETE FROM main.__users WHERE name = @name_in_db AND kind = 'U'"),
+            ["sp_addapprole"] = (new[] { "@rolename", "@password" }, "INSERT INTO main.__users (name, kind, password) VALUES (@rolename, 'A', @password)"),
+            // a role kept without a password (the RE7 install's REApp, whose password is not in this repository) takes any
+            ["sp_setapprole"] = (new[] { "@rolename", "@password" }, "SELECT count(*) FROM main.__users WHERE name = @rolename AND kind = 'A' AND (password = @password OR password IS NULL)") };
 
         static bool IsNoop(string name) => Noops.Contains(name);
 
@@ -618,13 +631,21 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name;";
 
         int CallProc(string name, List<Arg> args, Scope caller, Sink sink)
         {
-            if (IsNoop(name))   // application roles and locks: nothing to switch or hold in the stand-in
-            {
-                // sp_setapprole @fCreateCookie = 1: the @cookie output that sp_unsetapprole takes back
-                if (name.Equals("sp_setapprole", StringComparison.OrdinalIgnoreCase) && args.Any(a => string.Equals(a.Name, "@fCreateCookie", StringComparison.OrdinalIgnoreCase) && Convert.ToString(Values.ToDb(a.Value)) == "1"))
-                    foreach (var a in args) if (a.Output && string.Equals(a.Name, "@cookie", StringComparison.OrdinalIgnoreCase)) a.Value = Guid.NewGuid().ToByteArray();
-                return 0;
-            }
+            if (Principals.TryGetValue(name, out var principal))
+                using (var c = _db.CreateCommand())
+                {
+                    c.CommandText = principal.Sql;
+                    for (int k = 0; k < principal.Params.Length; k++)
+                        c.Parameters.AddWithValue(principal.Params[k], Values.ToDb((args.FirstOrDefault(a => string.Equals(a.Name, principal.Params[k], StringComparison.OrdinalIgnoreCase)) ?? (k < args.Count && args[k].Name == null ? args[k] : null))?.Value));
+                    if (!name.Equals("sp_setapprole", StringComparison.OrdinalIgnoreCase)) { c.ExecuteNonQuery(); return 0; }
+                    if (Convert.ToInt64(c.ExecuteScalar()) == 0)
+                        throw new SqlError(15161, "Cannot set application role '" + c.Parameters[0].Value + "' because it does not exist or the password is incorrect.") { Proc = name };
+                    // @fCreateCookie = 1: the @cookie output that sp_unsetapprole takes back
+                    if (args.Any(a => string.Equals(a.Name, "@fCreateCookie", StringComparison.OrdinalIgnoreCase) && Convert.ToString(Values.ToDb(a.Value)) == "1"))
+                        foreach (var a in args) if (a.Output && string.Equals(a.Name, "@cookie", StringComparison.OrdinalIgnoreCase)) a.Value = Guid.NewGuid().ToByteArray();
+                    return 0;
+                }
+            if (IsNoop(name)) return 0;   // locks and permissions: nothing to hold in the stand-in
             if (name.Equals("sp_tablecollations_100", StringComparison.OrdinalIgnoreCase))
             {
                 // the columns of a table, for SqlBulkCopy: colid, name, tds_collation, collation_name

@@ -96,6 +96,20 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
         }
 
         [Fact]
+        public void WrongRolePassword_IsRefusedByTheDatabase()
+        {
+            // 029 with another EEWebServiceRolePassword than the one 027 created the application role with.
+            using (var service = new ServiceFixture(new Dictionary<string, string> { ["EEWebServiceRolePassword"] = "not-the-role-password" }, _database.ServiceEnvironment))
+            {
+                var body = new StringContent(JObject.FromObject(new { database_number = 1, database_key = EEDatabaseFixture.DatabaseKey,
+                    user_name = EEDatabaseFixture.UserName, user_password = EEDatabaseFixture.UserPassword }).ToString(), Encoding.UTF8, "application/json");
+                var response = service.Client.PostAsync("security/access_token", body).Result;
+                Assert.Equal(HttpStatusCode.InternalServerError, response.StatusCode);
+                Assert.Contains("Cannot set application role 'EEWebServiceRole' because it does not exist or the password is incorrect.", (string)Json(response)["Message"]);
+            }
+        }
+
+        [Fact]
         public void Vendor_IsRefusedByTheProvisioningService()
         {
             // The settings give this vendor the database's data source, so the provisioning service is asked; it refuses.

@@ -115,6 +115,7 @@ namespace Eltelix.WebServices.Revisions.EE.Tests
                 Assert.Equal(640, RevisionRunner.RunRevisions(conn, settings, false, session));
 
                 Assert.NotNull(db.Scalar(conn, "select object_id(@name)", "dbo.WebServicesCache"));
+                Assert.NotNull(db.Scalar(conn, "select name from dbo.sysusers where name = @name", "EEWebServiceRole"));
                 foreach (var proc in Procedures)
                 {
                     Assert.NotNull(db.Scalar(conn, "select object_id(@name)", "dbo." + proc));
