@@ -62,24 +62,33 @@ namespace SqlServerStandIn
             if (!create && !_server.Exists(catalog))
                 throw login ? new SqlError(4060, "Cannot open database \"" + catalog + "\" requested by the login. The login failed.", 11)
                             : new SqlError(911, "Database '" + catalog + "' does not exist. Make sure that the name is entered correctly.", 16);
-            var db = new SqliteConnection("Data Source=" + _server.DbPath(catalog) + ";DateTimeFormat=ISO8601;Journal Mode=WAL;Default Timeout=30");
-            db.Open();
+            bool master = catalog.Equals("master", StringComparison.OrdinalIgnoreCase);
+            if (!master) _server.Create("master");
+            var db = Open(catalog);
             using (var c = db.CreateCommand())
             {
-                // logins are the server's (in master's file, attached as srv); users and application roles the catalog's
-                c.CommandText = "PRAGMA busy_timeout=10000; ATTACH DATABASE @master AS srv; CREATE TABLE IF NOT EXISTS __modules(name TEXT PRIMARY KEY COLLATE NOCASE, kind TEXT, body TEXT);" +
-                    "CREATE TABLE IF NOT EXISTS main.__users(name TEXT PRIMARY KEY COLLATE NOCASE, kind TEXT, password TEXT); CREATE TABLE IF NOT EXISTS srv.__logins(name TEXT PRIMARY KEY COLLATE NOCASE, password TEXT);" + Catalogs;
-                c.Parameters.AddWithValue("@master", _server.DbPath("master"));
+                // users and application roles are the catalog's; logins the server's, in master's file (attached read-only: writers of other catalogs don't queue on it)
+                c.CommandText = "PRAGMA busy_timeout=10000; CREATE TABLE IF NOT EXISTS __modules(name TEXT PRIMARY KEY COLLATE NOCASE, kind TEXT, body TEXT);" +
+                    "CREATE TABLE IF NOT EXISTS __users(name TEXT PRIMARY KEY COLLATE NOCASE, kind TEXT, password TEXT);" +
+                    (master ? "CREATE TABLE IF NOT EXISTS __logins(name TEXT PRIMARY KEY COLLATE NOCASE, password TEXT);" + Catalogs.Replace("srv.", "main.") : "ATTACH DATABASE @master AS srv;" + Catalogs);
+                c.Parameters.AddWithValue("@master", new Uri(_server.DbPath("master")).AbsoluteUri + "?mode=ro");
                 c.ExecuteNonQuery();
             }
             _db?.Dispose(); _db = db; Catalog = catalog;
+        }
+
+        SqliteConnection Open(string catalog)
+        {
+            var db = new SqliteConnection("Data Source=" + _server.DbPath(catalog) + ";DateTimeFormat=ISO8601;Journal Mode=WAL;Default Timeout=30");
+            db.Open();
+            return db;
         }
 
         // The system catalog views the callers' scripts look in (sysobjects, sys.indexes, ...), over SQLite's own.
         const string Catalogs = @"
 CREATE TEMP VIEW sysobjects AS
   SELECT rowid AS id, name COLLATE NOCASE AS name, CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' WHEN 'index' THEN 'IX' ELSE 'TR' END AS xtype,
-         CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' WHEN 'index' THEN 'IX' ELSE 'TR' END AS type, 0 AS parent_obj FROM main.sqlite_master WHERE name NOT LIKE 'sqlite%' AND name NOT IN ('__modules', '__users')
+         CASE type WHEN 'table' THEN 'U' WHEN 'view' THEN 'V' WHEN 'index' THEN 'IX' ELSE 'TR' END AS type, 0 AS parent_obj FROM main.sqlite_master WHERE name NOT LIKE 'sqlite%' AND name NOT IN ('__modules', '__users', '__logins')
   UNION ALL SELECT 1000000 + rowid, name, CASE kind WHEN 'PROCEDURE' THEN 'P' WHEN 'FUNCTION' THEN 'FN' ELSE 'TR' END, CASE kind WHEN 'PROCEDURE' THEN 'P' WHEN 'FUNCTION' THEN 'FN' ELSE 'TR' END, 0 FROM main.__modules;
 CREATE TEMP VIEW sys_objects AS SELECT id AS object_id, name, type FROM sysobjects;
 CREATE TEMP VIEW sys_tables AS SELECT id AS object_id, name FROM sysobjects WHERE xtype = 'U';
@@ -616,13 +625,13 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name UNION ALL SELECT name FROM srv
 
         // The logins (name, password) and the catalog's users and application roles kept: each procedure's parameters in order, and its statement.
         static readonly Dictionary<string, (string[] Params, string Sql)> Principals = new Dictionary<string, (string[], string)>(StringComparer.OrdinalIgnoreCase) {
-            ["sp_addlogin"] = (new[] { "@loginame", "@passwd" }, "INSERT INTO srv.__logins (name, password) VALUES (@loginame, @passwd)"),
-            ["sp_password"] = (new[] { "@old", "@new", "@loginame" }, "UPDATE srv.__logins SET password = @new WHERE name = @loginame"),
-            ["sp_grantdbaccess"] = (new[] { "@loginame", "@name_in_db" }, "INSERT INTO main.__users (name, kind) VALUES (coalesce(@name_in_db, @loginame), 'U')"),
-            ["sp_revokedbaccess"] = (new[] { "@name_in_db" }, "DELETE FROM main.__users WHERE name = @name_in_db AND kind = 'U'"),
-            ["sp_addapprole"] = (new[] { "@rolename", "@password" }, "INSERT INTO main.__users (name, kind, password) VALUES (@rolename, 'A', @password)"),
+            ["sp_addlogin"] = (new[] { "@loginame", "@passwd" }, "INSERT INTO __logins (name, password) VALUES (@loginame, @passwd)"),
+            ["sp_password"] = (new[] { "@old", "@new", "@loginame" }, "UPDATE __logins SET password = @new WHERE name = @loginame"),
+            ["sp_grantdbaccess"] = (new[] { "@loginame", "@name_in_db" }, "INSERT INTO __users (name, kind) VALUES (coalesce(@name_in_db, @loginame), 'U')"),
+            ["sp_revokedbaccess"] = (new[] { "@name_in_db" }, "DELETE FROM __users WHERE name = @name_in_db AND kind = 'U'"),
+            ["sp_addapprole"] = (new[] { "@rolename", "@password" }, "INSERT INTO __users (name, kind, password) VALUES (@rolename, 'A', @password)"),
             // a role kept without a password (the RE7 install's REApp, whose password is not in this repository) takes any
-            ["sp_setapprole"] = (new[] { "@rolename", "@password" }, "SELECT count(*) FROM main.__users WHERE name = @rolename AND kind = 'A' AND (password = @password OR password IS NULL)") };
+            ["sp_setapprole"] = (new[] { "@rolename", "@password" }, "SELECT count(*) FROM __users WHERE name = @rolename AND kind = 'A' AND (password = @password OR password IS NULL)") };
 
         static bool IsNoop(string name) => Noops.Contains(name);
 
@@ -632,7 +641,8 @@ CREATE TEMP VIEW syslogins AS SELECT 'sa' AS name UNION ALL SELECT name FROM srv
         int CallProc(string name, List<Arg> args, Scope caller, Sink sink)
         {
             if (Principals.TryGetValue(name, out var principal))
-                using (var c = _db.CreateCommand())
+                using (var master = principal.Sql.Contains("__logins") ? Open("master") : null)
+                using (var c = (master ?? _db).CreateCommand())
                 {
                     c.CommandText = principal.Sql;
                     for (int k = 0; k < principal.Params.Length; k++)
