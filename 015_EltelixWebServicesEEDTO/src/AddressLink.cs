@@ -7,8 +7,11 @@ using System.Web.Http.Routing;
 namespace Eltelix.WebServices.EE.DTO
 {
     /// <summary>
-    /// Unlike the other types here, this class has no DataContract attribute.
+    /// Like the other types here, this class carries a DataContract attribute.
     /// </summary>
+    [DataContract(
+        Namespace = Constants.NAMESPACE,
+        Name = "address_link")]
     [Newtonsoft.Json.JsonObject(
         Title = "AddressLink",
         Id = "Eltelix.WebServices.EE.DTO.AddressLink"
