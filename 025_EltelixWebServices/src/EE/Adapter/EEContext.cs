@@ -232,6 +232,7 @@ namespace Eltelix.WebServices.EE.Adapter
                                     if (sidReader.Read())
                                     {
                                         _userId = sidReader.GetValue(0).ConvertDatabaseValue<int>();
+                                        userPassword = _creds.AccessToken.UserPassword;
                                     }
                                 }
                             }
