@@ -80,6 +80,23 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
         }
 
         [Fact]
+        public void ExpiredToken_IsRefused_WhereTheServerWritesDatesDayFirst()
+        {
+            // 029 in a German culture, whose date text ("15.12.2026 08:30:00") the database does not read as the client meant.
+            var environment = new Dictionary<string, string>(_database.ServiceEnvironment) { ["LANG"] = "de_DE.UTF-8" };
+            using (var service = new ServiceFixture(new Dictionary<string, string>(), environment))
+            {
+                var body = new StringContent(JObject.FromObject(new { database_number = 1, database_key = EEDatabaseFixture.DatabaseKey,
+                    user_name = EEDatabaseFixture.UserName, user_password = EEDatabaseFixture.UserPassword }).ToString(), Encoding.UTF8, "application/json");
+                var token = (string)Json(service.Client.PostAsync("security/access_token", body).Result)["token"];
+                Assert.Equal(HttpStatusCode.OK, service.Client.GetAsync("attendance/codes?token=" + token).Result.StatusCode);
+
+                _database.Scalar("update dbo.WebServicesCache set UtcExpiration = @p0 where CacheKey = @p1", DateTime.UtcNow.AddMinutes(-1), "AccessToken_" + token);
+                Assert.Equal(HttpStatusCode.Unauthorized, service.Client.GetAsync("attendance/codes?token=" + token).Result.StatusCode);
+            }
+        }
+
+        [Fact]
         public void WrongDatabaseKey_IsRefused()
         {
             var response = PostToken(new { database_number = 1, database_key = "not-the-key",

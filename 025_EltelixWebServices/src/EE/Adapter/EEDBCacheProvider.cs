@@ -65,7 +65,7 @@ namespace Eltelix.WebServices.EE.Adapter
                         // ignored even before RemoveExpiredItems deletes it.
                         comm.CommandText = "select top 1 [Data] from dbo.WebServicesCache where CacheKey = @KEY and UtcExpiration > @NOW;";
                         comm.Parameters.Add(new SqlParameter("@KEY", System.Data.SqlDbType.VarChar) { Value = GetCacheKey(key) });
-                        comm.Parameters.Add(new SqlParameter("@NOW", System.Data.SqlDbType.VarChar) { Value = DateTime.UtcNow });
+                        comm.Parameters.Add(new SqlParameter("@NOW", System.Data.SqlDbType.DateTime) { Value = DateTime.UtcNow });
 
                         try
                         {
@@ -107,7 +107,7 @@ namespace Eltelix.WebServices.EE.Adapter
                     using (SqlCommand comm = applicationProvider.Connection.CreateCommand())
                     {
                         comm.CommandText = "delete from dbo.WebServicesCache where [UtcExpiration] < @NOW;";
-                        comm.Parameters.Add(new SqlParameter("@NOW", System.Data.SqlDbType.VarChar) { Value = DateTime.UtcNow });
+                        comm.Parameters.Add(new SqlParameter("@NOW", System.Data.SqlDbType.DateTime) { Value = DateTime.UtcNow });
                         comm.ExecuteNonQuery();
                     }
                 }
