@@ -63,8 +63,9 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
         public void EE3_AttendanceCodes_AndAttendanceByDayAndByClass_PostedAndReadBack()
         {
             var code = Insert("insert into dbo.EA7ATTENDANCECODES (CODETYPE, ATTENDANCECODE, DESCRIPTION) values (@p0, @p1, @p2)", 1, "TD", "Tardy");
-            // 025's select gives the code as the description.
-            Assert.Contains("TD", Values(Get("attendance/codes"), "description"));
+            var codes = Get("attendance/codes");
+            Assert.Contains("Tardy", Values(codes, "description"));
+            Assert.Contains("TD", Values(codes, "short_description"));
 
             var x = NewSchool("EE3", 2041);
             Post("attendance/day", new { attendance_by_day_records = new[] { new { ea7_attendance_code_id = code, ea7_record_id = x.Record, date = "2041-01-15T00:00:00" } } });

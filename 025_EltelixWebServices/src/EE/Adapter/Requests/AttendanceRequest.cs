@@ -26,8 +26,8 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
         const String SQLAttendanceCodes =
             @"select EA7AttendanceCodesID, AllowDailyEntry, CodeType,
   case CodeType when 1 then 'Absence' else 'Tardy' end CodeTypeDesc,
-  AttendanceCode,
-  Description from dbo.EA7AttendanceCodes where Inactive = 0
+  Description,
+  AttendanceCode from dbo.EA7AttendanceCodes where Inactive = 0
   and AllowFacultyEntry <> 0 order by AttendanceCode";
 
         #endregion
