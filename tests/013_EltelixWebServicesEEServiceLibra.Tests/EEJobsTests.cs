@@ -261,8 +261,15 @@ namespace Eltelix.WebServices.EE.ServiceLibrary.Tests
 
             var faweb = "faweb_grade/classes/" + x.ClassTerm + "/marking_columns/" + x.Column + "/grades";
             Assert.Equal(new[] { x.StudentCourse.ToString() }, Values(Get(faweb), "ea7_student_course_id"));
-            Post("faweb_grade/class", new { faweb_grades = new[] { new { ea7_class_id = x.ClassTerm, ea7_marking_column_id = x.Column, ea7_student_course_id = x.StudentCourse, grade = "B" } } });
+            Post("faweb_grade/class", new { faweb_grades = new[] { new { ea7_class_id = x.ClassTerm, ea7_marking_column_id = x.Column, ea7_student_course_id = x.StudentCourse, ea7_record_id = x.Record, grade = "B" } } });
             Assert.Equal(new[] { "B" }, Values(Get(faweb), "grade"));
+
+            // A gradebook grade of a student no longer on file is listed with the warning, beside the others.
+            Insert("insert into dbo.EA7STUDENTGRADEBOOKGRADES (EA7CLASSESID, EA7MARKINGCOLUMNSID, EA7STUDENTCOURSESID, EA7STUDENTSID, GRADE) values (@p0, @p1, @p2, @p3, @p4)",
+                x.Class, x.Column, x.StudentCourse + 1000, x.Student + 1000, "C");
+            var withGone = Get(faweb);
+            Assert.Equal(new[] { "B", "C" }, Values(withGone, "grade"));
+            Assert.Equal(new[] { "Student may be dropped or withdrawn." }, Values(withGone, "message"));
         }
     }
 }

@@ -66,11 +66,10 @@ namespace Eltelix.WebServices.EE.Adapter
                             // ExecuteReader on the same connection.
                             using (var reader = cmd.ExecuteReader())
                             {
-                                // The result of Read is not checked, so an id with no matching
-                                // student row makes GetValue throw.
-                                reader.Read();
-                                item.EA7RecordID = reader.GetValue(0) as Int32?;
-                                item.NameForDisplay = reader.GetValue(1) as string;
+                                // An id with no matching student row sets both fields to null.
+                                bool found = reader.Read();
+                                item.EA7RecordID = found ? reader.GetValue(0) as Int32? : null;
+                                item.NameForDisplay = found ? reader.GetValue(1) as string : null;
                             }
                         }
                     }
