@@ -51,30 +51,34 @@ namespace Eltelix.WebServices.EE.Adapter
             if (_securityGroups.Count == 0)
             {
                 GroupsSemaphore.Wait();
-                if (_securityGroups.Count == 0)
+                try
                 {
-                    using (var conn = new EEContext.EEWebServiceRoleConn(context))
+                    if (_securityGroups.Count == 0)
                     {
-                        using (var cmd = conn.Conn.CreateCommand())
+                        using (var conn = new EEContext.EEWebServiceRoleConn(context))
                         {
-                            cmd.CommandType = System.Data.CommandType.Text;
-                            cmd.CommandText = UserSecurity.SecurityGroupsSql;
-                            cmd.Parameters.Add(new SqlParameter("@UsersID", System.Data.SqlDbType.Int) { Value = context.UserID });
-
-                            using (var reader = cmd.ExecuteReader())
+                            using (var cmd = conn.Conn.CreateCommand())
                             {
-                                while (reader.Read())
+                                cmd.CommandType = System.Data.CommandType.Text;
+                                cmd.CommandText = UserSecurity.SecurityGroupsSql;
+                                cmd.Parameters.Add(new SqlParameter("@UsersID", System.Data.SqlDbType.Int) { Value = context.UserID });
+
+                                using (var reader = cmd.ExecuteReader())
                                 {
-                                    _securityGroups.Add(reader.GetInt32(0));
+                                    while (reader.Read())
+                                    {
+                                        _securityGroups.Add(reader.GetInt32(0));
+                                    }
                                 }
                             }
                         }
                     }
                 }
-
-                // If the query throws, the semaphore is never released and later callers with an
-                // empty list block.
-                GroupsSemaphore.Release();
+                finally
+                {
+                    // The semaphore is released even if the query throws.
+                    GroupsSemaphore.Release();
+                }
             }
 
             // A user with no groups keeps an empty list, so the query runs again on every call.
@@ -157,7 +161,7 @@ namespace Eltelix.WebServices.EE.Adapter
                 // rest of this object's life.
                 _canViewAcademicYear =
                     HasSupervisorRights(context) ||
-                    UserHasRights(context, (EEltelixSystems)8192, 2, 4, 0, 0);
+                    UserHasRights(context, (EEltelixSystems)8192, 2, 4, ViewRights, 0);
             }
 
             return _canViewAcademicYear.Value;
