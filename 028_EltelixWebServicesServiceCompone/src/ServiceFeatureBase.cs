@@ -49,6 +49,8 @@ namespace Eltelix.WebServices.ServiceComponents
                         return Environment.Dev;
                     case "test":
                         return Environment.Test;
+                    case "local":
+                        return Environment.Local;
 
                     default:
                         return Environment.Production;
