@@ -89,23 +89,26 @@ Friend NotInheritable Class UserSecurity
 			' This first check skips the semaphore once the list is loaded.
 			If _securityGroups.Count = 0 Then
 				_semaphore.WaitOne()
-				' This check is repeated after the wait so that a thread which queued behind
-				' the loader does not add every group a second time.
-				If _securityGroups.Count = 0 Then
-					Using conn = context.GetDatabaseConnection()
-						Using comm = conn.CreateCommand()
-							comm.CommandType = Data.CommandType.Text
-							comm.CommandText = SecurityGroupSql
-							comm.Parameters.AddWithValue("@USERID", context.UserId)
-							Using reader = comm.ExecuteReader()
-								While reader.Read()
-									_securityGroups.Add(reader.GetInt32(0))
-								End While
+				Try
+					' This check is repeated after the wait so that a thread which queued behind
+					' the loader does not add every group a second time.
+					If _securityGroups.Count = 0 Then
+						Using conn = context.GetDatabaseConnection()
+							Using comm = conn.CreateCommand()
+								comm.CommandType = Data.CommandType.Text
+								comm.CommandText = SecurityGroupSql
+								comm.Parameters.AddWithValue("@USERID", context.UserId)
+								Using reader = comm.ExecuteReader()
+									While reader.Read()
+										_securityGroups.Add(reader.GetInt32(0))
+									End While
+								End Using
 							End Using
 						End Using
-					End Using
-				End If
-				_semaphore.Release()
+					End If
+				Finally
+					_semaphore.Release()
+				End Try
 			End If
 			Return _securityGroups
 		End Get

@@ -92,21 +92,24 @@ Friend NotInheritable Class UserSecurity
         Get
             If _securityGroups.Count = 0 Then
                 _semaphore.WaitOne()
-                If _securityGroups.Count = 0 Then
-                    Using connection As SqlConnection = context.GetDatabaseConnection()
-                        Using command As SqlCommand =  connection.CreateCommand()
-                            command.CommandType = CommandType.Text
-                            command.CommandText = UserSecurity.SecurityGroupSql
-                            command.Parameters.AddWithValue("@USERID",  context.UserId)
-                            Using reader As  SqlDataReader = command.ExecuteReader()
-                                While reader.Read()
-                                    _securityGroups.Add(reader.GetInt32(0))
-                                End While
+                Try
+                    If _securityGroups.Count = 0 Then
+                        Using connection As SqlConnection = context.GetDatabaseConnection()
+                            Using command As SqlCommand =  connection.CreateCommand()
+                                command.CommandType = CommandType.Text
+                                command.CommandText = UserSecurity.SecurityGroupSql
+                                command.Parameters.AddWithValue("@USERID",  context.UserId)
+                                Using reader As  SqlDataReader = command.ExecuteReader()
+                                    While reader.Read()
+                                        _securityGroups.Add(reader.GetInt32(0))
+                                    End While
+                                End Using
                             End Using
                         End Using
-                    End Using
-                End If
-                _semaphore.Release()
+                    End If
+                Finally
+                    _semaphore.Release()
+                End Try
             End If
             Return _securityGroups
         End Get
