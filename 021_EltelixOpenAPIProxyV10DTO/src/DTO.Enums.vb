@@ -1,9 +1,9 @@
 Imports System.Xml.Serialization
 
-' The enums DTO.vb and the result classes name that DTO.2.vb does not hold.
+' The enums DTO.vb and the result classes name that DTO.SchemaEnums.vb does not hold.
 
 ' The schema's values for these are not in the repository: each holds UNDEFINED (value 0), the
-' value an unset field takes. Text with no matching member fails deserialization, as in DTO.2.vb.
+' value an unset field takes. Text with no matching member fails deserialization, as in DTO.SchemaEnums.vb.
 Public Enum achAccountType
     UNDEFINED
 End Enum
