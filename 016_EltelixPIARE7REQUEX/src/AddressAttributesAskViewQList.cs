@@ -38,7 +38,7 @@ namespace Eltelix.PIA.RE7.REQUEX
         /// foreach walk the attributes; the attribute string names the framework marshaler assembly
         /// exactly and must match it to load.
         /// </summary>
-        [TypeLibFunc(0x40), MethodImpl(MethodImplOptions.InternalCall)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden), MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         public virtual extern System.Collections.IEnumerator GetEnumerator();
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -99,7 +99,7 @@ namespace Eltelix.PIA.RE7.REQUEX
         /// turns the native enumerator into a managed IEnumerator so foreach works over the
         /// collection.
         /// </summary>
-        [TypeLibFunc(0x40), MethodImpl(MethodImplOptions.InternalCall)]
+        [TypeLibFunc(TypeLibFuncFlags.FHidden), MethodImpl(MethodImplOptions.InternalCall)]
         [return: MarshalAs(UnmanagedType.CustomMarshaler, MarshalType="System.Runtime.InteropServices.CustomMarshalers.EnumeratorToEnumVariantMarshaler, CustomMarshalers, Version=2.0.0.0, Culture=neutral, PublicKeyToken=b03f5f7f11d50a3a")]
         extern System.Collections.IEnumerator Eltelix.PIA.RE7.BBInterfaces.IBBAttributesAPI.GetEnumerator();
         [MethodImpl(MethodImplOptions.InternalCall)]

@@ -12,7 +12,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     /// engine. ClassInterface None means no class interface is generated, so callers reach the
     /// engine only through the three interfaces listed.
     /// </summary>
-    [ComImport, TypeLibType(2), Guid("A6FF2FA4-33B1-11D2-BCA2-00E0290E1347"), ClassInterface(ClassInterfaceType.None)]
+    [ComImport, TypeLibType(TypeLibTypeFlags.FCanCreate), Guid("A6FF2FA4-33B1-11D2-BCA2-00E0290E1347"), ClassInterface(ClassInterfaceType.None)]
     public class CQueryServerClass : _CQueryServer, CQueryServer, IBBQueryServer
     {
         // Methods

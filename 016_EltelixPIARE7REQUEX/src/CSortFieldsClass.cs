@@ -7,7 +7,7 @@ namespace Eltelix.PIA.RE7.REQUEX;
 /// signatures and DispIds must match its type library exactly.
 /// </summary>
 [ComImport]
-[ClassInterface((short)0)]
+[ClassInterface(ClassInterfaceType.None)]
 [Guid("A6FF2F9C-33B1-11D2-BCA2-00E0290E1347")]
 public class CSortFieldsClass :
     _CSortFields,

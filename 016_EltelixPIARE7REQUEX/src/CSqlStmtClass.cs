@@ -10,8 +10,8 @@ namespace Eltelix.PIA.RE7.REQUEX;
 /// </summary>
 [ComImport]
 [Guid("A6FF2FA2-33B1-11D2-BCA2-00E0290E1347")]
-[TypeLibType((short)2)]
-[ClassInterface((short)0)]
+[TypeLibType(TypeLibTypeFlags.FCanCreate)]
+[ClassInterface(ClassInterfaceType.None)]
 public partial class CSqlStmtClass :
     _CSqlStmt,
     CSqlStmt,

@@ -7,9 +7,9 @@ namespace Eltelix.PIA.RE7.REQUEX
     /// return value. Casting to one of the listed interfaces performs a QueryInterface on the same
     /// component.
     /// </summary>
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute((short)2)]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(global::System.Runtime.InteropServices.TypeLibTypeFlags.FCanCreate)]
     [global::System.Runtime.InteropServices.GuidAttribute("12F65047-D7EF-11D2-BD27-00E0290E1347")]
-    [global::System.Runtime.InteropServices.ClassInterfaceAttribute((short)0)]
+    [global::System.Runtime.InteropServices.ClassInterfaceAttribute(global::System.Runtime.InteropServices.ClassInterfaceType.None)]
     [global::System.Runtime.InteropServices.ComImportAttribute()]
     public partial class CSrch_crit_12dClass : global::Eltelix.PIA.RE7.REQUEX._CSrch_crit_12d, global::Eltelix.PIA.RE7.REQUEX.CSrch_crit_12d, global::Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, global::Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, global::Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, global::Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, global::Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData
     {

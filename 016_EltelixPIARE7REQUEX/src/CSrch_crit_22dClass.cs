@@ -12,7 +12,7 @@ namespace Eltelix.PIA.RE7.REQUEX
 	/// the native side comes back as an exception. Changing the Guid or any member signature breaks
 	/// activation or dispatch against the registered component.
 	/// </summary>
-	[TypeLibType(2)]
+	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
 	[ClassInterface(ClassInterfaceType.None)]
 	[Guid("5858DBAE-4B9B-11D4-80B5-00B0D0119B1C")]
 	[ComImport]

@@ -14,8 +14,8 @@ namespace Eltelix.PIA.RE7.REQUEX
 	/// </summary>
 	[ComImport()]
 	[Guid("5858DBB4-4B9B-11D4-80B5-00B0D0119B1C")]
-	[TypeLibType(((short)(2)))]
-	[ClassInterface(((short)(0)))]
+	[TypeLibType(TypeLibTypeFlags.FCanCreate)]
+	[ClassInterface(ClassInterfaceType.None)]
 	public partial class CSrch_crit_24dClass : _CSrch_crit_24d, CSrch_crit_24d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, Eltelix.PIA.RE7.BBInterfaces.IBBDataObject, Eltelix.PIA.RE7.BBInterfaces.IBBMetaField, Eltelix.PIA.RE7.BBInterfaces.IBBSpecificRule, Eltelix.PIA.RE7.BBInterfaces.IBBSearchCriteriaData
 	{
 		

@@ -10,7 +10,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     /// member is forwarded to that COM object, so no method has a body here. ClassInterface 0
     /// (None) exposes no generated class interface. TypeLibType 2 (FCanCreate) marks it creatable.
     /// </summary>
-    [Guid("12F65053-D7EF-11D2-BD27-00E0290E1347"), TypeLibType((short) 2), ClassInterface((short) 0), ComImport]
+    [Guid("12F65053-D7EF-11D2-BD27-00E0290E1347"), TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None), ComImport]
     public partial class CSrch_crit_4dClass : _CSrch_crit_4d, CSrch_crit_4d, Eltelix.PIA.RE7.IObjectSafety.IObjectSafety, IBBDataObject, IBBMetaField, IBBSpecificRule, IBBSearchCriteriaData
     {
         /// <summary>

@@ -11,7 +11,7 @@ namespace Eltelix.PIA.RE7.REQUEX
     /// through the interfaces listed, so each signature and marshaling attribute must match that
     /// interface's definition exactly. TypeLibType 2 is the FCanCreate flag.
     /// </summary>
-    [TypeLibType(((short)(2)))]
+    [TypeLibType(TypeLibTypeFlags.FCanCreate)]
     [Guid("12F65055-D7EF-11D2-BD27-00E0290E1347")]
     [ClassInterface(ClassInterfaceType.None)]
     [ComImport()]
