@@ -73,17 +73,17 @@ internal sealed partial class __CStaticQ_EventProvider : __CStaticQ_Event, IDisp
 				return;
 			}
 			int count = m_aEventSinkHelpers.Count;
-			int num = 0;
+			int index = 0;
 			if (0 >= count)
 			{
 				return;
 			}
 			do
 			{
-				__CStaticQ_SinkHelper sinkHelper = (__CStaticQ_SinkHelper)m_aEventSinkHelpers[num];
+				__CStaticQ_SinkHelper sinkHelper = (__CStaticQ_SinkHelper)m_aEventSinkHelpers[index];
 				if (sinkHelper.m_UpdateStatusDelegate != null && sinkHelper.m_UpdateStatusDelegate.Equals(x))
 				{
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 					// When the last sink goes, the connection point is released and both fields
 					// are reset, so the next add runs Init again.
@@ -95,9 +95,9 @@ internal sealed partial class __CStaticQ_EventProvider : __CStaticQ_Event, IDisp
 					}
 					break;
 				}
-				num++;
+				index++;
 			}
-			while (num < count);
+			while (index < count);
 		}
 		finally
 		{

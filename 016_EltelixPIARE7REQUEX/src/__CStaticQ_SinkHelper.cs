@@ -19,12 +19,12 @@ public sealed class __CStaticQ_SinkHelper : __CStaticQ
 	/// Forwards the native status call; the ref arguments let the handler write progress and flag
 	/// values back to the caller.
 	/// </summary>
-	public void UpdateStatus(int nSelection, int lTotalRecCount, ref int pbarStatPos, ref bool blActAsWell)
+	public void UpdateStatus(int NumRecsWritten, int ElapsedMS, ref int PerBarValue, ref bool bCancelled)
 	{
 		// Null check guards the short gap after construction when no delegate has been set yet.
 		if (m_UpdateStatusDelegate != null)
 		{
-			m_UpdateStatusDelegate(nSelection, lTotalRecCount, ref pbarStatPos, ref blActAsWell);
+			m_UpdateStatusDelegate(NumRecsWritten, ElapsedMS, ref PerBarValue, ref bCancelled);
 		}
 	}
 
