@@ -43,8 +43,6 @@ Namespace Global.Eltelix.OpenAPI.Proxy.V1_0.Constituent
                 sValues.Append(id)
             Next
 
-            Dim savalue As String = sValues.ToString()
-
             ' The literals are spelled out because Boolean.ToString gives "True" and "False", not
             ' the lowercase form placed in set_dirty.
             Dim sDirty As String
@@ -56,7 +54,7 @@ Namespace Global.Eltelix.OpenAPI.Proxy.V1_0.Constituent
 
             ' Both values go in one form-style parameter string joined with "&", so the order here
             ' does not matter but each pair must stay name=value.
-            Return Generic.GetResponse(Of DTO.dirtyConsByIdResult)(url, ServerServlet, ApiMethod, apiKey, username, password, "set_dirty=" & sDirty & "&cons_ids=" & savalue, HttpMethod.POST)
+            Return Generic.GetResponse(Of DTO.dirtyConsByIdResult)(url, ServerServlet, ApiMethod, apiKey, username, password, "set_dirty=" & sDirty & "&cons_ids=" & sValues.ToString(), HttpMethod.POST)
 
         End Function
 
