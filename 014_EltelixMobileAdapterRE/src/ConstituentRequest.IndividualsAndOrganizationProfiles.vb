@@ -114,7 +114,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                             'indistinguishable to a standard individual lookup query, since 
                             'neither Name, nor Organization Name can be selected as fields.
                             'However, We need to clear the Sqlstmt.SelectFields collection
-                            'until this happens, see TakION issue 73186
+                            'until this happens
                             queryObjects.LoadById(queryId)
                             queryObjects.SqlStmt.SelectFields.Clear()
                         End If
@@ -208,7 +208,6 @@ Partial Friend NotInheritable Class ConstituentRequest
                     End Using
 
                     If byName Then
-                        'Per TFS #69013
                         'Takion query creates a custom SQL statement that is different than the generated SQL. 
                         'Place holders were chosen to help with SQL injection threats during query generation from Takion
                         'Replace places holders with the expected parameters used by this adapter request.
@@ -291,7 +290,6 @@ Partial Friend NotInheritable Class ConstituentRequest
                                 ' Otherwise it holds the ConstituentID placeholder and must not be
                                 ' read.
                                 If Me.REContext.Security.CanViewRelationships_Individuals Then
-                                    'TFS #63843 Spouse Name not showing
                                     returnConstituent.SpouseName = ConvertDatabaseValue(Of String)(reader.GetValue(3))
                                 End If
 
