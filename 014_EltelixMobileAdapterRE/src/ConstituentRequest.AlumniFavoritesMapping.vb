@@ -148,7 +148,7 @@ Partial Friend NotInheritable Class ConstituentRequest
     ''' <summary>
     ''' A database null becomes an empty string rather than Nothing.
     ''' </summary>
-    Private Function g_MapTo_String(ByVal reader As SqlClient.SqlDataReader) As String
+    Private Function MapToString(ByVal reader As SqlClient.SqlDataReader) As String
         If IsDBNull(reader.GetValue(0)) Then
             Return String.Empty
         Else
@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class ConstituentRequest
     ''' 12 address parts, 13 favourite flag, 14 key indicator. The query that feeds this method
     ''' must keep that order.
     ''' </summary>
-    Private Function q_MapTo_Constituent(ByVal reader As SqlClient.SqlDataReader) As Constituent
+    Private Function MapToConstituent(ByVal reader As SqlClient.SqlDataReader) As Constituent
         Dim street1 As String = ConvertDatabaseValue(Of System.String)(reader.GetValue(6))
         Dim city As String = ConvertDatabaseValue(Of System.String)(reader.GetValue(7))
         Dim state As String = ConvertDatabaseValue(Of System.String)(reader.GetValue(8))
@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class ConstituentRequest
 
 
         ' The country text is turned into a country code-table entry ID before the address is
-        ' built. Street3 is passed before street2, the same as in r_MapFrom_IndividualProfile.
+        ' built. Street3 is passed before street2, the same as in MapFromIndividualProfile.
         Dim address As String = CommonCode.BuildFullAddressNew(street1, city, state, addressZip, 0, GetTableEntryID(country, ECodeTableNumbers.TABLE_ADDRESS_COUNTRIES), street3, street2)
         ' Line breaks are replaced with two spaces so the address is held on a single line.
         If Not String.IsNullOrEmpty(address) Then address = address.Replace(vbCrLf, "  ")
@@ -216,7 +216,7 @@ Partial Friend NotInheritable Class ConstituentRequest
     ''' description or a null descriptor skips formatting, and descriptor types not listed here
     ''' pass through unchanged.
     ''' </summary>
-    Private Function i_MapTo_ConstituentAttribute(ByVal reader As SqlClient.SqlDataReader) As ConstituentAttribute
+    Private Function MapToConstituentAttribute(ByVal reader As SqlClient.SqlDataReader) As ConstituentAttribute
         Dim description As String = ConvertDatabaseValue(Of String)(reader.GetValue(0))
         Dim objDescriptor As Nullable(Of Integer) = ConvertDatabaseValue(Of Nullable(Of Integer))(reader.GetValue(1))
         If Not String.IsNullOrEmpty(description) AndAlso objDescriptor.HasValue Then
@@ -246,7 +246,7 @@ Partial Friend NotInheritable Class ConstituentRequest
     ''' GetInt32 and GetString are used for columns 0 and 1, so those columns must not be null
     ''' for this reader. The same holds for columns 0 to 2 in the email and phone mappers.
     ''' </summary>
-    Private Function j_MapTo_ConstituentCode(ByVal reader As SqlClient.SqlDataReader) As ConstituentCode
+    Private Function MapToConstituentCode(ByVal reader As SqlClient.SqlDataReader) As ConstituentCode
         Return New ConstituentCode With {
             .ConstituentID = ConvertDatabaseValue(Of Nullable(Of Integer))(reader.GetInt32(0)),
             .Description = ConvertDatabaseValue(Of String)(reader.GetString(1)),
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class ConstituentRequest
             .ToDate = ConvertDatabaseValue(Of DateTime)(reader.GetValue(3))
         }
     End Function
-    Private Function k_MapTo_ConstituentEmailAddress(ByVal reader As SqlClient.SqlDataReader) As ConstituentEmailAddress
+    Private Function MapToConstituentEmailAddress(ByVal reader As SqlClient.SqlDataReader) As ConstituentEmailAddress
         Return New ConstituentEmailAddress With {
             .ConstituentID = ConvertDatabaseValue(Of Nullable(Of Integer))(reader.GetInt32(0)),
             .Type = ConvertDatabaseValue(Of String)(reader.GetString(1)),
@@ -262,10 +262,10 @@ Partial Friend NotInheritable Class ConstituentRequest
         }
     End Function
     ''' <summary>
-    ''' This layout differs from p_MapFrom_Note: here Name is in column 8 and ConstituentID
+    ''' This layout differs from MapFromNote: here Name is in column 8 and ConstituentID
     ''' through Type are in columns 0 to 7.
     ''' </summary>
-    Private Function l_MapTo_Note(ByVal reader As SqlClient.SqlDataReader) As Note
+    Private Function MapToNote(ByVal reader As SqlClient.SqlDataReader) As Note
         Return New Note With {
             .Name = ConvertDatabaseValue(Of String)(reader.GetValue(8)),
             .ConstituentID = ConvertDatabaseValue(Of Nullable(Of Integer))(reader.GetValue(0)),
@@ -278,7 +278,7 @@ Partial Friend NotInheritable Class ConstituentRequest
             .Type = ConvertDatabaseValue(Of String)(reader.GetValue(7))
         }
     End Function
-    Private Function m_MapTo_ConstituentPhoneNumber(ByVal reader As SqlClient.SqlDataReader) As ConstituentPhoneNumber
+    Private Function MapToConstituentPhoneNumber(ByVal reader As SqlClient.SqlDataReader) As ConstituentPhoneNumber
         Return New ConstituentPhoneNumber With {
             .ConstituentID = ConvertDatabaseValue(Of Nullable(Of Integer))(reader.GetInt32(0)),
             .Type = ConvertDatabaseValue(Of String)(reader.GetString(1)),
@@ -288,7 +288,7 @@ Partial Friend NotInheritable Class ConstituentRequest
     ''' <summary>
     ''' Column 1 of the solicitor row is not read.
     ''' </summary>
-    Private Function n_MapTo_Solicitor(ByVal reader As SqlClient.SqlDataReader) As Solicitor
+    Private Function MapToSolicitor(ByVal reader As SqlClient.SqlDataReader) As Solicitor
         Return New Solicitor With {
             .ConstituentID = ConvertDatabaseValue(Of Nullable(Of Integer))(reader.GetValue(0)),
             .Name = ConvertDatabaseValue(Of String)(reader.GetValue(2)),
@@ -300,9 +300,9 @@ Partial Friend NotInheritable Class ConstituentRequest
 #Region " Map .NET DataReader to public DTO objects "
     ''' <summary>
     ''' Here Name is in column 1 and the other fields move one place to the right compared with
-    ''' l_MapTo_Note.
+    ''' MapToNote.
     ''' </summary>
-    Private Function p_MapFrom_Note(ByVal reader As SqlClient.SqlDataReader) As Note
+    Private Function MapFromNote(ByVal reader As SqlClient.SqlDataReader) As Note
         Dim result As New Note With {
             .ConstituentID = ConvertDatabaseValue(Of Nullable(Of Integer))(reader.GetValue(0)),
             .Name = ConvertDatabaseValue(Of String)(reader.GetValue(1)),
@@ -319,14 +319,14 @@ Partial Friend NotInheritable Class ConstituentRequest
         result.MyNote = New Nullable(Of Boolean)(result.Author IsNot Nothing AndAlso result.Author.ToLower().Equals(_credentials.User.ToLower))
         Return result
     End Function
-    Private Function q_MapFrom_IndividualDetails(reader As SqlClient.SqlDataReader) As Eltelix.Mobile.DTO.IndividualDetails
+    Private Function MapFromIndividualDetails(reader As SqlClient.SqlDataReader) As Eltelix.Mobile.DTO.IndividualDetails
         Return GetIndividualDetails(reader)
     End Function
     ''' <summary>
     ''' Suffix joins columns 4 and 5 with no separator, and the display name comes from column
     ''' 26.
     ''' </summary>
-    Private Function r_MapFrom_IndividualProfile(reader As SqlClient.SqlDataReader) As Eltelix.Mobile.DTO.IndividualProfile
+    Private Function MapFromIndividualProfile(reader As SqlClient.SqlDataReader) As Eltelix.Mobile.DTO.IndividualProfile
         Dim indivId As Nullable(Of Integer) = ConvertDatabaseValue(Of Nullable(Of Integer))(reader.GetValue(0))
         Dim result As IndividualProfile = New IndividualProfile With {
             .IndividualID = indivId,

@@ -283,14 +283,14 @@ Partial Friend NotInheritable Class ConstituentRequest
 
                                        'the key indicator tells whether the returned id belongs to
                                        'an individual or to an organization
-                                       Dim prodileId As Integer = ConvertDatabaseValue(Of Integer)(reader.GetValue(0))
+                                       Dim profileId As Integer = ConvertDatabaseValue(Of Integer)(reader.GetValue(0))
                                        ' Key indicator 2 marks an individual. Any other value
                                        ' is stored as an organisation, whose KeyName is
                                        ' overwritten with Name.
                                        If GetKeyIndicator(ConvertDatabaseValue(Of String)(reader.GetValue(14))) = CType(2, bbKeyIndicator) Then
-                                           constituent.IndividualID = prodileId
+                                           constituent.IndividualID = profileId
                                        Else
-                                           constituent.OrganizationID = prodileId
+                                           constituent.OrganizationID = profileId
                                            constituent.KeyName = constituent.Name
                                        End If
 

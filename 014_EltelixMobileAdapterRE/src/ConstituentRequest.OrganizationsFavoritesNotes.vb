@@ -23,10 +23,10 @@ Partial Friend NotInheritable Class ConstituentRequest
             ' favoritesOnly takes precedence. When it is set, organizationId is ignored and
             ' only the favorite filter applies. With an id of zero or less and no favorite
             ' filter, no id filter is added and rows are cut off only by limit.
-            Dim returnAll As Boolean = ((favoritesOnly = False) AndAlso (organizationId > 0))
+            Dim byOrganizationId As Boolean = ((favoritesOnly = False) AndAlso (organizationId > 0))
             If favoritesOnly Then
                 cacheKey = cacheKey & "FavoritesOnly"
-            ElseIf returnAll Then
+            ElseIf byOrganizationId Then
                 cacheKey = cacheKey & "ByOrganizationId"
             End If
             Dim sqlStatement As String = GetCachedSqlStatement(cacheKey)
@@ -43,13 +43,13 @@ Partial Friend NotInheritable Class ConstituentRequest
                     If favoritesOnly Then
                         objects.SqlStmt.FilterFields.add(ECRecordFields.kFldCRIsFavorite, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                              bbREQUEX.ESQLCompare.kSCFields, False, False, -1)
-                    ElseIf returnAll Then
+                    ElseIf byOrganizationId Then
                         objects.SqlStmt.FilterFields.add(ENCRecordFields.kFldNCOrganizationID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                              bbREQUEX.ESQLCompare.kSCFields, False, False, -345897345)
                     End If
                     sqlStatement = objects.GetSql()
                 End Using
-                If returnAll Then
+                If byOrganizationId Then
                     ' The filter value is rewritten to OrganizationIdSqlParameter, so one
                     ' cached statement serves every id and the real id is bound on the command
                     ' below.
@@ -61,7 +61,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                 Using cmd As SqlCommand = conn.CreateCommand
                     cmd.CommandType = CommandType.Text
                     cmd.CommandText = sqlStatement
-                    If returnAll Then
+                    If byOrganizationId Then
                         'add the required parameters
                         cmd.Parameters.AddWithValue(OrganizationIdSqlParameter, organizationId)
                     End If
@@ -306,10 +306,10 @@ Partial Friend NotInheritable Class ConstituentRequest
         If Me.REContext.Security.CanViewRelationships_Individuals Then
             Dim cacheKey As String = Me.REContext.GetCacheKey & "GetConstituentIndividualRelationships;"
             ' As in GetOrganizationDetails, favoritesOnly drops the constituent id filter.
-            Dim returnAll As Boolean = ((favoritesOnly = False) AndAlso (constituentId > 0))
+            Dim byConstituentId As Boolean = ((favoritesOnly = False) AndAlso (constituentId > 0))
             If favoritesOnly Then
                 cacheKey = cacheKey & "FavoritesOnly"
-            ElseIf returnAll Then
+            ElseIf byConstituentId Then
                 cacheKey = cacheKey & "ByConstituentId"
             End If
             Dim sqlStatement As String = GetCachedSqlStatement(cacheKey)
@@ -335,7 +335,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                         objects.SqlStmt.FilterFields.add(ECRecordFields.kFldCRIsFavorite, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                              bbREQUEX.ESQLCompare.kSCFields, False, False, bbTF.bbTrue)
                     End If
-                    If returnAll Then
+                    If byConstituentId Then
                         objects.SqlStmt.FilterFields.add(ERLRecordFields.kFldRLRecID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                              bbREQUEX.ESQLCompare.kSCFields, False, False, -345897345)
                     End If
@@ -347,7 +347,7 @@ Partial Friend NotInheritable Class ConstituentRequest
             Using cmd As SqlCommand = conn.CreateCommand
                 cmd.CommandType = CommandType.Text
                 cmd.CommandText = sqlStatement
-                If returnAll Then
+                If byConstituentId Then
                     'add the required parameters
                     cmd.Parameters.AddWithValue(ConstituentIdSqlParameter, constituentId)
                 End If
@@ -370,10 +370,10 @@ Partial Friend NotInheritable Class ConstituentRequest
                       ByVal conn As SqlConnection, ByVal list As List(Of Eltelix.Mobile.DTO.ConstituentRelationship))
         If Me.REContext.Security.CanViewRelationships_Organizations Then
             Dim cacheKey As String = Me.REContext.GetCacheKey & "GetConstituentOrganizationRelationships;"
-            Dim returnAll As Boolean = ((favoritesOnly = False) AndAlso (constituentId > 0))
+            Dim byConstituentId As Boolean = ((favoritesOnly = False) AndAlso (constituentId > 0))
             If favoritesOnly Then
                 cacheKey = cacheKey & "FavoritesOnly"
-            ElseIf returnAll Then
+            ElseIf byConstituentId Then
                 cacheKey = cacheKey & "ByConstituentId"
             End If
             Dim sqlStatement As String = GetCachedSqlStatement(cacheKey)
@@ -397,13 +397,13 @@ Partial Friend NotInheritable Class ConstituentRequest
                         objects.SqlStmt.FilterFields.add(ECRecordFields.kFldCRIsFavorite, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                              bbREQUEX.ESQLCompare.kSCFields, False, False, bbTF.bbTrue)
                     End If
-                    If returnAll Then
+                    If byConstituentId Then
                         objects.SqlStmt.FilterFields.add(ERLRecordFields.kFldRLRecID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                              bbREQUEX.ESQLCompare.kSCFields, False, False, -345897345)
                     End If
                     sqlStatement = objects.GetSql()
                 End Using
-                If returnAll Then
+                If byConstituentId Then
                     sqlStatement = QueryObjects.ReplaceIntegerPlaceHolder(sqlStatement, ConstituentIdSqlParameter)
                 End If
                 CacheSqlStatement(cacheKey, sqlStatement)
@@ -411,7 +411,7 @@ Partial Friend NotInheritable Class ConstituentRequest
             Using cmd As SqlCommand = conn.CreateCommand
                 cmd.CommandType = CommandType.Text
                 cmd.CommandText = sqlStatement
-                If returnAll Then
+                If byConstituentId Then
                     'add the required parameters
                     cmd.Parameters.AddWithValue(ConstituentIdSqlParameter, constituentId)
                 End If
