@@ -37,7 +37,7 @@ Namespace ServiceModel
 
         Public Function Invoke(ByVal instance As Object, ByVal inputs() As Object, ByRef outputs() As Object) As Object Implements System.ServiceModel.Dispatcher.IOperationInvoker.Invoke
 
-            Dim glbOutputs As Object() = Nothing
+            Dim workerOutputs As Object() = Nothing
             Dim startingTime As DateTime = DateTime.Now
             Dim outputValue As Object = Nothing
             Dim ex As Exception = Nothing
@@ -79,7 +79,7 @@ Namespace ServiceModel
 
             ' OperationContext.Current is per thread. It is captured here and re-entered on the
             ' worker so the service method still sees the request's context.
-            Dim curentCtx As OperationContext = OperationContext.Current
+            Dim currentContext As OperationContext = OperationContext.Current
 
             Dim t As New Thread(
                 Sub()
@@ -87,10 +87,10 @@ Namespace ServiceModel
                     ' after Join. An unhandled exception on the worker thread would end the
                     ' process instead of reaching the caller.
                     Try
-                        Using (New OperationContextScope(curentCtx))
-                            ' The closure writes outputValue and glbOutputs, and they are read
+                        Using (New OperationContextScope(currentContext))
+                            ' The closure writes outputValue and workerOutputs, and they are read
                             ' only after Join has returned.
-                            outputValue = _innerInvoker.Invoke(instance, inputs, glbOutputs)
+                            outputValue = _innerInvoker.Invoke(instance, inputs, workerOutputs)
                         End Using
                     Catch exp1 As Exception
                         ex = exp1
@@ -123,7 +123,7 @@ Namespace ServiceModel
             End Try
 
             ' Reached only when the worker did not throw, so outputs is never assigned on failure.
-            outputs = glbOutputs
+            outputs = workerOutputs
             Return outputValue
 
         End Function
