@@ -86,7 +86,7 @@ Friend NotInheritable Class ActionRequest
                             ' ConstituentIdSqlParameter, and that parameter is added only when
                             ' byConstituentId is set. This lets one cached statement serve
                             ' every constituent.
-                            filterFields.add(69541, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, -345897345)
+                            filterFields.add(69541, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         End If
                         MyBase.ReleaseComObject(filterFields)
                         ' Sort Fields
@@ -356,7 +356,7 @@ Friend NotInheritable Class ActionRequest
                         ' Filter Fields
                         Dim filterFields As CFilterFields = .SqlStmt.FilterFields
                         filterFields.add(69541, bbSQLOperators.bbSQLO_GREATER_THAN, ESQLCompare.ESQLCompare_AND, False, False)
-                        filterFields.add(101105, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, -345897345)
+                        filterFields.add(101105, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         ' Future means from now to seven days ahead, whether complete or not.
                         ' Otherwise it means dated up to now and not complete.
                         If futureActions Then

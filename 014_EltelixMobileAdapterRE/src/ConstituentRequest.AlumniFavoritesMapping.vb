@@ -53,15 +53,15 @@ Partial Friend NotInheritable Class ConstituentRequest
             ' These two values act only as placeholders inside the generated SQL.
             ' ReplaceIntegerPlaceHolders below swaps them for @INDIVIDUALID and
             ' @RELATIONSHIPID, so one cached statement serves every constituent.
-            Dim spouseFieldId As Integer = -345897345
-            Dim schoolFieldId As Integer = -957395663
+            Dim individualIdPlaceHolder As Integer = QueryObjects.QueryNumberPlaceHolder1
+            Dim relationshipIdPlaceHolder As Integer = QueryObjects.QueryNumberPlaceHolder2
 
             Using alumiQuery As QueryObjects = New QueryObjects(REContext, queryType)
                 alumiQuery.SqlStmt.SelectFields.add(2414, "", "") 'ALUMNISCHOOL
                 alumiQuery.SqlStmt.SelectFields.add(2415, "", "") 'ALUMNICLASSOF
 
-                alumiQuery.SqlStmt.FilterFields.add(349, bbSQLOperators.bbOpEqual, ESQLCompare.eCompareDatabaseField, False, False, spouseFieldId) 'ID_NUM spouse
-                alumiQuery.SqlStmt.FilterFields.add(14490, bbSQLOperators.bbOpEqual, ESQLCompare.eCompareUserValue, False, False, schoolFieldId) 'ID_NUM
+                alumiQuery.SqlStmt.FilterFields.add(349, bbSQLOperators.bbOpEqual, ESQLCompare.eCompareDatabaseField, False, False, individualIdPlaceHolder) 'ID_NUM spouse
+                alumiQuery.SqlStmt.FilterFields.add(14490, bbSQLOperators.bbOpEqual, ESQLCompare.eCompareUserValue, False, False, relationshipIdPlaceHolder) 'ID_NUM
                 alumiQuery.SqlStmt.FilterFields.add(2412, bbSQLOperators.bbOpEqual, ESQLCompare.eCompareUserValue, False, False, bbTF.tfTrue)
 
                 sql = alumiQuery.GetSql()

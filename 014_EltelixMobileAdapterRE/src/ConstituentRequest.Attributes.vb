@@ -53,7 +53,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                         If favoritesOnly Then
                             Call .add(130950, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {-1})
                         ElseIf filterByConstituentID Then
-                            Call .add(349, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {-345897345})
+                            Call .add(349, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {QueryObjects.QueryNumberPlaceHolder1})
                         End If
                     End With
                     ReleaseComObject(filterFields)

@@ -66,7 +66,7 @@ Partial Friend NotInheritable Class ConstituentRequest
 
                         If byId Then
                             'a specific constituent
-                            .add(SearchFields.Constituent_Info_Constituent_ID, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False, -345897345)
+                            .add(SearchFields.Constituent_Info_Constituent_ID, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         End If
 
                         If Me.REContext.Security.HasFeatureAccessRestrictions Then
@@ -86,7 +86,7 @@ Partial Friend NotInheritable Class ConstituentRequest
 
                         If byId Then
                             'a specific constituent
-                            .add(SearchFields.Constituent_Info_Constituent_ID, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False, -345897345)
+                            .add(SearchFields.Constituent_Info_Constituent_ID, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         End If
 
                         If Me.REContext.Security.HasFeatureAccessRestrictions Then
@@ -108,7 +108,7 @@ Partial Friend NotInheritable Class ConstituentRequest
 
                         If byId Then
                             'a specific constituent
-                            .add(SearchFields.Constituent_Info_Constituent_ID, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False, -345897345)
+                            .add(SearchFields.Constituent_Info_Constituent_ID, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         End If
 
                         If Me.REContext.Security.HasFeatureAccessRestrictions Then
@@ -130,7 +130,7 @@ Partial Friend NotInheritable Class ConstituentRequest
 
                         If byId Then
                             'a specific constituent
-                            .add(SearchFields.Constituent_Info_Constituent_ID, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False, -345897345)
+                            .add(SearchFields.Constituent_Info_Constituent_ID, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         End If
 
                         If Me.REContext.Security.HasFeatureAccessRestrictions Then
@@ -253,7 +253,7 @@ Partial Friend NotInheritable Class ConstituentRequest
 
                         If byId Then
                             'a specific constituent
-                            .add(SearchFields.Constituent_Info_Constituent_ID, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False, -345897345)
+                            .add(SearchFields.Constituent_Info_Constituent_ID, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         End If
                     End With
 

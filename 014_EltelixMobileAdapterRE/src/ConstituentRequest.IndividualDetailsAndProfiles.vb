@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class ConstituentRequest
       If favoritesOnly Then
        query.SqlStmt.FilterFields.add(130950, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, CInt(bbTF.bbTrue))
       Else
-       If queryByIndividualId Then query.SqlStmt.FilterFields.add(349, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, -345897345)
+       If queryByIndividualId Then query.SqlStmt.FilterFields.add(349, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, QueryObjects.QueryNumberPlaceHolder1)
       End If
 
       sql = query.GetSql()
@@ -239,7 +239,7 @@ Partial Friend NotInheritable Class ConstituentRequest
        If favoritesOnly Then
         query.SqlStmt.FilterFields.add(130950, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, CInt(bbTF.bbTrue))
        Else
-        If queryByIndividualId Then query.SqlStmt.FilterFields.add(349, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, -345897345)
+        If queryByIndividualId Then query.SqlStmt.FilterFields.add(349, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, QueryObjects.QueryNumberPlaceHolder1)
        End If
 
        sql = query.GetSql()
@@ -393,8 +393,8 @@ Partial Friend NotInheritable Class ConstituentRequest
       query.SqlStmt.FilterFields.add(130950, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, bbTF.bbTrue)
      Else
       If queryByIndividualId Then
-       query.SqlStmt.FilterFields.add(349, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, -345897345)
-       query.SqlStmt.FilterFields.add(14490, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, -957395663)
+       query.SqlStmt.FilterFields.add(349, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, QueryObjects.QueryNumberPlaceHolder1)
+       query.SqlStmt.FilterFields.add(14490, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, QueryObjects.QueryNumberPlaceHolder2)
 
       End If
      End If

@@ -383,7 +383,7 @@ Partial Friend NotInheritable Class ConstituentRequest
 
                         ElseIf byOrgId Then
                             'filter for id
-                            queryObjects.SqlStmt.FilterFields.add(bbConstituentFields.bbCstFldConstituentID, bbSQLOperators.Equals, ESQLCompare.sqlNoParens, False, False, -345897345)
+                            queryObjects.SqlStmt.FilterFields.add(bbConstituentFields.bbCstFldConstituentID, bbSQLOperators.Equals, ESQLCompare.sqlNoParens, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         End If
 
                         sql = queryObjects.GetSql()

@@ -79,7 +79,7 @@ Partial Friend NotInheritable Class ConstituentRequest
             End If
             If byConstituentId Then
               'Search by constituent Id.
-              .add(bbIDS.QUERY_ROOT_PRIMARY_KEY, bbSQLOperators.bbSQL_EQUALTO, ESQLCompare.bbSQL_COMPARISON_EXPLICIT, 0, False, -345897345)
+              .add(bbIDS.QUERY_ROOT_PRIMARY_KEY, bbSQLOperators.bbSQL_EQUALTO, ESQLCompare.bbSQL_COMPARISON_EXPLICIT, 0, False, QueryObjects.QueryNumberPlaceHolder1)
             End If
           End With
           _Sql = query.GetSql()
@@ -183,7 +183,7 @@ Partial Friend NotInheritable Class ConstituentRequest
             End If
             If byConstituentId Then
               'Search by constituent Id.
-              .add(bbIDS.QUERY_ROOT_PRIMARY_KEY, bbSQLOperators.bbSQL_EQUALTO, ESQLCompare.bbSQL_COMPARISON_INJECT_PARENTHESIS_BEGIN, 0, False, -345897345)
+              .add(bbIDS.QUERY_ROOT_PRIMARY_KEY, bbSQLOperators.bbSQL_EQUALTO, ESQLCompare.bbSQL_COMPARISON_INJECT_PARENTHESIS_BEGIN, 0, False, QueryObjects.QueryNumberPlaceHolder1)
             End If
           End With
           ReleaseComObject(filterFields)
@@ -341,7 +341,7 @@ Partial Friend NotInheritable Class ConstituentRequest
             End If
             If _byConstituentId Then
               'Search by constituent Id.
-              .add(bbIDS.QUERY_ROOT_PRIMARY_KEY, bbSQLOperators.bbSQL_EQUALTO, ESQLCompare.bbSQL_COMPARISON_EXPLICIT, 0, False, -345897345)
+              .add(bbIDS.QUERY_ROOT_PRIMARY_KEY, bbSQLOperators.bbSQL_EQUALTO, ESQLCompare.bbSQL_COMPARISON_EXPLICIT, 0, False, QueryObjects.QueryNumberPlaceHolder1)
             End If
           End With
 

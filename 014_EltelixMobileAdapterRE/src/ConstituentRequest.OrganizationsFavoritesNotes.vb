@@ -45,7 +45,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                              bbREQUEX.ESQLCompare.kSCFields, False, False, -1)
                     ElseIf byOrganizationId Then
                         objects.SqlStmt.FilterFields.add(ENCRecordFields.kFldNCOrganizationID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
-                             bbREQUEX.ESQLCompare.kSCFields, False, False, -345897345)
+                             bbREQUEX.ESQLCompare.kSCFields, False, False, QueryObjects.QueryNumberPlaceHolder1)
                     End If
                     sqlStatement = objects.GetSql()
                 End Using
@@ -261,7 +261,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                     ReleaseComObject(field)
                     'Add organization filter
                     .FilterFields.add(ENCRecordFields.kFldNCOrganizationID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
-                         bbREQUEX.ESQLCompare.kSCValues, False, False, -345897345)
+                         bbREQUEX.ESQLCompare.kSCValues, False, False, QueryObjects.QueryNumberPlaceHolder1)
                     'contact is an individual
                     .FilterFields.add(ERecordFields.kFldRTIndividual, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
                                    bbREQUEX.ESQLCompare.kSCValues, False, False, bbINT.bbTF.bbTrue)
@@ -337,7 +337,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                     End If
                     If byConstituentId Then
                         objects.SqlStmt.FilterFields.add(ERLRecordFields.kFldRLRecID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
-                             bbREQUEX.ESQLCompare.kSCFields, False, False, -345897345)
+                             bbREQUEX.ESQLCompare.kSCFields, False, False, QueryObjects.QueryNumberPlaceHolder1)
                     End If
                     sqlStatement = objects.GetSql()
                 End Using
@@ -399,7 +399,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                     End If
                     If byConstituentId Then
                         objects.SqlStmt.FilterFields.add(ERLRecordFields.kFldRLRecID, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
-                             bbREQUEX.ESQLCompare.kSCFields, False, False, -345897345)
+                             bbREQUEX.ESQLCompare.kSCFields, False, False, QueryObjects.QueryNumberPlaceHolder1)
                     End If
                     sqlStatement = objects.GetSql()
                 End Using

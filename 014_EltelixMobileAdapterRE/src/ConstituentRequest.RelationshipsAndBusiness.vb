@@ -65,7 +65,7 @@ Partial Friend NotInheritable Class ConstituentRequest
             ' This integer is not the real ID. The generated text goes through
             ' ReplaceIntegerPlaceHolder with @CONSTITUENTID before caching, so one cached
             ' statement serves every constituent and the ID is bound at execution.
-            .FilterFields.add(RelBaseFields.ConstituentID, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcExactMatch, False, False, -345897345)
+            .FilterFields.add(RelBaseFields.ConstituentID, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcExactMatch, False, False, QueryObjects.QueryNumberPlaceHolder1)
           End If
 
           ' Construct the actual SQL statement text
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class ConstituentRequest
           End If
 
           If filterById Then
-            .FilterFields.add(RelBaseFields.ConstituentID, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcExactMatch, False, False, -345897345)
+            .FilterFields.add(RelBaseFields.ConstituentID, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcExactMatch, False, False, QueryObjects.QueryNumberPlaceHolder1)
           End If
 
           ' Construct the actual SQL statement text
@@ -218,7 +218,7 @@ Partial Friend NotInheritable Class ConstituentRequest
           End If
 
           If filterById Then
-            .FilterFields.add(RelBaseFields.ConstituentID, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcExactMatch, False, False, -345897345)
+            .FilterFields.add(RelBaseFields.ConstituentID, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcExactMatch, False, False, QueryObjects.QueryNumberPlaceHolder1)
           End If
 
           ' Construct the actual SQL statement text
@@ -407,10 +407,10 @@ Partial Friend NotInheritable Class ConstituentRequest
             End If
 
             ' create WHERE clause(s) . . .
-            .FilterFields.add(BBFieldIDs.KeyID, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcFilledNoCase, False, False, -345897345)
+            .FilterFields.add(BBFieldIDs.KeyID, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcFilledNoCase, False, False, QueryObjects.QueryNumberPlaceHolder1)
             ' This is the second placeholder. It is paired with @RELATIONSHIPID when the
             ' placeholders are replaced below.
-            .FilterFields.add(HouseholdRelFields.Relationship_Record_ID, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcFilledNoCase, False, False, -957395663)
+            .FilterFields.add(HouseholdRelFields.Relationship_Record_ID, bbSQLOperators.bbsoEqualTo, ESQLCompare.bbsqlcFilledNoCase, False, False, QueryObjects.QueryNumberPlaceHolder2)
 
             ' construct the actual SQL statement text
             sql = requex.GetSql()

@@ -144,7 +144,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                 ' We want to limit the query by the alias name and type.
                 queryObject.CheckUserCanViewConstituent = False ' Turn off the row level security or we will never find aliases that were created by other users
                 queryObject.SqlStmt.FilterFields.add(filterApiConstituentAliasNameField, bbSQLOperators.bbBracketValueString, ESQLCompare.ceSQLCompareEqual, False, False, "#QUERYPLACEHOLDER1#")
-                queryObject.SqlStmt.FilterFields.add(filterApiConstituentAliasTypeField, bbSQLOperators.bbBracketValueString, ESQLCompare.ceSQLCompareEqual, False, False, -345897345)
+                queryObject.SqlStmt.FilterFields.add(filterApiConstituentAliasTypeField, bbSQLOperators.bbBracketValueString, ESQLCompare.ceSQLCompareEqual, False, False, QueryObjects.QueryNumberPlaceHolder1)
 
                 sql = queryObject.GetSql()
                 CacheSqlStatement(cacheKey, sql)
@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                     ReleaseComObject(REFields)
 
                     queryObject.SqlStmt.FilterFields.add(constituentMasterIdFilterField, bbSQLOperators.bbBracketValueString, CType(1, ESQLCompare), _
-                                                         False, False, -345897345)
+                                                         False, False, QueryObjects.QueryNumberPlaceHolder1)
 
                     sql = queryObject.GetSql()
                 End Using

@@ -204,7 +204,7 @@ Friend MustInherit Class RequestBase
 
                 ' The cached text must carry @CONSTITUENTID in place of this value, because
                 ' the command below binds only that parameter.
-                query.SqlStmt.FilterFields.add(RECORDSFields.RECORDS_ID, , , , , -345897345)  ' put something that is not normally included here 
+                query.SqlStmt.FilterFields.add(RECORDSFields.RECORDS_ID, , , , , QueryObjects.QueryNumberPlaceHolder1)  ' put something that is not normally included here 
                 sql = query.GetSql()
             End Using
 
