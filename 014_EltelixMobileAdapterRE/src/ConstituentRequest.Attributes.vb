@@ -38,14 +38,14 @@ Partial Friend NotInheritable Class ConstituentRequest
             Dim sql As String = GetCachedSqlStatement(keyPrefix)
             If String.IsNullOrEmpty(sql) Then
                 Using qo As New QueryObjects(REContext, CType(18, bbQueryTypes))
-                    Dim selectFields As CSelectFields = DirectCast(qo.SqlStmt, _CSqlStmt).SelectFields
+                    Dim selectFields As CSelectFields = qo.SqlStmt.SelectFields
                     Call selectFields.add(349, "", "")
                     Call selectFields.add(14339, "", "")
                     Call selectFields.add(14340, "", "")
                     Call selectFields.add(14341, "", "")
                     ReleaseComObject(selectFields)
 
-                    Dim filterFields As CFilterFields = DirectCast(qo.SqlStmt, _CSqlStmt).FilterFields
+                    Dim filterFields As CFilterFields = qo.SqlStmt.FilterFields
                     With filterFields
                         Call .add(14339, CType(18, bbSQLOperators), CType(0, ESQLCompare), True, False, New Object() {})
                         Call .add(14340, CType(18, bbSQLOperators), CType(2, ESQLCompare), False, False, New Object() {})

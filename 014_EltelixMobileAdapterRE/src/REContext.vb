@@ -1031,7 +1031,7 @@ Friend Class REContext
                         & Chr(13) & Chr(10) & "UserName: " & _userName _
                         & Chr(13) & Chr(10) & "Device ID: " & _deviceId _
                         & Chr(13) & Chr(10) & "EventCode: " & eventcode.ToString _
-                        & Chr(13) & Chr(10) & "EventDetailCode: " & CType((100000 + eventcode), Integer).ToString _
+                        & Chr(13) & Chr(10) & "EventDetailCode: " & (100000 + eventcode).ToString _
                         & Chr(13) & Chr(10) & "UTC Date & Time: " & DateTime.UtcNow.ToString _
                         & Chr(13) & Chr(10) & "Organization: " & GetOrganizationName() _
                         & Chr(13) & Chr(10) & "EventDetailCode Message: " & eventmessage _
