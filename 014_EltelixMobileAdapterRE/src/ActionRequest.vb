@@ -65,32 +65,32 @@ Friend NotInheritable Class ActionRequest
                     With query
                         ' Select Fields
                         Dim selectFields As CSelectFields = .SqlStmt.SelectFields
-                        selectFields.add(69541, "", "")
-                        selectFields.add(1437, "", "")
-                        selectFields.add(1468, "", "")
-                        selectFields.add(2406, "", "")
-                        selectFields.add(1436, "", "")
-                        selectFields.add(1469, "", "")
-                        selectFields.add(98841, "", "")
-                        selectFields.add(2696, "", "")
-                        selectFields.add(2666, "", "")
+                        selectFields.add(ActionQueryFields.ConstituentID, "", "")
+                        selectFields.add(ActionQueryFields.ID, "", "")
+                        selectFields.add(ActionQueryFields.Category, "", "")
+                        selectFields.add(ActionQueryFields.Completed, "", "")
+                        selectFields.add(ActionQueryFields.[Date], "", "")
+                        selectFields.add(ActionQueryFields.Type, "", "")
+                        selectFields.add(ActionQueryFields.SolicitorList, "", "")
+                        selectFields.add(ActionQueryFields.ConstituentName, "", "")
+                        selectFields.add(ActionQueryFields.ConstituentKeyIndicator, "", "")
                         MyBase.ReleaseComObject(selectFields)
                         ' Filter Fields
                         Dim filterFields As CFilterFields = .SqlStmt.FilterFields
-                        filterFields.add(69541, bbSQLOperators.bbSQLO_GREATER_THAN, ESQLCompare.ESQLCompare_AND, False, False)
+                        filterFields.add(ActionQueryFields.ConstituentID, bbSQLOperators.bbSQLO_GREATER_THAN, ESQLCompare.ESQLCompare_AND, False, False)
                         If favoritesOnly Then
-                            filterFields.add(130951, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, bbTF.bbTF_TRUE)
+                            filterFields.add(ActionQueryFields.IsFavorite, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, bbTF.bbTF_TRUE)
                         ElseIf byConstituentId Then
                             ' This value is never bound directly. Once GetSql has run, the
                             ' statement goes through ReplaceIntegerPlaceHolder with
                             ' ConstituentIdSqlParameter, and that parameter is added only when
                             ' byConstituentId is set. This lets one cached statement serve
                             ' every constituent.
-                            filterFields.add(69541, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, QueryObjects.QueryNumberPlaceHolder1)
+                            filterFields.add(ActionQueryFields.ConstituentID, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         End If
                         MyBase.ReleaseComObject(filterFields)
                         ' Sort Fields
-                        .SqlStmt.SortFields.add(69541, 1, 0)
+                        .SqlStmt.SortFields.add(ActionQueryFields.ConstituentID, 1, 0)
                         sqlStatement = .GetSql()
                     End With
                 End Using
@@ -343,32 +343,32 @@ Friend NotInheritable Class ActionRequest
                     With query
                         ' Select Fields
                         Dim selectFields As CSelectFields = .SqlStmt.SelectFields
-                        selectFields.add(69541, "", "")
-                        selectFields.add(2696, "", "")
-                        selectFields.add(1437, "", "")
-                        selectFields.add(1468, "", "")
-                        selectFields.add(2406, "", "")
-                        selectFields.add(1436, "", "")
-                        selectFields.add(1469, "", "")
-                        selectFields.add(98841, "", "")
-                        selectFields.add(2666, "", "")
+                        selectFields.add(ActionQueryFields.ConstituentID, "", "")
+                        selectFields.add(ActionQueryFields.ConstituentName, "", "")
+                        selectFields.add(ActionQueryFields.ID, "", "")
+                        selectFields.add(ActionQueryFields.Category, "", "")
+                        selectFields.add(ActionQueryFields.Completed, "", "")
+                        selectFields.add(ActionQueryFields.[Date], "", "")
+                        selectFields.add(ActionQueryFields.Type, "", "")
+                        selectFields.add(ActionQueryFields.SolicitorList, "", "")
+                        selectFields.add(ActionQueryFields.ConstituentKeyIndicator, "", "")
                         MyBase.ReleaseComObject(selectFields)
                         ' Filter Fields
                         Dim filterFields As CFilterFields = .SqlStmt.FilterFields
-                        filterFields.add(69541, bbSQLOperators.bbSQLO_GREATER_THAN, ESQLCompare.ESQLCompare_AND, False, False)
-                        filterFields.add(101105, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, QueryObjects.QueryNumberPlaceHolder1)
+                        filterFields.add(ActionQueryFields.ConstituentID, bbSQLOperators.bbSQLO_GREATER_THAN, ESQLCompare.ESQLCompare_AND, False, False)
+                        filterFields.add(ActionQueryFields.SolicitorID, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         ' Future means from now to seven days ahead, whether complete or not.
                         ' Otherwise it means dated up to now and not complete.
                         If futureActions Then
-                            filterFields.add(1436, bbSQLOperators.bbSQLO_GREATER_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, True, False, Date.Now)
-                            filterFields.add(1436, bbSQLOperators.bbSQLO_LESS_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, False, True, Date.Now.AddDays(7))
+                            filterFields.add(ActionQueryFields.[Date], bbSQLOperators.bbSQLO_GREATER_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, True, False, Date.Now)
+                            filterFields.add(ActionQueryFields.[Date], bbSQLOperators.bbSQLO_LESS_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, False, True, Date.Now.AddDays(7))
                         Else
-                            filterFields.add(1436, bbSQLOperators.bbSQLO_LESS_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, False, False, Date.Now)
-                            filterFields.add(2406, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, bbTF.bbTF_FALSE)
+                            filterFields.add(ActionQueryFields.[Date], bbSQLOperators.bbSQLO_LESS_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, False, False, Date.Now)
+                            filterFields.add(ActionQueryFields.Completed, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, bbTF.bbTF_FALSE)
                         End If
                         MyBase.ReleaseComObject(filterFields)
                         ' Sort Fields
-                        .SqlStmt.SortFields.add(1436, 2, 0)
+                        .SqlStmt.SortFields.add(ActionQueryFields.[Date], 2, 0)
                         sqlStatement = .GetSql()
                     End With
                 End Using

@@ -43,19 +43,19 @@ Friend NotInheritable Class GiftRequest
                 With selectFields
                     ' Order matters: the reader reads these by position, 3 through 15, after
                     ' the columns inserted into the SQL text.
-                    .add(69540)     'gift donor ID
-                    .add(4572)      'constituent name
-                    .add(3164)      'acknowledge date
-                    .add(3163)      'acknowledge
-                    .add(1519)      'amount
-                    .add(536)       'date
-                    .add(559)       'reference
-                    .add(639)       'gift type
-                    .add(89484)     'appeal
-                    .add(89485)     'campaign
-                    .add(89483)     'fund
-                    .add(102589)    'balance
-                    .add(4542)      'key indicator
+                    .add(GiftQueryFields.RecordID)     'gift donor ID
+                    .add(GiftQueryFields.ConstituentName)      'constituent name
+                    .add(GiftQueryFields.AcknowledgeDate)      'acknowledge date
+                    .add(GiftQueryFields.Acknowledge)      'acknowledge
+                    .add(GiftQueryFields.AmountToCredit)      'amount
+                    .add(GiftQueryFields.[Date])       'date
+                    .add(GiftQueryFields.Reference)       'reference
+                    .add(GiftQueryFields.Type)       'gift type
+                    .add(GiftQueryFields.AppealList)     'appeal
+                    .add(GiftQueryFields.CampaignList)     'campaign
+                    .add(GiftQueryFields.FundList)     'fund
+                    .add(GiftQueryFields.PledgeBalance)    'balance
+                    .add(GiftQueryFields.KeyIndicator)      'key indicator
                 End With
                 ReleaseComObject(selectFields)
 
@@ -63,18 +63,18 @@ Friend NotInheritable Class GiftRequest
                 If favoritesOnly = True Then
                     ' The favorites filter takes precedence, so constituentId and
                     ' numberOfMonths are ignored here.
-                    query.SqlStmt.FilterFields.add(130952, bbSQLOperators.bbSQLOprEQUALTO, ESQLCompare.cWithQuotes, False, False, CType(-1, Object))
+                    query.SqlStmt.FilterFields.add(GiftQueryFields.IsFavorite, bbSQLOperators.bbSQLOprEQUALTO, ESQLCompare.cWithQuotes, False, False, CType(-1, Object))
                 Else
                     If constituentId > 0 Then
-                        query.SqlStmt.FilterFields.add(69540, bbSQLOperators.bbSQLOprEQUALTO, ESQLCompare.cWithQuotes, False, False, constituentId)
+                        query.SqlStmt.FilterFields.add(GiftQueryFields.RecordID, bbSQLOperators.bbSQLOprEQUALTO, ESQLCompare.cWithQuotes, False, False, constituentId)
                         If numberOfMonths > 0 Then
                             ' The cutoff is measured back from the current local time. Zero or
                             ' negative months means no date limit.
-                            query.SqlStmt.FilterFields.add(536, bbSQLOperators.bbSQLOprGTEQTO, ESQLCompare.cWithQuotes, False, False, System.DateTime.Now.AddMonths(-numberOfMonths))
+                            query.SqlStmt.FilterFields.add(GiftQueryFields.[Date], bbSQLOperators.bbSQLOprGTEQTO, ESQLCompare.cWithQuotes, False, False, System.DateTime.Now.AddMonths(-numberOfMonths))
                         End If
 
                     Else
-                        query.SqlStmt.FilterFields.add(536, bbSQLOperators.bbSQLOprGTEQTO, ESQLCompare.cWithQuotes, False, False, System.DateTime.Now.AddMonths(-1))
+                        query.SqlStmt.FilterFields.add(GiftQueryFields.[Date], bbSQLOperators.bbSQLOprGTEQTO, ESQLCompare.cWithQuotes, False, False, System.DateTime.Now.AddMonths(-1))
                         ' Overrides the SoftCreditTo set when the query was created.
                         query.QueryHeader.SoftCreditTo = SoftCreditOptions.bbscoSoftCreditConstituents   'recipient versus donor
                         query.QueryHeader.SoftCreditRecipientDistribution = SoftCreditDistributions.bbscdGiveFullAmount
@@ -82,7 +82,7 @@ Friend NotInheritable Class GiftRequest
                 End If
 
                 ' Newest gifts come first.
-                query.SqlStmt.SortFields.add(536, bbSQLSortOrders.bbSQLSortDSC)
+                query.SqlStmt.SortFields.add(GiftQueryFields.[Date], bbSQLSortOrders.bbSQLSortDSC)
 
                 sql = query.GetSql()
 
@@ -171,11 +171,11 @@ Friend NotInheritable Class GiftRequest
             Dim sql As String = String.Empty
             Using query As New QueryObjects(REContext,  _
               bbQueryTypes.bbQTConstGift)
-                query.SqlStmt.SelectFields.add(649).Aggregate = bbqAGGREGATES.bbqSUM
-                query.SqlStmt.FilterFields.add(536, bbSQLOperators.bbSQLOprEQUALTO, ESQLCompare.cWithQuotes, False, False, EBBDateTypes.bbDTThisYear)
+                query.SqlStmt.SelectFields.add(GiftQueryFields.Amount).Aggregate = bbqAGGREGATES.bbqSUM
+                query.SqlStmt.FilterFields.add(GiftQueryFields.[Date], bbSQLOperators.bbSQLOprEQUALTO, ESQLCompare.cWithQuotes, False, False, EBBDateTypes.bbDTThisYear)
                 ' Only payment types, including the MG variants, are summed. Pledges
                 ' themselves are not counted.
-                query.SqlStmt.FilterFields.add(639, bbSQLOperators.bbSQLOprLIKE, ESQLCompare.cWithQuotes, False, False, EST_GiftTypes.gtPayCash, EST_GiftTypes.gtPayGiftInKind, EST_GiftTypes.gtPayOther, EST_GiftTypes.gtPayStockPropertySold, EST_GiftTypes.gtPayStockProperty, EST_GiftTypes.gtMGPayCash, EST_GiftTypes.gtMGPayGiftInKind, EST_GiftTypes.gtMGPayOther, EST_GiftTypes.gtMGPayStockPropertySold, EST_GiftTypes.gtMGPayStockProperty)
+                query.SqlStmt.FilterFields.add(GiftQueryFields.Type, bbSQLOperators.bbSQLOprLIKE, ESQLCompare.cWithQuotes, False, False, EST_GiftTypes.gtPayCash, EST_GiftTypes.gtPayGiftInKind, EST_GiftTypes.gtPayOther, EST_GiftTypes.gtPayStockPropertySold, EST_GiftTypes.gtPayStockProperty, EST_GiftTypes.gtMGPayCash, EST_GiftTypes.gtMGPayGiftInKind, EST_GiftTypes.gtMGPayOther, EST_GiftTypes.gtMGPayStockPropertySold, EST_GiftTypes.gtMGPayStockProperty)
                 sql = query.GetSql()
             End Using
             Using connection As SqlConnection = REContext.GetDatabaseConnection()
