@@ -39,21 +39,21 @@ Partial Friend NotInheritable Class ConstituentRequest
             If String.IsNullOrEmpty(sql) Then
                 Using qo As New QueryObjects(REContext, CType(18, bbQueryTypes))
                     Dim selectFields As CSelectFields = qo.SqlStmt.SelectFields
-                    Call selectFields.add(349, "", "")
-                    Call selectFields.add(14339, "", "")
-                    Call selectFields.add(14340, "", "")
-                    Call selectFields.add(14341, "", "")
+                    Call selectFields.add(ConstituentQueryFields.RecordID, "", "")
+                    Call selectFields.add(ConstituentQueryFields.AttributeCategory, "", "")
+                    Call selectFields.add(ConstituentQueryFields.AttributeComments, "", "")
+                    Call selectFields.add(ConstituentQueryFields.AttributeDate, "", "")
                     ReleaseComObject(selectFields)
 
                     Dim filterFields As CFilterFields = qo.SqlStmt.FilterFields
                     With filterFields
-                        Call .add(14339, CType(18, bbSQLOperators), CType(0, ESQLCompare), True, False, New Object() {})
-                        Call .add(14340, CType(18, bbSQLOperators), CType(2, ESQLCompare), False, False, New Object() {})
-                        Call .add(14341, CType(18, bbSQLOperators), CType(2, ESQLCompare), False, True, New Object() {})
+                        Call .add(ConstituentQueryFields.AttributeCategory, CType(18, bbSQLOperators), CType(0, ESQLCompare), True, False, New Object() {})
+                        Call .add(ConstituentQueryFields.AttributeComments, CType(18, bbSQLOperators), CType(2, ESQLCompare), False, False, New Object() {})
+                        Call .add(ConstituentQueryFields.AttributeDate, CType(18, bbSQLOperators), CType(2, ESQLCompare), False, True, New Object() {})
                         If favoritesOnly Then
-                            Call .add(130950, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {-1})
+                            Call .add(ConstituentQueryFields.IsFavorite, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {-1})
                         ElseIf filterByConstituentID Then
-                            Call .add(349, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {QueryObjects.QueryNumberPlaceHolder1})
+                            Call .add(ConstituentQueryFields.RecordID, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {QueryObjects.QueryNumberPlaceHolder1})
                         End If
                     End With
                     ReleaseComObject(filterFields)

@@ -44,9 +44,9 @@ Partial Friend NotInheritable Class ConstituentRequest
             If String.IsNullOrEmpty(sql) = True Then
                 Using qo As New QueryObjects(Me.REContext, bbxa.bbQueryTypes.bbQTRecord)
                     qo.SqlStmt.SelectFields.add(SearchFields.Constituent_Info_Constituent_ID)
-                    qo.SqlStmt.SelectFields.add(71939)
-                    qo.SqlStmt.SelectFields.add(2214)
-                    qo.SqlStmt.SelectFields.add(2215)
+                    qo.SqlStmt.SelectFields.add(ConstituentQueryFields.ConstituencyDescription)
+                    qo.SqlStmt.SelectFields.add(ConstituentQueryFields.ConstituencyFromDate)
+                    qo.SqlStmt.SelectFields.add(ConstituentQueryFields.ConstituencyToDate)
 
                     ' Read once, so every date comparison below uses the same day.
                     Dim today As Date = Date.Now.Date
@@ -57,7 +57,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                         ' id and access filters are repeated in each group because an OR group
                         ' does not inherit the conditions of the other groups. Any new restriction
                         ' must be added to all four groups.
-                        .add(96239, bbxa.bbSQLOperators.OP_GREATER_THAN, REQUEX.ESQLCompare.bbCmpNormal, True, False, 0)
+                        .add(ConstituentQueryFields.TotalConstituencies, bbxa.bbSQLOperators.OP_GREATER_THAN, REQUEX.ESQLCompare.bbCmpNormal, True, False, 0)
 
                         If favoritesOnly Then
                             'favorites only
@@ -70,14 +70,14 @@ Partial Friend NotInheritable Class ConstituentRequest
                         End If
 
                         If Me.REContext.Security.HasFeatureAccessRestrictions Then
-                            .add(2397, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpNormal, False, False, -1)
+                            .add(ConstituentQueryFields.UserCanViewConstituent, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpNormal, False, False, -1)
                         End If
 
                         ' Group 1 matches when both the from date and the to date are blank.
-                        .add(2214, bbxa.bbSQLOperators.OP_IS_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
-                        .add(2215, bbxa.bbSQLOperators.OP_IS_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, True)
+                        .add(ConstituentQueryFields.ConstituencyFromDate, bbxa.bbSQLOperators.OP_IS_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
+                        .add(ConstituentQueryFields.ConstituencyToDate, bbxa.bbSQLOperators.OP_IS_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, True)
 
-                        .add(96239, bbxa.bbSQLOperators.OP_GREATER_THAN, REQUEX.ESQLCompare.bbCmpGroupOr, True, False, 0)
+                        .add(ConstituentQueryFields.TotalConstituencies, bbxa.bbSQLOperators.OP_GREATER_THAN, REQUEX.ESQLCompare.bbCmpGroupOr, True, False, 0)
 
                         If favoritesOnly Then
                             'favorites only
@@ -90,16 +90,16 @@ Partial Friend NotInheritable Class ConstituentRequest
                         End If
 
                         If Me.REContext.Security.HasFeatureAccessRestrictions Then
-                            .add(2397, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpNormal, False, False, -1)
+                            .add(ConstituentQueryFields.UserCanViewConstituent, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpNormal, False, False, -1)
                         End If
 
                         ' Group 2 matches when only the from date is set and it is on or before
                         ' today.
-                        .add(2214, bbxa.bbSQLOperators.OP_IS_NOT_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
-                        .add(2215, bbxa.bbSQLOperators.OP_IS_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
-                        .add(2214, bbxa.bbSQLOperators.OP_LESS_THAN_OR_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, True, today)
+                        .add(ConstituentQueryFields.ConstituencyFromDate, bbxa.bbSQLOperators.OP_IS_NOT_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
+                        .add(ConstituentQueryFields.ConstituencyToDate, bbxa.bbSQLOperators.OP_IS_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
+                        .add(ConstituentQueryFields.ConstituencyFromDate, bbxa.bbSQLOperators.OP_LESS_THAN_OR_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, True, today)
 
-                        .add(96239, bbxa.bbSQLOperators.OP_GREATER_THAN, REQUEX.ESQLCompare.bbCmpGroupOr, True, False, 0)
+                        .add(ConstituentQueryFields.TotalConstituencies, bbxa.bbSQLOperators.OP_GREATER_THAN, REQUEX.ESQLCompare.bbCmpGroupOr, True, False, 0)
 
                         If favoritesOnly Then
                             'favorites only
@@ -112,16 +112,16 @@ Partial Friend NotInheritable Class ConstituentRequest
                         End If
 
                         If Me.REContext.Security.HasFeatureAccessRestrictions Then
-                            .add(2397, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpNormal, False, False, -1)
+                            .add(ConstituentQueryFields.UserCanViewConstituent, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpNormal, False, False, -1)
                         End If
 
                         ' Group 3 matches when only the to date is set and it is on or after
                         ' today.
-                        .add(2215, bbxa.bbSQLOperators.OP_IS_NOT_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
-                        .add(2214, bbxa.bbSQLOperators.OP_IS_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
-                        .add(2215, bbxa.bbSQLOperators.OP_GREATER_THAN_OR_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, True, today)
+                        .add(ConstituentQueryFields.ConstituencyToDate, bbxa.bbSQLOperators.OP_IS_NOT_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
+                        .add(ConstituentQueryFields.ConstituencyFromDate, bbxa.bbSQLOperators.OP_IS_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
+                        .add(ConstituentQueryFields.ConstituencyToDate, bbxa.bbSQLOperators.OP_GREATER_THAN_OR_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, True, today)
 
-                        .add(96239, bbxa.bbSQLOperators.OP_GREATER_THAN, REQUEX.ESQLCompare.bbCmpGroupOr, True, False, 0)
+                        .add(ConstituentQueryFields.TotalConstituencies, bbxa.bbSQLOperators.OP_GREATER_THAN, REQUEX.ESQLCompare.bbCmpGroupOr, True, False, 0)
 
                         If favoritesOnly Then
                             'favorites only
@@ -134,15 +134,15 @@ Partial Friend NotInheritable Class ConstituentRequest
                         End If
 
                         If Me.REContext.Security.HasFeatureAccessRestrictions Then
-                            .add(2397, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpNormal, False, False, -1)
+                            .add(ConstituentQueryFields.UserCanViewConstituent, bbxa.bbSQLOperators.OP_EQUAL, REQUEX.ESQLCompare.bbCmpNormal, False, False, -1)
                         End If
 
                         ' Group 4 matches when both dates are set and today lies between them. A
                         ' row falls into exactly one group.
-                        .add(2214, bbxa.bbSQLOperators.OP_IS_NOT_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
-                        .add(2215, bbxa.bbSQLOperators.OP_IS_NOT_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
-                        .add(2214, bbxa.bbSQLOperators.OP_LESS_THAN_OR_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False, today)
-                        .add(2215, bbxa.bbSQLOperators.OP_GREATER_THAN_OR_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, True, today)
+                        .add(ConstituentQueryFields.ConstituencyFromDate, bbxa.bbSQLOperators.OP_IS_NOT_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
+                        .add(ConstituentQueryFields.ConstituencyToDate, bbxa.bbSQLOperators.OP_IS_NOT_BLANK, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False)
+                        .add(ConstituentQueryFields.ConstituencyFromDate, bbxa.bbSQLOperators.OP_LESS_THAN_OR_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, False, today)
+                        .add(ConstituentQueryFields.ConstituencyToDate, bbxa.bbSQLOperators.OP_GREATER_THAN_OR_EQUAL, REQUEX.ESQLCompare.bbCmpCaseSensitive, False, True, today)
                     End With
 
                     qo.CheckUserCanViewConstituent = False

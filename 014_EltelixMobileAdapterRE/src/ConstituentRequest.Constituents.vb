@@ -139,32 +139,32 @@ Partial Friend NotInheritable Class ConstituentRequest
 
                                 With selectFields
 
-                                    .Add(349, "", "")       'id
-                                    .Add(597, "", "")       'name
-                                    .Add(422, "", "")       'key name
+                                    .Add(ConstituentQueryFields.RecordID, "", "")       'id
+                                    .Add(ConstituentQueryFields.Name, "", "")       'name
+                                    .Add(ConstituentQueryFields.LastName, "", "")       'key name
 
                                     If REContext.Security.CanViewRelationships_Individuals Then
-                                        .Add(89902, "", "")  'primary constituent's name
+                                        .Add(ConstituentQueryFields.SpouseName, "", "")  'primary constituent's name
                                     Else
                                         ' Field 349 is added again only to keep column 3 in
                                         ' place. Its value is not read when relationships may
                                         ' not be viewed.
-                                        .Add(349, "", "")
+                                        .Add(ConstituentQueryFields.RecordID, "", "")
                                     End If
 
-                                    .Add(90697, "", "")     'position
-                                    .Add(90696, "", "")     'business
+                                    .Add(ConstituentQueryFields.Position, "", "")     'position
+                                    .Add(ConstituentQueryFields.Business, "", "")     'business
                                     ' Ordinals 6 to 12 are the address parts, in the order the
                                     ' reader passes them to BuildFullAddressNew.
-                                    .Add(482, "", "")
-                                    .Add(486, "", "")
-                                    .Add(791, "", "")
-                                    .Add(484, "", "")
-                                    .Add(96638, "", "")
-                                    .Add(13535, "", "")
-                                    .Add(13529, "", "")
-                                    .Add(130950, "", "")    'is favorite
-                                    .Add(354, "", "")       'key indicator
+                                    .Add(ConstituentQueryFields.PreferredAddress_AddressLines, "", "")
+                                    .Add(ConstituentQueryFields.PreferredAddress_City, "", "")
+                                    .Add(ConstituentQueryFields.PreferredAddress_State, "", "")
+                                    .Add(ConstituentQueryFields.PreferredAddress_Zip, "", "")
+                                    .Add(ConstituentQueryFields.PreferredAddress_NZCity, "", "")
+                                    .Add(ConstituentQueryFields.PreferredAddress_NZSuburb, "", "")
+                                    .Add(ConstituentQueryFields.PreferredAddress_Country, "", "")
+                                    .Add(ConstituentQueryFields.IsFavorite, "", "")    'is favorite
+                                    .Add(ConstituentQueryFields.KeyIndicator, "", "")       'key indicator
                                 End With
 
                                 ' The COM reference to the field collection is released once
@@ -176,7 +176,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                                 If favoritesOnly Then
                                     ' The favourite flag is stored as -1 for true, matching
                                     ' the -1 comparison when the flag is read.
-                                    q.SqlStmt.FilterFields.Add(130950, CType(1, bbSQLOperators), CType(0, ESQLCompare), False, False, New Object() {-1})
+                                    q.SqlStmt.FilterFields.Add(ConstituentQueryFields.IsFavorite, CType(1, bbSQLOperators), CType(0, ESQLCompare), False, False, New Object() {-1})
                                 ElseIf byName Then
 
                                     Dim header As IBBQueryHeader = CType(q.QueryHeader, IBBQueryHeader)
@@ -188,24 +188,24 @@ Partial Friend NotInheritable Class ConstituentRequest
                                     ' A single word is matched against fields 422, 424 and
                                     ' 14300 with the same parameter.
                                     If nameParts.Length = 1 Then
-                                        q.SqlStmt.FilterFields.Add(422, CType(11, bbSQLOperators), CType(0, ESQLCompare), False, False, New Object() {"#QUERYPLACEHOLDER1#"})
-                                        q.SqlStmt.FilterFields.Add(424, CType(11, bbSQLOperators), CType(2, ESQLCompare), False, False, New Object() {"#QUERYPLACEHOLDER1#"})
-                                        q.SqlStmt.FilterFields.Add(14300, CType(11, bbSQLOperators), CType(2, ESQLCompare), False, False, New Object() {"#QUERYPLACEHOLDER1#"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.LastName, CType(11, bbSQLOperators), CType(0, ESQLCompare), False, False, New Object() {"#QUERYPLACEHOLDER1#"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.FirstName, CType(11, bbSQLOperators), CType(2, ESQLCompare), False, False, New Object() {"#QUERYPLACEHOLDER1#"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.OrganizationName, CType(11, bbSQLOperators), CType(2, ESQLCompare), False, False, New Object() {"#QUERYPLACEHOLDER1#"})
                                     ElseIf byLastNameCommaFirstName Then
-                                        q.SqlStmt.FilterFields.Add(422, CType(11, bbSQLOperators), CType(0, ESQLCompare), True, False, New Object() {"#QUERYPLACEHOLDER1#"})
-                                        q.SqlStmt.FilterFields.Add(424, CType(11, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {"#QUERYPLACEHOLDER2#"})
-                                        q.SqlStmt.FilterFields.Add(354, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, True, New Object() {"I"})
-                                        q.SqlStmt.FilterFields.Add(14300, CType(11, bbSQLOperators), CType(2, ESQLCompare), True, False, New Object() {"#QUERYPLACEHOLDER1#"})
-                                        q.SqlStmt.FilterFields.Add(354, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, True, New Object() {"O"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.LastName, CType(11, bbSQLOperators), CType(0, ESQLCompare), True, False, New Object() {"#QUERYPLACEHOLDER1#"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.FirstName, CType(11, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {"#QUERYPLACEHOLDER2#"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.KeyIndicator, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, True, New Object() {"I"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.OrganizationName, CType(11, bbSQLOperators), CType(2, ESQLCompare), True, False, New Object() {"#QUERYPLACEHOLDER1#"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.KeyIndicator, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, True, New Object() {"O"})
                                     Else
-                                        q.SqlStmt.FilterFields.Add(424, CType(11, bbSQLOperators), CType(0, ESQLCompare), True, False, New Object() {"#QUERYPLACEHOLDER1#"})
-                                        q.SqlStmt.FilterFields.Add(422, CType(11, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {"#QUERYPLACEHOLDER2#"})
-                                        q.SqlStmt.FilterFields.Add(354, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, True, New Object() {"I"})
-                                        q.SqlStmt.FilterFields.Add(422, CType(11, bbSQLOperators), CType(2, ESQLCompare), True, False, New Object() {"#QUERYPLACEHOLDER1#"})
-                                        q.SqlStmt.FilterFields.Add(424, CType(11, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {"#QUERYPLACEHOLDER2#"})
-                                        q.SqlStmt.FilterFields.Add(354, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, True, New Object() {"I"})
-                                        q.SqlStmt.FilterFields.Add(14300, CType(11, bbSQLOperators), CType(2, ESQLCompare), True, False, New Object() {"#QUERYPLACEHOLDER1#"})
-                                        q.SqlStmt.FilterFields.Add(354, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, True, New Object() {"O"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.FirstName, CType(11, bbSQLOperators), CType(0, ESQLCompare), True, False, New Object() {"#QUERYPLACEHOLDER1#"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.LastName, CType(11, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {"#QUERYPLACEHOLDER2#"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.KeyIndicator, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, True, New Object() {"I"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.LastName, CType(11, bbSQLOperators), CType(2, ESQLCompare), True, False, New Object() {"#QUERYPLACEHOLDER1#"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.FirstName, CType(11, bbSQLOperators), CType(1, ESQLCompare), False, False, New Object() {"#QUERYPLACEHOLDER2#"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.KeyIndicator, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, True, New Object() {"I"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.OrganizationName, CType(11, bbSQLOperators), CType(2, ESQLCompare), True, False, New Object() {"#QUERYPLACEHOLDER1#"})
+                                        q.SqlStmt.FilterFields.Add(ConstituentQueryFields.KeyIndicator, CType(1, bbSQLOperators), CType(1, ESQLCompare), False, True, New Object() {"O"})
                                     End If
 
                                 End If

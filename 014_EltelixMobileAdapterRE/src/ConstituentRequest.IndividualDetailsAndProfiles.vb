@@ -42,38 +42,38 @@ Partial Friend NotInheritable Class ConstituentRequest
       With selectFields
 
        'Fields needed for IndividualDetails
-       .add(349, "", "")
-       .add(597, "", "")
-       .add(690, "", "")
-       .add(370, "", "")
-       .add(752, "", "")
-       .add(880, "", "")
+       .add(ConstituentQueryFields.RecordID, "", "")
+       .add(ConstituentQueryFields.Name, "", "")
+       .add(ConstituentQueryFields.Addressee, "", "")
+       .add(ConstituentQueryFields.Nickname, "", "")
+       .add(ConstituentQueryFields.[Birthdate], "", "")
+       .add(ConstituentQueryFields.Age, "", "")
 
        If REContext.Security.CanViewRelationships_Organizations Then
-        .add(90697, "", "")
-        .add(90696, "", "")
+        .add(ConstituentQueryFields.Position, "", "")
+        .add(ConstituentQueryFields.Business, "", "")
        Else
-        .add(349, "", "")
-        .add(349, "", "")
+        .add(ConstituentQueryFields.RecordID, "", "")
+        .add(ConstituentQueryFields.RecordID, "", "")
        End If
 
        If REContext.Security.CanViewRelationships_Education Then
-        .add(90604, "", "")
-        .add(101141, "", "")
+        .add(ConstituentQueryFields.PrimarySchoolName, "", "")
+        .add(ConstituentQueryFields.PrimaryClassOf, "", "")
        Else
-        .add(349, "", "")
-        .add(349, "", "")
+        .add(ConstituentQueryFields.RecordID, "", "")
+        .add(ConstituentQueryFields.RecordID, "", "")
        End If
 
        'Relationships with Individuals (CP_IndividualCP_Individual)
        If REContext.Security.CanViewRelationships_Individuals Then
-        .add(89939, "", "")
-        .add(89902, "", "")
-        .add(131001, "", "")
+        .add(ConstituentQueryFields.SpouseId, "", "")
+        .add(ConstituentQueryFields.SpouseName, "", "")
+        .add(ConstituentQueryFields.SpouseIsAConstituent, "", "")
        Else
-        .add(349, "", "")
-        .add(349, "", "")
-        .add(349, "", "")
+        .add(ConstituentQueryFields.RecordID, "", "")
+        .add(ConstituentQueryFields.RecordID, "", "")
+        .add(ConstituentQueryFields.RecordID, "", "")
        End If
 
       End With
@@ -81,9 +81,9 @@ Partial Friend NotInheritable Class ConstituentRequest
       ReleaseComObject(selectFields)
 
       If favoritesOnly Then
-       query.SqlStmt.FilterFields.add(130950, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, CInt(bbTF.bbTrue))
+       query.SqlStmt.FilterFields.add(ConstituentQueryFields.IsFavorite, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, CInt(bbTF.bbTrue))
       Else
-       If queryByIndividualId Then query.SqlStmt.FilterFields.add(349, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, QueryObjects.QueryNumberPlaceHolder1)
+       If queryByIndividualId Then query.SqlStmt.FilterFields.add(ConstituentQueryFields.RecordID, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, QueryObjects.QueryNumberPlaceHolder1)
       End If
 
       sql = query.GetSql()
@@ -161,31 +161,31 @@ Partial Friend NotInheritable Class ConstituentRequest
 
        With selectFields
 
-        .add(349, "", "")
-        .add(424, "", "")
-        .add(423, "", "")
-        .add(422, "", "")
-        .add(886, "", "")
-        .add(887, "", "")
+        .add(ConstituentQueryFields.RecordID, "", "")
+        .add(ConstituentQueryFields.FirstName, "", "")
+        .add(ConstituentQueryFields.MiddleName, "", "")
+        .add(ConstituentQueryFields.LastName, "", "")
+        .add(ConstituentQueryFields.Suffix1, "", "")
+        .add(ConstituentQueryFields.Suffix2, "", "")
 
         'Relationships with Individuals
         If REContext.Security.CanViewRelationships_Individuals Then
-         .add(89902, "", "")
+         .add(ConstituentQueryFields.SpouseName, "", "")
         Else
-         .add(349, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
         End If
 
         'Relationships with Organizations
         If REContext.Security.CanViewRelationships_Organizations Then
-         .add(90697, "", "")
-         .add(90696, "", "")
+         .add(ConstituentQueryFields.Position, "", "")
+         .add(ConstituentQueryFields.Business, "", "")
         Else
-         .add(349, "", "")
-         .add(349, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
         End If
 
         'Favorite
-        .add(130950, "", "")
+        .add(ConstituentQueryFields.IsFavorite, "", "")
 
         'Addresses
 
@@ -194,52 +194,52 @@ Partial Friend NotInheritable Class ConstituentRequest
         If REContext.Security.CanViewConstituentAddresses Then
 
          'Preferred Address
-         .add(482, "", "")
-         .add(486, "", "")
-         .add(791, "", "")
-         .add(484, "", "")
-         .add(96638, "", "")
-         .add(13535, "", "")
-         .add(13529, "", "")
-         .add(698, "", "")
+         .add(ConstituentQueryFields.PreferredAddress_AddressLines, "", "")
+         .add(ConstituentQueryFields.PreferredAddress_City, "", "")
+         .add(ConstituentQueryFields.PreferredAddress_State, "", "")
+         .add(ConstituentQueryFields.PreferredAddress_Zip, "", "")
+         .add(ConstituentQueryFields.PreferredAddress_NZCity, "", "")
+         .add(ConstituentQueryFields.PreferredAddress_NZSuburb, "", "")
+         .add(ConstituentQueryFields.PreferredAddress_Country, "", "")
+         .add(ConstituentQueryFields.PreferredAddress_Type, "", "")
 
-         .add(90712, "", "")
-         .add(90714, "", "")
-         .add(90725, "", "")
-         .add(90730, "", "")
-         .add(98882, "", "")
-         .add(90726, "", "")
-         .add(90716, "", "")
-         .add(90711, "", "")
+         .add(ConstituentQueryFields.BusinessAddress_AddressLines, "", "")
+         .add(ConstituentQueryFields.BusinessAddress_City, "", "")
+         .add(ConstituentQueryFields.BusinessAddress_State, "", "")
+         .add(ConstituentQueryFields.BusinessAddress_Zip, "", "")
+         .add(ConstituentQueryFields.BusinessAddress_NZCity, "", "")
+         .add(ConstituentQueryFields.BusinessAddress_NZSuburb, "", "")
+         .add(ConstituentQueryFields.BusinessAddress_Country, "", "")
+         .add(ConstituentQueryFields.BusinessAddress_Type, "", "")
 
         Else
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
-         .add(349, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
+         .add(ConstituentQueryFields.RecordID, "", "")
         End If
 
-        .add(597, "", "")
+        .add(ConstituentQueryFields.Name, "", "")
        End With
 
        ReleaseComObject(selectFields)
 
        If favoritesOnly Then
-        query.SqlStmt.FilterFields.add(130950, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, CInt(bbTF.bbTrue))
+        query.SqlStmt.FilterFields.add(ConstituentQueryFields.IsFavorite, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, CInt(bbTF.bbTrue))
        Else
-        If queryByIndividualId Then query.SqlStmt.FilterFields.add(349, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, QueryObjects.QueryNumberPlaceHolder1)
+        If queryByIndividualId Then query.SqlStmt.FilterFields.add(ConstituentQueryFields.RecordID, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, QueryObjects.QueryNumberPlaceHolder1)
        End If
 
        sql = query.GetSql()
@@ -378,23 +378,23 @@ Partial Friend NotInheritable Class ConstituentRequest
 
      With selectFields
 
-      .add(14490, "", "")
-      .add(4068, "", "")
-      .add(4102, "", "")
-      .add(4075, "", "")
-      .add(4079, "", "")
-      .add(4078, "", "")
+      .add(ConstituentQueryFields.IndividualRelationship_Id, "", "")
+      .add(ConstituentQueryFields.IndividualRelationship_Name, "", "")
+      .add(ConstituentQueryFields.IndividualRelationship_Addressee, "", "")
+      .add(ConstituentQueryFields.IndividualRelationship_Nickname, "", "")
+      .add(ConstituentQueryFields.IndividualRelationship_Birthday, "", "")
+      .add(ConstituentQueryFields.IndividualRelationship_Age, "", "")
 
      End With
 
      ReleaseComObject(selectFields)
 
      If favoritesOnly Then
-      query.SqlStmt.FilterFields.add(130950, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, bbTF.bbTrue)
+      query.SqlStmt.FilterFields.add(ConstituentQueryFields.IsFavorite, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, bbTF.bbTrue)
      Else
       If queryByIndividualId Then
-       query.SqlStmt.FilterFields.add(349, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, QueryObjects.QueryNumberPlaceHolder1)
-       query.SqlStmt.FilterFields.add(14490, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, QueryObjects.QueryNumberPlaceHolder2)
+       query.SqlStmt.FilterFields.add(ConstituentQueryFields.RecordID, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, QueryObjects.QueryNumberPlaceHolder1)
+       query.SqlStmt.FilterFields.add(ConstituentQueryFields.IndividualRelationship_Id, bbSQLOperators.bbSQLOpEqual, ESQLCompare.esqlCompareNone, False, False, QueryObjects.QueryNumberPlaceHolder2)
 
       End If
      End If

@@ -398,7 +398,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                     If Me.REContext.Security.CanViewRelationships_Individuals Then
                         ' This adds two contact subqueries as columns 0 and 1, in place of the two
                         ' placeholders used when relationships are hidden.
-                        sql = sql.Replace("SELECT", "SELECT (" & GetOrganizationContactSql(4068) & "), (" & GetOrganizationContactSql(4090) & "), ")
+                        sql = sql.Replace("SELECT", "SELECT (" & GetOrganizationContactSql(ConstituentQueryFields.IndividualRelationship_Name) & "), (" & GetOrganizationContactSql(ConstituentQueryFields.IndividualRelationship_ContactType) & "), ")
                     End If
                     Me.CacheSqlStatement(cacheKey, sql)
                 End If

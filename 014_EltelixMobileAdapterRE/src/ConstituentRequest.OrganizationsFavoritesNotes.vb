@@ -37,7 +37,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                         .add(ENCRecordFields.kFldNCOrganizationID)
                         .add(ENRecordFields.kFldENName)
                         .add(ECRecordFields.kFldCRIndustry)
-                        .add(361)
+                        .add(ConstituentQueryFields.MatchesGifts)
                         ReleaseComObject(selectFields)
                     End With
                     If favoritesOnly Then
@@ -383,15 +383,15 @@ Partial Friend NotInheritable Class ConstituentRequest
                     With selectFields
                         'DO NOT CHANGE THE ORDER OF SELECT FIELDS AS THEY ARE MAPPED IN THE GetConstituentRelationshipParameters
                         .add(ERLRecordFields.kFldRLRecID)
-                        .add(4123)
-                        .add(4152)
-                        .add(14640)
+                        .add(ConstituentQueryFields.OrganizationRelationship_Name)
+                        .add(ConstituentQueryFields.OrganizationRelationship_Type)
+                        .add(ConstituentQueryFields.OrganizationRelationship_ID)
                         .add(ERelationshipFields.kFldRLOrgRelated)
                         ReleaseComObject(selectFields)
                     End With
 
                     'only select constituent records
-                    objects.SqlStmt.FilterFields.add(14640, bbINT.bbSQLOperators.bbSQLOpNone, _
+                    objects.SqlStmt.FilterFields.add(ConstituentQueryFields.OrganizationRelationship_ID, bbINT.bbSQLOperators.bbSQLOpNone, _
                          bbREQUEX.ESQLCompare.kSCFields, False, False)
                     If favoritesOnly Then
                         objects.SqlStmt.FilterFields.add(ECRecordFields.kFldCRIsFavorite, bbINT.bbSQLOperators.bbSQLOpEqualTo, _
