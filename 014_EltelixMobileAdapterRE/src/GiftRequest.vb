@@ -63,7 +63,7 @@ Friend NotInheritable Class GiftRequest
                 If favoritesOnly = True Then
                     ' The favorites filter takes precedence, so constituentId and
                     ' numberOfMonths are ignored here.
-                    query.SqlStmt.FilterFields.add(GiftQueryFields.IsFavorite, bbSQLOperators.bbSQLOprEQUALTO, ESQLCompare.cWithQuotes, False, False, CType(-1, Object))
+                    query.SqlStmt.FilterFields.add(GiftQueryFields.IsFavorite, bbSQLOperators.bbSQLOprEQUALTO, ESQLCompare.cWithQuotes, False, False, -1)
                 Else
                     If constituentId > 0 Then
                         query.SqlStmt.FilterFields.add(GiftQueryFields.RecordID, bbSQLOperators.bbSQLOprEQUALTO, ESQLCompare.cWithQuotes, False, False, constituentId)
