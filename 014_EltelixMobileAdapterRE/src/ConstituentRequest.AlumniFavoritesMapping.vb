@@ -56,15 +56,15 @@ Partial Friend NotInheritable Class ConstituentRequest
             Dim individualIdPlaceHolder As Integer = QueryObjects.QueryNumberPlaceHolder1
             Dim relationshipIdPlaceHolder As Integer = QueryObjects.QueryNumberPlaceHolder2
 
-            Using alumiQuery As QueryObjects = New QueryObjects(REContext, queryType)
-                alumiQuery.SqlStmt.SelectFields.add(2414, "", "") 'ALUMNISCHOOL
-                alumiQuery.SqlStmt.SelectFields.add(2415, "", "") 'ALUMNICLASSOF
+            Using alumniQuery As QueryObjects = New QueryObjects(REContext, queryType)
+                alumniQuery.SqlStmt.SelectFields.add(2414, "", "") 'ALUMNISCHOOL
+                alumniQuery.SqlStmt.SelectFields.add(2415, "", "") 'ALUMNICLASSOF
 
-                alumiQuery.SqlStmt.FilterFields.add(349, bbSQLOperators.bbOpEqual, ESQLCompare.eCompareDatabaseField, False, False, individualIdPlaceHolder) 'ID_NUM spouse
-                alumiQuery.SqlStmt.FilterFields.add(14490, bbSQLOperators.bbOpEqual, ESQLCompare.eCompareUserValue, False, False, relationshipIdPlaceHolder) 'ID_NUM
-                alumiQuery.SqlStmt.FilterFields.add(2412, bbSQLOperators.bbOpEqual, ESQLCompare.eCompareUserValue, False, False, bbTF.tfTrue)
+                alumniQuery.SqlStmt.FilterFields.add(349, bbSQLOperators.bbOpEqual, ESQLCompare.eCompareDatabaseField, False, False, individualIdPlaceHolder) 'ID_NUM spouse
+                alumniQuery.SqlStmt.FilterFields.add(14490, bbSQLOperators.bbOpEqual, ESQLCompare.eCompareUserValue, False, False, relationshipIdPlaceHolder) 'ID_NUM
+                alumniQuery.SqlStmt.FilterFields.add(2412, bbSQLOperators.bbOpEqual, ESQLCompare.eCompareUserValue, False, False, bbTF.tfTrue)
 
-                sql = alumiQuery.GetSql()
+                sql = alumniQuery.GetSql()
                 ' Replace the placeholders in the query with the proper parameters
                 sql = QueryObjects.ReplaceIntegerPlaceHolders(sql, IndividualIdSqlParameter, RelationshipIdSqlParameter)
                 ' The statement is cached after the placeholder swap, so later calls reuse

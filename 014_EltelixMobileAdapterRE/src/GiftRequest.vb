@@ -96,7 +96,7 @@ Friend NotInheritable Class GiftRequest
             Using sqlConnection As SqlConnection = REContext.GetDatabaseConnection()
                 PopulateListFromSql(sqlConnection, sql, gifts, limit, _
                     Function(reader As SqlDataReader) As RecentGift
-                        Dim bAppendSoftCredit As String = Nothing
+                        Dim hardCreditName As String = Nothing
                         ' .Value throws if either ID is null, so both columns must always hold
                         ' a value.
                         Dim nDonorConstituentId As Integer = ConvertDatabaseValue(Of Integer?)(reader.GetValue(3)).Value 'gift donor cid
@@ -106,7 +106,7 @@ Friend NotInheritable Class GiftRequest
                         'deal with soft credit attribution - if soft credit gift, add "- soft credit" to right end of donation category text
                         If Not nConstituentId = nDonorConstituentId Then
                             giftType = giftType & " - Soft credit"
-                            bAppendSoftCredit = ConvertDatabaseValue(Of String)(reader.GetValue(1)) 'this is primary donor name
+                            hardCreditName = ConvertDatabaseValue(Of String)(reader.GetValue(1)) 'this is primary donor name
                         End If
 
                         Dim keyIndicator As bbKeyIndicator = _
@@ -119,7 +119,7 @@ Friend NotInheritable Class GiftRequest
                             .OrganizationID = If(keyIndicator = bbKeyIndicator.bbKeyOrgID, nDonorConstituentId, CType(Nothing, Integer?))
                             .ConstituentName = ConvertDatabaseValue(Of String)(reader.GetValue(4))
 
-                            .HardCreditName = bAppendSoftCredit
+                            .HardCreditName = hardCreditName
 
                             .AcknowledgeDate = ConvertDatabaseValue(Of Date)(reader.GetValue(5))
                             .Acknowledge = ConvertDatabaseValue(Of String)(reader.GetValue(6))
