@@ -855,7 +855,7 @@ Namespace RE.LO
           ' The number format is fetched by a separate call after the prices. It is written into
           ' the Response object of the wrapper, not into Prices. If GetEventPricesUnlock throws,
           ' this line never runs.
-          DirectCast(response, ServiceCallResponseWrapper).Response.NumberFormatInfo =
+          response.Response.NumberFormatInfo =
             EventFacade.GetNumberFormatInfo(creds)
         End Sub
       )
