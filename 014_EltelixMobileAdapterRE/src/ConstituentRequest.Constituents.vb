@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                                     q.SqlStmt.FilterFields.Add(ConstituentQueryFields.IsFavorite, CType(1, bbSQLOperators), CType(0, ESQLCompare), False, False, New Object() {-1})
                                 ElseIf byName Then
 
-                                    Dim header As IBBQueryHeader = CType(q.QueryHeader, IBBQueryHeader)
+                                    Dim header As IBBQueryHeader = q.QueryHeader
                                     ' Deceased and inactive constituents are left out only for
                                     ' name searches, not for favourites or saved queries.
                                     header.DeceasedConstituents = False
