@@ -122,7 +122,7 @@ Friend NotInheritable Class UserSecurity
     Private ReadOnly Property CanAccessRecords(ByVal context As REContext) As Boolean
         Get
             If Not (_canAccessRecords.HasValue) Then
-                _canAccessRecords = (Me.IsSupervisor(context) OrElse Me.GetRightsForUser(context, 1, 1, AllRights))
+                _canAccessRecords = (Me.IsSupervisor(context) OrElse Me.GetRightsForUser(context, 1, ViewRights, AllRights))
             End If
             Return _canAccessRecords.Value
         End Get
@@ -133,7 +133,7 @@ Friend NotInheritable Class UserSecurity
             If Not (_canAddConstituentActions.HasValue) Then
                 ' Adding needs view access to actions first, and 2 is the AddRights bit.
                 ' Supervisors skip every lookup because OrElse stops at the first True.
-                _canAddConstituentActions = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituentActions(context) AndAlso Me.GetRightsForUser(context, 55, 2, AllRights))))
+                _canAddConstituentActions = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituentActions(context) AndAlso Me.GetRightsForUser(context, 55, AddRights, AllRights))))
             End If
             Return _canAddConstituentActions.Value
         End Get
@@ -199,7 +199,7 @@ Friend NotInheritable Class UserSecurity
         Get
             If Not (_canEditConstituentActions.HasValue) Then
                 ' 4 is the EditRights bit. Editing also requires view access to actions.
-                _canEditConstituentActions = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituentActions(context) AndAlso Me.GetRightsForUser(context, 55, 4, AllRights))))
+                _canEditConstituentActions = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituentActions(context) AndAlso Me.GetRightsForUser(context, 55, EditRights, AllRights))))
             End If
             Return _canEditConstituentActions.Value
         End Get
@@ -208,7 +208,7 @@ Friend NotInheritable Class UserSecurity
     Public ReadOnly Property CanAddConstituentNotes(ByVal context As REContext) As Boolean
         Get
             If Not (_canAddConstituentNotes.HasValue) Then
-                _canAddConstituentNotes = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituentNotes(context) AndAlso Me.GetRightsForUser(context, 40, 2, AllRights))))
+                _canAddConstituentNotes = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituentNotes(context) AndAlso Me.GetRightsForUser(context, 40, AddRights, AllRights))))
             End If
             Return _canAddConstituentNotes.Value
         End Get
@@ -217,7 +217,7 @@ Friend NotInheritable Class UserSecurity
     Public ReadOnly Property CanEditConstituentNotes(ByVal context As REContext) As Boolean
         Get
             If Not (_canEditConstituentNotes.HasValue) Then
-                _canEditConstituentNotes = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituentNotes(context) AndAlso Me.GetRightsForUser(context, 40, 4, AllRights))))
+                _canEditConstituentNotes = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituentNotes(context) AndAlso Me.GetRightsForUser(context, 40, EditRights, AllRights))))
             End If
             Return _canEditConstituentNotes.Value
         End Get
@@ -228,7 +228,7 @@ Friend NotInheritable Class UserSecurity
             If Not (_canViewConstituentActions.HasValue) Then
                 ' Needs record access plus the View bit on both setting 20 and setting 55.
                 ' Each AndAlso short-circuits, so a failed check skips the remaining queries.
-                _canViewConstituentActions = (Me.IsSupervisor(context) OrElse ((Me.CanAccessRecords(context) AndAlso Me.GetRightsForUser(context, 20, 1, AllRights) AndAlso Me.GetRightsForUser(context, 55, 1, AllRights))))
+                _canViewConstituentActions = (Me.IsSupervisor(context) OrElse ((Me.CanAccessRecords(context) AndAlso Me.GetRightsForUser(context, 20, ViewRights, AllRights) AndAlso Me.GetRightsForUser(context, 55, ViewRights, AllRights))))
             End If
             Return _canViewConstituentActions.Value
         End Get
@@ -241,7 +241,7 @@ Friend NotInheritable Class UserSecurity
     Public ReadOnly Property CanViewConstituents(ByVal context As REContext) As Boolean
         Get
             If Not (_canViewConstituents.HasValue) Then
-                _canViewConstituents = (Me.IsSupervisor(context) OrElse ((Me.CanAccessRecords(context) AndAlso Me.GetRightsForUser(context, 18, 1, AllRights))))
+                _canViewConstituents = (Me.IsSupervisor(context) OrElse ((Me.CanAccessRecords(context) AndAlso Me.GetRightsForUser(context, 18, ViewRights, AllRights))))
             End If
             Return _canViewConstituents.Value
         End Get
@@ -250,7 +250,7 @@ Friend NotInheritable Class UserSecurity
     Public ReadOnly Property CanViewConstituentAddresses(ByVal context As REContext) As Boolean
         Get
             If Not (_canViewConstituentAddresses.HasValue) Then
-                _canViewConstituentAddresses = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 32, 1, AllRights))))
+                _canViewConstituentAddresses = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 32, ViewRights, AllRights))))
             End If
             Return _canViewConstituentAddresses.Value
         End Get
@@ -259,7 +259,7 @@ Friend NotInheritable Class UserSecurity
     Public ReadOnly Property CanViewConstituentAttributes(ByVal context As REContext) As Boolean
         Get
             If Not (_canViewConstituentAttributes.HasValue) Then
-                _canViewConstituentAttributes = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 42, 1, AllRights))))
+                _canViewConstituentAttributes = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 42, ViewRights, AllRights))))
             End If
             Return _canViewConstituentAttributes.Value
         End Get
@@ -268,7 +268,7 @@ Friend NotInheritable Class UserSecurity
     Public ReadOnly Property CanViewConstituentNotes(ByVal context As REContext) As Boolean
         Get
             If Not (_canViewConstituentNotes.HasValue) Then
-                _canViewConstituentNotes = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 40, 1, AllRights))))
+                _canViewConstituentNotes = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 40, ViewRights, AllRights))))
             End If
             Return _canViewConstituentNotes.Value
         End Get
@@ -277,7 +277,7 @@ Friend NotInheritable Class UserSecurity
     Public ReadOnly Property CanViewConstituentPhones(ByVal context As REContext) As Boolean
         Get
             If Not (_canViewConstituentPhones.HasValue) Then
-                _canViewConstituentPhones = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 372, 1, AllRights))))
+                _canViewConstituentPhones = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 372, ViewRights, AllRights))))
             End If
             Return _canViewConstituentPhones.Value
         End Get
@@ -287,7 +287,7 @@ Friend NotInheritable Class UserSecurity
         Get
             If Not (_canViewGifts.HasValue) Then
                 ' Gifts need only record access, not the constituent view right.
-                _canViewGifts = (Me.IsSupervisor(context) OrElse ((Me.CanAccessRecords(context) AndAlso Me.GetRightsForUser(context, 19, 1, AllRights))))
+                _canViewGifts = (Me.IsSupervisor(context) OrElse ((Me.CanAccessRecords(context) AndAlso Me.GetRightsForUser(context, 19, ViewRights, AllRights))))
             End If
             Return _canViewGifts.Value
         End Get
@@ -297,7 +297,7 @@ Friend NotInheritable Class UserSecurity
         Get
             If Not (_canViewQueries.HasValue) Then
                 ' Unlike most views, this does not require CanAccessRecords.
-                _canViewQueries = (Me.IsSupervisor(context) OrElse Me.GetRightsForUser(context, 4, 1, AllRights))
+                _canViewQueries = (Me.IsSupervisor(context) OrElse Me.GetRightsForUser(context, 4, ViewRights, AllRights))
             End If
             Return _canViewQueries.Value
         End Get
@@ -331,7 +331,7 @@ Friend NotInheritable Class UserSecurity
     Public ReadOnly Property CanViewRelationships_AssignedSolicitors(ByVal context As REContext) As Boolean
         Get
             If Not (_canViewRelationships_AssignedSolicitors.HasValue) Then
-                _canViewRelationships_AssignedSolicitors = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 38, 1, AllRights))))
+                _canViewRelationships_AssignedSolicitors = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 38, ViewRights, AllRights))))
             End If
             Return _canViewRelationships_AssignedSolicitors.Value
         End Get
@@ -340,7 +340,7 @@ Friend NotInheritable Class UserSecurity
     Public ReadOnly Property CanViewRelationships_Education(ByVal context As REContext) As Boolean
         Get
             If Not (_canViewRelationships_Education.HasValue) Then
-                _canViewRelationships_Education = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 37, 1, AllRights))))
+                _canViewRelationships_Education = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 37, ViewRights, AllRights))))
             End If
             Return _canViewRelationships_Education.Value
         End Get
@@ -349,7 +349,7 @@ Friend NotInheritable Class UserSecurity
     Public ReadOnly Property CanViewRelationships_Individuals(ByVal context As REContext) As Boolean
         Get
             If Not (_canViewRelationships_Individuals.HasValue) Then
-                _canViewRelationships_Individuals = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 34, 1, AllRights))))
+                _canViewRelationships_Individuals = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 34, ViewRights, AllRights))))
             End If
             Return _canViewRelationships_Individuals.Value
         End Get
@@ -358,7 +358,7 @@ Friend NotInheritable Class UserSecurity
     Public ReadOnly Property CanViewRelationships_Funds(ByVal context As REContext) As Boolean
         Get
             If Not (_canViewRelationships_Funds.HasValue) Then
-                _canViewRelationships_Funds = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 400, 1, AllRights))))
+                _canViewRelationships_Funds = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 400, ViewRights, AllRights))))
             End If
             Return _canViewRelationships_Funds.Value
         End Get
@@ -367,7 +367,7 @@ Friend NotInheritable Class UserSecurity
     Public ReadOnly Property CanViewRelationships_Organizations(ByVal context As REContext) As Boolean
         Get
             If Not (_canViewRelationships_Organizations.HasValue) Then
-                _canViewRelationships_Organizations = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 35, 1, AllRights))))
+                _canViewRelationships_Organizations = (Me.IsSupervisor(context) OrElse ((Me.CanViewConstituents(context) AndAlso Me.GetRightsForUser(context, 35, ViewRights, AllRights))))
             End If
             Return _canViewRelationships_Organizations.Value
         End Get
