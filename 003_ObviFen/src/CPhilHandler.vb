@@ -140,7 +140,7 @@ Friend Class CPhilHandler
 			If CBool(Utils.getSafeAttr(oSrc, "RETran", Utils.gsaTypeConvs.gsa_Bool)) Then
 				sFullHash = CStr(Utils.getSafeAttr(oSrc, "fullhash", Utils.gsaTypeConvs.gsa_String))
 
-				'BBNC-6601: Try/Catch Block around copyOtherGiftToRE will prevent Exceptions
+				'Try/Catch Block around copyOtherGiftToRE will prevent Exceptions
 				'from crashing the WSE.
 				Try
 					'Call the addOtherGift function on the RE record based on the full hash.
@@ -188,8 +188,7 @@ Friend Class CPhilHandler
 	''' </summary>
 	''' <param name="lFilter">The match code filter flags.</param>
 	''' <returns>Integer denoting the number of records transferred</returns>
-	''' Ticket           Date      Comment
-	''' BBNC-6495        4/6/11    Added logic so the WSE not transfer gifts already in the RE.
+	''' Added logic so the WSE not transfer gifts already in the RE.
 	Friend Function transferAll(ByVal lFilter As Utils.MCFilterFlags) As Integer
 
 		Dim dt As DataTable
