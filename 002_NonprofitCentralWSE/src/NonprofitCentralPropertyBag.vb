@@ -167,18 +167,18 @@ Public NotInheritable Class NonprofitCentralPropertyBag
     Public Function GetCredential(ByVal uri As System.Uri, ByVal authType As String) As System.Net.NetworkCredential Implements System.Net.ICredentials.GetCredential
         Dim domain As String
         Dim user As String
-        Dim sub1() As String
-        Dim sep1() As Char
+        Dim parts() As String
+        Dim separators() As Char
 
         user = Me.UserName
         domain = String.Empty
 
         If Me.UserName.Contains("\") = True Then
-            ReDim sep1(0)
-            sep1(0) = "\"c
-            sub1 = Me.UserName.Split(sep1, 2)
-            user = sub1(1)
-            domain = sub1(0)
+            ReDim separators(0)
+            separators(0) = "\"c
+            parts = Me.UserName.Split(separators, 2)
+            user = parts(1)
+            domain = parts(0)
         End If
         Return New NetworkCredential(user, Me.Password, domain)
     End Function

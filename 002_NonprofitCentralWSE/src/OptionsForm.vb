@@ -165,17 +165,17 @@ Partial Friend Class OptionsForm : Inherits Form : Implements System.Net.ICreden
         ' password change sets authentication. When the dialog was opened for an authentication
         ' error, the login is tested even if nothing changed, and nothing is saved if nothing
         ' changed.
-        Dim loginChanged As Boolean = txtUser.Text <> _bag.UserName OrElse txtPwd.Text <> _bag.Password OrElse SelectedAttribute <> _bag.EinAttribute
+        Dim optionsChanged As Boolean = txtUser.Text <> _bag.UserName OrElse txtPwd.Text <> _bag.Password OrElse SelectedAttribute <> _bag.EinAttribute
         Dim authentication As Boolean = _handlingAuthenticationError OrElse txtUser.Text <> _bag.UserName OrElse txtPwd.Text <> _bag.Password
 
         Dim continueOK As Boolean = True
-        If loginChanged Or authentication Then
+        If optionsChanged Or authentication Then
             If authentication Then
                 continueOK = TestConnection(False)
             End If
             ' A failed test leaves continueOK False, so nothing is saved and the dialog stays open
             ' for another try.
-            If continueOK And loginChanged Then
+            If continueOK And optionsChanged Then
                 _bag.UserName = txtUser.Text
                 _bag.Password = txtPwd.Text
                 _bag.EinAttribute = SelectedAttribute

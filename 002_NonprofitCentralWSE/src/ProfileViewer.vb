@@ -11,7 +11,7 @@ Friend NotInheritable Class ProfileViewer
 #Region "Events"
     Friend Event ExceptionOccurred(ByVal exception As String)
 
-    Private Sub OnExcpetionOccurred(ByVal exception As String)
+    Private Sub OnExceptionOccurred(ByVal exception As String)
         RaiseEvent ExceptionOccurred(exception)
     End Sub
 
@@ -46,8 +46,8 @@ Friend NotInheritable Class ProfileViewer
                     attribute = _organization.Attributes.Item(i)
                     ' The label holds the attribute type, compared with the EIN attribute type
                     ' stored in the settings bag.
-                    Dim values As Int64 = Convert.ToInt64(attribute.Fields(EattributeFields.attributes_DA_Label))
-                    If values = Me._bag.EinAttribute Then
+                    Dim attributeType As Int64 = Convert.ToInt64(attribute.Fields(EattributeFields.attributes_DA_Label))
+                    If attributeType = Me._bag.EinAttribute Then
                         'We have an EIN
                         _einNumber = attribute.Fields(EattributeFields.attributes_DA_Detail).ToString()
                         ' The first matching attribute wins, and later EIN attributes are
@@ -194,7 +194,7 @@ Friend NotInheritable Class ProfileViewer
     Private Sub RaiseException(ByVal message As String)
         _exceptionOccurred = True
         If _enableEvents Then
-            OnExcpetionOccurred(message)
+            OnExceptionOccurred(message)
         Else
             Throw New Exception(message)
         End If
