@@ -121,7 +121,7 @@ Friend Class CGarveRix
             With moRequest
 
                 Dim lReqID As String 'This declares the variable for the RequestID
-                Dim sClientReqID As String
+                Dim sSearchOutcome As String
                 lReqID = "" 'Here let's clear the request ID out.
 
                 'here we replace the send search request with the new method.
@@ -180,7 +180,7 @@ Friend Class CGarveRix
                 End Try
 
                 miClientRequestID = CInt(lReqID)
-                sClientReqID = "" 'Again clearing out
+                sSearchOutcome = "" 'Again clearing out
 
                 Dim lLap As Integer
                 Dim lTimeout As Integer
@@ -195,20 +195,20 @@ Friend Class CGarveRix
                     Sleep(250)
                     sStatus = LCase(moRequest.GetRequestStatus(miClientRequestID))
                     If System.Environment.TickCount - lLap > lTimeout Then
-                        sClientReqID = "Timeout - Please try the search again."
+                        sSearchOutcome = "Timeout - Please try the search again."
                     Else
                         Select Case sStatus
                             Case "complete"
-                                sClientReqID = "complete"
+                                sSearchOutcome = "complete"
                             Case "failed"
-                                sClientReqID = "Search Failed." 'Here just changed this to a failed
+                                sSearchOutcome = "Search Failed." 'Here just changed this to a failed
                         End Select
                     End If
-                Loop Until Len(sClientReqID) > 0
+                Loop Until Len(sSearchOutcome) > 0
 
-                ' sClientReqID now holds the outcome. The failure and timeout texts go straight to
+                ' sSearchOutcome now holds the outcome. The failure and timeout texts go straight to
                 ' ErrorMessage.
-                Select Case sClientReqID
+                Select Case sSearchOutcome
                     Case "complete"
                         Try
                             moDS = .GetRequest(CInt(lReqID)) 'This gets the request results from the request
@@ -222,7 +222,7 @@ Friend Class CGarveRix
                             Return False
                         End Try
                     Case Else 'Failed or timeout
-                        msFailedStatus = sClientReqID
+                        msFailedStatus = sSearchOutcome
                         Return False
                 End Select
             End With
@@ -475,7 +475,7 @@ Retry:
     Private Function GetTimeout() As Integer
         Const HKEY_LOCAL_MACHINE As Integer = &H80000002
         Const REGISTRY_PATH As String = "Software\Eltelix\Raisers Edge\7.0"
-        Const REGISTRY_WINDOW_POSITION As String = "WPTimeout"
+        Const REGISTRY_TIMEOUT_VALUE As String = "WPTimeout"
 
         Dim lRet As Integer
         Dim sRet As String
@@ -484,7 +484,7 @@ Retry:
 
         ' A missing or non-numeric value reads as 0, so the 180000 ms floor applies. For example,
         ' "60000" becomes 180000, while "300000" stays 300000.
-        lRet = CInt(Val(RegValue(HKEY_LOCAL_MACHINE, REGISTRY_PATH, REGISTRY_WINDOW_POSITION, sRet)))
+        lRet = CInt(Val(RegValue(HKEY_LOCAL_MACHINE, REGISTRY_PATH, REGISTRY_TIMEOUT_VALUE, sRet)))
 
         If lRet < 180000 Then 'if it's less than 3 minutes then make it 3 minutes
             lRet = 180000

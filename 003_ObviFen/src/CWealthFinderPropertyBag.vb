@@ -85,7 +85,7 @@ Public Class CWealthFinderPropertyBag
     Public Sub savePropertyBag()
 
         Dim oStream As CDBTextStream = Nothing
-        Dim bravehurtIn As Boolean
+        Dim bTransactionOpen As Boolean
         Dim sRawData As String
 
         ' Failures only show a message box. The caller is not told that the save failed.
@@ -100,12 +100,12 @@ Public Class CWealthFinderPropertyBag
             moSC.Transactor.BeginTrans()
             ' The flag is True only between BeginTrans and Commit, so Finally rolls back only if
             ' Clear or WriteText fails.
-            bravehurtIn = True
+            bTransactionOpen = True
 
             oStream.Clear()
             oStream.WriteText(sRawData)
             moSC.Transactor.Commit()
-            bravehurtIn = False
+            bTransactionOpen = False
 
         Catch ex As Exception
 
@@ -114,7 +114,7 @@ Public Class CWealthFinderPropertyBag
 
         Finally
 
-            If bravehurtIn Then
+            If bTransactionOpen Then
                 moSC.Transactor.Rollback()
             End If
 
@@ -234,11 +234,11 @@ Public Class CWealthFinderPropertyBag
         objStream.Position = 0
 
         Dim objreader As New StreamReader(objStream)
-        Dim sB64 As String = CStr(objreader.ReadToEnd)
+        Dim sXml As String = CStr(objreader.ReadToEnd)
         objreader.Close()
         objStream.Close()
         ' The result is plain XML text and is not encoded further.
-        Return sB64
+        Return sXml
 
     End Function
 

@@ -1152,7 +1152,7 @@ Partial Friend Class frmGarveRixSummary
 	''' <summary>
 	''' The highlight is placed 1px above the button and at its left edge.
 	''' </summary>
-	Private Sub tollbarOnmouseover()
+	Private Sub toolbarOnmouseover()
 		Dim src As Object  'Source element.
 
 		src = moDoc.parentWindow.event.srcElement
@@ -1168,7 +1168,7 @@ Partial Friend Class frmGarveRixSummary
 
   End Sub
 
-  Private Sub tollbarOnmouseOut()
+  Private Sub toolbarOnmouseOut()
     Dim src As Object  'Source element.
 
     src = moDoc.parentWindow.event.srcElement
