@@ -94,7 +94,7 @@ Friend Class CPhilHandler
         'looping through the Philantropic gifts will end
         'Philantropic gifts table will end with </TABLE> at this step
 
-		moDiv.innerHTML = CStr(sbHtml.ToString)
+		moDiv.innerHTML = sbHtml.ToString
 		moDiv.style.display = "block"
 		' Puts the panel above other positioned elements on the page.
 		moDiv.style.zIndex = 999

@@ -242,7 +242,7 @@ Friend Class CREIntegrationUtils
             Case Utils.RECodeTypes.enmWealthFinderSource
                 GetCodeDescByID = RE_CodeTable_InfoSource_WF
             Case Else
-                GetCodeDescByID = CStr(0)
+                GetCodeDescByID = "0"
         End Select
 
     End Function

@@ -234,7 +234,7 @@ Public Class CWealthFinderPropertyBag
         objStream.Position = 0
 
         Dim objreader As New StreamReader(objStream)
-        Dim sXml As String = CStr(objreader.ReadToEnd)
+        Dim sXml As String = objreader.ReadToEnd
         objreader.Close()
         objStream.Close()
         ' The result is plain XML text and is not encoded further.

@@ -432,7 +432,7 @@ Module Utils
             '   it to a string for delivery purposes.
             Dim oNew2 As String
             oNew2 = oel.getAttribute(sAttrName)
-            getSafeAttr = CStr(oNew2) & ""
+            getSafeAttr = oNew2 & ""
         End If
 
         ' Convert based on the type conversions we set up as the lTypeConv passed in...
