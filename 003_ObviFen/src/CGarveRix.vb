@@ -67,10 +67,8 @@ Friend Class CGarveRix
     ''' otherwise the exception text is used.
     ''' </summary>
     Public Function Search(ByVal oDS As DataSet, Optional ByVal bGetPDF As Boolean = False) As Boolean
-        Dim lRet As Boolean
         Try
-            lRet = DoSearchInternal(oDS, bGetPDF)
-            Return lRet
+            Return DoSearchInternal(oDS, bGetPDF)
         Catch ex As Exception
             If Len(msFailedStatus) = 0 Then msFailedStatus = ex.Message
             Return False
