@@ -87,20 +87,20 @@ Friend Class CSECHandler
         ' Turns off any error handler in this procedure, so errors reach the caller.
         On Error GoTo 0
 
-        Dim sMatchCode As StringBuilder
+        Dim sbHtml As StringBuilder
         Dim oTable As DataTable
         Dim oRow As DataRow
 
         moDoc.all.item("PanelTitle").innerText = "SEC Stock Information"
         moDoc.all.item("PanelTitle").style.display = "block"
 
-        sMatchCode = New StringBuilder
+        sbHtml = New StringBuilder
 
         oTable = moDS.Tables("VI")
 
         For Each oRow In oTable.Rows
 
-            With sMatchCode
+            With sbHtml
 
                 .Append("<HR style='height:1px;color:rgb(66,101,126)'>")
 
@@ -179,7 +179,7 @@ Friend Class CSECHandler
             End With
 
             ' The builder is passed in so the copy control can add to this row's markup.
-            addCopyToREButton(sMatchCode, moRec, oRow, moSC)
+            addCopyToREButton(sbHtml, moRec, oRow, moSC)
 
             ' Lets pending window messages run between rows, so other events can run before the
             ' panel is filled.
@@ -190,7 +190,7 @@ Friend Class CSECHandler
         With moDiv
             .style.display = "block"
             .style.color = "black"
-            .innerHTML = sMatchCode.ToString
+            .innerHTML = sbHtml.ToString
         End With
 
     End Sub
