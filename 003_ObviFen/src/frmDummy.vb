@@ -5,7 +5,7 @@ Imports System.Data.SqlTypes
 Imports Eltelix.PIA.RE7.BBInterfaces
 Imports Eltelix.PIA.RE7.ConstitData
 Imports System.Windows.Forms
-Imports Outlook = System.Runtime.InteropServices
+Imports InteropServices = System.Runtime.InteropServices
 
 Friend Class frmDummy
   Public Sub New()
