@@ -98,7 +98,7 @@ Friend Class AddressAccelerator : Inherits Service
 
 	Public Overrides ReadOnly Property KeyIndicatorMask() As Integer
 		Get
-			Return 12
+			Return KIMASK_BOTH
 		End Get
 	End Property
 

@@ -300,7 +300,7 @@ Friend Partial Class EmailFinder
 
 	Public Overrides ReadOnly Property KeyIndicatorMask() As Integer
 		Get
-			Return 8
+			Return KIMASK_INDS
 		End Get
 	End Property
 

@@ -181,14 +181,14 @@ Partial Friend NotInheritable Class ExportForm
 
         _customTabs = CreateInSameApartment(_sc, "BBCor7.CBBStandardCollection")
 
-        If (_service.KeyIndicatorMask And 8) = 8 Then
+        If (_service.KeyIndicatorMask And KIMASK_INDS) = KIMASK_INDS Then
           oTab = _helper.GetTabDefinition("&Individuals", iKey, 6)
           _customTabs.Add(oTab, "K" & 6, iKey)
           Marshal.ReleaseComObject(oTab)
           oTab = Nothing
           iKey = iKey + 1
         End If
-        If (_service.KeyIndicatorMask And 4) = 4 Then
+        If (_service.KeyIndicatorMask And KIMASK_ORGS) = KIMASK_ORGS Then
           oTab = _helper.GetTabDefinition("&Organizations", iKey, 7)
           _customTabs.Add(oTab, "K" & 7, iKey)
           Marshal.ReleaseComObject(oTab)
@@ -618,7 +618,7 @@ Partial Friend NotInheritable Class ExportForm
       Select Case _service.Id
         ' Services 2 and 7 must also get past NCOAForm. Canceling it keeps this form open with
         ' nothing saved.
-        Case CType(2, Common.ServiceId), CType(7, Common.ServiceId)
+        Case Common.ServiceId.AddressFinder, Common.ServiceId.DeceasedRecordFinder
           frm = New NCOAForm(_service)
           frm.ShowDialog()
           If Not frm.Canceled Then
@@ -1122,7 +1122,7 @@ Partial Friend NotInheritable Class ExportForm
     ' Without bit 8 the HoH group is hidden and the constituent group moves into its slot. The
     ' PhoneFinder group then moves to the right-hand column at that height, with the same height
     ' as the constituent group.
-    If (_service.KeyIndicatorMask And 8) <> 8 Then
+    If (_service.KeyIndicatorMask And KIMASK_INDS) <> KIMASK_INDS Then
       grpHoH.Visible = False
       grpIncludeConstituents.Location = New System.Drawing.Point(grpHoH.Location.X, grpHoH.Location.Y)
       If grpPhoneFinder.Visible Then
@@ -1184,7 +1184,7 @@ Partial Friend NotInheritable Class ExportForm
       _fh.AddControl(cboEmail, RepBo18.EReR_DESIntegration_SpecificParams.FctDESIntegration_EmailType)
     End If
 
-    If (_service.KeyIndicatorMask And 8) = 8 Then
+    If (_service.KeyIndicatorMask And KIMASK_INDS) = KIMASK_INDS Then
       _fh.AddControl(optHoH_HoHOnly, RepBo18.EReR_DESIntegration_SpecificParams.FctDESIntegration_HoHProcessingOption, BBInterfaces.EReR_ParameterValuesFields.FldRI_ValueSetColumn, 1)
       _fh.AddControl(optHoH_FirstFound, RepBo18.EReR_DESIntegration_SpecificParams.FctDESIntegration_HoHProcessingOption, BBInterfaces.EReR_ParameterValuesFields.FldRI_ValueSetColumn, 2)
       _fh.AddControl(optHoH_BothSeparately, RepBo18.EReR_DESIntegration_SpecificParams.FctDESIntegration_HoHProcessingOption, BBInterfaces.EReR_ParameterValuesFields.FldRI_ValueSetColumn, 3)
@@ -1263,7 +1263,7 @@ Partial Friend NotInheritable Class ExportForm
       End If
     End If
 
-    If (_service.KeyIndicatorMask And 8) = 8 Then
+    If (_service.KeyIndicatorMask And KIMASK_INDS) = KIMASK_INDS Then
       AppendSummaryText(txtSummary, "If a constituent is married:  " & GetSpecificProperty(_ri, RepBo18.EReR_DESIntegration_SpecificParams.FctDESIntegration_HoHProcessingOption, BBInterfaces.EReR_ParameterValuesFields.FldRI_Value), 2)
     End If
 

@@ -46,7 +46,7 @@ Partial Friend Class GivingScore
         Dim rec As Eltelix.PIA.RE7.ConstitData.CRecord = Nothing
         Try
             rec = GetReDataObjects(key, "")
-            report.SetValues(Val(rec.Fields(CType(14, Eltelix.PIA.RE7.BBInterfaces.ERECORDSFields))), rec.Fields(CType(59, Eltelix.PIA.RE7.BBInterfaces.ERECORDSFields)), rec.Fields(CType(5, Eltelix.PIA.RE7.BBInterfaces.ERECORDSFields)), "", GetRatingText(rating))
+            report.SetValues(Val(rec.Fields(Eltelix.PIA.RE7.BBInterfaces.ERECORDSFields.EServ_Recordid_14)), rec.Fields(Eltelix.PIA.RE7.BBInterfaces.ERECORDSFields.EServ_Strsort_59), rec.Fields(Eltelix.PIA.RE7.BBInterfaces.ERECORDSFields.EServ_Namece_5), "", GetRatingText(rating))
             report.Change = "Update"
             AddAttribute(rec.Attributes, AddAttributeType(CType(1, Eltelix.PIA.RE7.BBInterfaces.bbAttributeRecordTypes)), GetRatingText(rating), CStr(GetPRCodeID(rating)), False)
             If reportOnly Then

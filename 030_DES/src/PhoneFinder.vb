@@ -108,14 +108,14 @@ Partial Friend Class PhoneFinder
 
       'Get the Eltelix data.
       rec = GetReDataObjects(key, dataCard)
-      constitId = Val(rec.Fields(CType(14, ERECORDSFields)))
-      report.SetValues(constitId, rec.Fields(CType(59, ERECORDSFields)), rec.Fields(CType(5, ERECORDSFields)), rePhone, phone)
+      constitId = Val(rec.Fields(ERECORDSFields.EServ_Recordid_14))
+      report.SetValues(constitId, rec.Fields(ERECORDSFields.EServ_Strsort_59), rec.Fields(ERECORDSFields.EServ_Namece_5), rePhone, phone)
       addRec = rec.Addresses.Item(dataCard)
 
       'Is our phone already in the phone list?
       If rePhone.Length > 0 AndAlso addRec.Phones.Count > 0 Then
         For Each item As ConstitData.CConstitAddressPhone In addRec.Phones
-          If _ff.FormatPhone(item.Fields(CType(7, ECONSTIT_ADDRESS_PHONEFields)), CType(3, EST_PhoneFormat)) = rePhone Then
+          If _ff.FormatPhone(item.Fields(ECONSTIT_ADDRESS_PHONEFields.CONSTIT_ADDRESS_PHONES_fld_NUM), CType(3, EST_PhoneFormat)) = rePhone Then
             phoneRec = item
             report.ValueType = phoneRec.Fields(CType(6, ECONSTIT_ADDRESS_PHONEFields))
           End If
@@ -132,7 +132,7 @@ Partial Friend Class PhoneFinder
       If rowMatchType = MatchType.CurrentNumberVerified Then
         If doNotCall And Not phoneRec Is Nothing AndAlso Val(phoneRec.Fields(CType(13, ECONSTIT_ADDRESS_PHONEFields))) = 0 Then
           report.Change = "Update"
-          phoneRec.Fields(CType(13, ECONSTIT_ADDRESS_PHONEFields)) = CType(-1, bbTF)
+          phoneRec.Fields(CType(13, ECONSTIT_ADDRESS_PHONEFields)) = bbTF.bbTrue
         Else
           report.Change = "None"
         End If
@@ -237,7 +237,7 @@ Partial Friend Class PhoneFinder
 
   Public Overrides ReadOnly Property KeyIndicatorMask() As Integer
     Get
-      Return 12
+      Return KIMASK_BOTH
     End Get
   End Property
 
@@ -712,7 +712,7 @@ Friend Class GarveRix
 
   Public Overrides ReadOnly Property KeyIndicatorMask() As Integer
     Get
-      Return 8
+      Return KIMASK_INDS
     End Get
   End Property
 
