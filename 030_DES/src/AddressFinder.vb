@@ -133,10 +133,10 @@ Friend Class AddressFinder
             ' decompression step above.
             SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddresses_SpecificParams.eResponseFileName, EReR_ParameterValuesFields.eFldTranslation, IO.Path.GetTempPath & CurrentRequest.Response.FileName)
             SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddresses_SpecificParams.eParam_WhatFootnoteHelpFile, EReR_ParameterValuesFields.eFldTranslation, g_helpFile)
-            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddresses_SpecificParams.eParams_WhatFootnoteHelpContextID, EReR_ParameterValuesFields.eFldTranslation, CType(HCI_UPDATE_DATABASE, Object))
-            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddresses_SpecificParams.eParams_WhatFootnoteHelpContextID_AfterAutoBreak, EReR_ParameterValuesFields.eFldTranslation, CType(HCI_INDIVIDUAL_ADDRESSES, Object))
-            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddresses_SpecificParams.eParams_WhatFootnoteHelpContextID_Aggregate, EReR_ParameterValuesFields.eFldTranslation, CType(HCI_ORGANIZATION_ADDRESSES, Object))
-            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddresses_SpecificParams.eParams_WhatProgramHelpContextID, EReR_ParameterValuesFields.eFldTranslation, CType(421, Object))
+            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddresses_SpecificParams.eParams_WhatFootnoteHelpContextID, EReR_ParameterValuesFields.eFldTranslation, HCI_UPDATE_DATABASE)
+            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddresses_SpecificParams.eParams_WhatFootnoteHelpContextID_AfterAutoBreak, EReR_ParameterValuesFields.eFldTranslation, HCI_INDIVIDUAL_ADDRESSES)
+            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddresses_SpecificParams.eParams_WhatFootnoteHelpContextID_Aggregate, EReR_ParameterValuesFields.eFldTranslation, HCI_ORGANIZATION_ADDRESSES)
+            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddresses_SpecificParams.eParams_WhatProgramHelpContextID, EReR_ParameterValuesFields.eFldTranslation, 421)
             ' This rebuilds the footnote value list on specific parameter 27 before the
             ' checklist is shown.
             SetFootnoteAttributeProperties(CType(updateReportInstance, IBBReportMetaData))
@@ -309,10 +309,10 @@ Friend Class AddressFinder
             SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddressReport_SpecificParams.eDESIntegrationApplication, EReR_ParameterValuesFields.eFldTranslation, _cts.StaticLocalTableTranslation(4, 2, updateReportInstance))     '4 = DES Integration Application
             SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddressReport_SpecificParams.eResponseFileName, EReR_ParameterValuesFields.eFldTranslation, IO.Path.GetTempPath & CurrentRequest.Response.FileName)
             SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddressReport_SpecificParams.eParam_WhatFootnoteHelpFile, EReR_ParameterValuesFields.eFldTranslation, g_helpFile)
-            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddressReport_SpecificParams.eParams_WhatFootnoteHelpContextID, EReR_ParameterValuesFields.eFldTranslation, CType(HCI_RUN_REPORT, Object))
-            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddressReport_SpecificParams.eParams_WhatFootnoteHelpContextID_AfterAutoBreak, EReR_ParameterValuesFields.eFldTranslation, CType(HCI_INDIVIDUAL_ADDRESSES, Object))
-            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddressReport_SpecificParams.eParams_WhatFootnoteHelpContextID_Aggregate, EReR_ParameterValuesFields.eFldTranslation, CType(HCI_ORGANIZATION_ADDRESSES, Object))
-            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddressReport_SpecificParams.eParams_WhatProgramHelpContextID, EReR_ParameterValuesFields.eFldTranslation, CType(421, Object))
+            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddressReport_SpecificParams.eParams_WhatFootnoteHelpContextID, EReR_ParameterValuesFields.eFldTranslation, HCI_RUN_REPORT)
+            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddressReport_SpecificParams.eParams_WhatFootnoteHelpContextID_AfterAutoBreak, EReR_ParameterValuesFields.eFldTranslation, HCI_INDIVIDUAL_ADDRESSES)
+            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddressReport_SpecificParams.eParams_WhatFootnoteHelpContextID_Aggregate, EReR_ParameterValuesFields.eFldTranslation, HCI_ORGANIZATION_ADDRESSES)
+            SetSpecificProperty(updateReportInstance, EReR_MEUpdateAddressReport_SpecificParams.eParams_WhatProgramHelpContextID, EReR_ParameterValuesFields.eFldTranslation, 421)
 
             Cursor.Current = Cursors.Default
 

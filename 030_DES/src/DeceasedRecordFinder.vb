@@ -88,7 +88,7 @@ Friend Class DeceasedRecordFinder
   ''' </summary>
   Protected Overrides Sub ImportRow(ByVal data As DataRow, ByRef report As ControlReportValues, ByVal reportOnly As Boolean)
     ' Create update report row
-    Dim deathDate As String = CType(_ff, RELibA._CFieldFormater).FormatField(EFormatDescriptors.EFD_GENERIC_DATE_COMPACT, CStr(data(14)), False)
+    Dim deathDate As String = _ff.FormatField(EFormatDescriptors.EFD_GENERIC_DATE_COMPACT, CStr(data(14)), False)
     report = New ControlReportValues(CType(data(0), String), "Yes (" + deathDate + ")")
     Dim rowImportId As String = CType(data(7), String)
     ' p > 0 means a "|" at position 0 is ignored and the whole value is used. Otherwise only the
@@ -107,22 +107,22 @@ Friend Class DeceasedRecordFinder
     Try
       ' Obtain constituent data from RE
       cons = CType(Common.CreateInSameApartment(_sc, "ConstitData7.CRecord"), ConstitData.CRecord)
-      CType(cons, ConstitData._CRecord).Init(_sc)
+      cons.Init(_sc)
       Try
-        CType(cons, ConstitData._CRecord).LoadByField(ConstitData.bbRECORDUniqueFields.bbREUniqueField_ImportID, indivId)
+        cons.LoadByField(ConstitData.bbRECORDUniqueFields.bbREUniqueField_ImportID, indivId)
       Catch
         ' Handle errors from re looking for Constituent ids that no longer exist in re.
         Throw New Common.NoRecordFoundException(indivId)
       End Try
       ' Val returns 0 for text that is not numeric, so a blank record id becomes 0.
-      constitId = CInt(Val(CStr(CType(cons, ConstitData._CRecord).Fields(ERECORDSFields.EServ_Recordid_14))))
+      constitId = CInt(Val(CStr(cons.Fields(ERECORDSFields.EServ_Recordid_14))))
       Dim spouseDeceasedInfo As String = ""
       ' A nonzero value in this field makes the spouse column "Yes", with the formatted date
       ' from the spouse field appended when there is one. Zero gives "No".
-      Dim isFamilyID As Long = Val(CStr(CType(cons, ConstitData._CRecord).Fields(ERECORDSFields.EServ_Bequestid_64)))
+      Dim isFamilyID As Long = Val(CStr(cons.Fields(ERECORDSFields.EServ_Bequestid_64)))
       If isFamilyID <> 0 Then
-        If CType(cons, ConstitData._CRecord).Fields(ERECORDSFields.EServ_Str_Spouse_8) IsNot Nothing Then
-          spouseDeceasedInfo = CType(_ff, RELibA._CFieldFormater).FormatField(EFormatDescriptors.EFD_GENERIC_DATE_COMPACT, CStr(CType(cons, ConstitData._CRecord).Fields(ERECORDSFields.EServ_Str_Spouse_8)), False)
+        If cons.Fields(ERECORDSFields.EServ_Str_Spouse_8) IsNot Nothing Then
+          spouseDeceasedInfo = _ff.FormatField(EFormatDescriptors.EFD_GENERIC_DATE_COMPACT, CStr(cons.Fields(ERECORDSFields.EServ_Str_Spouse_8)), False)
         End If
         If spouseDeceasedInfo.Length > 0 Then
           spouseDeceasedInfo = "Yes (" + spouseDeceasedInfo + ")"
@@ -134,7 +134,7 @@ Friend Class DeceasedRecordFinder
       End If
 
 
-      report.SetValues(constitId, CStr(CType(cons, ConstitData._CRecord).Fields(ERECORDSFields.EServ_Strsort_59)), CStr(CType(cons, ConstitData._CRecord).Fields(ERECORDSFields.EServ_Namece_5)), spouseDeceasedInfo, "Yes (" + deathDate + ")")
+      report.SetValues(constitId, CStr(cons.Fields(ERECORDSFields.EServ_Strsort_59)), CStr(cons.Fields(ERECORDSFields.EServ_Namece_5)), spouseDeceasedInfo, "Yes (" + deathDate + ")")
       report.Change = "Update"
       ' Update RE
       Dim footnote As String
@@ -142,18 +142,18 @@ Friend Class DeceasedRecordFinder
       ' blank, is recorded as "Unconfirmed".
       Select Case CStr(data(9))
         Case "P"
-          footnote = AddAttribute(CType(cons, ConstitData._CRecord).Attributes, _attributeTypesId, "Death Certificate", deathDate, False)
+          footnote = AddAttribute(cons.Attributes, _attributeTypesId, "Death Certificate", deathDate, False)
         Case "V"
-          footnote = AddAttribute(CType(cons, ConstitData._CRecord).Attributes, _attributeTypesId, "Relative Verified", deathDate, False)
+          footnote = AddAttribute(cons.Attributes, _attributeTypesId, "Relative Verified", deathDate, False)
         Case Else
-          footnote = AddAttribute(CType(cons, ConstitData._CRecord).Attributes, _attributeTypesId, "Unconfirmed", deathDate, False)
+          footnote = AddAttribute(cons.Attributes, _attributeTypesId, "Unconfirmed", deathDate, False)
       End Select
 
       ' A report-only run validates the changed record but never saves it.
       If reportOnly Then
-        CType(cons, ConstitData._CRecord).Validate()
+        cons.Validate()
       Else
-        CType(cons, ConstitData._CRecord).Save()
+        cons.Save()
       End If
       report.Footnotes = footnote
     Catch ex As Exception
@@ -167,7 +167,7 @@ Friend Class DeceasedRecordFinder
     Finally
       ' The record is released whether the row succeeded or failed.
       If cons IsNot Nothing Then
-        CType(cons, ConstitData._CRecord).CloseDown()
+        cons.CloseDown()
         Marshal.ReleaseComObject(cons)
         cons = Nothing
       End If
@@ -188,7 +188,7 @@ Friend Class DeceasedRecordFinder
 
   Public Overrides ReadOnly Property KeyIndicatorMask() As Integer
     Get
-      Return CInt(KeyIndicators.Deceased)
+      Return KeyIndicators.Deceased
     End Get
   End Property
 
@@ -336,7 +336,7 @@ Friend Class DeceasedRecordFinder
     End If
     Common.AddLine(line, "<TD class=""" & rowClass & """>" & Common.FormatAddressForHtml(address, Common.SafeGetFieldValue(data, 4), Common.SafeGetFieldValue(data, 5), Common.SafeGetFieldValue(data, 6)) + "</TD>", 3)
     ' This uses the same compact date format as the attribute and report values in ImportRow.
-    Common.AddLine(line, "<TD class=""" & rowClass & """>" + "Deceased as of " + CType(_ff, RELibA._CFieldFormater).FormatField(EFormatDescriptors.EFD_GENERIC_DATE_COMPACT, CStr(data(14)), False) + "</TD>", 3)
+    Common.AddLine(line, "<TD class=""" & rowClass & """>" + "Deceased as of " + _ff.FormatField(EFormatDescriptors.EFD_GENERIC_DATE_COMPACT, CStr(data(14)), False) + "</TD>", 3)
     Common.AddLine(line, "</TR>", 2)
     writer.Write(line)
   End Sub

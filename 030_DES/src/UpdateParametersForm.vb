@@ -291,8 +291,8 @@ Partial Friend Class UpdateParametersForm
         sedFileLocation.Style = RE7_SCWrap.BitmapStyles.bmNone
 
         Dim paths As RELibA.CPaths = CType(Common.CreateInSameApartment(_sc, "RELibA7.CPaths"), RELibA.CPaths)
-        wbiGeneral.PictureFile = CStr(paths.BBPath(RELibA.bbPaths.bbpBBRoot) & "images\MailCenter_Pre-Process.jpg")
-        wbiSummary.PictureFile = CStr(paths.BBPath(RELibA.bbPaths.bbpBBRoot) & "images\MailCenter_Pre-Process.jpg")
+        wbiGeneral.PictureFile = paths.BBPath(RELibA.bbPaths.bbpBBRoot) & "images\MailCenter_Pre-Process.jpg"
+        wbiSummary.PictureFile = paths.BBPath(RELibA.bbPaths.bbpBBRoot) & "images\MailCenter_Pre-Process.jpg"
         ' The COM object is released right after the image paths are read.
         Marshal.ReleaseComObject(paths)
         paths = Nothing
