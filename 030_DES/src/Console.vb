@@ -85,7 +85,6 @@ Imports Eltelix.PIA.RE7.RELibA
             Dim extractor As ExtractResources = New ExtractResources
             extractor.Extract(pathString)
         Catch ex As Exception
-            Dim x As String = ex.Message
         End Try
 
         ' Only this constructor sets the flag, so CloseDown does nothing on an instance built with
@@ -101,10 +100,8 @@ Imports Eltelix.PIA.RE7.RELibA
 
     Public ReadOnly Property HtmlFileName() As String Implements WSECore.IBBWebServiceExtensionPage.HtmlFileName
         Get
-            Dim _htmlFile As String = Nothing
             ' Plain concatenation, so pathString must already end with a path separator.
-            _htmlFile = pathString + "deshtml\des_index.html"
-            Return _htmlFile
+            Return pathString + "deshtml\des_index.html"
         End Get
     End Property
 

@@ -86,7 +86,6 @@ Public Class ExtractResources
                     ' doesn't exist yet, is ignored and extraction still runs.
                     Kill(destinationPath & name_NoNamespace)
                 Catch ex As Exception
-                    Dim msg As String = ex.Message
                 End Try
 
 
@@ -95,7 +94,6 @@ Public Class ExtractResources
                     ' the rest.
                     Common.ExtractBinaryResource(Me, name_NoNamespace, name_NoNamespace, destinationPath)
                 Catch ex As Exception
-                    Dim msg As String = ex.Message
                 End Try
             End If
         Next
