@@ -272,14 +272,14 @@ Friend Partial Class FtpHandler
     Private Function FindFile(ByVal remoteFile As String) As SftpItem
         Dim found As Boolean = False
         Dim filenamePart As String = ""
-        Dim filtertPart As String = ""
+        Dim filterPart As String = ""
         Dim item As SftpItem = Nothing
         Dim disconnect As Boolean = False
 
-        Common.ParseFilename(remoteFile, filenamePart, filtertPart)
+        Common.ParseFilename(remoteFile, filenamePart, filterPart)
 
         ' An empty name or extension returns Nothing before any connection is opened.
-        If filenamePart.Length = 0 Or filtertPart.Length = 0 Then
+        If filenamePart.Length = 0 Or filterPart.Length = 0 Then
             Return Nothing
         End If
 
@@ -292,7 +292,7 @@ Friend Partial Class FtpHandler
                 Connect()
             End If
             m_ftp.TransferType = SftpTransferType.Ascii
-            Dim items As SftpItemCollection = m_ftp.GetItems("*." & filtertPart, TraversalMode.MatchFilesShallow)
+            Dim items As SftpItemCollection = m_ftp.GetItems("*." & filterPart, TraversalMode.MatchFilesShallow)
 
             If items.Count > 0 Then
                 For Each item In items

@@ -77,22 +77,22 @@ Public Class ScorecardParser
     Private Function StripQuotes(ByVal value As String) As String
         Dim firstIndexQuote As Double
         Dim secondIndexQuote As Double
-        Dim stripedValue As String = value
+        Dim strippedValue As String = value
 
-        firstIndexQuote = stripedValue.IndexOf("""")
-        secondIndexQuote = stripedValue.LastIndexOf("""")
+        firstIndexQuote = strippedValue.IndexOf("""")
+        secondIndexQuote = strippedValue.LastIndexOf("""")
 
         If firstIndexQuote > -1 Then
             If secondIndexQuote > -1 Then
-                stripedValue = stripedValue.Substring(firstIndexQuote + 1, secondIndexQuote - firstIndexQuote - 1)
+                strippedValue = strippedValue.Substring(firstIndexQuote + 1, secondIndexQuote - firstIndexQuote - 1)
             Else
-                stripedValue = stripedValue.Substring(firstIndexQuote + 1)
+                strippedValue = strippedValue.Substring(firstIndexQuote + 1)
             End If
         ElseIf secondIndexQuote > -1 Then
-            stripedValue = stripedValue.Substring(0, secondIndexQuote - 1)
+            strippedValue = strippedValue.Substring(0, secondIndexQuote - 1)
         End If
 
-        Return stripedValue
+        Return strippedValue
     End Function
 
     Public Function FilteredScorecard(ByVal filterType As String) As DES.ScorecardGeneratorReference.Scorecard
