@@ -517,11 +517,11 @@ Col14=OPTOUT1 Text Width 100 ]]>.Value
 
 	Private Sub AddDataRow(data As DataRow, writer As StreamWriter, index As Integer)
 		' Rows alternate styles: row 1 gets "styData", row 2 gets "styDataShaded".
-		Dim odd As String = IIf(index Mod 2 = 0, "styDataShaded", "styData")
+		Dim styleName As String = IIf(index Mod 2 = 0, "styDataShaded", "styData")
 		Dim row As String = ""
 		AddLine(row, "<TR>", 2)
-		AddLine(row, "<TD class=""" & odd & """ align=center style=""text-align: center; vertical-align: top"">" & m_update.SelectionCheckbox(index, CType(data(11), String)) & "</TD>", 3)
-		AddLine(row, "<TD class=""" & odd & """>" & GetConstituentName(data, True) & "</TD>", 3)
+		AddLine(row, "<TD class=""" & styleName & """ align=center style=""text-align: center; vertical-align: top"">" & m_update.SelectionCheckbox(index, CType(data(11), String)) & "</TD>", 3)
+		AddLine(row, "<TD class=""" & styleName & """>" & GetConstituentName(data, True) & "</TD>", 3)
 
 		' Column 6 is ADDRESS2. When it is present it follows ADDRESS1 after a <BR>.
 		Dim addressLine1 As String = System.Net.WebUtility.HtmlEncode(SafeGetFieldValue(data, 6)) ' Address Line 2
@@ -530,11 +530,11 @@ Col14=OPTOUT1 Text Width 100 ]]>.Value
 		Else
 			addressLine1 = System.Net.WebUtility.HtmlEncode(SafeGetFieldValue(data, 5)) ' Address Line 1
 		End If
-		AddLine(row, "<TD class=""" & odd & """>" & FormatAddressForHtml(addressLine1, System.Net.WebUtility.HtmlEncode(SafeGetFieldValue(data, 7)) _
+		AddLine(row, "<TD class=""" & styleName & """>" & FormatAddressForHtml(addressLine1, System.Net.WebUtility.HtmlEncode(SafeGetFieldValue(data, 7)) _
 			 , System.Net.WebUtility.HtmlEncode(SafeGetFieldValue(data, 9)), System.Net.WebUtility.HtmlEncode(SafeGetFieldValue(data, 10))) & "</TD>", 3)
-		AddLine(row, "<TD class=""" & odd & """>" & SafeGetFieldValueForHtml(data, 12) & "</TD>", 3)
+		AddLine(row, "<TD class=""" & styleName & """>" & SafeGetFieldValueForHtml(data, 12) & "</TD>", 3)
 		' Any non-null OPTOUT1 shows "Yes".
-		AddLine(row, "<TD class=""" & odd & """>" & IIf(Not IsDBNull(data(13)), "Yes", "No") & "</TD>", 3)
+		AddLine(row, "<TD class=""" & styleName & """>" & IIf(Not IsDBNull(data(13)), "Yes", "No") & "</TD>", 3)
 		AddLine(row, "</TR>", 2)
 
 		writer.Write(row)

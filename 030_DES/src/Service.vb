@@ -747,7 +747,7 @@ Friend MustInherit Class Service
     ''' and PostProcess still runs after a cancel.
     ''' </summary>
     Public Sub StartProcess(ByVal oProgressForm As IBBProcessCallback) Implements IBBProgressClient.StartProcess
-        Dim loop1 As Integer = 1
+        Dim rowNumber As Integer = 1
         Dim bContinue As Boolean = True
         Dim bCancel As Boolean = False
 
@@ -794,9 +794,9 @@ Friend MustInherit Class Service
                 _skipped += 1
             End If
 
-            oProgressForm.ItemProcessed(loop1, bCancel)
+            oProgressForm.ItemProcessed(rowNumber, bCancel)
             If bCancel Then Exit For
-            loop1 += 1
+            rowNumber += 1
         Next
 
         PostProcess(oProgressForm)

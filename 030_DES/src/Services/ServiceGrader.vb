@@ -37,7 +37,7 @@ Public Class ServiceGrader
     ''' back to B and returns B. 3% ends at A, 40% ends at F, and exactly 10% returns B.
     ''' </summary>
     Public Shared Function GetGrade(service As ServiceBase) As Char
-        Dim servicablePercent As Double = service.ServiceablePercent
+        Dim serviceablePercent As Double = service.ServiceablePercent
         Dim gradesToCheck As Dictionary(Of String, Double)
         Dim myGrade As Char
         ' Nothing for a Char is the null char, which keeps the loop running until a grade is
@@ -69,20 +69,20 @@ Public Class ServiceGrader
                     Exit Do
                 End If
 
-                If servicablePercent <= minimumGradePercent Then
-                    If (servicablePercent <= prevMinimumGradePercent) Or (prevMinimumGradePercent = -1) Then
+                If serviceablePercent <= minimumGradePercent Then
+                    If (serviceablePercent <= prevMinimumGradePercent) Or (prevMinimumGradePercent = -1) Then
                         ' A lower character code means a better grade, so minus one moves toward
                         ' A.
                         myGrade = Chr(Asc(myGrade) - 1)
                         prevMinimumGradePercent = minimumGradePercent
-                    ElseIf servicablePercent > prevMinimumGradePercent Then
+                    ElseIf serviceablePercent > prevMinimumGradePercent Then
                         finalGrade = myGrade
                     End If
-                ElseIf servicablePercent > minimumGradePercent Then
-                    If (servicablePercent > minimumGradePercent) Or (prevMinimumGradePercent = -1) Then
+                ElseIf serviceablePercent > minimumGradePercent Then
+                    If (serviceablePercent > minimumGradePercent) Or (prevMinimumGradePercent = -1) Then
                         myGrade = Chr(Asc(myGrade) + 1)
                         prevMinimumGradePercent = minimumGradePercent
-                    ElseIf servicablePercent <= prevMinimumGradePercent Then
+                    ElseIf serviceablePercent <= prevMinimumGradePercent Then
                         finalGrade = myGrade
                     End If
                 End If
