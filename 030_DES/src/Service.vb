@@ -1285,7 +1285,7 @@ Friend MustInherit Class Service
             ' \W strips every character that is not a letter, digit or underscore, so a
             ' contact name of "Ab. C-d" gives "Contact_AbCd.txt", and an empty name gives
             ' "Contact_.txt".
-            filePath = System.IO.Path.GetTempPath() & "Contact_" & re.Replace(Me.ContactFields(0), "") & ".txt"
+            filePath = System.IO.Path.GetTempPath() & "Contact_" & re.Replace(Me.ContactFields(ContactFieldConstants.CONTACT_fld_NAME), "") & ".txt"
             Try
                 ' FileMode.CreateNew fails when the file exists, so an earlier copy is deleted
                 ' first. A failed delete is ignored here and then surfaces as the CreateNew
@@ -1296,9 +1296,9 @@ Friend MustInherit Class Service
             fs = New FileStream(filePath, FileMode.CreateNew)
             w = New StreamWriter(fs)
 
-            w.WriteLine("Name: " & Me.ContactFields(0))
-            w.WriteLine("Phone: " & Me.ContactFields(1))
-            w.WriteLine("Email: " & Me.ContactFields(2))
+            w.WriteLine("Name: " & Me.ContactFields(ContactFieldConstants.CONTACT_fld_NAME))
+            w.WriteLine("Phone: " & Me.ContactFields(ContactFieldConstants.CONTACT_fld_PHONE))
+            w.WriteLine("Email: " & Me.ContactFields(ContactFieldConstants.CONTACT_fld_EMAIL))
         Catch xEx As Exception
             ex = xEx
         Finally
