@@ -260,7 +260,7 @@ Partial Friend NotInheritable Class ExportForm
       key = CType(message.WParam.ToInt32() And &HFFFF, System.Windows.Forms.Keys)
 
       ' WM_KEYDOWN, WM_KEYUP, WM_SYSKEYDOWN, WM_SYSKEYUP
-      If message.Msg = 256 OrElse message.Msg = 257 OrElse message.Msg = 260 OrElse message.Msg = 261 Then
+      If message.Msg = WM_KEYDOWN OrElse message.Msg = WM_KEYUP OrElse message.Msg = WM_SYSKEYDOWN OrElse message.Msg = WM_SYSKEYUP Then
         Select Case key
           Case Keys.RButton
             ' Right click
@@ -280,24 +280,24 @@ Partial Friend NotInheritable Class ExportForm
           ' browser_BeforeNavigate2 cancel any navigation until key-up clears it.
           Case Keys.Back
             ' Backspace navigation to previous document
-            If message.Msg = 256 Then
+            If message.Msg = WM_KEYDOWN Then
               _eatKeystroke = True
-            ElseIf message.Msg = 257 Then
+            ElseIf message.Msg = WM_KEYUP Then
               _eatKeystroke = False
             End If
           ' The filter sees raw key messages, not modifier state, so Control down and up are
           ' tracked here for the F, P and N case.
           Case Keys.ControlKey
             ' Ctrl key state is tracked so that eating only applies when shortcut keys involved
-            If message.Msg = 256 Then
+            If message.Msg = WM_KEYDOWN Then
               _controlDown = True
-            ElseIf message.Msg = 257 Then
+            ElseIf message.Msg = WM_KEYUP Then
               _controlDown = False
             End If
           ' F1 returns False, so help still reaches the browser and the form.
           Case Keys.F1
         End Select
-      ElseIf message.Msg = 516 OrElse message.Msg = 517 OrElse message.Msg = 518 Then
+      ElseIf message.Msg = WM_RBUTTONDOWN OrElse message.Msg = WM_RBUTTONUP OrElse message.Msg = WM_RBUTTONDBLCLK Then
         ' Right mouse button
         Return True
       End If

@@ -124,55 +124,55 @@ Friend Class UpdateForm
         Select Case message.Msg
 
             'WM_KEYDOWN || WM_SYSKEYDOWN || WM_KEYUP || WM_SYSKEYUP
-            Case &H100, &H101, &H104, &H105
+            Case WM_KEYDOWN, WM_KEYUP, WM_SYSKEYDOWN, WM_SYSKEYUP
                 Select Case keyCode
 
                     'VK_RBUTTON
-                    Case &H2S
+                    Case Keys.RButton
                         '// Prevent the context Menu
                         Return True
 
                     'VK_BROWSER_BACK || VK_BROWSER_FORWARD || VK_BROWSER_REFRESH || VK_BROWSER_STOP || VK_BROWSER_SEARCH || VK_BROWSER_FAVORITES || VK_BROWSER_HOME
-                    Case &HA6S, &HA7S, &HA8S, &HA9S, &HAAS, &HABS, &HACS
+                    Case Keys.BrowserBack, Keys.BrowserForward, Keys.BrowserRefresh, Keys.BrowserStop, Keys.BrowserSearch, Keys.BrowserFavorites, Keys.BrowserHome
                         '// Prevent the Back/Forward navigation or refresh
                         Return True
 
                     'VK_F5
-                    Case &H74S
+                    Case Keys.F5
                         '// Prevent a refresh
                         Return True
 
                     'VK_N || VK_F || VK_P 'this'll do
-                    Case &H4EI, &H46I, &H50I
+                    Case Keys.N, Keys.F, Keys.P
                         '// Prevent a new window, search or print if ctrl is down
                         If _controlDown Then Return True
 
                     ' Backspace: while it is held, browser_BeforeNavigate2 cancels navigation, so
                     ' it cannot go back a page. The key itself is not swallowed, so it still
                     ' deletes text in inputs.
-                    Case &H8S
-                        If message.Msg = &H100 Then
+                    Case Keys.Back
+                        If message.Msg = WM_KEYDOWN Then
                             _eatKeystroke = True
-                        ElseIf message.Msg = &H101 Then
+                        ElseIf message.Msg = WM_KEYUP Then
                             _eatKeystroke = False
                         End If
 
                     ' Ctrl state is tracked only from plain key down/up, so the Ctrl+N/F/P check
                     ' relies on this flag.
-                    Case &H11S
-                        If message.Msg = &H100 Then
+                    Case Keys.ControlKey
+                        If message.Msg = WM_KEYDOWN Then
                             _controlDown = True
-                        ElseIf message.Msg = &H101 Then
+                        ElseIf message.Msg = WM_KEYUP Then
                             _controlDown = False
                         End If
 
                     'VK_F1
-                    Case &H70S
+                    Case Keys.F1
                         '// No special handling for help requests here
                 End Select
 
                 'WM_RBUTTONDOWN || WM_RBUTTONUP || WM_RBUTTONDBLCLK
-            Case &H204, &H205, &H206
+            Case WM_RBUTTONDOWN, WM_RBUTTONUP, WM_RBUTTONDBLCLK
                 '// Prevent the mouse's right button from doing anything
                 Return True
         End Select
