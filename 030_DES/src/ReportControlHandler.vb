@@ -74,10 +74,10 @@ Class ReportControlHandler
             ' item is equal, the selection is left as it was.
             Dim _id As Integer = Val(_do.Fields(EReR_ParameterValuesFields.errparam_ColumnValue))
             Dim _description As String = _do.Fields(EReR_ParameterValuesFields.errparam_DescriptionValue)
-            Dim _const As New CodeTableEntry(_id, _description)
+            Dim _storedEntry As New CodeTableEntry(_id, _description)
             ' Every item must be a CodeTableEntry, or the loop throws InvalidCastException.
             For Each _o As CodeTableEntry In _c.Items
-                If _o.Equals(_const) Then
+                If _o.Equals(_storedEntry) Then
                     _c.SelectedItem = _o
                     Exit For
                 End If
