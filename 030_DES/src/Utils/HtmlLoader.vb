@@ -67,7 +67,6 @@ Public Class HtmlLoader
     ''' loads.
     ''' </summary>
     Public Sub LoadPage(ByVal pageName As String)
-        Dim handledUtils As New HandlerUtils(_doc)
         If (lastHandler IsNot Nothing) Then
             lastHandler.CloseEvents()
             lastHandler = Nothing
@@ -140,8 +139,6 @@ Public Class HtmlLoader
 
         Catch ex As Exception
             Logger.Log("PageLoader: " & ex.ToString())
-        Finally
-            Dim hu As HandlerUtils = New HandlerUtils(_doc)
         End Try
     End Sub
     ''' <summary>
