@@ -167,10 +167,10 @@ Public Class ScorecardParser
                     ' the Conditions. With no matching Condition, Nothing is stored.
                     If splitKey.Contains("Count") Then
                         Dim similarOrgPercent As String = Nothing
-                        Dim stringledKey As String = splitKey.Replace("Count", "")
-                        stringledKey = Char.ToUpper(stringledKey(0)) & Right(stringledKey, stringledKey.Length - 1)
-                        If similarOrgPercents.ContainsKey(stringledKey) Then
-                            similarOrgPercent = similarOrgPercents.Item(stringledKey)
+                        Dim conditionName As String = splitKey.Replace("Count", "")
+                        conditionName = Char.ToUpper(conditionName(0)) & Right(conditionName, conditionName.Length - 1)
+                        If similarOrgPercents.ContainsKey(conditionName) Then
+                            similarOrgPercent = similarOrgPercents.Item(conditionName)
                         End If
                         currentProperty("similarOrgPercent") = similarOrgPercent
                     End If
