@@ -151,7 +151,6 @@ Public Class ScorecardParser
             ' contain neither character. Pieces that do not split into exactly two parts are
             ' skipped.
             splitData = Split(data, ",")
-            Dim index As Integer = 1
 
             For Each record As String In splitData
                 Dim splitRecord() As String = Split(record, ":")
@@ -178,7 +177,6 @@ Public Class ScorecardParser
                     ' A repeated key replaces the earlier entry.
                     filteredData(splitKey) = currentProperty
                 End If
-                index += 1
             Next
 
             ' Handling Metadata
