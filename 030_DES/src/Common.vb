@@ -435,11 +435,11 @@ Friend Module Common
     '''
     ''' Extract a binary resource from the assembly's resources
     '''
-    ''' <param name="asm">The calling object</param>
+    ''' <param name="caller">The calling object</param>
     ''' <param name="resource">The name of the resource</param>
     ''' <param name="targetName">The name of the resource</param>
     ''' <param name="targetPath">The name of the path</param>
-    Friend Sub ExtractBinaryResource(ByVal asm As Object, ByVal resource As String, Optional ByVal targetName As String = "", Optional ByVal targetPath As String = "")
+    Friend Sub ExtractBinaryResource(ByVal caller As Object, ByVal resource As String, Optional ByVal targetName As String = "", Optional ByVal targetPath As String = "")
         Dim b As Byte()
         Dim resourceStream As System.IO.Stream
         Dim sr As System.IO.BinaryReader
@@ -447,10 +447,10 @@ Friend Module Common
         Dim fs As System.IO.FileStream
         Dim sw As System.IO.BinaryWriter
 
-        ' The resource is looked up in the executing assembly under the namespace of asm's
+        ' The resource is looked up in the executing assembly under the namespace of caller's
         ' type, plus ".", plus resource. If no resource has that name, the stream is Nothing
         ' and the reader constructor throws.
-        resourceStream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(asm.GetType.Namespace & "." & resource)
+        resourceStream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(caller.GetType.Namespace & "." & resource)
         sr = New System.IO.BinaryReader(resourceStream)
 
         'remove two back slashes in case the path has double backslashes
@@ -475,11 +475,11 @@ Friend Module Common
     '''
     ''' Extract a text resource from the assembly's resources
     '''
-    ''' <param name="asm">The calling object</param>
+    ''' <param name="caller">The calling object</param>
     ''' <param name="resource">The name of the resource</param>
     ''' <param name="targetName">The name of the resource</param>
     ''' <param name="targetPath">The name of the path</param>
-    Friend Function ExtractTextResource(ByVal asm As Object, ByVal resource As String, Optional ByVal targetName As String = "", Optional ByVal targetPath As String = "") As String
+    Friend Function ExtractTextResource(ByVal caller As Object, ByVal resource As String, Optional ByVal targetName As String = "", Optional ByVal targetPath As String = "") As String
         Dim resourceStream As System.IO.Stream
         Dim sr As System.IO.StreamReader
         Dim filename As String
@@ -490,7 +490,7 @@ Friend Module Common
         filename = Replace(IIf(Len(targetPath) = 0, AppDomain.CurrentDomain.BaseDirectory, targetPath) & "\" & IIf(Len(targetName) = 0, resource, targetName), "\\", "\")
         ' The lookup and naming rules are the same as in ExtractBinaryResource. The
         ' StreamWriter overwrites an existing file, and the full path written is returned.
-        resourceStream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(asm.GetType.Namespace & "." & resource)
+        resourceStream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(caller.GetType.Namespace & "." & resource)
         sr = New System.IO.StreamReader(resourceStream)
         sw = New System.IO.StreamWriter(filename)
 
