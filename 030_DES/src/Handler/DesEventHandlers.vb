@@ -126,9 +126,9 @@ Namespace Handler
                 ' below.
                 Try
                     m_scorecardParser = New ScorecardParser(_sc)
-                    Dim defaultFilePath As String = m_scorecardParser.GetCurrentFilterType()
+                    Dim filterType As String = m_scorecardParser.GetCurrentFilterType()
 
-                    m_scorecardServices = New ScorecardServices(m_scorecardParser.FilteredScorecardData(defaultFilePath))
+                    m_scorecardServices = New ScorecardServices(m_scorecardParser.FilteredScorecardData(filterType))
 
                     ' The order of SortedServices sets the display order of the scorecard
                     ' services.
