@@ -53,11 +53,11 @@ Friend Class FtpCredentialsForm
         InitializeComponent()
     End Sub
 
-    Public Sub New(ByVal context As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext, ByVal propetyBag As CDHCPropertyBag)
+    Public Sub New(ByVal context As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext, ByVal propertyBag As CDHCPropertyBag)
         ' Runs InitializeComponent first so the controls exist before they are filled.
         Me.New()
         Me._context = context
-        Me._propertyBag = propetyBag
+        Me._propertyBag = propertyBag
 
         Me.txtUser.Text = _propertyBag.Username
         Me.txtPwd.Text = _propertyBag.Password
