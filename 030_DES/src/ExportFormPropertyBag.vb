@@ -100,24 +100,24 @@ Public Class ExportFormPropertyBag
     End Sub
     '
     Protected Overrides Sub SetProperties(ByVal o As Object)
-        Dim x As ExportFormPropertyBag
+        Dim stored As ExportFormPropertyBag
         ' o is the instance Load deserialized for this type.
-        x = o
-        ContactEmail = x.ContactEmail
-        ContactName = x.ContactName
-        ContactPhone = x.ContactPhone
+        stored = o
+        ContactEmail = stored.ContactEmail
+        ContactName = stored.ContactName
+        ContactPhone = stored.ContactPhone
         '
-        If x.EmailFrom <> "" Then
-            EmailFrom = x.EmailFrom
+        If stored.EmailFrom <> "" Then
+            EmailFrom = stored.EmailFrom
         End If
-        EmailReplyTo = x.EmailReplyTo
-        EmailSubject = x.EmailSubject
+        EmailReplyTo = stored.EmailReplyTo
+        EmailSubject = stored.EmailSubject
         '
-        OrgAddress = x.OrgAddress
-        OrgName = x.OrgName
-        OrgPhone = x.OrgPhone
-        OrgWebSite = x.OrgWebSite
+        OrgAddress = stored.OrgAddress
+        OrgName = stored.OrgName
+        OrgPhone = stored.OrgPhone
+        OrgWebSite = stored.OrgWebSite
         '
-        x = Nothing
+        stored = Nothing
     End Sub
 End Class
