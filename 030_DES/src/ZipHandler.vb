@@ -62,7 +62,7 @@ Class ZipHandler
                 .AllQuiet = True
                 .MessageCallbackFlag = True
                 .ZipFile = file
-                .ActionDZ = 1
+                .ActionDZ = UnzipAction.UNZIP_COUNTALLZIPMEMBERS
 
                 ' Setting ActionDZ runs the action, and ErrorCode is read straight after it, so
                 ' the action has finished by this line.
@@ -318,8 +318,8 @@ Class ZipHandler
                 .ZIPFile = zipFile.FullName
 
                 .AllQuiet = True
-                .ZipSubOptions = 2
-                .ActionDZ = 4
+                .ZipSubOptions = ZipSubOption.ZSO_MINORCANCEL
+                .ActionDZ = ZipAction.ZIP_ADD
 
                 ec = .ErrorCode
             End With
@@ -363,7 +363,7 @@ Class ZipHandler
             .AllQuiet = True
             .MessageCallbackFlag = True
             .ZipFile = _fileName
-            .ActionDZ = 1
+            .ActionDZ = UnzipAction.UNZIP_COUNTALLZIPMEMBERS
 
             ec = .ErrorCode
 
@@ -372,7 +372,7 @@ Class ZipHandler
                 ' Entries are walked one at a time until the control stops returning UE_OK.
                 Do While ec = UnzipErrorCode.UE_OK
 
-                    .ActionDZ = 2
+                    .ActionDZ = UnzipAction.UNZIP_GETNEXTZIPINFO
                     ec = .ErrorCode
 
                     If ec = UnzipErrorCode.UE_OK Then
@@ -387,8 +387,8 @@ Class ZipHandler
                             .MajorStatusFlag = False
                             .MinorStatusFlag = True
                             .OverwriteFlag = True
-                            .UnZipSubOptions = 2
-                            .ActionDZ = 8
+                            .UnZipSubOptions = UnzipSubOption.USO_MINORCANCEL
+                            .ActionDZ = UnzipAction.UNZIP_EXTRACT
 
                             ec = .ErrorCode
 
@@ -450,7 +450,7 @@ Class ZipHandler
             .AllQuiet = True
             .MessageCallbackFlag = True
             .ZipFile = _fileName
-            .ActionDZ = 1
+            .ActionDZ = UnzipAction.UNZIP_COUNTALLZIPMEMBERS
 
             ec = .ErrorCode
 
@@ -458,7 +458,7 @@ Class ZipHandler
                 ' Stops at the first entry whose name ends in .txt, ignoring case. If there is
                 ' none, the loop ends on a non-OK code and the error path reports it.
                 Do While ec = UnzipErrorCode.UE_OK And Not fileName.ToLower.EndsWith(".txt")
-                    .ActionDZ = 2
+                    .ActionDZ = UnzipAction.UNZIP_GETNEXTZIPINFO
                     ec = .ErrorCode
                     If ec = UnzipErrorCode.UE_OK Then fileName = .zi_FileName
                 Loop
@@ -472,8 +472,8 @@ Class ZipHandler
                 .MajorStatusFlag = False
                 .MinorStatusFlag = True
                 .OverwriteFlag = True
-                .UnZipSubOptions = 2
-                .ActionDZ = 8
+                .UnZipSubOptions = UnzipSubOption.USO_MINORCANCEL
+                .ActionDZ = UnzipAction.UNZIP_EXTRACT
 
                 ec = .ErrorCode
 
