@@ -569,10 +569,10 @@ Col14=OPTOUT1 Text Width 100 ]]>.Value
 
 	Private Property OptOutEmailFields(field As OptOutEmailFieldConstants) As String
 		Get
-			Return _optOutEmailFields(CType(field, Integer))
+			Return _optOutEmailFields(field)
 		End Get
 		Set(Value As String)
-			_optOutEmailFields(CType(field, Integer)) = Value
+			_optOutEmailFields(field) = Value
 		End Set
 	End Property
 #End Region
