@@ -23,7 +23,7 @@ Class ReportControlHandler
     Public Sub New(ByVal rmd As IBBReportMetaData, ByVal reportControl As Control, ByVal reportParameter As EReR_FormatParameters)
         _rmd = rmd
         Control = reportControl
-        Parameter = CInt(reportParameter)
+        Parameter = reportParameter
         _do = _rmd.PropertyDataObject(EReR_ParameterTypeOffSets.errOffSets_FormatParameters, Parameter, 1)
         If TypeOf Control Is TextBox Then
             ' The TextBox is capped at the width field's maximum length. Zero or less leaves the
@@ -44,7 +44,7 @@ Class ReportControlHandler
     Public Sub New(ByVal rmd As IBBReportMetaData, ByVal reportControl As Control, ByVal reportParameter As EReR_DESIntegration_SpecificParams)
         _rmd = rmd
         Control = reportControl
-        Parameter = CInt(reportParameter)
+        Parameter = reportParameter
         _do = _rmd.PropertyDataObject(EReR_ParameterTypeOffSets.errOffSets_BO18_DESIntegrationSpecificParams, Parameter, 1)
     End Sub
     Public Sub New(ByVal rmd As IBBReportMetaData, ByVal reportControl As Control, ByVal reportParameter As EReR_DESIntegration_SpecificParams, ByVal parameterField As EReR_ParameterValuesFields)
