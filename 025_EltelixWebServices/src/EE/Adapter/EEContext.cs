@@ -159,17 +159,17 @@ namespace Eltelix.WebServices.EE.Adapter
         {
             var accessToken = _creds.AccessToken;
 
-            var hasToken = string.IsNullOrEmpty(accessToken.Token);
+            var hasNoToken = string.IsNullOrEmpty(accessToken.Token);
             var userPassword = string.Empty;
 
             if (!string.IsNullOrEmpty(accessToken.VendorID))
             {
-                if (hasToken && !ProvisioningHelper.ValidateVendorAccess(accessToken.VendorID, accessToken.VendorKey, CachedSettings.GetVendorDataSource(_creds.CallerContext.Application, accessToken.VendorID)))
+                if (hasNoToken && !ProvisioningHelper.ValidateVendorAccess(accessToken.VendorID, accessToken.VendorKey, CachedSettings.GetVendorDataSource(_creds.CallerContext.Application, accessToken.VendorID)))
                 {
                     throw new InvalidCredentialsException("Not authorized.");
                 }
 
-                if (!hasToken)
+                if (!hasNoToken)
                 {
                     _userId = accessToken.UserId.GetValueOrDefault();
                 }
@@ -240,7 +240,7 @@ namespace Eltelix.WebServices.EE.Adapter
                     }
                 }
 
-                if (hasToken && (string.IsNullOrEmpty(accessToken.VendorID) || !string.IsNullOrEmpty(accessToken.UserPassword)) &&
+                if (hasNoToken && (string.IsNullOrEmpty(accessToken.VendorID) || !string.IsNullOrEmpty(accessToken.UserPassword)) &&
                     !userPassword.Equals(accessToken.UserPassword ?? string.Empty, StringComparison.Ordinal))
                 {
                     TokenProvider.RemoveToken(accessToken.Token, () => new EEWebServiceRoleConn(this));
