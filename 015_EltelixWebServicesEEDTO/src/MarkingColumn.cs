@@ -245,7 +245,7 @@ namespace Eltelix.WebServices.EE.DTO
                 };
             }
         }
-        //EN-83452 - Added extra items to list for testing sort order of items.
+        // Added extra items to list for testing sort order of items.
         public static SessionList MarkingColumnsByYearResponseList
         {
             get

@@ -144,7 +144,7 @@ namespace Eltelix.WebServices.ServiceComponents
             webApiConfig.Formatters.Remove(webApiConfig.Formatters.XmlFormatter);
             webApiConfig.Formatters.Remove(webApiConfig.Formatters.FormUrlEncodedFormatter);
 
-            // BUG: 122541 Work around for JsonConvert and Daylight Savings Time issue, 
+            // Work around for JsonConvert and Daylight Savings Time issue, 
             // Deserializing a datetime from a JSON Web API request
             // {"constituent_id":"12345", "constituencies":[{"constituencycode":"test","startdate":"2/27/2012","enddate":"2/27/2012"}]}
             // http://stackoverflow.com/questions/8571516/problem-with-date-time-offset-from-json-using-json-net
