@@ -900,8 +900,8 @@ namespace Eltelix.WebServices.EE.Adapter
                 if (_lockConnectionsId > 0)
                 {
                     // removing the lock can take up to 8 seconds - don't hold up the query/update
-                    LockHelper elh = new LockHelper(this.GetDsn(), _lockConnectionsId, _userId);
-                    elh.RemoveLockInBackground();
+                    LockHelper lockHelper = new LockHelper(this.GetDsn(), _lockConnectionsId, _userId);
+                    lockHelper.RemoveLockInBackground();
                 }
 
                 if (_sessionContext != null)

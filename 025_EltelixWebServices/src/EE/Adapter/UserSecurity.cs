@@ -140,10 +140,10 @@ namespace Eltelix.WebServices.EE.Adapter
             {
                 foreach (var i in SecurityGroups(context))
                 {
-                    var rightsVarified = SecurityRightsForGroup(conn.Conn, i, securitySystem, securityModule, securityOption, defaultValue);
+                    var groupRights = SecurityRightsForGroup(conn.Conn, i, securitySystem, securityModule, securityOption, defaultValue);
                     // Every needed bit must be set; with neededRights 0 any group that returns a
                     // row passes, since x & 0 == 0.
-                    if ((rightsVarified & neededRights) == neededRights)
+                    if ((groupRights & neededRights) == neededRights)
                     {
                         return true;
                     }

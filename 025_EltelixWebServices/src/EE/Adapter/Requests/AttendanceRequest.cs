@@ -56,9 +56,9 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
             // null.
             if (this.EEContext != null)
             {
-                using (EEContext.EEWebServiceRoleConn x = new EEContext.EEWebServiceRoleConn(this.EEContext))
+                using (EEContext.EEWebServiceRoleConn connector = new EEContext.EEWebServiceRoleConn(this.EEContext))
                 {
-                    using (SqlCommand cmd = x.Conn.CreateCommand())
+                    using (SqlCommand cmd = connector.Conn.CreateCommand())
                     {
                         cmd.CommandType = System.Data.CommandType.Text;
                         cmd.CommandText = AttendanceRequest.SQLAttendanceCodes;

@@ -39,11 +39,11 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                     var returnValue = 0;
                     // Passing the year with a session of 0 selects by year; the by-session method
                     // passes 0 for the year instead.
-                    var asynBatchID = WrapperRoutines.ExecuteSP(connector.Conn, ea7AcademicYearID, 0, ref returnValue);
+                    var markingColumnRows = WrapperRoutines.ExecuteSP(connector.Conn, ea7AcademicYearID, 0, ref returnValue);
 
-                    foreach (var mc in asynBatchID)
+                    foreach (var mc in markingColumnRows)
                     {
-                        var isNewSesssion = false;
+                        var isNewSession = false;
 
                         // Rows for one session need not be adjacent, so the session is looked up
                         // in the list built so far. This is a linear search per row, so cost grows
@@ -51,7 +51,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                         var session = ret.Find(x => x.EA7SessionID == mc.EA7SessionID);
                         if (session == null)
                         {
-                            isNewSesssion = true;
+                            isNewSession = true;
                             session = new Session()
                             {
                                 EA7SessionID = mc.EA7SessionID,
@@ -75,7 +75,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
 
                         // A session is added only once, when first seen; later rows for it only
                         // extend its column list.
-                        if (isNewSesssion)
+                        if (isNewSession)
                         {
                             ret.Add(session);
                         }
@@ -101,18 +101,18 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                 {
                     var returnValue = 0;
                     // The year argument is 0 here so that the session ID drives the selection.
-                    var asynBatchID = WrapperRoutines.ExecuteSP(connector.Conn, 0, ea7SessionID, ref returnValue);
+                    var markingColumnRows = WrapperRoutines.ExecuteSP(connector.Conn, 0, ea7SessionID, ref returnValue);
 
-                    foreach (var mc in asynBatchID)
+                    foreach (var mc in markingColumnRows)
                     {
-                        var session = new MarkingColumn()
+                        var markingColumn = new MarkingColumn()
                         {
                             EA7MarkingColumnID = mc.EA7MarkingColumnID,
                             Description = ReturnNullForBlankString(mc.Description),
                             ShortDescription = ReturnNullForBlankString(mc.ShortDescription)
                         };
 
-                        ret.Add(session);
+                        ret.Add(markingColumn);
                     }
                 }
             }

@@ -33,8 +33,8 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
             {
                 using (var objConn = new EEContext.EEWebServiceRoleConn(EEContext))
                 {
-                    int RecordsReturned = 0;
-                    var results = SPWrap.WebServMarkingColumns.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassTermID, ref RecordsReturned);
+                    int returnValue = 0;
+                    var results = SPWrap.WebServMarkingColumns.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassTermID, ref returnValue);
                     // ValuesAllowed is converted to int with Convert.ToInt32 and passed through
                     // unchanged.
                     rtnList.AddRange(results.Select(result => new ClassMarkingColumn()
@@ -64,8 +64,8 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
             {
                 using (var objConn = new EEContext.EEWebServiceRoleConn(EEContext))
                 {
-                    int RecordsReturned = 0;
-                    var results = SPWrap.WebServTranslationTables.WrapperRoutines.ExecuteSP(objConn.Conn, ea7TranslationTableID, ref RecordsReturned);
+                    int returnValue = 0;
+                    var results = SPWrap.WebServTranslationTables.WrapperRoutines.ExecuteSP(objConn.Conn, ea7TranslationTableID, ref returnValue);
                     foreach (var result in results.ResultSet)
                     {
                         var newRec = new TranslationTable()
@@ -449,14 +449,14 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                             }
                         }
 
-                        int recordsReturned = 0;
+                        int returnValue = 0;
 
-                        var gpsList = SPWrap.WebServCourseGradingInfoGrade.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassID, ea7SessionID, ea7MarkingColumnID, ref recordsReturned);
+                        var gpsList = SPWrap.WebServCourseGradingInfoGrade.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassID, ea7SessionID, ea7MarkingColumnID, ref returnValue);
                         // Only the first row's post status is used, and it is copied to every
                         // student row. An empty result throws out of the method.
                         int gradePostStatus = gpsList[0].GradePostStatus;
 
-                        var waList = SPWrap.WebServFAWebStudents.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassID, ea7SessionID, ea7MarkingColumnID, ref recordsReturned);
+                        var waList = SPWrap.WebServFAWebStudents.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassID, ea7SessionID, ea7MarkingColumnID, ref returnValue);
                         foreach (var r in waList)
                         {
                             var x = new FAWebGrade()
@@ -619,8 +619,8 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                                         }
                                     }
 
-                                    int RecordsReturned = 0;
-                                    var gpcList = SPWrap.WebServCourseGradingInfoGrade.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassID, ea7SessionID, grade.EA7MarkingColumnID.Value, ref RecordsReturned);
+                                    int returnValue = 0;
+                                    var gpcList = SPWrap.WebServCourseGradingInfoGrade.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassID, ea7SessionID, grade.EA7MarkingColumnID.Value, ref returnValue);
                                     // Only the first row is read. An empty result throws, and
                                     // because there is no catch around this part, the exception
                                     // leaves the whole method and the items still left are not

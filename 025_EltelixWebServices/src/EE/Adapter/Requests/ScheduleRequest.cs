@@ -317,12 +317,12 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                 using (EEContext.EEWebServiceRoleConn dbWrap = new EEContext.EEWebServiceRoleConn(this.EEContext))
                 {
                     // Call the stored procedure wrapper to get the data for this class.
-                    int fetchTime = 0;
+                    int returnValue = 0;
                     // Unlike the list methods, this fills typed result sets through the wrapper.
                     // The address date and address type filters are applied by the stored
                     // procedure.
                     SPWrap.WebServClass.SPResultCollection results = SPWrap.WebServClass.WrapperRoutines.ExecuteSP(dbWrap.Conn,
-                        ea7ClassTermID, addressDateFilter, addressTypeFilter, ref fetchTime);
+                        ea7ClassTermID, addressDateFilter, addressTypeFilter, ref returnValue);
 
                     // First result set contains class info. 
                     ClassTerm newClassTerm = new ClassTerm
@@ -508,9 +508,9 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                 using (EEContext.EEWebServiceRoleConn dbWrap = new EEContext.EEWebServiceRoleConn(this.EEContext))
                 {
                     //Call the stored procedure wrapper to get the data for this class.
-                    int iFetchTime = 0;
+                    int returnValue = 0;
                     SPWrap.WebServClassRosterChanges.SPResultCollection results = SPWrap.WebServClassRosterChanges.WrapperRoutines.ExecuteSP(dbWrap.Conn, ea7ClassTermID,
-                        iCreateModifyTimestamp, ref iFetchTime);
+                        iCreateModifyTimestamp, ref returnValue);
 
                     //first result set contains the class info. 
                     //Note that you should never rely on result sets always coming back in the expected order because this is a DB query.
@@ -791,12 +791,12 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                 // Open a DB connection.
                 using (EEContext.EEWebServiceRoleConn dbWrap = new EEContext.EEWebServiceRoleConn(this.EEContext))
                 {
-                    int fetchTime = 0;
+                    int returnValue = 0;
                     // The literal string is passed as an argument to the stored procedure
                     // alongside the on-campus flag. Changing its text changes what the procedure
                     // receives.
                     SPWrap.WebServCourses.SPResultCollection results = SPWrap.WebServCourses.WrapperRoutines.ExecuteSP(dbWrap.Conn,
-                        ea7AcademicYearID, ea7SessionID, changedSince, "Include in onCampus?", onCampusOnly, ref fetchTime);
+                        ea7AcademicYearID, ea7SessionID, changedSince, "Include in onCampus?", onCampusOnly, ref returnValue);
 
                     // Get the lookup table entry data into a dictionary.
                     var lookup = results.ResultSet1.ToDictionary(t => t.TableEntryID, t => new TableEntry() { Name = t.Name, ShortName = t.ShortName });
@@ -994,9 +994,9 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                 // Open a DB connection.
                 using (EEContext.EEWebServiceRoleConn dbWrap = new EEContext.EEWebServiceRoleConn(this.EEContext))
                 {
-                    int fetchTime = 0;
+                    int returnValue = 0;
                     SPWrap.WebServCourse.SPResultCollection results = SPWrap.WebServCourse.WrapperRoutines.ExecuteSP(dbWrap.Conn, ea7CourseID,
-                        ref fetchTime);
+                        ref returnValue);
 
                     //first result set contains the course and credit info. 
                     //Note that you should never rely on result sets always coming back in the expected order because this is a DB query.
