@@ -35,7 +35,7 @@ namespace Eltelix.WebServices.EE.Adapter
         {
             IBBCOMRoomate roommate = (IBBCOMRoomate)sessionContext;
             object obj = roommate.CreateObjectInSameApartment(ComHelper.GetProgId(progId));
-            return (T)((object)obj);
+            return (T)obj;
         }
 
         /// <summary>

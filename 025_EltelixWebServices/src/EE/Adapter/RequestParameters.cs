@@ -348,7 +348,7 @@ namespace Eltelix.WebServices.EE.Adapter
             int page = 0;
             var filter = RequestFilterHelper.GetFilter(credentials, FilterTypes.Page);
             if (filter != null && filter.FilterValuesInt.Count>0)
-                page = (int)filter.FilterValuesInt[0];
+                page = filter.FilterValuesInt[0];
             return page;
         }
         internal static int GetPageSize(ContextCredentials credentials)
@@ -356,7 +356,7 @@ namespace Eltelix.WebServices.EE.Adapter
             int pageSize = 0;
             var filter = RequestFilterHelper.GetFilter(credentials, FilterTypes.PageSize);
             if (filter != null && filter.FilterValuesInt.Count>0)
-                pageSize= (int)filter.FilterValuesInt[0];
+                pageSize= filter.FilterValuesInt[0];
             return pageSize;
         }
 

@@ -104,11 +104,11 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
 
                     var extClassAttends = classAttends.ExtendedInfo;
                     var e = extClassAttends.FilterObject;
-                    e.set_FilterProperties(EAEXTENDEDCLASSATTENDANCEFilterProperties.EEAEXTENDEDCLASSATTENDANCEFilterProperties_EA7ClassTermID, (Object)ea7ClassTermID);
-                    e.set_FilterProperties(EAEXTENDEDCLASSATTENDANCEFilterProperties.EEAEXTENDEDCLASSATTENDANCEFilterProperties_StartDate, (Object)startDate);
-                    e.set_FilterProperties(EAEXTENDEDCLASSATTENDANCEFilterProperties.EEAEXTENDEDCLASSATTENDANCEFilterProperties_EndDate, (Object)endDate);
+                    e.set_FilterProperties(EAEXTENDEDCLASSATTENDANCEFilterProperties.EEAEXTENDEDCLASSATTENDANCEFilterProperties_EA7ClassTermID, ea7ClassTermID);
+                    e.set_FilterProperties(EAEXTENDEDCLASSATTENDANCEFilterProperties.EEAEXTENDEDCLASSATTENDANCEFilterProperties_StartDate, startDate);
+                    e.set_FilterProperties(EAEXTENDEDCLASSATTENDANCEFilterProperties.EEAEXTENDEDCLASSATTENDANCEFilterProperties_EndDate, endDate);
                     // Passing 0 leaves inactive entries out of the results.
-                    e.set_FilterProperties(EAEXTENDEDCLASSATTENDANCEFilterProperties.EEAEXTENDEDCLASSATTENDANCEFilterProperties_IncludeInactive, (Object)0);
+                    e.set_FilterProperties(EAEXTENDEDCLASSATTENDANCEFilterProperties.EEAEXTENDEDCLASSATTENDANCEFilterProperties_IncludeInactive, 0);
 
                     foreach (cExClassAttend attend in extClassAttends)
                     {
@@ -268,10 +268,10 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                     // class-period collection exposes ExtendedInfo as a property instead.
                     var extDayAttends = dayAttends.get_ExtendedInfo(false);
                     var f = extDayAttends.FilterObject;
-                    f.set_FilterProperties(EAEXTENDEDDAYATTENDANCEFilterProperties.EEAEXTENDEDDAYATTENDANCEFilterProperties_EA7ClassTermID, (Object)ea7ClassTermID);
-                    f.set_FilterProperties(EAEXTENDEDDAYATTENDANCEFilterProperties.EEAEXTENDEDDAYATTENDANCEFilterProperties_StartDate, (Object)startDate);
-                    f.set_FilterProperties(EAEXTENDEDDAYATTENDANCEFilterProperties.EEAEXTENDEDDAYATTENDANCEFilterProperties_EndDate, (Object)endDate);
-                    f.set_FilterProperties(EAEXTENDEDDAYATTENDANCEFilterProperties.EEAEXTENDEDDAYATTENDANCEFilterProperties_IncludeInactive, (Object)0);
+                    f.set_FilterProperties(EAEXTENDEDDAYATTENDANCEFilterProperties.EEAEXTENDEDDAYATTENDANCEFilterProperties_EA7ClassTermID, ea7ClassTermID);
+                    f.set_FilterProperties(EAEXTENDEDDAYATTENDANCEFilterProperties.EEAEXTENDEDDAYATTENDANCEFilterProperties_StartDate, startDate);
+                    f.set_FilterProperties(EAEXTENDEDDAYATTENDANCEFilterProperties.EEAEXTENDEDDAYATTENDANCEFilterProperties_EndDate, endDate);
+                    f.set_FilterProperties(EAEXTENDEDDAYATTENDANCEFilterProperties.EEAEXTENDEDDAYATTENDANCEFilterProperties_IncludeInactive, 0);
 
                     foreach (cExDayAttendance attend in extDayAttends)
                     {
