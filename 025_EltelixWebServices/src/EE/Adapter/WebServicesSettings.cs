@@ -41,14 +41,14 @@ namespace Eltelix.WebServices.EE.Adapter
 
                         // A missing row and a database null both come back as null here and lead
                         // to the exception, not to default settings.
-                        var x = Utility.ConvertDatabaseValue<string>(cmd.ExecuteScalar());
+                        var settingsXml = Utility.ConvertDatabaseValue<string>(cmd.ExecuteScalar());
 
-                        if (x != null)
+                        if (settingsXml != null)
                         {
                             // The stored text must be XML that this serializer can read back into
                             // Settings, as written by ToXML.
                             var mySerializer = new XmlSerializer(typeof(CommonDTO.Settings));
-                            using (var reader = new StringReader(x))
+                            using (var reader = new StringReader(settingsXml))
                             {
                                 settings = (CommonDTO.Settings)mySerializer.Deserialize(reader);
                             }

@@ -804,18 +804,18 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
 
                     // The child result sets are scanned once per course. The total work grows with
                     // the number of courses times the number of child rows.
-                    foreach (SPWrap.WebServCourses.ResultRow newCourse in results.ResultSet)
+                    foreach (SPWrap.WebServCourses.ResultRow courseData in results.ResultSet)
                     {
                         Course course = new Course
                         {
-                            EA7CourseID = newCourse.EA7CourseID,
-                            CourseID = newCourse.CourseID,
-                            CourseName = newCourse.CourseName,
-                            DateChanged = newCourse.DateChanged,
-                            Description = ReturnNullForBlankString(newCourse.Description),
-                            NoLongerOffered = ((newCourse.NoLongerOffered == 0) ? false : true),
-                            SchoolID = newCourse.SchoolID,
-                            SchoolName = newCourse.SchoolName
+                            EA7CourseID = courseData.EA7CourseID,
+                            CourseID = courseData.CourseID,
+                            CourseName = courseData.CourseName,
+                            DateChanged = courseData.DateChanged,
+                            Description = ReturnNullForBlankString(courseData.Description),
+                            NoLongerOffered = ((courseData.NoLongerOffered == 0) ? false : true),
+                            SchoolID = courseData.SchoolID,
+                            SchoolName = courseData.SchoolName
                         };
 
                         courses.Add(course);
