@@ -78,8 +78,8 @@ namespace Eltelix.WebServices.EE.ServiceLibrary
             if (cacheItem == null)
             {
                 cacheItem = false;
-                var forceSTASTring = ConfigurationManager.AppSettings["ForceSTA"];
-                if (!string.IsNullOrEmpty(forceSTASTring) && forceSTASTring.Equals("true", StringComparison.OrdinalIgnoreCase))
+                var forceSTAString = ConfigurationManager.AppSettings["ForceSTA"];
+                if (!string.IsNullOrEmpty(forceSTAString) && forceSTAString.Equals("true", StringComparison.OrdinalIgnoreCase))
                 {
                     cacheItem = true;
                 }
@@ -165,8 +165,8 @@ namespace Eltelix.WebServices.EE.ServiceLibrary
             if (cacheItem == null)
             {
                 cacheItem = false;
-                var forceSTASTring = ConfigurationManager.AppSettings["ForceSTA"];
-                if (!string.IsNullOrEmpty(forceSTASTring) && forceSTASTring.Equals("true", StringComparison.OrdinalIgnoreCase))
+                var forceSTAString = ConfigurationManager.AppSettings["ForceSTA"];
+                if (!string.IsNullOrEmpty(forceSTAString) && forceSTAString.Equals("true", StringComparison.OrdinalIgnoreCase))
                 {
                     cacheItem = true;
                 }

@@ -272,8 +272,8 @@ namespace Eltelix.ServiceStatus
 
     public class TestWarningEvent : WebRequestEvent
     {
-        private const int TEST_RESESULT_WARN_EVENTCODE = 100002;
-        private const int TEST_RESESULT_WARN_DETAILCODE = 2;
+        private const int TEST_RESULT_WARN_EVENTCODE = 100002;
+        private const int TEST_RESULT_WARN_DETAILCODE = 2;
 
         public TestResult TestResult { get; set; }
 
@@ -281,8 +281,8 @@ namespace Eltelix.ServiceStatus
             base(
                 BuildWarnMessageFromResult(result), /* outbound error message */
                 result, /* raising object */
-                TEST_RESESULT_WARN_EVENTCODE, /* event code, 100002 */
-                TEST_RESESULT_WARN_DETAILCODE /* event detail code, 2 is warn */
+                TEST_RESULT_WARN_EVENTCODE, /* event code, 100002 */
+                TEST_RESULT_WARN_DETAILCODE /* event detail code, 2 is warn */
                 )
         {
             TestResult = result;
