@@ -216,15 +216,15 @@ namespace Eltelix.ServiceStatus
 
         private static void LogMonitorStatusWarning(TestResult result)
         {
-            var fev = new TestWarningEvent(result);
-            WebBaseEvent.Raise(fev);
+            var warningEvent = new TestWarningEvent(result);
+            WebBaseEvent.Raise(warningEvent);
         }
 
         private static void LogMonitorStatusSuccess(TestResult result)
         {
-            var fev = new TestSuccessEvent(result);
+            var successEvent = new TestSuccessEvent(result);
 
-            WebBaseEvent.Raise(fev);
+            WebBaseEvent.Raise(successEvent);
         }
     }
 

@@ -174,12 +174,12 @@ namespace Eltelix.WebServices.ServiceComponents
             
 
             // Add tracing if trace level specified in the web.config file
-            string iTracelevel = ConfigurationManager.AppSettings["TraceLevel"];
+            string traceLevelSetting = ConfigurationManager.AppSettings["TraceLevel"];
             TraceLevel traceLevel;
             
             // Tracing is only enabled when the setting parses, case-insensitively, as a TraceLevel
             // name; an unparseable value silently disables it.
-            if (iTracelevel != null && !String.IsNullOrWhiteSpace(iTracelevel) && Enum.TryParse(iTracelevel, true, out traceLevel))
+            if (traceLevelSetting != null && !String.IsNullOrWhiteSpace(traceLevelSetting) && Enum.TryParse(traceLevelSetting, true, out traceLevel))
             {
                 SystemDiagnosticsTraceWriter traceWriter = webApiConfig.EnableSystemDiagnosticsTracing();
                 traceWriter.IsVerbose = true;

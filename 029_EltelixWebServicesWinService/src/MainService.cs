@@ -83,11 +83,11 @@ namespace Eltelix.WebServices.WinService
                 try
                 {
                     //Get our application's config file
-                    string containingFolder = new Uri(Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath;
+                    string assemblyPath = new Uri(Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath;
                     // The configuration read is the one belonging to this assembly's file. The
                     // installer also calls this property while running in another process, so the
                     // current process's config cannot be relied on.
-                    System.Configuration.Configuration configFile = ConfigurationManager.OpenExeConfiguration(containingFolder);
+                    System.Configuration.Configuration configFile = ConfigurationManager.OpenExeConfiguration(assemblyPath);
 
                     AppSettingsSection section = configFile.AppSettings;
 

@@ -18,14 +18,14 @@ Namespace Utility
             Dim domain As String
             Dim justUserName As String = Nothing
 
-            Dim userNameParts As Integer = userName.IndexOf("\")
+            Dim backslashIndex As Integer = userName.IndexOf("\")
 
             ' IndexOf > 0 skips a leading backslash, so "\jsmith" is taken whole as the user name
             ' with the configured domain. Only the first backslash splits: "CORP\a\b" gives domain
             ' "CORP" and user "a\b".
-            If userNameParts > 0 AndAlso userName.Length > userNameParts Then
-                domain = userName.Substring(0, userNameParts)
-                justUserName = userName.Substring(userNameParts + 1)
+            If backslashIndex > 0 AndAlso userName.Length > backslashIndex Then
+                domain = userName.Substring(0, backslashIndex)
+                justUserName = userName.Substring(backslashIndex + 1)
             Else
                 ' A missing "Domain" setting leaves domain Nothing, which leads to String.Empty
                 ' below rather than an exception.
