@@ -112,13 +112,13 @@ namespace Eltelix.WebServices.EE.Adapter
             if (string.IsNullOrEmpty(creds.AccessToken.UserPassword) && string.IsNullOrEmpty(creds.AccessToken.VendorKey))
             {
                 // retrieve the token if only a token string was provided
-                var token1 = TokenProvider.GetToken(creds.AccessToken.Token, dbNumber => new EEWebServiceRoleConn(dbNumber));
-                if (token1 == null)
+                var storedToken = TokenProvider.GetToken(creds.AccessToken.Token, dbNumber => new EEWebServiceRoleConn(dbNumber));
+                if (storedToken == null)
                 {
                     throw new InvalidCredentialsException("Invalid authentication token.");
                 }
 
-                creds.AccessToken = token1;
+                creds.AccessToken = storedToken;
                 creds.AccessToken.RequestID = requestId;
                 creds.AccessToken.RequestContext = requestContext;
             }
