@@ -451,13 +451,13 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
 
                         int returnValue = 0;
 
-                        var gpsList = SPWrap.WebServCourseGradingInfoGrade.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassID, ea7SessionID, ea7MarkingColumnID, ref returnValue);
+                        var gradingInfoRows = SPWrap.WebServCourseGradingInfoGrade.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassID, ea7SessionID, ea7MarkingColumnID, ref returnValue);
                         // Only the first row's post status is used, and it is copied to every
                         // student row. An empty result throws out of the method.
-                        int gradePostStatus = gpsList[0].GradePostStatus;
+                        int gradePostStatus = gradingInfoRows[0].GradePostStatus;
 
-                        var waList = SPWrap.WebServFAWebStudents.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassID, ea7SessionID, ea7MarkingColumnID, ref returnValue);
-                        foreach (var r in waList)
+                        var faWebStudents = SPWrap.WebServFAWebStudents.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassID, ea7SessionID, ea7MarkingColumnID, ref returnValue);
+                        foreach (var r in faWebStudents)
                         {
                             var x = new FAWebGrade()
                             {
@@ -620,15 +620,15 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                                     }
 
                                     int returnValue = 0;
-                                    var gpcList = SPWrap.WebServCourseGradingInfoGrade.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassID, ea7SessionID, grade.EA7MarkingColumnID.Value, ref returnValue);
+                                    var gradingInfoRows = SPWrap.WebServCourseGradingInfoGrade.WrapperRoutines.ExecuteSP(objConn.Conn, ea7ClassID, ea7SessionID, grade.EA7MarkingColumnID.Value, ref returnValue);
                                     // Only the first row is read. An empty result throws, and
                                     // because there is no catch around this part, the exception
                                     // leaves the whole method and the items still left are not
                                     // returned.
-                                    ea7CourseGradingInfoGradeId = gpcList[0].EA7CourseGradingInfoGradeID;
-                                    gradePostStatus = gpcList[0].GradePostStatus;
-                                    canEditMc = gpcList[0].CanEditMC != 0;
-                                    canAccessAY = gpcList[0].CanAccessAY != 0;
+                                    ea7CourseGradingInfoGradeId = gradingInfoRows[0].EA7CourseGradingInfoGradeID;
+                                    gradePostStatus = gradingInfoRows[0].GradePostStatus;
+                                    canEditMc = gradingInfoRows[0].CanEditMC != 0;
+                                    canAccessAY = gradingInfoRows[0].CanAccessAY != 0;
                                 }
 
                                 // The previous collection is closed and released before it is

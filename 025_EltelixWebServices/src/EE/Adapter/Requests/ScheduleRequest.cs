@@ -496,10 +496,10 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                 // The floor is SqlDateTime.MinValue, the earliest date SQL Server datetime
                 // accepts. It is used rather than DateTime.MinValue, which is earlier than that.
                 // With no roster-changed filter, every recorded change is returned.
-                DateTime iCreateModifyTimestamp = SqlDateTime.MinValue.Value;
+                DateTime createModifyTimestamp = SqlDateTime.MinValue.Value;
                 if (filterRosterChanged != null && filterRosterChanged.FilterValueDate.HasValue)
                 {
-                    iCreateModifyTimestamp = filterRosterChanged.FilterValueDate.Value;
+                    createModifyTimestamp = filterRosterChanged.FilterValueDate.Value;
                 }
 
                 ClassTerm classTerm = null;
@@ -510,7 +510,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                     //Call the stored procedure wrapper to get the data for this class.
                     int returnValue = 0;
                     SPWrap.WebServClassRosterChanges.SPResultCollection results = SPWrap.WebServClassRosterChanges.WrapperRoutines.ExecuteSP(dbWrap.Conn, ea7ClassTermID,
-                        iCreateModifyTimestamp, ref returnValue);
+                        createModifyTimestamp, ref returnValue);
 
                     //first result set contains the class info. 
                     //Note that you should never rely on result sets always coming back in the expected order because this is a DB query.
@@ -638,10 +638,10 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                 RequestFilter filterRosterChanged = RequestFilterHelper.GetFilter(_credentials, FilterTypes.RosterChanged);
                 // Without a roster-changed date the timestamp stays at the SQL datetime minimum,
                 // so all adds and drops fall inside the window.
-                DateTime iCreateModifyTimestamp = SqlDateTime.MinValue.Value;
+                DateTime createModifyTimestamp = SqlDateTime.MinValue.Value;
                 if (filterRosterChanged != null && filterRosterChanged.FilterValueDate.HasValue)
                 {
-                    iCreateModifyTimestamp = filterRosterChanged.FilterValueDate.Value;
+                    createModifyTimestamp = filterRosterChanged.FilterValueDate.Value;
                 }
 
                 // Paging.
@@ -664,7 +664,7 @@ namespace Eltelix.WebServices.EE.Adapter.Requests
                     // Unlike GetClasses, this call passes the roster-changed timestamp along with
                     // the paging window, so the class list is limited by both.
                     using (SqlCommand cmd = SPWrap.WebServClassesRosterChanges.WrapperRoutines.CreateSQLCommand(dbWrap.Conn,
-                        ea7AcademicYearID, ea7SessionID, ea7TermID, iCreateModifyTimestamp, start, end))
+                        ea7AcademicYearID, ea7SessionID, ea7TermID, createModifyTimestamp, start, end))
                     {
                         using (SqlDataReader reader = cmd.ExecuteReader())
                         {
