@@ -122,7 +122,7 @@ Friend Class FtpCredentialsForm
 
     Private Function ValidateField(ByVal label As Label, ByVal textBox As TextBox) As Boolean
         If String.IsNullOrEmpty(textBox.Text) Then
-            MessageBox.Show(Common.GetBBStandardString(_context, Eltelix.PIA.RE7.RELibA.BBStringKeys.bbsk_RequiredField) & ":  " & label.Text.Replace(":", String.Empty), _context.MsgBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(Common.GetBBStandardString(_context, CType(2, Eltelix.PIA.RE7.RELibA.BBStringKeys)) & ":  " & label.Text.Replace(":", String.Empty), _context.MsgBoxCaption, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return False
         Else
             Return True
