@@ -193,12 +193,12 @@ Public Class PhoneFinderTests
                       End Function
         Dim refused As New FormDriver()
         refused.Then("frmOptions", Sub(f) FormDriver.Click(f, "lblCancel"))
-        _f.Scalar("delete from dbo.PRODUCTS where PRODUCTID = 65")
+        _f.Scalar("delete from dbo.PRODUCTS where PRODUCTID = @p0", CInt(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.kPRE))
         Dim output As String
         Try
             output = runHost(refused)
         Finally
-            _f.Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (65)")
+            _f.Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (@p0)", CInt(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.kPRE))
         End Try
         Assert.Equal(1, refused.StepsLeft)
         Assert.Contains("requires product 65, which is not installed", output)

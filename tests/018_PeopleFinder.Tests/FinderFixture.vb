@@ -28,8 +28,8 @@ Public NotInheritable Class FinderFixture
         ConnectionString = "Data Source=127.0.0.1," & port & ";Initial Catalog=RE7Finder;User ID=REUser;Password=any;Pooling=False"
         SqlServerStandIn.Program.Main({"--registry", DatabaseNumber.ToString(), "RE7Finder", "127.0.0.1," & port, "RE7Finder", "re"})
         Eltelix.PIA.RE7.Host.StandIn.OpenSession(DatabaseNumber, "Supervisor", True).CloseDown()
-        Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (66)")
-        Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (65)")
+        Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (@p0)", CInt(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.kPIF))
+        Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (@p0)", CInt(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.kPRE))
 
         Dim listener As New Sockets.TcpListener(IPAddress.Loopback, 0)
         listener.Start()

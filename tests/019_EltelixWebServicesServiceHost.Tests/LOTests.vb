@@ -34,7 +34,7 @@ Public Class LOTests
         _host.Scalar("insert into dbo.USERS (NAME, PASSWORD, HASSUPERVISORRIGHTS) values (@p0, @p1, 0)", "User3", "user3")
         _host.Scalar("insert into dbo.SECURITYUSER (SECURITYGROUP_ID, USERS_ID) select 1, USER_ID from dbo.USERS where NAME = @p0", "User3")
         ' The database has the events module installed (product 67), as its install leaves it.
-        _host.Scalar("insert into dbo.PRODUCTS (PRODUCTID) select @p0 where not exists (select * from dbo.PRODUCTS where PRODUCTID = @p0)", 67)
+        _host.Scalar("insert into dbo.PRODUCTS (PRODUCTID) select @p0 where not exists (select * from dbo.PRODUCTS where PRODUCTID = @p0)", CInt(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.RecordsAndProspect))
         _ready = True
     End Sub
 

@@ -93,7 +93,7 @@ Public Class RPEventsMobileTests
 
     <Fact>
     Public Sub RE18_EventsList_Details_Settings()
-        WithProduct(67)
+        WithProduct(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.RecordsAndProspect)
         Dim id As Integer = CInt(_host.Scalar("insert into dbo.SPECIAL_EVENT (EVENTID, NAME, START_DATE, END_DATE, CAPACITY, INACTIVE, HIDDEN) values ('GALA19', @p0, @p1, @p1, 150, 0, 0); select SCOPE_IDENTITY()", "Harbor Lights Gala", DateTime.Today.AddDays(30)))
         Dim unit = _host.Scalar("insert into dbo.TABLEENTRIES (CODETABLESID, LONGDESCRIPTION, ACTIVE, SEQUENCE) values (5040, 'Table of ten', -1, 1); select SCOPE_IDENTITY()")
         _host.Scalar("insert into dbo.EventPrices (EventID, Unit, GiftAmount, ReceiptAmount, Sequence) values (@p0, @p1, 1000, 800, 1)", id, unit)
@@ -169,7 +169,7 @@ Public Class RPEventsMobileTests
 
     <Fact>
     Public Sub RE19_ParticipantAttended_HoldForAnEvent_FeesTotal()
-        WithProduct(5)
+        WithProduct(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.bbPT_SpecialEvents)
         Dim id As Integer = AddIndividual("Florian", "Ashgrove", Nothing, "8 Pier Rd", "Cayce")
         Dim eventId As Integer = CInt(_host.Scalar("insert into dbo.SPECIAL_EVENT (EVENTID, NAME, START_DATE, END_DATE, CAPACITY, INACTIVE, HIDDEN) values ('RUN19', 'Harbor Run', @p0, @p0, 80, 0, 0); select SCOPE_IDENTITY()", DateTime.Today.AddDays(10)))
         Dim added As JObject = _host.Post("EltelixEventsService/SetParticipant?participantId=0&eventId=" & eventId & "&constituentId=" & id & "&firstName=&lastName=&address=&city=&state=&zip=&email=", EventsCreds())

@@ -234,7 +234,7 @@ Public Class ConsoleTests
     <Fact>
     Public Sub AddressAcceleratorReportRunsWhereTheProductIsInstalled()
         ' the address-update product, as its installation leaves it
-        If CInt(_f.Scalar("select count(*) from dbo.PRODUCTS where PRODUCTID = 71")) = 0 Then _f.Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (71)")
+        If CInt(_f.Scalar("select count(*) from dbo.PRODUCTS where PRODUCTID = @p0", CInt(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.eAddress_Updates))) = 0 Then _f.Scalar("insert into dbo.PRODUCTS (PRODUCTID) values (@p0)", CInt(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.eAddress_Updates))
         Dim printed As Integer = Eltelix.PIA.RE7.RepBo18.CReportInstance.Printed.Count
         Dim d As Driver = NewDriver()
         d.Run(Sub()
