@@ -158,7 +158,7 @@ Namespace ConstitData
     Public Class CAlias
         Inherits Host.CDataObject
 
-        Private Shared ReadOnly Columns As New Dictionary(Of Integer, String) From {{1, "ALIAS_TYPE"}, {2, "KEY_NAME"}}
+        Private Shared ReadOnly Columns As New Dictionary(Of Integer, String) From {{ECONSTITUENTFields.ALIAS_fld_ALIAS_TYPE, "ALIAS_TYPE"}, {ECONSTITUENTFields.ALIAS_fld_KEY_NAME, "KEY_NAME"}}
 
         Public Sub New()
             MyBase.New("ALIASES", "ID", Columns)

@@ -26,7 +26,7 @@ Namespace RELibA
         Public Sub GetInstalledCountry() Implements IBBAppStart.GetInstalledCountry
             Dim cc As New RELibB.CCommonCode()
             cc.Init(_sc)
-            _sc.InstalledCountry = CStr(cc.GenInfo_GetField(CType(8, RELibB.EGENINFOFields)))
+            _sc.InstalledCountry = CStr(cc.GenInfo_GetField(RELibB.EGENINFOFields.GENINFO_fld_COUNTRY))
             cc.CloseDown()
         End Sub
     End Class

@@ -164,7 +164,7 @@ Namespace RELibB
     Public Class CCodeTableClass
         Inherits Host.CDataObject
 
-        Private Shared ReadOnly Columns As New Dictionary(Of Integer, String) From {{1, "USESHORT"}, {2, "SHORTCHARS"}}
+        Private Shared ReadOnly Columns As New Dictionary(Of Integer, String) From {{ECodeTableFields.eCodeTableUseShortDesc, "USESHORT"}, {ECodeTableFields.eCodeTableShortDescChars, "SHORTCHARS"}}
 
         Public Sub New()
             MyBase.New("CODETABLES", "CODETABLESID", Columns)

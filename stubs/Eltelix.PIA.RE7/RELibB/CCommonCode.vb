@@ -99,7 +99,7 @@ Namespace RELibB
             If last.Length > 0 Then lines.Add(last)
             If lCountry IsNot Nothing AndAlso IsNumeric(lCountry) AndAlso CInt(lCountry) <> 0 Then
                 Dim country As String = CStr(Host.Scalar(_sc, "SELECT LONGDESCRIPTION FROM TABLEENTRIES WHERE TABLEENTRIESID = @p0", CInt(lCountry)))
-                Dim own As String = CStr(GenInfo_GetField(CType(8, EGENINFOFields)))
+                Dim own As String = CStr(GenInfo_GetField(EGENINFOFields.GENINFO_fld_COUNTRY))
                 If Len(country) > 0 AndAlso Not String.Equals(country, own, StringComparison.OrdinalIgnoreCase) AndAlso own <> CStr(lCountry) Then lines.Add(country)
             End If
             Return String.Join(vbCrLf, lines)
