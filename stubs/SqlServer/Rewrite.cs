@@ -234,8 +234,7 @@ namespace SqlServerStandIn
             if (t[k].Is("INDEX"))
             {
                 int open = t.FindIndex(x => x.IsOp("(")); if (open < 0) return t;
-                var r = t.Take(SkipParen(t, open) + 1).Where(x => !x.Is("CLUSTERED") && !x.Is("NONCLUSTERED")).ToList();
-                return r;
+                return t.Take(SkipParen(t, open) + 1).Where(x => !x.Is("CLUSTERED") && !x.Is("NONCLUSTERED")).ToList();
             }
             if (!t[k].Is("TABLE")) return t;
             var res = new List<Tok> { W("CREATE") };

@@ -304,8 +304,7 @@ namespace SqlServerStandIn
                 case 0x6A: case 0x6C:
                     {
                         bool pos = B() == 1; var mag = Bytes(len - 1); var m = new byte[16]; Array.Copy(mag, m, Math.Min(16, mag.Length));
-                        var d = new decimal(BitConverter.ToInt32(m, 0), BitConverter.ToInt32(m, 4), BitConverter.ToInt32(m, 8), !pos, t.Scale);
-                        return d;
+                        return new decimal(BitConverter.ToInt32(m, 0), BitConverter.ToInt32(m, 4), BitConverter.ToInt32(m, 8), !pos, t.Scale);
                     }
                 case 0x28: return Date3(Bytes(3));
                 case 0x2A: { var b = Bytes(len); return Date3(new[] { b[len - 3], b[len - 2], b[len - 1] }).Add(Time(b, len - 3, t.Scale)); }
@@ -418,7 +417,6 @@ namespace SqlServerStandIn
 
         bool Login(TdsWriter w, byte[] p)
         {
-            var r = new TdsReader(p);
             int packetSize = BitConverter.ToInt32(p, 8);
             bool integrated = (p[25] & 0x80) != 0;
             string Field(int at) { int off = BitConverter.ToUInt16(p, at), len = BitConverter.ToUInt16(p, at + 2); return Encoding.Unicode.GetString(p, off, len * 2); }
