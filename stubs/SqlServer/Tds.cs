@@ -494,9 +494,9 @@ namespace SqlServerStandIn
                 bool more = r.More; if (more) r.B();
                 if (Trace) { Console.Error.WriteLine("rpc: " + name); foreach (var x in prms) Console.Error.WriteLine("   {0} = {1}{2}", x.Name, x.Value, x.Output ? " OUTPUT" : ""); }
                 var sink = new Sink(w, true, this) { NoCount = _noCount };
-                int? status2 = _engine.RunRpc(name, prms, sink);
+                int? returnStatus = _engine.RunRpc(name, prms, sink);
                 _noCount = sink.NoCount;
-                sink.Finish(status2, prms, more);
+                sink.Finish(returnStatus, prms, more);
             }
         }
 
