@@ -72,7 +72,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
 
         public void SetPreference(PreferenceConst pc, object prefval) => _prefs[(int)pc] = prefval;
 
-        public bbQueryTypes MapSearchTypeToQType(bbSearchTypes SrchType) => (bbQueryTypes)(int)SrchType;
+        public bbQueryTypes MapSearchTypeToQType(bbSearchTypes SrchType) => (bbQueryTypes)SrchType;
 
         public bool BuildUserQuerySQL(ref CSqlStmt oSQL, ref CQueryHeader oQHdr, ref string SQLstmt, bool docount, ref string countingsql)
         {
