@@ -63,7 +63,6 @@ Namespace Host
         Private Function ProcedureExists(ByVal sc As CStandardSessionContext, ByVal name As String) As Boolean
             Try
                 Return CInt(Scalar(sc, "SELECT COUNT(*) FROM sysobjects WHERE name = @p0", name.Substring(4))) > 0
-                Return True
             Catch ex As SqlClient.SqlException
                 Return False
             End Try
