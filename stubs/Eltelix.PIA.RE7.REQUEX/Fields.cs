@@ -1,6 +1,6 @@
 // Stands in for the RE7 query engine's field catalog: which table and column each query field id
 // (the ids the callers pass to SelectFields/FilterFields/SortFields.add) stands for in the stand-in
-// RE7 database, and how the tables join. Table and column names: /work/brief/re7-schema.md.
+// RE7 database, and how the tables join.
 using System;
 using System.Collections.Generic;
 using Eltelix.PIA.RE7.BBInterfaces;
