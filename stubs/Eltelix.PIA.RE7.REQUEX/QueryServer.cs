@@ -135,7 +135,7 @@ namespace Eltelix.PIA.RE7.REQUEX.Engine
 
             if (groupBy.Count > 0) sql.Append(" GROUP BY ").Append(Aliased(string.Join(", ", groupBy), aliases));
             if (!stmt.IgnoreQueryOrder && stmt.Sorts.Items.Count > 0)
-                sql.Append(" ORDER BY ").Append(Aliased(string.Join(", ", stmt.Sorts.Items.Select(s => Catalog.Field(s.FieldId).Expr + (s.HowToSort == 2 ? " DESC" : ""))), aliases));
+                sql.Append(" ORDER BY ").Append(Aliased(string.Join(", ", stmt.Sorts.Items.Select(s => Catalog.Field(s.FieldId).Expr + (s.HowToSort == (int)ESQLSort.bbSQL_SORT_DESC ? " DESC" : ""))), aliases));
             return sql.ToString();
         }
 
