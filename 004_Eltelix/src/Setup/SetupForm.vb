@@ -50,7 +50,6 @@ Public Partial Class SetupForm
                 Case Setup.Options.ActionType.Install
 
                     '--------------------------------------------------------------------------------------------------
-                    'BBCRM-3429
                     'default value Install = 0 if key value is missing
                     If CInt(Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\NET Framework Setup\NDP\v4\Full", "Install", 0)) <> 0 Then
 
