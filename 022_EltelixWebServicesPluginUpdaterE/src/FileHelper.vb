@@ -147,8 +147,7 @@ Public Class FileHelper
         ' records its file location in the registry so it is found outside the GAC.
         Dim appAssembly As System.Reflection.Assembly = System.Reflection.Assembly.LoadFrom(assemblyPath)
 
-        Dim registerAssemblyResult As Boolean = regsrv.RegisterAssembly(appAssembly, System.Runtime.InteropServices.AssemblyRegistrationFlags.SetCodeBase)
-        Return registerAssemblyResult
+        Return regsrv.RegisterAssembly(appAssembly, System.Runtime.InteropServices.AssemblyRegistrationFlags.SetCodeBase)
     End Function
 
 End Class

@@ -240,8 +240,7 @@ Public MustInherit Class FormHandlerLocal
     ''' <returns></returns>
     ''' <remarks></remarks>
     Protected Function GetSysInfoTable() As XElement
-        Dim tbl = <table class="table table-striped table-bordered" id="tblSysInfo"></table>
-        Return tbl
+        Return <table class="table table-striped table-bordered" id="tblSysInfo"></table>
     End Function
 
     ''' <summary>

@@ -60,9 +60,7 @@ Public Class VersionManager
     Default Public ReadOnly Property WhatsNewHtmlPath(ByVal ver As String) As String
         Get
             Dim dir As String = GetDownloadDirectoryName(ver)
-            Dim filePath As String = System.IO.Path.Combine(dir, "html\whatsnew.html")
-
-            Return filePath
+            Return System.IO.Path.Combine(dir, "html\whatsnew.html")
         End Get
     End Property
 
@@ -325,9 +323,7 @@ Public Class VersionManager
     'to be written.
     Public Function IsUpdateFailure() As Boolean
         Dim errMessageFile As String = GetUpdateErrorFileName(Me._latestVersion.ToString)
-        Dim failure As Boolean = File.Exists(errMessageFile)
-
-        Return failure
+        Return File.Exists(errMessageFile)
     End Function
 
     Private Function IsZipValid() As Boolean

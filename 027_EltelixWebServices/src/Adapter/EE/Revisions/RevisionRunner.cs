@@ -43,8 +43,7 @@ namespace Eltelix.WebServices.Adapter.EE.Revisions {
                 var revisions = source.Descendants(revNameSpace + "DBREVISION");
                 //Last revision, they HAS to be sorted in XML file
                 var lastRevision = revisions.Last();
-                var id = int.Parse(lastRevision.Attribute("ID").Value);
-                return id;
+                return int.Parse(lastRevision.Attribute("ID").Value);
             }
         }
 
