@@ -141,7 +141,7 @@ Friend Module ModHelper
     End Function
 
     Friend Function getServiceURL() As String
-        getServiceURL = RegValue(&H80000002, "Software\Eltelix\Raisers Edge\7.0", "PHFURL")
+        getServiceURL = RegValue(Microsoft.Win32.RegistryHive.LocalMachine, "Software\Eltelix\Raisers Edge\7.0", "PHFURL")
         If Len(getServiceURL) = 0 Then
             getServiceURL = "http://service.example/phonefinder.asmx"
         End If

@@ -159,7 +159,7 @@ Partial Friend Module ModHelper
     End Function
 
     Friend Function getServiceURL() As String
-        getServiceURL = RegValue(&H80000002, "Software\Eltelix\Raisers Edge\7.0", "PEFURL")
+        getServiceURL = RegValue(Microsoft.Win32.RegistryHive.LocalMachine, "Software\Eltelix\Raisers Edge\7.0", "PEFURL")
         If Len(getServiceURL) = 0 Then
             getServiceURL = "http://service.example/peoplefinder.asmx"
         End If
