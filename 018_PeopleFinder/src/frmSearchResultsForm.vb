@@ -405,7 +405,7 @@ Partial Friend Class frmSearchResultsForm
                             oRecordAddress = CType(moRecord.Addresses, ConstitData.CConstitAddresses).Item(sOverwriteID)
 
                             'if record is marked save existing address
-                            If CBool(Me.dgAddresses.Item(iAddressCounter, 7)) Then
+                            If CBool(Me.dgAddresses.Item(iAddressCounter, Columns.SAVE_EXISTING)) Then
                                 'create new address, copy info from existing address into new
                                 Dim oCANew As ConstitData.CConstitAddress = CType(moRecord.Addresses, ConstitData.CConstitAddresses).Add()
                                 oCANew.Fields(BBInterfaces.ECONSTIT_ADDRESSFields.SAVEEXISTINGADD) = False
@@ -516,8 +516,8 @@ Partial Friend Class frmSearchResultsForm
         ' one message is shown. Column 6 also holds the existing address type for Overwrite, so
         ' this one check covers both options.
         For iCt = 0 To moCandidate.Addresses.Length - 1
-            If (String.Compare(Me.dgAddresses.Item(iCt, 5).ToString, ADD) = 0 Or String.Compare(Me.dgAddresses.Item(iCt, 5).ToString, OVERWRITE) = 0) _
-                AndAlso Me.dgAddresses.Item(iCt, 6).ToString.Length = 0 Then
+            If (String.Compare(Me.dgAddresses.Item(iCt, Columns.OPTIONTYPE).ToString, ADD) = 0 Or String.Compare(Me.dgAddresses.Item(iCt, Columns.OPTIONTYPE).ToString, OVERWRITE) = 0) _
+                AndAlso Me.dgAddresses.Item(iCt, Columns.ADDTYPE).ToString.Length = 0 Then
                 MsgBox("You must select a valid address type to add or overwrite an address.", MsgBoxStyle.Exclamation, ModHelper.getAppTitle())
                 bIsValid = False
                 Exit For
@@ -585,17 +585,17 @@ Partial Friend Class frmSearchResultsForm
         'fill w/ the use of the existing variable against the datatable
         For Each oAddress In moCandidate.Addresses
             odr = mdt.NewRow
-            odr(0) = oAddress.Street
-            odr(1) = oAddress.City
-            odr(2) = oAddress.State
-            odr(3) = oAddress.Zip
-            odr(4) = oAddress.Dated.Replace("&ndash", "")   'strip out the dash entity
+            odr(Columns.STREET) = oAddress.Street
+            odr(Columns.CITY) = oAddress.City
+            odr(Columns.STATE) = oAddress.State
+            odr(Columns.ZIP) = oAddress.Zip
+            odr(Columns.ADDRESS_DATED) = oAddress.Dated.Replace("&ndash", "")   'strip out the dash entity
             ' Every row starts as Add with no type, matching the array entries set below. Column 7
             ' takes its default of True.
-            odr(5) = ADD  'default
-            odr(6) = ""  'default
+            odr(Columns.OPTIONTYPE) = ADD  'default
+            odr(Columns.ADDTYPE) = ""  'default
             'save default should = true
-            odr(8) = ""  'default
+            odr(Columns.EXISTING_ADD) = ""  'default
             mdt.Rows.Add(odr)
 
             msSelectedAddress(iCounter, 0) = ""
@@ -860,7 +860,7 @@ Partial Friend Class frmSearchResultsForm
             miCurrentColumn = iColumn
             miCurrentRow = iRow
 
-            If miCurrentColumn = 5 Or miCurrentColumn = 6 Then
+            If miCurrentColumn = Columns.OPTIONTYPE Or miCurrentColumn = Columns.ADDTYPE Then
                 'turn off column cell, set focus to current column for combobox
                 mbFocusChanging = True
                 Me.dgAddresses.CurrentCell = New DataGridCell(iRow, iColumn)
@@ -869,7 +869,7 @@ Partial Friend Class frmSearchResultsForm
 
             ' The combo appears only over Download Option (5) and Address Type (6). Other columns
             ' return after RemoveCombo.
-            If miCurrentColumn = 5 Then
+            If miCurrentColumn = Columns.OPTIONTYPE Then
                 'set combo boxes - combo type and fill combos for current column/cell
                 cboGridCombo.DataSource = Nothing
                 cboGridCombo.Items.Clear()
@@ -880,7 +880,7 @@ Partial Friend Class frmSearchResultsForm
                 cboGridCombo.Enabled = True
                 cboGridCombo.SelectedItem = msSelectedOptionType(miCurrentRow)
 
-            ElseIf miCurrentColumn = 6 Then
+            ElseIf miCurrentColumn = Columns.ADDTYPE Then
                 'handles the populating of the combo
 
                 If msSelectedOptionType(miCurrentRow) = ADD Then
@@ -945,20 +945,20 @@ Partial Friend Class frmSearchResultsForm
             If cboGridCombo.Visible And cboGridCombo.SelectedIndex > -1 Then
 
                 'add combo value to datatable
-                If miCurrentColumn = 5 Then
+                If miCurrentColumn = Columns.OPTIONTYPE Then
                     'this gets the selected options for addresses; no changes made to addresstype
                     msSelectedOptionType(miCurrentRow) = CType(Me.cboGridCombo.SelectedItem, String)
-                    Me.dgAddresses.Item(miCurrentRow, 5) = Me.cboGridCombo.SelectedItem
+                    Me.dgAddresses.Item(miCurrentRow, Columns.OPTIONTYPE) = Me.cboGridCombo.SelectedItem
 
-                ElseIf miCurrentColumn = 6 Then
+                ElseIf miCurrentColumn = Columns.ADDTYPE Then
                     'when the address type column is selected
 
-                    If Me.dgAddresses.Item(miCurrentRow, 5) = IGNORE Then
+                    If Me.dgAddresses.Item(miCurrentRow, Columns.OPTIONTYPE) = IGNORE Then
                         'this clears the selected address value when the option is ignore
                         msSelectedAddress(miCurrentRow, 0) = ""
                         ' Ignore keeps no type or target address for this row.
                         msSelectedAddress(miCurrentRow, 1) = ""
-                        Me.dgAddresses.Item(miCurrentRow, 6) = ""
+                        Me.dgAddresses.Item(miCurrentRow, Columns.ADDTYPE) = ""
 
                     Else
                         'array that stores address type and ID based on row (address)/col (type=0,ID=1)
@@ -967,13 +967,13 @@ Partial Friend Class frmSearchResultsForm
                         ' Items are rows of the bound table, so row.item(0) is the display text
                         ' and SelectedValue is the ID.
                         msSelectedAddress(miCurrentRow, 1) = CType(Me.cboGridCombo.SelectedValue, String)
-                        If Me.dgAddresses.Item(miCurrentRow, 5) = OVERWRITE Then
+                        If Me.dgAddresses.Item(miCurrentRow, Columns.OPTIONTYPE) = OVERWRITE Then
                             'display the add info on the existing address column
                             SetExistingAddress(msSelectedAddress(miCurrentRow, 1))
 
                         End If
 
-                        Me.dgAddresses.Item(miCurrentRow, 6) = Me.cboGridCombo.SelectedItem.row.item(0)
+                        Me.dgAddresses.Item(miCurrentRow, Columns.ADDTYPE) = Me.cboGridCombo.SelectedItem.row.item(0)
 
                     End If
                 End If
@@ -996,7 +996,7 @@ Partial Friend Class frmSearchResultsForm
         Dim sTxt As String
 
         If cboGridCombo.Visible And cboGridCombo.SelectedIndex > -1 Then
-            If miCurrentColumn = 5 Then
+            If miCurrentColumn = Columns.OPTIONTYPE Then
                 'this portion fires only if the combo changes
                 If siPrevIndex(miCurrentRow) <> Me.cboGridCombo.SelectedIndex Then
 
@@ -1005,8 +1005,8 @@ Partial Friend Class frmSearchResultsForm
                     mbFocusChanging = True
 
                     'blank address type column and existing address column
-                    Me.dgAddresses.Item(miCurrentRow, 6) = ""
-                    Me.dgAddresses.Item(miCurrentRow, 8) = ""
+                    Me.dgAddresses.Item(miCurrentRow, Columns.ADDTYPE) = ""
+                    Me.dgAddresses.Item(miCurrentRow, Columns.EXISTING_ADD) = ""
                     Me.dgAddresses.CurrentCell = New DataGridCell(miCurrentRow, 5)
                     siPrevIndex(miCurrentRow) = cboGridCombo.SelectedIndex
                     mbFocusChanging = False
@@ -1016,7 +1016,7 @@ Partial Friend Class frmSearchResultsForm
 
             'if the address is chosen and the option selected
             'is overwrite, then show the rest of the address
-            If miCurrentColumn = 6 And String.Compare(msSelectedOptionType(miCurrentRow), OVERWRITE) = 0 Then
+            If miCurrentColumn = Columns.ADDTYPE And String.Compare(msSelectedOptionType(miCurrentRow), OVERWRITE) = 0 Then
                 ' Only a positive numeric ID leads to an existing address being shown.
                 sTxt = Me.cboGridCombo.SelectedValue
                 'populates the text column with the info from the existing record
@@ -1062,7 +1062,7 @@ Partial Friend Class frmSearchResultsForm
             End If
 
             mbFocusChanging = True
-            dgAddresses.Item(iCurID, 8) = oAdd
+            dgAddresses.Item(iCurID, Columns.EXISTING_ADD) = oAdd
             ' Returns the current cell to the Address Type column under the guard, so no combo
             ' handling starts.
             Me.dgAddresses.CurrentCell = New DataGridCell(iCurID, 6)
@@ -1140,7 +1140,7 @@ Partial Friend Class frmSearchResultsForm
             If hit.Type = DataGrid.HitTestType.Cell Then
                 ' A click on column 7 flips the Save value. That value decides whether Overwrite
                 ' keeps a copy of the old address.
-                If hit.Column = 7 Then
+                If hit.Column = Columns.SAVE_EXISTING Then
                     Me.dgAddresses(hit.Row, hit.Column) = Not CBool(Me.dgAddresses(hit.Row, hit.Column))
                 End If
             End If
