@@ -377,8 +377,8 @@ Partial Friend Class frmSearchResultsForm
 
                             If chkAddDated.Checked = True Then
                                 'set dates - or don't.
-                                oCA.Fields(BBInterfaces.ECONSTIT_ADDRESSFields.FROMDATE) = saDt(0)   'from date
-                                oCA.Fields(BBInterfaces.ECONSTIT_ADDRESSFields.TODATE) = saDt(1)   'to date
+                                oCA.Fields(BBInterfaces.ECONSTIT_ADDRESSFields.FROMDATE) = saDt(AddressDated.DatedFrom)   'from date
+                                oCA.Fields(BBInterfaces.ECONSTIT_ADDRESSFields.TODATE) = saDt(AddressDated.DatedTo)   'to date
                             End If
 
                             'add the quality scores as the attribute for this piece of data if the box is checked.
@@ -472,8 +472,8 @@ Partial Friend Class frmSearchResultsForm
 
 
                             If chkAddDated.Checked = True Then
-                                oCA.Fields(BBInterfaces.ECONSTIT_ADDRESSFields.FROMDATE) = saDt(0)   'from date
-                                oCA.Fields(BBInterfaces.ECONSTIT_ADDRESSFields.TODATE) = saDt(1)   'to date
+                                oCA.Fields(BBInterfaces.ECONSTIT_ADDRESSFields.FROMDATE) = saDt(AddressDated.DatedFrom)   'from date
+                                oCA.Fields(BBInterfaces.ECONSTIT_ADDRESSFields.TODATE) = saDt(AddressDated.DatedTo)   'to date
                             End If
 
                             'add the quality scores as the attribute for this piece of data if the box is checked.
