@@ -98,8 +98,8 @@ Partial Friend Class frmSearchResultForm
         sState = CStr(Me.moMatchingAddress.Fields(CType(25, ECONSTIT_ADDRESSFields)))
         ' Country and state go in as code table entry IDs, not as the text held on the address.
         txtAddress.Text = ov.BuildFullAddressNew(sAddress, sCity, sGA, sGAP, _
-                                                 moCTS.GetTableEntryID(sCountry, CType(5001, ECodeTableNumbers), False), _
-                                                 moCTS.GetTableEntryID(sState, CType(5, ECodeTableNumbers), False), _
+                                                 moCTS.GetTableEntryID(sCountry, ECodeTableNumbers.kCountryCodes, False), _
+                                                 moCTS.GetTableEntryID(sState, ECodeTableNumbers.ectAddressState, False), _
                                                  "", "")
         ' Formatting affects only the label. The stored number is always the unformatted
         ' msOutputFieldsArray(9).
@@ -131,7 +131,7 @@ Partial Friend Class frmSearchResultForm
 
     Private Sub LoadPhonecombos()
 
-        ModHelper.LoadCombo(cboPhoneTypeNew, CType(5014, ECodeTableNumbers), moSC, False, True, True)
+        ModHelper.LoadCombo(cboPhoneTypeNew, ECodeTableNumbers.bbCTN_PhoneTypes, moSC, False, True, True)
 
         Dim i As Long
         ' Walks backwards because RemoveAt shifts every later item down by one. A forward loop
