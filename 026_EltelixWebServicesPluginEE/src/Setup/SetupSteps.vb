@@ -342,7 +342,7 @@ Public Class SetupSteps
     Private Sub RegisterService()
         OnStatusChange(My.Resources.Content.Install_RegisterService)
 
-        Dim RegServ As Integer
+        Dim hService As Integer
         Dim sPath As String = IO.Path.Combine(_options.InstallLocation, My.Resources.Content.ServiceExeName)
         ' Passing Nothing for machine and database opens the local machine's active service
         ' database. A zero handle means failure.
@@ -354,7 +354,7 @@ Public Class SetupSteps
             ' The dependency list must be double-null-terminated: the explicit vbNullChar plus the
             ' marshalled terminator end it, so the service starts only after the HTTP service. A
             ' null account runs the service as LocalSystem.
-            RegServ = CreateService(hSCM,
+            hService = CreateService(hSCM,
                                     My.Resources.Content.WindowsServiceName,
                                     My.Resources.Content.WindowsServiceName,
                                     Win32Api.SERVICE_ALL_ACCESS,
@@ -367,7 +367,7 @@ Public Class SetupSteps
                                     "HTTP" & vbNullChar,
                                     vbNullString,
                                     vbNullString)
-            If RegServ = Nothing Then
+            If hService = Nothing Then
                 ' Both handles are closed on every path, including before each throw.
                 CloseServiceHandle(hSCM)
                 Throw New Exception(My.Resources.Errors.InsufficientWindowsRights)
@@ -376,9 +376,9 @@ Public Class SetupSteps
                 sdNewDesc.lpDescription = ""
                 ' The return value is ignored, so a failed description update does not fail the
                 ' registration.
-                Win32Api.ChangeServiceConfig2(RegServ, Win32Api.InfoLevel.SERVICE_CONFIG_DESCRIPTION, sdNewDesc)
+                Win32Api.ChangeServiceConfig2(hService, Win32Api.InfoLevel.SERVICE_CONFIG_DESCRIPTION, sdNewDesc)
 
-                CloseServiceHandle(RegServ)
+                CloseServiceHandle(hService)
                 CloseServiceHandle(hSCM)
             End If
         End If
@@ -388,8 +388,8 @@ Public Class SetupSteps
     Private Sub UnregisterService()
         OnStatusChange(My.Resources.Content.Install_UnregisterService)
 
-        Dim lngReturn As Boolean
-        Dim lngService As Integer
+        Dim deleted As Boolean
+        Dim hService As Integer
         Dim hSCM As Integer = OpenSCManager(Nothing, Nothing, Win32Api.SC_MANAGER_ALL_ACCESS)
 
         If hSCM = Nothing Then
@@ -397,22 +397,22 @@ Public Class SetupSteps
         Else
             ' If the service is not registered, OpenService returns zero and this throws the
             ' rights error.
-            lngService = OpenService(hSCM, My.Resources.Content.WindowsServiceName, Win32Api.SERVICE_ALL_ACCESS)
+            hService = OpenService(hSCM, My.Resources.Content.WindowsServiceName, Win32Api.SERVICE_ALL_ACCESS)
 
-            If lngService = Nothing Then
+            If hService = Nothing Then
                 CloseServiceHandle(hSCM)
                 Throw New Exception(My.Resources.Errors.InsufficientWindowsRights)
             Else
                 ' DeleteService returns False on failure, and comparing a Boolean with Nothing
                 ' tests for False.
-                lngReturn = DeleteService(lngService)
-                'lngReturn is a boolean and therefore does not support -1. 
-                If lngReturn = Nothing Then
-                    CloseServiceHandle(lngService)
+                deleted = DeleteService(hService)
+                'deleted is a boolean and therefore does not support -1. 
+                If deleted = Nothing Then
+                    CloseServiceHandle(hService)
                     CloseServiceHandle(hSCM)
                     Throw New Exception(My.Resources.Errors.InsufficientWindowsRights)
                 Else
-                    CloseServiceHandle(lngService)
+                    CloseServiceHandle(hService)
                     CloseServiceHandle(hSCM)
                 End If
             End If
