@@ -149,7 +149,7 @@ Friend Class MainFormProgress
     Private Sub StartService(Optional ByVal silent As Boolean = False)
         OnStatusChange(My.Resources.Content.Install_StartService)
 
-        Dim insufficentWindowsRights As Boolean = False
+        Dim insufficientWindowsRights As Boolean = False
         Dim alreadyStarted As Boolean = False
 
         Try
@@ -165,7 +165,7 @@ Friend Class MainFormProgress
                         System.Threading.Thread.Sleep(2000)
                         counter += 1
                         If counter > 50 Then
-                            insufficentWindowsRights = True
+                            insufficientWindowsRights = True
                             Exit While
                         End If
                         objService.Refresh()
@@ -192,12 +192,12 @@ Friend Class MainFormProgress
                 ' polling gave up.
                 Using objService As New ServiceProcess.ServiceController(My.Resources.Content.WindowsServiceName)
                     If objService.Status = ServiceProcess.ServiceControllerStatus.Running Then
-                        insufficentWindowsRights = False
+                        insufficientWindowsRights = False
                     End If
                 End Using
             End If
 
-            If insufficentWindowsRights Then
+            If insufficientWindowsRights Then
                 Throw New Exception(My.Resources.Errors.InsufficientWindowsRights)
             End If
         End If
@@ -206,7 +206,7 @@ Friend Class MainFormProgress
     Private Sub StopService(Optional ByVal silent As Boolean = False)
         OnStatusChange(My.Resources.Content.Install_StopService)
 
-        Dim insufficentWindowsRights As Boolean = False
+        Dim insufficientWindowsRights As Boolean = False
         Dim alreadyStopped As Boolean = False
 
         Try
@@ -222,7 +222,7 @@ Friend Class MainFormProgress
                         System.Threading.Thread.Sleep(2000)
                         counter += 1
                         If counter > 50 Then
-                            insufficentWindowsRights = True
+                            insufficientWindowsRights = True
                             Exit While
                         End If
                         objService.Refresh()
@@ -249,12 +249,12 @@ Friend Class MainFormProgress
                 ' gave up.
                 Using objService As New ServiceProcess.ServiceController(My.Resources.Content.WindowsServiceName)
                     If objService.Status = ServiceProcess.ServiceControllerStatus.Stopped Then
-                        insufficentWindowsRights = False
+                        insufficientWindowsRights = False
                     End If
                 End Using
             End If
 
-            If insufficentWindowsRights Then
+            If insufficientWindowsRights Then
                 Throw New Exception(My.Resources.Errors.InsufficientWindowsRights)
             End If
         End If
