@@ -80,7 +80,7 @@ Partial Friend Class frmSearchResultForm
     End Sub
 
     Private Sub LoadInformation()
-        Dim ov As IBBCommonCode2 = moCommon
+        Dim oCommonCode2 As IBBCommonCode2 = moCommon
         Cursor = Cursors.WaitCursor
         ' Neither option is checked on open, so both combos start disabled until the user picks
         ' one.
@@ -97,7 +97,7 @@ Partial Friend Class frmSearchResultForm
         sCountry = CStr(Me.moMatchingAddress.Fields(CType(26, ECONSTIT_ADDRESSFields)))
         sState = CStr(Me.moMatchingAddress.Fields(CType(25, ECONSTIT_ADDRESSFields)))
         ' Country and state go in as code table entry IDs, not as the text held on the address.
-        txtAddress.Text = ov.BuildFullAddressNew(sAddress, sCity, sGA, sGAP, _
+        txtAddress.Text = oCommonCode2.BuildFullAddressNew(sAddress, sCity, sGA, sGAP, _
                                                  moCTS.GetTableEntryID(sCountry, ECodeTableNumbers.kCountryCodes, False), _
                                                  moCTS.GetTableEntryID(sState, ECodeTableNumbers.ectAddressState, False), _
                                                  "", "")

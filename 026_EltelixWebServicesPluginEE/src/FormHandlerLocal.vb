@@ -142,11 +142,11 @@ Public MustInherit Class FormHandlerLocal
     ''' as 12.50 % with the current culture's format.
     ''' </summary>
     Protected Friend Sub SetSpanTextRate(spanID As String, numerator As Decimal, denominator As Decimal)
-        Dim dblResult As Decimal = 0
+        Dim rate As Decimal = 0
         If denominator > 0 Then
-            dblResult = numerator / denominator
+            rate = numerator / denominator
         End If
-        SetSpanText(spanID, dblResult.ToString("P2"))
+        SetSpanText(spanID, rate.ToString("P2"))
     End Sub
 
     ''' <summary>
@@ -218,7 +218,7 @@ Public MustInherit Class FormHandlerLocal
     ''' <remarks></remarks>
     Protected Function GetSysInfoContainer(table As XElement) As XElement
 
-        Dim divDocStaff = _
+        Dim sysInfoContainer = _
             <div class="col-md-9" style="padding:16px;">
                     <div class="DashboardSectionContent gradient">
                         <div class="row" style="border-bottom: 1px solid #aaa; margin-bottom: 16px;">
@@ -232,7 +232,7 @@ Public MustInherit Class FormHandlerLocal
                     </div>
                 </div>
 
-        Return divDocStaff
+        Return sysInfoContainer
     End Function
     ''' <summary>
     ''' Creates the table container for the system info table
