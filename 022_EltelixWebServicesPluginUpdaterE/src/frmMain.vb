@@ -89,7 +89,7 @@ Public Class frmMain
       End If
 
       ' Read before deployment overwrites the DLL. The result names the backup folder.
-      _currentVersion = VersionIsCurrentlyInstalled()
+      _currentVersion = GetInstalledVersion()
       ' Must come before the new logger, which writes into this folder.
       EnsurePathExists(TargetLocation())
       _log = New UpdateLogger(TargetLocation())
@@ -101,7 +101,7 @@ Public Class frmMain
         Throw New Exception(String.Format("Update zip package not found at {0}", _currentPath))
       End If
 
-      _versionToInstall = GetMyVersion()
+      _versionToInstall = GetVersionToInstall()
       _log.WriteLine(String.Format("Version to install: {0}", _versionToInstall))
       _log.WriteLine(String.Format("Version currently installed: {0}", _currentVersion))
 
@@ -515,7 +515,7 @@ Public Class frmMain
 
   End Function
 
-  Private Function VersionIsCurrentlyInstalled() As String
+  Private Function GetInstalledVersion() As String
 
     Dim version As String = "0.0.0.0"
     ' Same file as TargetLocation() plus PLUGIN_NAME. GetAssemblyName reads the version without
@@ -535,7 +535,7 @@ Public Class frmMain
 
   End Function
 
-  Private Function GetMyVersion() As String
+  Private Function GetVersionToInstall() As String
     Return Path.GetFileNameWithoutExtension(GetDownloadFileName())
   End Function
 
