@@ -56,8 +56,8 @@ Friend Class MainFormProgress
                     ' keeps its previous value.
                     Try
                         Common.ProvisioningService.SetDatabaseNumber(Key, Common.SerialNumber, Common.DatabaseNumber, True, Features.Feature.Get(Application).ProvisioningApplication, True, Common.ProvisioningSDLK)
-                        Dim hasLoc = Common.ServiceLocation
-                        If String.IsNullOrEmpty(hasLoc) Then
+                        Dim serviceLocation = Common.ServiceLocation
+                        If String.IsNullOrEmpty(serviceLocation) Then
                             PingSuccess = TestConnection(silent:=True)
                         End If
                     Catch ex As Exception
@@ -98,7 +98,7 @@ Friend Class MainFormProgress
         OnStatusChange(My.Resources.Content.Connecting)
 
         Dim tryMessage As String = "PingTest"
-        Dim success As String = String.Empty
+        Dim responseText As String = String.Empty
         Dim url As String = Features.Feature.Get(Application).Url
         ' An empty URL returns False without a message, even when not silent.
         If String.IsNullOrEmpty(url) Then
@@ -118,11 +118,11 @@ Friend Class MainFormProgress
         Try
             Using response As WebResponse = PingRequest.GetResponse
                 stream = New IO.StreamReader(response.GetResponseStream)
-                success = stream.ReadToEnd
+                responseText = stream.ReadToEnd
             End Using
             ' The service must echo the value as a quoted string. The match is exact, so extra
             ' whitespace or different casing counts as failure.
-            If success = """" + tryMessage + """" Then
+            If responseText = """" + tryMessage + """" Then
                 ok = True
             End If
             If Not silent Then
