@@ -197,11 +197,7 @@ Public Class VersionManager
     Private Function GetBootstrapFileName(ByVal ver As String, ByVal FileName As String) As String
         Dim assmDir As String = GetDownloadDirectoryName(ver)
 
-        Dim ret As String
-
-        ret = Path.Combine(assmDir, FileName)
-
-        Return ret
+        Return Path.Combine(assmDir, FileName)
     End Function
 
     Private Sub DoDownload(ByVal Ver As String)
@@ -252,8 +248,7 @@ Public Class VersionManager
     Public ReadOnly Property UpdaterErrorMessage() As String
         Get
             Dim ret As String = Nothing
-            Dim isUpdFailure As Boolean = IsUpdateFailure()
-            If isUpdFailure Then
+            If IsUpdateFailure() Then
                 Dim errMsgFile As String = GetUpdateErrorFileName(Me._latestVersion.ToString)
                 ret = File.ReadAllText(errMsgFile)
             End If
@@ -263,11 +258,9 @@ Public Class VersionManager
     End Property
 
     Private Function GetUpdateErrorFileName(ByVal ver As String) As String
-        Dim ret As String
         Dim assmDir As String = GetDownloadDirectoryName(ver)
 
-        ret = Path.Combine(assmDir, "error.log")
-        Return ret
+        Return Path.Combine(assmDir, "error.log")
     End Function
 
     Private Function GetDownloadFileName(ByVal Ver As String) As String
