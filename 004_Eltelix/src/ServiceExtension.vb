@@ -41,7 +41,7 @@ Namespace WebServices.WSE.RE
 		''' database and on any other dialog result.
 		''' </summary>
 		Public Function Invoke(ByVal iHwnd As Integer, ByVal oSC As Object, Optional ByVal oDataObject As Object = Nothing, Optional ByVal sMenuTag As String = "", Optional ByVal oDoc As Object = Nothing) As Boolean Implements WSECore.IBBWebServiceExtension.Invoke
-			Dim isSampleData = False
+			Dim dialogAccepted = False
 			Dim serialNumber As String
 
 			Dim geninfo = New RELibB.CGenInfo()
@@ -62,11 +62,11 @@ Namespace WebServices.WSE.RE
 				Using form = New MainForm(CType(oSC, BBInterfaces.IBBSessionContext))
 					System.Windows.Forms.Application.EnableVisualStyles()
 					form.ShowDialog()
-					isSampleData = (form.DialogResult = DialogResult.OK)
+					dialogAccepted = (form.DialogResult = DialogResult.OK)
 				End Using
 			End If
 
-			Return isSampleData
+			Return dialogAccepted
 		End Function
 
 		Public Function InvokeConfiguration(ByVal iHwnd As Integer, ByVal oSC As Object) As Boolean Implements WSECore.IBBWebServiceExtension.InvokeConfiguration
