@@ -22,7 +22,7 @@ Partial Friend Class frmSearchResultForm
     ''' </summary>
     Private moMatchingAddress As CConstitAddress
     Private mColstatusCollection As New Collection
-    Private msSearchAgain As Boolean
+    Private mbSearchAgain As Boolean
     Private msDNC As String
     Private Const PH_C As String = "C"
     Private Const PH_D As String = "D"
@@ -56,7 +56,7 @@ Partial Friend Class frmSearchResultForm
 
     Friend ReadOnly Property searchAgain() As Boolean
         Get
-            Return msSearchAgain
+            Return mbSearchAgain
         End Get
     End Property
 
@@ -236,7 +236,7 @@ Partial Friend Class frmSearchResultForm
     Private Sub cmdSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearch.Click
         ' Hides instead of closing, so the form object stays usable and searchAgain reports True.
         ' Hide does not raise Closed, so the COM objects stay alive until the form is closed.
-        msSearchAgain = True
+        mbSearchAgain = True
         Me.Hide()
     End Sub
 

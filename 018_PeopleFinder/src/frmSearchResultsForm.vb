@@ -41,7 +41,7 @@ Partial Friend Class frmSearchResultsForm
     ''' </summary>
     Private mbFocusChanging As Boolean = False                                          'tells whether grid is being refocused
     Private myDS As DataSet                                                             'dataset for the datagrid
-    Private msSearchAgain As Boolean                                                    'tell called form to restore data from last running
+    Private mbSearchAgain As Boolean                                                    'tell called form to restore data from last running
 
 
     'need to manipulate address type and preference type according
@@ -103,7 +103,7 @@ Partial Friend Class frmSearchResultsForm
     ''' </summary>
     Friend ReadOnly Property searchAgain() As Boolean
         Get
-            Return msSearchAgain
+            Return mbSearchAgain
         End Get
     End Property
 
@@ -130,7 +130,7 @@ Partial Friend Class frmSearchResultsForm
     Private Sub cmdSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearch.Click
         ' Hides instead of closing so the caller can read searchAgain. Closed has not run, so the
         ' COM servers are still alive.
-        msSearchAgain = True
+        mbSearchAgain = True
         Me.Hide()
     End Sub
 
