@@ -300,9 +300,9 @@ Friend Class Utility
                               ByVal targetPath As String)
         Dim targetFile As String
         Dim name As String
-        Dim mf As Stream
-        Dim t As StreamReader
-        Dim tt As StreamWriter
+        Dim manifestStream As Stream
+        Dim manifestReader As StreamReader
+        Dim targetWriter As StreamWriter
 
         If (Len(targetPath) = 0) Then
             targetPath = AppDomain.CurrentDomain.BaseDirectory
@@ -313,13 +313,13 @@ Friend Class Utility
             ' StreamReader and rewritten by StreamWriter as UTF-8, so the original bytes may not
             ' be preserved.
             name = source.GetType().Namespace & "." & resource
-            mf = Assembly.GetExecutingAssembly().GetManifestResourceStream(name)
-            t = New StreamReader(mf)
-            tt = New StreamWriter(targetFile)
+            manifestStream = Assembly.GetExecutingAssembly().GetManifestResourceStream(name)
+            manifestReader = New StreamReader(manifestStream)
+            targetWriter = New StreamWriter(targetFile)
 
-            tt.Write(t.ReadToEnd())
-            t.Close()
-            tt.Close()
+            targetWriter.Write(manifestReader.ReadToEnd())
+            manifestReader.Close()
+            targetWriter.Close()
         End If
     End Sub
 
