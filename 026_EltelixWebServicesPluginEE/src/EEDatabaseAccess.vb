@@ -208,7 +208,7 @@ Public Class EEDatabaseAccess
 
         Dim sqlConn As SqlClient.SqlConnection = New SqlClient.SqlConnection()
         Dim sqlB As SqlClient.SqlConnectionStringBuilder = New SqlClient.SqlConnectionStringBuilder()
-        Dim bUseSQLAuth As Boolean = False
+        Dim bUseWindowsAuth As Boolean = False
         
         With sqlB
             ' Common bits that don't change ...
@@ -233,12 +233,12 @@ Public Class EEDatabaseAccess
                     ' Only these two SQL Server login-failure numbers lead to the Windows
                     ' login attempt; any other SQL error is rethrown.
                     If o.Number = 18452 Or o.Number = 18456 Then
-                        bUseSQLAuth = True
+                        bUseWindowsAuth = True
                         Exit For
                     End If
                 Next
 
-                If Not bUseSQLAuth Then
+                If Not bUseWindowsAuth Then
                     sqlConn.Dispose()
                     Throw ex
                 End If
@@ -250,7 +250,7 @@ Public Class EEDatabaseAccess
             ' The builder still holds the bbdba user and password, but with Integrated
             ' Security on, SqlClient logs in as the current Windows identity. A connection
             ' whose Open failed is closed and can take a new connection string.
-            If bUseSQLAuth Then
+            If bUseWindowsAuth Then
                 Try : .IntegratedSecurity = True
                     sqlConn.ConnectionString = .ConnectionString
                     sqlConn.Open()
