@@ -290,7 +290,7 @@ Partial Friend Class frmSearchResultsForm
 
         If ValidateForm() = True Then
             Dim iAddressCounter As Integer
-            Dim mystring() As String
+            Dim sDateParts() As String
             Dim oRecordAddress As ConstitData.CConstitAddress
             Dim sOverwriteID As String
 
@@ -316,28 +316,28 @@ Partial Friend Class frmSearchResultsForm
                         'for each item in sAddDates, split by slash and put into new array
                         For Each sDate In sAddDates
 
-                            mystring = sDate.Split("/"c)
+                            sDateParts = sDate.Split("/"c)
 
                             'just grab the value of the record.
-                            If mystring.Length = 3 Then                               'there is month, day, and year
+                            If sDateParts.Length = 3 Then                               'there is month, day, and year
                                 ' Three parts are taken as a full month/day/year and stored
                                 ' unchanged.
                                 saDt(iCtr) = sDate
-                            ElseIf mystring.Length = 2 Then                 'catches bad input data
+                            ElseIf sDateParts.Length = 2 Then                 'catches bad input data
                                 'both 0
 
-                                If Val(mystring(0)) = 0 And Val(mystring(1)) = 0 Then saDt(iCtr) = ""
+                                If Val(sDateParts(0)) = 0 And Val(sDateParts(1)) = 0 Then saDt(iCtr) = ""
 
                                 ' A zero month becomes January, so "0/2005" gives "01/2005". A
                                 ' zero year takes the current year, so "7/0" gives "7/" plus this
                                 ' year.
-                                If Val(mystring(0)) = 0 And Val(mystring(1)) > 0 Then 'month is 0
+                                If Val(sDateParts(0)) = 0 And Val(sDateParts(1)) > 0 Then 'month is 0
                                     'set to the first month of the year
-                                    saDt(iCtr) = "01/" & mystring(1)
+                                    saDt(iCtr) = "01/" & sDateParts(1)
                                 Else
                                     'year is 0
-                                    If Val(mystring(1)) = 0 Then
-                                        saDt(iCtr) = mystring(0) & "/" & DateTime.Today.Year
+                                    If Val(sDateParts(1)) = 0 Then
+                                        saDt(iCtr) = sDateParts(0) & "/" & DateTime.Today.Year
                                     Else
                                         'incomplete data?? hoping no one does - this shouldn't be possible.
                                     End If
