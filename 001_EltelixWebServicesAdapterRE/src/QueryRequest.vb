@@ -188,7 +188,7 @@ Friend NotInheritable Class QueryRequest
   ''' <param name="queryResultId"></param>
   ''' <returns>An array of SystemRecordIds for the Query</returns>
   ''' <remarks>
-  '''           ALLDINO-745: if a query has already been run AKA it is a 'Static Query' AKA the 2nd to run the query it will not recreate the STATIC_RECS_####
+  '''           if a query has already been run AKA it is a 'Static Query' AKA the 2nd to run the query it will not recreate the STATIC_RECS_####
   ''' </remarks>
   Public Function GetPagedQueryResultsBySystemRecordID(
       ByVal queryId As Integer,
@@ -360,9 +360,9 @@ Friend NotInheritable Class QueryRequest
   ''' <remarks>
   '''           CQuery->CStatic conversion
   '''
-  '''           63313 Alert integration with staticq.
+  '''           Alert integration with staticq.
   '''
-  '''           AllDiNo-745 The way savvy &amp; re hits this web service on page load for each future query. The 1st hit to run the query against the web service too long causing a time out issue.
+  '''           The way savvy &amp; re hits this web service on page load for each future query. The 1st hit to run the query against the web service too long causing a time out issue.
   ''' </remarks>
   ''' 
   Public Function GetPagedQueryResults(

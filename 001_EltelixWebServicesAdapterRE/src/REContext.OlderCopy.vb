@@ -33,7 +33,7 @@ Friend NotInheritable Class REContext
 ' The time zone offset is stored on the session user before anything else reads it; a
 ' missing UserTimeZone is sent as an offset of 0.
 Dim user As IBBREUser = sessionContext.CurrentREUser
-' CH67904 - Time Zone Data
+' Time Zone Data
 ' The Web Services use the DTO for the Web Service to track the contextual information about the
 ' client. This includes Time Zone information. The server needs to track this Time Zone data on a
 ' context by context basis. With that information we are able to camouflage the typical server time

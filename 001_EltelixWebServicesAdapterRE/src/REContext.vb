@@ -414,7 +414,6 @@ Friend Class REContext
       connectionStringBuilder.Password = SDLICKEY2
     End If
 
-    '--- RESTAPI-181
     connectionStringBuilder.Pooling = False
 
     Return connectionStringBuilder.ToString

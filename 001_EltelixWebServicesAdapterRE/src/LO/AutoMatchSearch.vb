@@ -375,7 +375,7 @@ Public Class AutoMatchSearch
                             Case EAutoMatchFields.EFldBioBirthDate
                                 If Not (String.IsNullOrEmpty(constitValue)) Then
                                     Dim compareType As ESQLCompare = ESQLCompare.eCompareEqualTo
-                                    'CASE 20742: Fuzzy dates begin matters
+                                    'Fuzzy dates begin matters
                                     Dim fuzzDate As String = FixupFuzzyDate(constitValue)
 
                                     ' Databases above version 51 are searched on month and year
@@ -442,7 +442,6 @@ Public Class AutoMatchSearch
                 End If
             Next 'of For Each Search Field
             'If constituent has a valid address and we are looking for a valid address, might as well add that to criteria 
-            '(CASE 24170)
             If bHasFilterFields Then
 
                 ' These filters are added only after a data field produced a criterion, so options
@@ -458,7 +457,7 @@ Public Class AutoMatchSearch
                     ffs.Add(409, bbSQLOperators.eSQLOpEquals, ESQLCompare.eCompareBeginsWith, False, True, 0)
                 End If
 
-                'case 20752: we only want to include constituents with valid address by default for new constituent.  For search
+                'we only want to include constituents with valid address by default for new constituent.  For search
                 'existing we want to display all
                 If _includeNoValidAddress Then
                     ffs.Add(601, bbSQLOperators.eSQLOpEquals, ESQLCompare.eCompareEqualTo, True, False, -1) 'EST-HAS-VALID-ADDR = 601

@@ -175,7 +175,7 @@ Namespace LO
             MarkAsDeleted(regSelect)
             MarkAsDeleted(whereRegClauseCase2)
 
-            'PAN-153696 - the changes above may surgically remove pll line items of multi-line purchases, leaving free-standing pll line items behind. 
+            'the changes above may surgically remove pll line items of multi-line purchases, leaving free-standing pll line items behind. 
             Dim removeFreestandingPllLineItems As String = "select id from luminatetransaction (nolock) " & _
                 "where transactiontype='" & "AB511C88-DD37-4CE6-9E99-18F7E370AAE5" & "'" & _
                 " and isdeleted=0 " & _

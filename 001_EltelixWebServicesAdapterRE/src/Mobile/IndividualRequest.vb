@@ -519,7 +519,7 @@ Namespace Mobile
                     Dim cacheKey As String = REContext.GetCacheKey() & "GetIndividuals;"
                     Dim hasParameter As Boolean = Not favoritesOnly AndAlso queryId > 0
 
-                    ' FAV-1861: name-only search
+                    ' name-only search
                     Dim nameOnly As Boolean = False
                     Dim neworkCommaName As Boolean = False
                     Dim splitName() As String = Nothing
