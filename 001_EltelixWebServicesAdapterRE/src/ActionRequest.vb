@@ -179,7 +179,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
 
       Dim result = New ServiceCallResponse()
 
-      Dim reavactAPI As CAction = Nothing
+      Dim apiAction As CAction = Nothing
 
       Try
          If (action.ActionID < 0) Then
@@ -235,13 +235,13 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
 
             End If
 
-            reavactAPI = New CAction()
+            apiAction = New CAction()
             ' Every bypass flag except BYPASS_SECURITY is used, so the API still enforces the
             ' user's own rights when loading and saving.
-            reavactAPI.Init(CType(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_SECURITY), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
+            apiAction.Init(CType(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_SECURITY), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
 
             If action.ActionID = 0 Then
-               reavactAPI.Fields(EACTIONFields.eaActionConstituentId) = action.ConstituentID
+               apiAction.Fields(EACTIONFields.eaActionConstituentId) = action.ConstituentID
                ' On create, the user's own solicitor record is always added. The list is then
                ' non-empty, so the solicitors below are written even when none were sent.
                Dim userSolicitorId = GetUserSolicitorId()
@@ -250,47 +250,47 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
                   actionSolicitors.Add(userSolicitorId)
                End If
             Else
-               reavactAPI.Load(action.ActionID.Value, False)
+               apiAction.Load(action.ActionID.Value, False)
                ' Lists exclude departmental actions, but one can still be updated by id. It then
                ' needs the user's right to that department.
-               Dim departmentalFundraising = Convert.ToString(reavactAPI.Fields(EACTIONFields.eaActionFundraisingDepartment))
+               Dim departmentalFundraising = Convert.ToString(apiAction.Fields(EACTIONFields.eaActionFundraisingDepartment))
                If Not String.IsNullOrEmpty(departmentalFundraising) Then
                   If Not REContext.Security(departmentalFundraising) Then
                      Throw New NoRightsException(RightsType.Update, ObjectName)
                   End If
                End If
             End If
-            reavactAPI.Fields(EACTIONFields.eaActionCategoryCode) = action.Category
-            reavactAPI.Fields(EACTIONFields.eaActionTypeCode) = action.Type
-            reavactAPI.Fields(EACTIONFields.eaActionDate) = action.Date
+            apiAction.Fields(EACTIONFields.eaActionCategoryCode) = action.Category
+            apiAction.Fields(EACTIONFields.eaActionTypeCode) = action.Type
+            apiAction.Fields(EACTIONFields.eaActionDate) = action.Date
 
             ' An action that is already complete keeps its original completed date. Clearing
             ' Complete wipes both the flag and the date.
             If action.Complete Then   ' an action can only be set to complete, i.e. done
-               If Not CType(ConvertDatabaseValue(Of Boolean)(reavactAPI.Fields(EACTIONFields.eaActionCompleted)), Boolean) Then
-                  reavactAPI.Fields(EACTIONFields.eaActionCompleted) = Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTrue
-                  reavactAPI.Fields(EACTIONFields.eaActionCompletedOnDate) = Now.Date
+               If Not CType(ConvertDatabaseValue(Of Boolean)(apiAction.Fields(EACTIONFields.eaActionCompleted)), Boolean) Then
+                  apiAction.Fields(EACTIONFields.eaActionCompleted) = Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTrue
+                  apiAction.Fields(EACTIONFields.eaActionCompletedOnDate) = Now.Date
                End If
             Else
-               reavactAPI.Fields(EACTIONFields.eaActionCompleted) = Eltelix.PIA.RE7.BBInterfaces.bbTF.bbFalse
-               reavactAPI.Fields(EACTIONFields.eaActionCompletedOnDate) = String.Empty
+               apiAction.Fields(EACTIONFields.eaActionCompleted) = Eltelix.PIA.RE7.BBInterfaces.bbTF.bbFalse
+               apiAction.Fields(EACTIONFields.eaActionCompletedOnDate) = String.Empty
             End If
 
             ' Given solicitors replace all existing ones. An empty Solicitors string on update
             ' leaves them unchanged.
             If actionSolicitors.Count > 0 Then
 
-               reavactAPI.Solicitors.RemoveAll()
+               apiAction.Solicitors.RemoveAll()
 
                For Each solicitorId As Integer In actionSolicitors
 
-                  Dim actionSolicitor As CActionSolicitor = reavactAPI.Solicitors.Add
+                  Dim actionSolicitor As CActionSolicitor = apiAction.Solicitors.Add
                   actionSolicitor.Fields(EActionSolicitorFields.eaSolicitorSolicitorId) = solicitorId
                Next
 
             End If
 
-            actionNotepads = CType(reavactAPI, IBBAction2).Notepads
+            actionNotepads = CType(apiAction, IBBAction2).Notepads
 
             ' Notepad items are 1-based, so Item(Count) is the last one. With several notepads the
             ' last one is blanked, not removed.
@@ -314,7 +314,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
                ' is created on first use.
                If (actionNotepads.Count() = 0) Then
                   actionNotepad = actionNotepads.Add()
-                  actionNotepad.Fields(ENotepadFields.eNotepadPostDate) = reavactAPI.Fields(EACTIONFields.eaActionDate)
+                  actionNotepad.Fields(ENotepadFields.eNotepadPostDate) = apiAction.Fields(EACTIONFields.eaActionDate)
                   actionNotepad.Fields(ENotepadFields.eNotepadTableCode) = GetMobileNotepadType()
                Else
                   actionNotepad = actionNotepads.Item(actionNotepads.Count())
@@ -326,7 +326,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
 
             ReleaseComObject(actionNotepads)
 
-            reavactAPI.Save()
+            apiAction.Save()
 
             result.ReturnCode = 1
             result.Message = String.Empty
@@ -343,11 +343,11 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
       Finally
 
          ' Runs on failure too, so the COM action object is always closed and released.
-         If reavactAPI IsNot Nothing Then
+         If apiAction IsNot Nothing Then
 
-            reavactAPI.CloseDown()
-            ReleaseComObject(reavactAPI)
-            reavactAPI = Nothing
+            apiAction.CloseDown()
+            ReleaseComObject(apiAction)
+            apiAction = Nothing
          End If
 
       End Try
@@ -360,7 +360,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
 
       Dim result = New ServiceCallResponse()
 
-      Dim reavactAPI As CAction = Nothing
+      Dim apiAction As CAction = Nothing
 
       Try
          If REContext IsNot Nothing Then
@@ -370,19 +370,19 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
                Throw New NoRightsException(RightsType.Update, ObjectName)
             End If
 
-            reavactAPI = New CAction()
-            reavactAPI.Init(CType(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_SECURITY), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
-            reavactAPI.Load(actionId, False)
-            Dim departmentalFundraising = Convert.ToString(reavactAPI.Fields(EACTIONFields.eaActionFundraisingDepartment))
+            apiAction = New CAction()
+            apiAction.Init(CType(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_SECURITY), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
+            apiAction.Load(actionId, False)
+            Dim departmentalFundraising = Convert.ToString(apiAction.Fields(EACTIONFields.eaActionFundraisingDepartment))
             If Not String.IsNullOrEmpty(departmentalFundraising) AndAlso Not REContext.Security(departmentalFundraising) Then
                Throw New NoRightsException(RightsType.Update, ObjectName)
             End If
 
             Dim removed As Boolean = False
-            For index As Integer = reavactAPI.Solicitors.Count To 1 Step -1
-               Dim actionSolicitor As CActionSolicitor = reavactAPI.Solicitors.Item(index)
+            For index As Integer = apiAction.Solicitors.Count To 1 Step -1
+               Dim actionSolicitor As CActionSolicitor = apiAction.Solicitors.Item(index)
                If ConvertDatabaseValue(Of Integer)(actionSolicitor.Fields(EActionSolicitorFields.eaSolicitorSolicitorId)) = solicitorId Then
-                  reavactAPI.Solicitors.Remove(index)
+                  apiAction.Solicitors.Remove(index)
                   removed = True
                End If
             Next
@@ -390,7 +390,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
                Throw New ArgumentException("Invalid Solicitor Argument: " & Convert.ToString(solicitorId))
             End If
 
-            reavactAPI.Save()
+            apiAction.Save()
 
             result.ReturnCode = 1
             result.Message = String.Empty
@@ -404,11 +404,11 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
 
       Finally
 
-         If reavactAPI IsNot Nothing Then
+         If apiAction IsNot Nothing Then
 
-            reavactAPI.CloseDown()
-            ReleaseComObject(reavactAPI)
-            reavactAPI = Nothing
+            apiAction.CloseDown()
+            ReleaseComObject(apiAction)
+            apiAction = Nothing
          End If
 
       End Try

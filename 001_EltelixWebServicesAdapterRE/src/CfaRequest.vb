@@ -179,12 +179,12 @@ Friend NotInheritable Class CfaRequest
                                                                                   ' For example, description "General" and code "GEN"
                                                                                   ' become "General (GEN)".
                                                                                   result.Description = $"{ConvertDatabaseValue(Of String)(reader.GetValue(1))} ({ConvertDatabaseValue(Of String)(reader.GetValue(2))})"
-                                                                                  Me.CalcualteCfaLimits(reader, result)
+                                                                                  Me.CalculateCfaLimits(reader, result)
                                                                                   Return DirectCast(CObj(result), T)
 																		   End Function)
 	End Sub
 
-	Private Sub CalcualteCfaLimits(reader As SqlDataReader, cfa As CfaBase)
+	Private Sub CalculateCfaLimits(reader As SqlDataReader, cfa As CfaBase)
 		Me.CalculateCfaLimit(reader, 3, cfa)
 		Me.CalculateCfaLimit(reader, 4, cfa)
 	End Sub

@@ -933,7 +933,7 @@ Friend Class ConstituentRequest
   ''' </summary>
   Public Function SetConstituentAsFavorite(ByVal constituentId As Integer, ByVal favorite As Boolean) As ServiceCallResponse
     Dim response As New ServiceCallResponse
-    Dim quicKdataobjFavroiteCon As ConstitData.CRecord = Nothing
+    Dim favoriteRecord As ConstitData.CRecord = Nothing
     Dim favHelper As Object = Nothing
 
     Try
@@ -943,14 +943,14 @@ Friend Class ConstituentRequest
           ' duplicates.
           If Not Me.FavoriteExists(constituentId) Then
             'add the favorite
-            quicKdataobjFavroiteCon = New ConstitData.CRecord
-            quicKdataobjFavroiteCon.Init(Me.REContext.ApiSessionContext)
-            quicKdataobjFavroiteCon.Load(constituentId, False)
+            favoriteRecord = New ConstitData.CRecord
+            favoriteRecord.Init(Me.REContext.ApiSessionContext)
+            favoriteRecord.Load(constituentId, False)
 
             ' Late-bound through CreateObject and CallByName, so the arguments are matched by
             ' position at run time and are not checked at compile time.
             favHelper = CreateObject("UserPrefUI7.CFavoritesHelper")
-            CallByName(favHelper, "QuickDataObjectFavorite", CallType.Method, Me.REContext.SessionContext, quicKdataobjFavroiteCon, String.Empty, 0, 0, True)
+            CallByName(favHelper, "QuickDataObjectFavorite", CallType.Method, Me.REContext.SessionContext, favoriteRecord, String.Empty, 0, 0, True)
           End If
         Else
           'it currently exists so remove it
@@ -968,10 +968,10 @@ Friend Class ConstituentRequest
       ' is released.
       ReleaseComObject(favHelper)
       favHelper = Nothing
-      If Not quicKdataobjFavroiteCon Is Nothing Then
-        quicKdataobjFavroiteCon.CloseDown()
-        ReleaseComObject(quicKdataobjFavroiteCon)
-        quicKdataobjFavroiteCon = Nothing
+      If Not favoriteRecord Is Nothing Then
+        favoriteRecord.CloseDown()
+        ReleaseComObject(favoriteRecord)
+        favoriteRecord = Nothing
       End If
     End Try
     Return response

@@ -359,7 +359,7 @@ Friend NotInheritable Class CampaignsUnlimited
 
                                    ' Package rows have only three columns, so no limits are set
                                    ' for them.
-                                   CalcualteCfaLimits(reader, iRoot)
+                                   CalculateCfaLimits(reader, iRoot)
 
                                    Return CTypeDynamic(Of T)(iRoot)
                                End Function)
@@ -386,7 +386,7 @@ Friend NotInheritable Class CampaignsUnlimited
 
         End Sub
 
-        Private Sub CalcualteCfaLimits(ByVal reader As SqlDataReader, ByVal cfa As DtoRE.CfaBase)
+        Private Sub CalculateCfaLimits(ByVal reader As SqlDataReader, ByVal cfa As DtoRE.CfaBase)
             CalculateCfaLimit(reader, 3, cfa)
             CalculateCfaLimit(reader, 4, cfa)
         End Sub

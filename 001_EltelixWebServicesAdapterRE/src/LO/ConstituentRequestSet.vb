@@ -366,9 +366,9 @@ Namespace LO
             Else
 
                 ' first time customer?
-                Dim rlotable As New Eltelix.WebServices.Adapter.RE.EltelixEncryption.RELOEncryption
-                Dim key As String = rlotable.GetEncryptionKey(Me.REContext)
-                Dim dbVersion As Integer = rlotable.GetDBVersion(Me.REContext)
+                Dim encryption As New Eltelix.WebServices.Adapter.RE.EltelixEncryption.RELOEncryption
+                Dim key As String = encryption.GetEncryptionKey(Me.REContext)
+                Dim dbVersion As Integer = encryption.GetDBVersion(Me.REContext)
                 Dim search As New AutoMatchSearch(Me.REContext.SessionContext, key, dbVersion)
                 search.Search(trans.Data, Nothing)
                 trans.Data.AutoMatchData = New AutoMatchData()

@@ -40,20 +40,20 @@ Namespace LO
 				If Marshal.IsComObject(oCC) Then Marshal.ReleaseComObject(oCC)
 			End If
 			Dim oCW = New CountryWrapper()
-			Dim oCojb As RMW.CCountry = Nothing
+			Dim oCountry As RMW.CCountry = Nothing
 			Try
-				oCojb = New RMW.CCountryClass()
-				CType(oCojb, RMW._CCountry).Init(oSC)
-				CType(oCojb, RMW._CCountry).Load(iBackOfficeID)
+				oCountry = New RMW.CCountryClass()
+				CType(oCountry, RMW._CCountry).Init(oSC)
+				CType(oCountry, RMW._CCountry).Load(iBackOfficeID)
 				' Val reads the leading numeric part and gives 0 for text that does not start with
 				' a number. For example, "1.25x" becomes 1.25 and "x" becomes 0.
-				oCW.Rate = Val(CType(oCojb, RMW._CCountry).Fields(RMW.ECOUNTRY_CODESFields.CODE_VAL))
+				oCW.Rate = Val(CType(oCountry, RMW._CCountry).Fields(RMW.ECOUNTRY_CODESFields.CODE_VAL))
 				' In short-name mode Symbol is never set and stays Nothing.
 				If _useShort Then
-					oCW.CountryDescription = CStr(CType(oCojb, RMW._CCountry).Fields(RMW.ECOUNTRY_CODESFields.CODE_SDESC))
+					oCW.CountryDescription = CStr(CType(oCountry, RMW._CCountry).Fields(RMW.ECOUNTRY_CODESFields.CODE_SDESC))
 				Else
-					oCW.CountryDescription = CStr(CType(oCojb, RMW._CCountry).Fields(RMW.ECOUNTRY_CODESFields.CODE_DESC))
-					oCW.Symbol = CStr(CType(oCojb, RMW._CCountry).Fields(RMW.ECOUNTRY_CODESFields.CODE_SYMBOL))
+					oCW.CountryDescription = CStr(CType(oCountry, RMW._CCountry).Fields(RMW.ECOUNTRY_CODESFields.CODE_DESC))
+					oCW.Symbol = CStr(CType(oCountry, RMW._CCountry).Fields(RMW.ECOUNTRY_CODESFields.CODE_SYMBOL))
 				End If
 				oCW.BackOfficeID = iBackOfficeID
 			Catch ex As Exception
@@ -61,10 +61,10 @@ Namespace LO
 				' still closes down and releases the COM object.
 				Return Nothing
 			Finally
-				If oCojb IsNot Nothing Then
-					CType(oCojb, RMW._CCountry).CloseDown()
-					If Marshal.IsComObject(oCojb) Then Marshal.ReleaseComObject(oCojb)
-					oCojb = Nothing
+				If oCountry IsNot Nothing Then
+					CType(oCountry, RMW._CCountry).CloseDown()
+					If Marshal.IsComObject(oCountry) Then Marshal.ReleaseComObject(oCountry)
+					oCountry = Nothing
 				End If
 			End Try
 			Return oCW

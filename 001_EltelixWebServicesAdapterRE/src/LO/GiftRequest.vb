@@ -1688,7 +1688,7 @@ Friend NotInheritable Class GiftRequest
     ''' </summary>
     Private Function RetrieveGetCalendarEventToggle(ByVal relatedAttendees As String, ByVal luminateGiftID As String, ByVal loEventId As Int32) As String
 
-        Dim RETRUNVAL As String = "0"
+        Dim RETURNVAL As String = "0"
 
         Dim attendeesArray() As String
         Dim attendeeCount As Int32 = 0
@@ -1720,7 +1720,7 @@ Friend NotInheritable Class GiftRequest
 
                 If attendeeCount > 0 AndAlso attendeeCount = attendeesArray.Count Then
 
-                    RETRUNVAL = "1"
+                    RETURNVAL = "1"
 
                 End If
 
@@ -1729,7 +1729,7 @@ Friend NotInheritable Class GiftRequest
         End If
 
 
-        Return RETRUNVAL
+        Return RETURNVAL
 
     End Function
 

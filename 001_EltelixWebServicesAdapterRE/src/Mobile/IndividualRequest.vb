@@ -40,13 +40,13 @@ Namespace Mobile
 
             Dim result As New List(Of IndividualDetails)
             If REContext IsNot Nothing Then
-                Dim usingq = True
+                Dim userCanViewConstituents = True
                 If Not REContext.Security.CanViewConstituents Then
-                    usingq = False
+                    userCanViewConstituents = False
                 End If
 
                 ' Check the SQL cache
-                If usingq Then
+                If userCanViewConstituents Then
                     ' The suffix separates the three statement shapes: favorites, one id, and no
                     ' filter (no suffix). The columns also vary with the relationship rights, and
                     ' the suffix does not. So the prefix from GetCacheKey is what has to keep
@@ -192,12 +192,12 @@ Namespace Mobile
 
             Dim result As New List(Of IndividualProfile)
             If REContext IsNot Nothing Then
-                Dim usingq = True
+                Dim userCanViewConstituents = True
                 If Not REContext.Security.CanViewConstituents Then
-                    usingq = False
+                    userCanViewConstituents = False
                 End If
 
-                If usingq Then
+                If userCanViewConstituents Then
                     Using cn As SqlClient.SqlConnection = REContext.GetDatabaseConnection()
                         ' check the SQL cache
                         Dim cacheKey As String = REContext.GetCacheKey() & "GetIndividualProfile;"
@@ -509,19 +509,19 @@ Namespace Mobile
 
             Dim result As New List(Of Individual)
             If REContext IsNot Nothing Then
-                Dim usingq = True
+                Dim userCanViewConstituents = True
                 If Not REContext.Security.CanViewConstituents Then
-                    usingq = False
+                    userCanViewConstituents = False
                 End If
 
-                If usingq Then
+                If userCanViewConstituents Then
                     ' Check the SQL cache
                     Dim cacheKey As String = REContext.GetCacheKey() & "GetIndividuals;"
                     Dim hasParameter As Boolean = Not favoritesOnly AndAlso queryId > 0
 
                     ' name-only search
                     Dim nameOnly As Boolean = False
-                    Dim neworkCommaName As Boolean = False
+                    Dim isLastNameCommaFirstName As Boolean = False
                     Dim splitName() As String = Nothing
 
                     Dim haveNameParam As Boolean = False
@@ -560,7 +560,7 @@ Namespace Mobile
 
                             If splitName.Length = 2 AndAlso splitName(0).EndsWith(",") Then
                                 splitName(0) = splitName(0).Substring(0, splitName(0).Length - 1)
-                                neworkCommaName = True
+                                isLastNameCommaFirstName = True
 
                                 ' Only one leading space is removed. "Lee,  Ann" gives "Ann", but
                                 ' three spaces would leave one.
@@ -572,7 +572,7 @@ Namespace Mobile
                             cacheKey &= "FavoritesOnly"
                         ElseIf hasParameter Then
                             cacheKey &= "ByQuery"
-                        ElseIf neworkCommaName Then
+                        ElseIf isLastNameCommaFirstName Then
                             cacheKey &= "ByLastNameCommaFirstName"
                         ElseIf nameOnly Then
                             ' "ByName1" and "ByName2" keep the one-placeholder and two-placeholder
@@ -661,7 +661,7 @@ Namespace Mobile
                                             Dim filters As REQUEX.CFilterFields = qry.SqlStmt.FilterFields
                                             filters.add(422, bbSQLOperators.SQLBEGINSL, , , , "#QUERYPLACEHOLDER1#")
                                             filters.add(424, bbSQLOperators.SQLBEGINSL, REQUEX.ESQLCompare.SQL_COMPARE_OR, , , "#QUERYPLACEHOLDER1#")
-                                        ElseIf neworkCommaName Then
+                                        ElseIf isLastNameCommaFirstName Then
                                             Dim filters As REQUEX.CFilterFields = qry.SqlStmt.FilterFields
                                             filters.add(422, bbSQLOperators.SQLBEGINSL, , True, , "#QUERYPLACEHOLDER1#")
                                             filters.add(424, bbSQLOperators.SQLBEGINSL, REQUEX.ESQLCompare.SQL_COMPARE_AND, , True, "#QUERYPLACEHOLDER2#")
