@@ -101,7 +101,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
 
                   ElseIf filterforSingleConstituent Then
                      ' Select actions related to the speficied constituent
-                     FilterFields.add(EACTIONFields.eaActionsConstituentId, bbSQLOperators.bbSQLOpEqual, , , , -345897345)
+                     FilterFields.add(EACTIONFields.eaActionsConstituentId, bbSQLOperators.bbSQLOpEqual, , , , QueryObjects.QueryNumberPlaceHolder1)
 
                   End If
 
@@ -467,7 +467,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
                   Dim FilterFields = queryAPI.SqlStmt.FilterFields
                   FilterFields.add(EACTIONFields.eaActionsConstituentId, bbSQLOperators.bbSQLOpIsNotNull)
                   FilterFields.add(EACTIONFields.eaActionsDeptFundraisingFlag, bbSQLOperators.bbSQLOpEqual, , , , 0)
-                  FilterFields.add(EACTIONFields.eaActionsRecordId, bbSQLOperators.bbSQLOpEqual, , , , -345897345)
+                  FilterFields.add(EACTIONFields.eaActionsRecordId, bbSQLOperators.bbSQLOpEqual, , , , QueryObjects.QueryNumberPlaceHolder1)
 
                   If futureActions Then
                      ' this returns actions from now through the next seven days

@@ -111,7 +111,7 @@ Friend Class ConstituentRequest
                 If favoritesOnly Then
                   .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.pa_FAVORITESONLY_FILTER, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , -1)
                 ElseIf isByConstituentId Then
-                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , -345897345)
+                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , QueryObjects.QueryNumberPlaceHolder1)
                 End If
               End With
               ReleaseComObject(filterFields)
@@ -251,7 +251,7 @@ Friend Class ConstituentRequest
                 End If
 
                 If isByConstituentId Then
-                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , -345897345)
+                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , QueryObjects.QueryNumberPlaceHolder1)
                 End If
 
                 'were in a view so we need to do this ourself
@@ -267,7 +267,7 @@ Friend Class ConstituentRequest
                 End If
 
                 If isByConstituentId Then
-                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , -345897345)
+                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , QueryObjects.QueryNumberPlaceHolder1)
                 End If
 
                 'were in a view so we need to do this ourself
@@ -286,7 +286,7 @@ Friend Class ConstituentRequest
                 End If
 
                 If isByConstituentId Then
-                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , -345897345)
+                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , QueryObjects.QueryNumberPlaceHolder1)
                 End If
 
                 'were in a view so we need to do this ourself
@@ -306,7 +306,7 @@ Friend Class ConstituentRequest
                 End If
 
                 If isByConstituentId Then
-                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , -345897345)
+                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , QueryObjects.QueryNumberPlaceHolder1)
                 End If
 
                 'were in a view so we need to do this ourself
@@ -326,7 +326,7 @@ Friend Class ConstituentRequest
                 End If
 
                 If isByConstituentId Then
-                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , -345897345)
+                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , QueryObjects.QueryNumberPlaceHolder1)
                 End If
 
                 'were in a view so we need to do this ourself
@@ -449,7 +449,7 @@ Friend Class ConstituentRequest
                 End If
 
                 If isByConstituentId Then
-                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , -345897345)
+                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , QueryObjects.QueryNumberPlaceHolder1)
                 End If
               End With
             End With
@@ -550,7 +550,7 @@ Friend Class ConstituentRequest
                 End If
 
                 If isByConstituentId Then
-                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , -345897345)
+                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , QueryObjects.QueryNumberPlaceHolder1)
                 End If
               End With
             End With
@@ -665,7 +665,7 @@ Friend Class ConstituentRequest
                 End If
 
                 If isByConstituentId Then
-                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , -345897345)
+                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, 1, , , QueryObjects.QueryNumberPlaceHolder1)
                 End If
               End With
               ReleaseComObject(filterFields)
@@ -818,7 +818,7 @@ Friend Class ConstituentRequest
                 End If
 
                 If isByConstituentId Then
-                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , -345897345)
+                  .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , QueryObjects.QueryNumberPlaceHolder1)
                 End If
               End With
             End With
@@ -1115,7 +1115,7 @@ Friend Class ConstituentRequest
               End If
 
               If isByConstituentId Then
-                .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , -345897345)
+                .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , QueryObjects.QueryNumberPlaceHolder1)
               End If
             End With
           End With
@@ -1176,7 +1176,7 @@ Friend Class ConstituentRequest
               End If
 
               If isByConstituentId Then
-                .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , -345897345)
+                .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , QueryObjects.QueryNumberPlaceHolder1)
               End If
             End With
           End With
@@ -1266,7 +1266,7 @@ Friend Class ConstituentRequest
               End If
 
               If isByConstituentId Then
-                .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , -345897345)
+                .add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , QueryObjects.QueryNumberPlaceHolder1)
               End If
             End With
           End With
@@ -1322,7 +1322,7 @@ Friend Class ConstituentRequest
             End If
 
             If isByConstituentId Then
-              .FilterFields.add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , -345897345)
+              .FilterFields.add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , QueryObjects.QueryNumberPlaceHolder1)
             End If
           End With
           sql = query.GetSql()
@@ -1376,7 +1376,7 @@ Friend Class ConstituentRequest
             End If
 
             If isByConstituentId Then
-              .FilterFields.add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , -345897345)
+              .FilterFields.add(Eltelix.PIA.RE7.REQUEX.ESQLFields.cf_CONSTITID, Eltelix.PIA.RE7.BBInterfaces.bbSQLOperators.bbOpEqual, , , , QueryObjects.QueryNumberPlaceHolder1)
             End If
           End With
           sql = query.GetSql()

@@ -137,7 +137,7 @@ Friend NotInheritable Class QuerySearchRequest
 							' This number is only a marker. Its decimal text is later replaced
 							' by @QUERYCREATEDBY, so that text must not appear anywhere else
 							' in the generated SQL.
-							dataContainer.SqlStmt.FilterFields.Add(RE7_DBFields.USERCREATED, likeOp, compOp, False, False, -345897345)
+							dataContainer.SqlStmt.FilterFields.Add(RE7_DBFields.USERCREATED, likeOp, compOp, False, False, QueryObjects.QueryNumberPlaceHolder1)
 					End Select
 				Next
 				dataContainer.SqlStmt.FilterFields.Add(RE7_DBFields.TABLEUSED, likeOp, compOp, False, False, 0)
@@ -167,7 +167,7 @@ Friend NotInheritable Class QuerySearchRequest
 								sql = sql + WHERESQL + QueryCreadedOnSql
 							End If
 						Case GetQueriesParam.createdBy
-							sql = ReplaceIntegerPlaceHolder(sql, -345897345, QueryCreadedBySqlParameter)
+							sql = ReplaceIntegerPlaceHolder(sql, QueryObjects.QueryNumberPlaceHolder1, QueryCreadedBySqlParameter)
 						Case GetQueriesParam.onlyMergedQueries
 						   If sql.Contains(WHERESQL) Then
 								sql = sql.Replace(WHERESQL, WHERESQL + OnlyMergedQueriesSql + ANDSQL)

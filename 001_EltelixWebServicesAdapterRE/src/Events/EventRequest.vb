@@ -68,7 +68,7 @@ Namespace Events
                     End With
                     ReleaseComObject(selectFields)
                     If eventId > 0 Then
-                        querier.SqlStmt.FilterFields.add(REGIK.ptID, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, -345897345)
+                        querier.SqlStmt.FilterFields.add(REGIK.ptID, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, QueryObjects.QueryNumberPlaceHolder1)
                     End If
                     sql = querier.GetSql()
                 End Using
@@ -152,7 +152,7 @@ Namespace Events
                         .add(REGIKHIDDEN.ptEventPrice_Comment)
                     End With
                     ReleaseComObject(selectFields)
-                    querier.SqlStmt.FilterFields.add(REGIK.ptID, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, -345897345)
+                    querier.SqlStmt.FilterFields.add(REGIK.ptID, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, QueryObjects.QueryNumberPlaceHolder1)
                     sql = querier.GetSql()
                 End Using
 
@@ -425,7 +425,7 @@ Namespace Events
                     End With
                     ReleaseComObject(selectFields)
                     If searchByID Then
-                        querier.SqlStmt.FilterFields.add(REGIK.ptID, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, -345897345)
+                        querier.SqlStmt.FilterFields.add(REGIK.ptID, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, QueryObjects.QueryNumberPlaceHolder1)
                     Else
                         querier.SqlStmt.FilterFields.add(REGIK.ptHidden, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, 0) 'always exclude hidden events
                         If upcomingEvents Then
@@ -727,7 +727,7 @@ Namespace Events
                     End With
                     ReleaseComObject(selectFields)
                     If searchByID Then
-                        querier.SqlStmt.FilterFields.add(REGIK.ptID, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, -345897345)
+                        querier.SqlStmt.FilterFields.add(REGIK.ptID, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, QueryObjects.QueryNumberPlaceHolder1)
                     Else
                         querier.SqlStmt.FilterFields.add(REGIK.ptHidden, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, 0) 'always exclude hidden events
                         If upcomingEvents Then
@@ -855,7 +855,7 @@ Namespace Events
                         .add(REGIKHIDDEN.ptEventPrice_Comment)
                     End With
                     ReleaseComObject(selectFields)
-                    querier.SqlStmt.FilterFields.add(REGIK.ptID, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, -345897345)
+                    querier.SqlStmt.FilterFields.add(REGIK.ptID, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, QueryObjects.QueryNumberPlaceHolder1)
                     sql = querier.GetSql()
                 End Using
 

@@ -370,7 +370,7 @@ Namespace Events
                                 End If
                             End If
 
-                            .add(27958, bbSQLOperators.bbSO_Equal, ESQLCompare.bbSC_And, , , -345897345)
+                            .add(27958, bbSQLOperators.bbSO_Equal, ESQLCompare.bbSC_And, , , QueryObjects.QueryNumberPlaceHolder1)
                             ' Only participants with the Registered status come from the
                             ' participant half.
                             .add(1275, bbSQLOperators.bbSO_Equal, ESQLCompare.bbSC_And, , , EST_EventRegistrationStatus.ST_EVREGSTAT_Registered)

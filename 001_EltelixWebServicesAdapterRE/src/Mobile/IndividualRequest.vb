@@ -128,7 +128,7 @@ Namespace Mobile
                                 ' This literal is not the requested id. After GetSql the statement
                                 ' is rewritten to use @INDIVIDUALID, so the text cached under
                                 ' "ByIndividualId" is the same for every id.
-                                filters.add(349, bbSQLOperators.SQLEQUALS, , , , -345897345)
+                                filters.add(349, bbSQLOperators.SQLEQUALS, , , , QueryObjects.QueryNumberPlaceHolder1)
                             End If
 
                             strSql = qry.GetSql()
@@ -294,7 +294,7 @@ Namespace Mobile
                                     fltCol.add(130950, bbSQLOperators.SQLEQUALS, , , , CInt(bbTF.bbYES))
                                 ElseIf hasParameter Then
                                     Dim filters As REQUEX.CFilterFields = qry.SqlStmt.FilterFields
-                                    filters.add(349, bbSQLOperators.SQLEQUALS, , , , -345897345)
+                                    filters.add(349, bbSQLOperators.SQLEQUALS, , , , QueryObjects.QueryNumberPlaceHolder1)
                                 End If
                                 strSql = qry.GetSql()
                             End Using
@@ -443,11 +443,11 @@ Namespace Mobile
                         ElseIf hasParameter Then
 
                             Dim filters As REQUEX.CFilterFields = qry.SqlStmt.FilterFields
-                            filters.add(349, bbSQLOperators.SQLEQUALS, , , , -345897345)
+                            filters.add(349, bbSQLOperators.SQLEQUALS, , , , QueryObjects.QueryNumberPlaceHolder1)
                             ' Both literals are rewritten into the two named parameters below, so
                             ' the statement cached under "ByIndividualId" serves every pair of
                             ' ids.
-                            filters.add(14490, bbSQLOperators.SQLEQUALS, , , , -957395663)
+                            filters.add(14490, bbSQLOperators.SQLEQUALS, , , , QueryObjects.QueryNumberPlaceHolder2)
                         End If
 
                         strSql = qry.GetSql()
@@ -838,8 +838,8 @@ Namespace Mobile
                     qry.SqlStmt.SelectFields.add(14482)
 
                     Dim filters As REQUEX.CFilterFields = qry.SqlStmt.FilterFields
-                    filters.add(349, bbSQLOperators.SQLEQUALS, , , , -345897345)
-                    filters.add(14490, bbSQLOperators.SQLEQUALS, REQUEX.ESQLCompare.SQL_COMPARE_AND, , , -957395663)
+                    filters.add(349, bbSQLOperators.SQLEQUALS, , , , QueryObjects.QueryNumberPlaceHolder1)
+                    filters.add(14490, bbSQLOperators.SQLEQUALS, REQUEX.ESQLCompare.SQL_COMPARE_AND, , , QueryObjects.QueryNumberPlaceHolder2)
                     filters.add(14471, bbSQLOperators.SQLEQUALS, REQUEX.ESQLCompare.SQL_COMPARE_AND, , , bbTF.bbYES)
 
                     strSql = qry.GetSql()
@@ -914,8 +914,8 @@ Namespace Mobile
                     qry.SqlStmt.SelectFields.add(101145)
 
                     Dim filters As REQUEX.CFilterFields = qry.SqlStmt.FilterFields
-                    filters.add(349, bbSQLOperators.SQLEQUALS, , , , -345897345)
-                    filters.add(14490, bbSQLOperators.SQLEQUALS, REQUEX.ESQLCompare.SQL_COMPARE_AND, , , -957395663)
+                    filters.add(349, bbSQLOperators.SQLEQUALS, , , , QueryObjects.QueryNumberPlaceHolder1)
+                    filters.add(14490, bbSQLOperators.SQLEQUALS, REQUEX.ESQLCompare.SQL_COMPARE_AND, , , QueryObjects.QueryNumberPlaceHolder2)
                     filters.add(14452, bbSQLOperators.SQLEQUALS, REQUEX.ESQLCompare.SQL_COMPARE_AND, , , bbTF.bbYES)
 
                     strSql = qry.GetSql()

@@ -51,7 +51,7 @@ Namespace RP
 
                             ' The placeholder value must match the one replaced after GetSql, so
                             ' the cached statement carries a parameter instead of one donor's id.
-                            query.SqlStmt.FilterFields.add(ECONSTIT_ADDRESSFields.constit_addrCONSTIT_ID, bbSQLOperators.quEqualTo, ESQLCompare.SQL_COMPARE_VALUE, False, False, -345897345)
+                            query.SqlStmt.FilterFields.add(ECONSTIT_ADDRESSFields.constit_addrCONSTIT_ID, bbSQLOperators.quEqualTo, ESQLCompare.SQL_COMPARE_VALUE, False, False, QueryObjects.QueryNumberPlaceHolder1)
                             ' Together these filters keep only current addresses: no end date or
                             ' one not yet passed, and no begin date or one already reached.
                             query.SqlStmt.FilterFields.add(EADDRESSFields.addrEND_DATE, bbSQLOperators.quIsNull, ESQLCompare.SQL_COMPARE_NONE, True, False)
@@ -68,7 +68,7 @@ Namespace RP
                             sql = query.GetSql
                             ' Swapping the placeholder for @INDIVIDUALID lets one cached SQL text
                             ' serve every id; the value is bound per call below.
-                            sql = ReplaceIntegerPlaceHolder(sql, -345897345, IndividualIdSqlParameter)
+                            sql = ReplaceIntegerPlaceHolder(sql, QueryObjects.QueryNumberPlaceHolder1, IndividualIdSqlParameter)
                             CacheSqlStatement(key, sql)
                         End Using
                     End If

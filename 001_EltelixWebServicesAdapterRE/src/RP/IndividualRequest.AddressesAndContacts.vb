@@ -74,7 +74,7 @@ Namespace RP
                         ReleaseComObject(selectFields)
 
                         ' WHERE filter
-                        qo.SqlStmt.FilterFields.add(349, bbSQLOperators.bbOpEQUALS, ESQLCompare.escNONE, False, False, -345897345)
+                        qo.SqlStmt.FilterFields.add(349, bbSQLOperators.bbOpEQUALS, ESQLCompare.escNONE, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         ' These two pairs keep only addresses whose from-date field (read as
                         ' DateFrom in GetIndividualAddress) is empty or not later than now, and
                         ' whose to-date field (read as DateTo) is empty or not earlier than now.
@@ -87,7 +87,7 @@ Namespace RP
 
                         ' This filters on the same field that is read back as Type, and only when
                         ' a positive address type is given.
-                        If (addressType > 0) Then qo.SqlStmt.FilterFields.add(13586, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, -957395663)
+                        If (addressType > 0) Then qo.SqlStmt.FilterFields.add(13586, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, QueryObjects.QueryNumberPlaceHolder2)
 
                         ' Server-side options
                         qo.QueryServer.SetPreference(bbPreference.bbPrefWANT_XTRA_FIELDS, 0)
@@ -310,21 +310,21 @@ Namespace RP
                                 .add(13571, bbSQLOperators.bbOpISNOTNULL, ESQLCompare.escNONE, False, False)
 
                                 ' Optional next filter
-                                If (type > 0) Then .add(13572, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, -957395663)
+                                If (type > 0) Then .add(13572, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, QueryObjects.QueryNumberPlaceHolder2)
 
                             Else
                                 ' Horizontal table
                                 .add(131221, bbSQLOperators.bbOpISNOTNULL, ESQLCompare.escNONE, False, False)
 
                                 ' Optional next filter
-                                If (type > 0) Then .add(131222, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, -957395663)
+                                If (type > 0) Then .add(131222, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, QueryObjects.QueryNumberPlaceHolder2)
 
                                 ' Naming filter
                                 .add(131224, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, bbTF.bbFalse)
                             End If
 
                             ' Parent
-                            .add(349, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, -345897345)
+                            .add(349, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         End With
                         ReleaseComObject(filterFields)
 
@@ -380,13 +380,13 @@ Namespace RP
                                 .add(131378, bbSQLOperators.bbOpISNOTNULL, ESQLCompare.escNONE, False, False)
 
                                 ' Optional next filter
-                                If (type > 0) Then .add(131379, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, -957395663)
+                                If (type > 0) Then .add(131379, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, QueryObjects.QueryNumberPlaceHolder2)
 
                                 ' Naming filter
                                 .add(131381, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, bbTF.bbFalse)
 
                                 ' Parent
-                                .add(349, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, -345897345)
+                                .add(349, bbSQLOperators.bbOpEQUALS, ESQLCompare.escAND, False, False, QueryObjects.QueryNumberPlaceHolder1)
                             End With
                             ReleaseComObject(businessFilterFields)
 

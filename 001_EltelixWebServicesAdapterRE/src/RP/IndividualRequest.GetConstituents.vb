@@ -191,12 +191,12 @@ Namespace RP
                         ' must be unique and must match the one used in the replacement below.
                         If ageMinimum > 0 Then
                             ' filter for the age Minimum
-                            qo.SqlStmt.FilterFields.add(CInt(CoreINDFields.bbCoreDOBAge), bbSQLOperators.bbOptGE, ESQLCompare.bbSqlCompValue, False, False, -345897345)
+                            qo.SqlStmt.FilterFields.add(CInt(CoreINDFields.bbCoreDOBAge), bbSQLOperators.bbOptGE, ESQLCompare.bbSqlCompValue, False, False, QueryObjects.QueryNumberPlaceHolder1)
                         End If
 
                         If ageMaximum > 0 Then
                             ' filter for the age Maximum
-                            qo.SqlStmt.FilterFields.add(CInt(CoreINDFields.bbCoreDOBAge), bbSQLOperators.bbOptLE, ESQLCompare.bbSqlCompValue, False, False, -957395663)
+                            qo.SqlStmt.FilterFields.add(CInt(CoreINDFields.bbCoreDOBAge), bbSQLOperators.bbOptLE, ESQLCompare.bbSqlCompValue, False, False, QueryObjects.QueryNumberPlaceHolder2)
                         End If
 
                         If Not String.IsNullOrEmpty(spouseLastName) Then
@@ -243,7 +243,7 @@ Namespace RP
                         ' Class year always compares with equals, even when exactMatch is False.
                         If classOf > 0 Then
                             ' filter for class of
-                            qo.SqlStmt.FilterFields.add(CInt(CoreINDFields.bbCoreIndDegreeYear), bbSQLOperators.bbOptEQ, ESQLCompare.bbSqlCompValue, False, False, -728964785)
+                            qo.SqlStmt.FilterFields.add(CInt(CoreINDFields.bbCoreIndDegreeYear), bbSQLOperators.bbOptEQ, ESQLCompare.bbSqlCompValue, False, False, QueryObjects.QueryNumberPlaceHolder3)
                         End If
 
                         ' The constituent ID filters the builder ID column. If a last name is also
@@ -346,12 +346,12 @@ Namespace RP
                 ' age is never substituted.
                 If ageMinimum > 0 Then
                     ' replace the age Minimum in the statement
-                    sql = Me.ReplaceIntegerPlaceHolder(sql, -345897345, CStr(ageMinimum))
+                    sql = Me.ReplaceIntegerPlaceHolder(sql, QueryObjects.QueryNumberPlaceHolder1, CStr(ageMinimum))
                 End If
 
                 If ageMaximum > 0 Then
                     ' replace the age Maximum in the statement
-                    sql = Me.ReplaceIntegerPlaceHolder(sql, -957395663, CStr(ageMaximum))
+                    sql = Me.ReplaceIntegerPlaceHolder(sql, QueryObjects.QueryNumberPlaceHolder2, CStr(ageMaximum))
                 End If
 
                 If Not String.IsNullOrEmpty(constituentID) Then
@@ -361,7 +361,7 @@ Namespace RP
 
                 If classOf > 0 Then
                     ' replace the class of in the statement
-                    sql = Me.ReplaceIntegerPlaceHolder(sql, -728964785, CStr(classOf))
+                    sql = Me.ReplaceIntegerPlaceHolder(sql, QueryObjects.QueryNumberPlaceHolder3, CStr(classOf))
                 End If
 
                 ' A new connection is opened per call and disposed when the block ends, even if

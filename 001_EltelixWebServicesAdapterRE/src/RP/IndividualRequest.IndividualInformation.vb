@@ -173,7 +173,7 @@ Namespace RP
 								' swaps it for IndividualIdSqlParameter before the text is cached,
 								' so one cached statement serves every ID and the real ID is bound
 								' as a command parameter.
-								.add(bbREField.bbREFldConsRecordID, bbSQLOperators.bbSQLEquals, ESQLCompare.bbSQLEndParen, False, False, -345897345)
+								.add(bbREField.bbREFldConsRecordID, bbSQLOperators.bbSQLEquals, ESQLCompare.bbSQLEndParen, False, False, QueryObjects.QueryNumberPlaceHolder1)
 							End With
 							requex.QueryServer.SetPreference(Eltelix.PIA.RE7.REQUEX.PreferenceConst.PRECONST_SELECTBY_PRIMARY_OR_ALTERNATE_KEY, 0)
 							sql = requex.GetSql()

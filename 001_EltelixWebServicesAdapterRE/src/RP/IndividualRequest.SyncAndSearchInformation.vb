@@ -64,9 +64,9 @@ Namespace RP
                             End With
                             qryObj.SqlStmt.FilterFields.add(395246, bbSQLOperators.bbISNOTNULL, ESQLCompare.sqlCompareNone, False, False)
                             qryObj.SqlStmt.FilterFields.add(4546, bbSQLOperators.bbISNOTNULL, ESQLCompare.sqlCompareNot, False, False)
-                            qryObj.SqlStmt.FilterFields.add(349, bbSQLOperators.bbEQUAL, ESQLCompare.sqlCompareNot, False, False, -345897345)
+                            qryObj.SqlStmt.FilterFields.add(349, bbSQLOperators.bbEQUAL, ESQLCompare.sqlCompareNot, False, False, QueryObjects.QueryNumberPlaceHolder1)
                             If solicitorType > 0 Then
-                                qryObj.SqlStmt.FilterFields.add(4568, bbSQLOperators.bbEQUAL, ESQLCompare.sqlCompareNot, False, False, -957395663)
+                                qryObj.SqlStmt.FilterFields.add(4568, bbSQLOperators.bbEQUAL, ESQLCompare.sqlCompareNot, False, False, QueryObjects.QueryNumberPlaceHolder2)
                             End If
                             qryObj.SqlStmt.FilterFields.add(4563, bbSQLOperators.bbISNULL, ESQLCompare.sqlCompareNot, True, False)
                             qryObj.SqlStmt.FilterFields.add(4563, bbSQLOperators.bbLESSTHANEQ_TO, ESQLCompare.sqlCompareSQL, False, True, DateTime.Today)
@@ -212,7 +212,7 @@ Namespace RP
                             End With
 
                             qryObj.SqlStmt.FilterFields.add(89911, bbSQLOperators.bbISNOTNULL, ESQLCompare.sqlCompareNot, False, False)
-                            qryObj.SqlStmt.FilterFields.add(349, bbSQLOperators.bbEQUAL, ESQLCompare.sqlCompareNot, False, False, -345897345)
+                            qryObj.SqlStmt.FilterFields.add(349, bbSQLOperators.bbEQUAL, ESQLCompare.sqlCompareNot, False, False, QueryObjects.QueryNumberPlaceHolder1)
 
                             sqlQuery = qryObj.GetSql()
                         End Using
