@@ -64,7 +64,7 @@ Public NotInheritable Class QueryObjects
 		_queryHeader.QueryType = queryType
 		' Format 1 is the value LoadById treats as a saved query, as opposed to 2 for a record
 		' set.
-		_queryHeader.QueryFormat = CType(1, EQFormats)
+		_queryHeader.QueryFormat = EQFormats.eQFSearch
 
 		Dim queryHeader As IBBQueryHeader = DirectCast(_queryHeader, IBBQueryHeader)
 		queryHeader.FromQueue = True

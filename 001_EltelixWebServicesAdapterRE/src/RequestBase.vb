@@ -360,9 +360,9 @@ Friend MustInherit Class RequestBase
         If disposing Then
             ' The log line reads _credentials outside the lock. It is written on every call,
             ' including repeated calls after disposal.
-            Log.AddEntry("Manually disposing request " & _credentials.UserCredentials.ID & ".", CType(3, LogLevel))
+            Log.AddEntry("Manually disposing request " & _credentials.UserCredentials.ID & ".", LogLevel.Debug)
         Else
-            Log.AddEntry("System cleaning up request " & _credentials.UserCredentials.ID & ".", CType(3, LogLevel))
+            Log.AddEntry("System cleaning up request " & _credentials.UserCredentials.ID & ".", LogLevel.Debug)
         End If
 
         ' The lock and the flag make the release run once, even when Dispose is called twice

@@ -429,8 +429,8 @@ Namespace Events
                     Else
                         querier.SqlStmt.FilterFields.add(REGIK.ptHidden, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, 0) 'always exclude hidden events
                         If upcomingEvents Then
-                            querier.SqlStmt.FilterFields.add(REGIK.ptStartDate, bbSQLOperators.OpGreaterEq, CType(1, ESQLCompare), True, False, Now)
-                            querier.SqlStmt.FilterFields.add(REGIK.ptEndDate, bbSQLOperators.OpGreaterEq, CType(2, ESQLCompare), False, True, Now)
+                            querier.SqlStmt.FilterFields.add(REGIK.ptStartDate, bbSQLOperators.OpGreaterEq, ESQLCompare.bbSQL_CMP_AND, True, False, Now)
+                            querier.SqlStmt.FilterFields.add(REGIK.ptEndDate, bbSQLOperators.OpGreaterEq, ESQLCompare.bbSQL_CMP_OR, False, True, Now)
                             querier.SqlStmt.SortFields.add(REGIK.ptStartDate, bbSortDirection.OpAscending, 0)
                             querier.SqlStmt.SortFields.add(REGIK.ptStartTime, bbSortDirection.OpAscending, 0)
                         ElseIf Not searchByName Then
@@ -731,8 +731,8 @@ Namespace Events
                     Else
                         querier.SqlStmt.FilterFields.add(REGIK.ptHidden, bbSQLOperators.OpEquals, ESQLCompare.sqlCharAsIs, False, False, 0) 'always exclude hidden events
                         If upcomingEvents Then
-                            querier.SqlStmt.FilterFields.add(REGIK.ptStartDate, bbSQLOperators.OpGreaterEq, CType(1, ESQLCompare), True, False, Now)
-                            querier.SqlStmt.FilterFields.add(REGIK.ptEndDate, bbSQLOperators.OpGreaterEq, CType(2, ESQLCompare), False, True, Now)
+                            querier.SqlStmt.FilterFields.add(REGIK.ptStartDate, bbSQLOperators.OpGreaterEq, ESQLCompare.bbSQL_CMP_AND, True, False, Now)
+                            querier.SqlStmt.FilterFields.add(REGIK.ptEndDate, bbSQLOperators.OpGreaterEq, ESQLCompare.bbSQL_CMP_OR, False, True, Now)
                             querier.SqlStmt.SortFields.add(REGIK.ptStartDate, bbSortDirection.OpAscending, 0)
                             querier.SqlStmt.SortFields.add(REGIK.ptStartTime, bbSortDirection.OpAscending, 0)
                         ElseIf Not searchByName Then

@@ -334,7 +334,7 @@ Public Class AutoMatchSearch
         ' exact is passed as the bBeginsWith argument of AddStringFld. When option 9999 is
         ' unchecked, exact is True and text fields use the LIKE operator; when it is checked they
         ' use the equals operator.
-        Dim exact As Boolean = Not Me.Options.ConstituentSearchFieldIsChecked(9999)
+        Dim exact As Boolean = Not Me.Options.ConstituentSearchFieldIsChecked(Options.MATCH_EXACTLY)
         Dim cts As CCodeTablesServer
         Dim oRec As CRecord = Nothing
         Dim cti As ECodeTableNumbers
@@ -447,12 +447,12 @@ Public Class AutoMatchSearch
                 ' These filters are added only after a data field produced a criterion, so options
                 ' 9997 and 9998 and the valid-address rule never start a query on their own. Each
                 ' adds a pair of filters on one field, opened and closed as a parenthesised group.
-                If Me.Options.ConstituentSearchFieldIsChecked(9997) Then
+                If Me.Options.ConstituentSearchFieldIsChecked(Options.INCLUDE_DECEASED) Then
                     ffs.Add(1527, bbSQLOperators.eSQLOpEquals, ESQLCompare.eCompareEqualTo, True, False, -1)
                     ffs.Add(1527, bbSQLOperators.eSQLOpEquals, ESQLCompare.eCompareBeginsWith, False, True, 0)
                 End If
 
-                If Me.Options.ConstituentSearchFieldIsChecked(9998) Then
+                If Me.Options.ConstituentSearchFieldIsChecked(Options.INCLUDE_INACTIVE) Then
                     ffs.Add(409, bbSQLOperators.eSQLOpEquals, ESQLCompare.eCompareEqualTo, True, False, -1)
                     ffs.Add(409, bbSQLOperators.eSQLOpEquals, ESQLCompare.eCompareBeginsWith, False, True, 0)
                 End If

@@ -401,7 +401,7 @@ Friend NotInheritable Class CampaignsUnlimited
                 columnName = Regex.Match(columnName, "(CAMPAIGN|FUND|APPEAL)").Value
 
                 Dim limit As DtoRE.CfaLimits
-                cfa.Limits = (cfa.Limits Or (If([Enum].TryParse(Of DtoRE.CfaLimits)(columnName, True, limit), limit, CType(0, DtoRE.CfaLimits))))
+                cfa.Limits = (cfa.Limits Or (If([Enum].TryParse(Of DtoRE.CfaLimits)(columnName, True, limit), limit, DtoRE.CfaLimits.None)))
             End If
         End Sub
 
