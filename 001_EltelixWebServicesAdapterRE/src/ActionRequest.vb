@@ -238,7 +238,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
             apiAction = New CAction()
             ' Every bypass flag except BYPASS_SECURITY is used, so the API still enforces the
             ' user's own rights when loading and saving.
-            apiAction.Init(CType(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_SECURITY), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
+            apiAction.Init(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_SECURITY))
 
             If action.ActionID = 0 Then
                apiAction.Fields(EACTIONFields.eaActionConstituentId) = action.ConstituentID
@@ -267,7 +267,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
             ' An action that is already complete keeps its original completed date. Clearing
             ' Complete wipes both the flag and the date.
             If action.Complete Then   ' an action can only be set to complete, i.e. done
-               If Not CType(ConvertDatabaseValue(Of Boolean)(apiAction.Fields(EACTIONFields.eaActionCompleted)), Boolean) Then
+               If Not ConvertDatabaseValue(Of Boolean)(apiAction.Fields(EACTIONFields.eaActionCompleted)) Then
                   apiAction.Fields(EACTIONFields.eaActionCompleted) = Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTrue
                   apiAction.Fields(EACTIONFields.eaActionCompletedOnDate) = Now.Date
                End If
@@ -371,7 +371,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
             End If
 
             apiAction = New CAction()
-            apiAction.Init(CType(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_SECURITY), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
+            apiAction.Init(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_SECURITY))
             apiAction.Load(actionId, False)
             Dim departmentalFundraising = Convert.ToString(apiAction.Fields(EACTIONFields.eaActionFundraisingDepartment))
             If Not String.IsNullOrEmpty(departmentalFundraising) AndAlso Not REContext.Security(departmentalFundraising) Then

@@ -229,7 +229,7 @@ Friend NotInheritable Class QueryRequest
                 ' Matching is case-insensitive and the first match wins. Its field ID becomes
                 ' the only output field once the select list is cleared.
                 For Each selectField As CSelectField In query.SqlStmt.SelectFields
-                    If CStr(selectField.FullFieldname.ToLower) = "system record id" Then
+                    If selectField.FullFieldname.ToLower = "system record id" Then
                         recordIdFieldId = selectField.QueryFieldID
                         Exit For
                     End If

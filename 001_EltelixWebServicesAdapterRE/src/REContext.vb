@@ -186,7 +186,7 @@ Friend Class REContext
 
   Friend ReadOnly Property ApiSessionContext As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext
     Get
-      Return DirectCast(SessionContext, Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext)
+      Return SessionContext
     End Get
   End Property
 

@@ -96,7 +96,7 @@ Friend NotInheritable Class UserRequest
       ' released as soon as SetUserID has read it.
       If REContext.UserCheckedAgainstDatabase = False Then
          Dim standardAppStart As PIA.RE7.RELibA.CBBStandardAppStartClass = New PIA.RE7.RELibA.CBBStandardAppStartClass()
-         standardAppStart.InitForStartup(DirectCast(REContext.SessionContext, IBBSessionContext))
+         standardAppStart.InitForStartup(REContext.SessionContext)
          REContext.SetUserID(standardAppStart)
          ComHelper.ReleaseComObject(standardAppStart)
          standardAppStart = Nothing

@@ -1141,7 +1141,7 @@ Namespace Events
                         ' We are dealing with a TempRecord...
                         '   If a constituent does not already exist for the new participant,
                         ' create one now using the default set (if specified).
-                        apiSession = CType(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext)
+                        apiSession = GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS)
                         apiRecord = New CRecord
                         apiRecord.Init(apiSession)
                         apiRecord.Load(constitId, False)
@@ -1167,7 +1167,7 @@ Namespace Events
                 apiGift = New CGift
                 With apiGift
 
-                    Dim giftSession As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext = CType(GetBypassContext(BYPASS_FLAG.BP_VO_AND_PO_CHECKED), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext)
+                    Dim giftSession As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext = GetBypassContext(BYPASS_FLAG.BP_VO_AND_PO_CHECKED)
                     .Init(giftSession)
                     .Fields(EGiftFields.GiftAmount) = amount
                     ApplyDefaultSet(CType(apiGift, IBBDataObject), defaultSetId, True)
@@ -1333,7 +1333,7 @@ Namespace Events
                 Dim apiParticipant As CParticipant = Nothing
                 Try
                     apiParticipant = New CParticipant
-                    apiParticipant.Init(CType(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
+                    apiParticipant.Init(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS))
                     apiParticipant.Fields(EParticipantsFields.ParticipantsEventid) = eventId
                     ' Notes and participant name get "Registration hold for <user>", which is what
                     ' the cleanup query looks for.
@@ -1381,7 +1381,7 @@ Namespace Events
                 Dim apiRecord As CRecord = Nothing
                 Try
                     participantId = REContext.UserCache(ParticipantIdSqlParameter, participantId)
-                    apiSession = CType(GetBypassContext(BYPASS_FLAG.BP_VO_AND_PO_CHECKED), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext)
+                    apiSession = GetBypassContext(BYPASS_FLAG.BP_VO_AND_PO_CHECKED)
                     apiParticipant = New CParticipant
                     apiParticipant.Init(apiSession)
                     apiParticipant.Load(participantId)
@@ -1487,7 +1487,7 @@ Namespace Events
                 Dim apiParticipant As CParticipant = Nothing
                 Try
                     apiParticipant = New CParticipant
-                    apiParticipant.Init(CType(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
+                    apiParticipant.Init(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS))
                     If participantId > 0 Then
                         apiParticipant.Load(participantId)
                     Else
@@ -1647,7 +1647,7 @@ Namespace Events
 
                     If (apiParticipant Is Nothing) Then
                         apiParticipant = New CParticipant
-                        apiParticipant.Init(CType(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS), Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
+                        apiParticipant.Init(GetBypassContext(BYPASS_FLAG.BP_RECORDS_UPDATING_FROM_GIFT_AND_SPECIAL_EVENT Or BYPASS_FLAG.BP_IGNORE_RELATIONSHIP_CONTACTREPORT_STATUS))
                         apiParticipant.Load(registrationFee.ParticipantID.Value)
                         loadedParticipantLocally = True
                     End If
@@ -1899,7 +1899,7 @@ Namespace Events
             api.Init(REContext.SessionContext)
             api.Load(batchId)
 
-            Return CType(api, Eltelix.PIA.RE7.REAPI.CBatchAPI)
+            Return api
         End Function
 
         ''' <summary>

@@ -650,10 +650,10 @@ Namespace LO
             Dim key As String = field.Key.ToUpper
 
             If EmailTypes.Contains(key) Then
-                HandlePhoneEmailField(field, record, transaction, dirty, DirectCast(EmailRequest.GetMappedEntries(REContext, _credentials.UserCredentials), List(Of DTO.RE.LO.TableEntryMapping)))
+                HandlePhoneEmailField(field, record, transaction, dirty, EmailRequest.GetMappedEntries(REContext, _credentials.UserCredentials))
 
             ElseIf PhoneTypes.Contains(key) Then
-                HandlePhoneEmailField(field, record, transaction, dirty, DirectCast(PhoneRequest.GetMappedEntries(REContext, _credentials.UserCredentials), List(Of DTO.RE.LO.TableEntryMapping)))
+                HandlePhoneEmailField(field, record, transaction, dirty, PhoneRequest.GetMappedEntries(REContext, _credentials.UserCredentials))
 
             Else
                 ' all of the rest are handled by simple match/copy
@@ -1300,10 +1300,10 @@ Namespace LO
                             thisAttribute = New AttributeData With {.AttributeTypeID = attribute.AttributeTypeID, .Value = New FieldData With {.Value = attribute.Value}}
                             attributeList.Add(thisAttribute)
                             ' Released here because Exit For skips the release below.
-                            ReleaseComObject(CType(sServerAttribute, Object))
+                            ReleaseComObject(sServerAttribute)
                             Exit For
                         End If
-                        ReleaseComObject(CType(sServerAttribute, Object))
+                        ReleaseComObject(sServerAttribute)
                     End If
                 Next
             End If

@@ -135,7 +135,7 @@ Namespace RP
 
                 Dim individualRecord As New CRecord
                 Dim bypassContext As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext = GetBypassContext(CType(8256, BYPASS_FLAG))
-                individualRecord.Init(DirectCast(bypassContext, Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext))
+                individualRecord.Init(bypassContext)
                 Dim individual As IndividualInformation = individualInfo
 
                 Try
@@ -181,7 +181,7 @@ Namespace RP
                     individualInfo.ConstituentID = individualRecord.Fields(ERECORDSFields.recKEY_NAME).ToString
                     ' A record id that is not an integer throws a FormatException, which the
                     ' COMException handler does not catch.
-                    individualInfo.RE7RecordID = CInt(Int32.Parse(individualRecord.Fields(ERECORDSFields.recRECORDS_ID).ToString))
+                    individualInfo.RE7RecordID = Int32.Parse(individualRecord.Fields(ERECORDSFields.recRECORDS_ID).ToString)
                 Catch ex As System.Runtime.InteropServices.COMException
                     ' Only COM errors are wrapped as ExpectedException; other exceptions pass
                     ' through unchanged.
