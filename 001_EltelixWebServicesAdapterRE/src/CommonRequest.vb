@@ -61,13 +61,12 @@ Friend NotInheritable Class CommonRequest
 
         If REContext IsNot Nothing Then
 
-            Dim tempTableNumber = tableNumber
             ' This uses the shared CodeTablesServer, which this method neither closes nor
             ' releases.
-            For Each id As Integer In CType(CodeTablesServer.StaticGetItemDataArray(tempTableNumber), Array)
+            For Each id As Integer In CType(CodeTablesServer.StaticGetItemDataArray(tableNumber), Array)
                 result.Add(New TableEntry() With {
                     .ID = id,
-                    .Name = CodeTablesServer.StaticTableTranslation(tempTableNumber, id)
+                    .Name = CodeTablesServer.StaticTableTranslation(tableNumber, id)
                 })
             Next
 

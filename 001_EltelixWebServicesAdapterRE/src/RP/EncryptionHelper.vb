@@ -77,8 +77,7 @@ Namespace RP
             ' DecryptString call.
             Dim decryptKey = New Eltelix.Encryption.SymmetricEncryptionProvider().Decrypt(encryptedKey)
             Dim e = New Eltelix.Encryption.SymmetricEncryptionProvider(decryptKey)
-            Dim p = e
-            Return p
+            Return e
         End Function
     End Class
 End Namespace
