@@ -321,12 +321,12 @@ Friend NotInheritable Class GiftRequest
 
             repaymentType = GetRePaymentType(transaction)
 
-            Dim isRecordedToEuro As Boolean = True
+            Dim isOnline As Boolean = True
 
             ' A form name ending in "Offline Gift", including one set through CONTRIBUTIONMETHOD
-            ' 0, is saved with isRecordedToEuro False.
+            ' 0, is saved with isOnline False.
             If Not String.IsNullOrWhiteSpace(transaction.Gift.LuminateDonationFormName) AndAlso transaction.Gift.LuminateDonationFormName.EndsWith("Offline Gift") Then
-                isRecordedToEuro = False
+                isOnline = False
             End If
 
             ' A payment is saved only when it is not reversed, and either carries no refund date
@@ -341,7 +341,7 @@ Friend NotInheritable Class GiftRequest
                 ' The trailing UTC marker "Z" is stripped from the gift date before saving.
                 SaveTransaction("9DC7AD6E-BDAD-4704-A719-4610D665B33A", transaction, transaction.RERecordID, transaction.LuminateID, transaction.Gift.LuminateGiftID, _
                                 relatedAttendeesVal, Nothing, False, Nothing, ToggleVal, relatedEventVal, transaction.Gift.GiftDate.Replace("Z", ""), _
-                                relatedEventVal, transaction.Gift.AppealID.ToString, _fid1.ToString, _fid2.ToString, isRecordedToEuro, _isTribute, repaymentType, _
+                                relatedEventVal, transaction.Gift.AppealID.ToString, _fid1.ToString, _fid2.ToString, isOnline, _isTribute, repaymentType, _
                                 False, False, Nothing, Nothing)
                 If hasRelatedEvent Then
                     logSt1 += " Cal:"
@@ -759,10 +759,10 @@ Friend NotInheritable Class GiftRequest
 
             repaymentType = GetRePaymentType(transaction)
 
-            Dim isRecordedToEuro As Boolean = True
+            Dim isOnline As Boolean = True
 
             If Not String.IsNullOrWhiteSpace(transaction.Gift.LuminateDonationFormName) AndAlso transaction.Gift.LuminateDonationFormName.EndsWith("Offline Gift") Then
-                isRecordedToEuro = False
+                isOnline = False
             End If
 
             If teamRaiserRegistration.REEventID > 0 Then
@@ -831,7 +831,7 @@ Friend NotInheritable Class GiftRequest
 
                     SaveTransaction("F15C00B4-E4AA-45cb-BF13-BF3B58D340F1", teamRaiserRegistration, transaction.RERecordID, transaction.LuminateID, transaction.Gift.LuminateGiftID, _
                                     Nothing, teamRaiserRegistration.RegistrationID, False, Nothing, Nothing, Nothing, transaction.Gift.GiftDate.Replace("Z", ""), _
-                                    teamRaiserRegistration.REEventID.ToString, transaction.Gift.AppealID.ToString, Nothing, Nothing, isRecordedToEuro, False, repaymentType, _
+                                    teamRaiserRegistration.REEventID.ToString, transaction.Gift.AppealID.ToString, Nothing, Nothing, isOnline, False, repaymentType, _
                                     False, False, Nothing, Nothing)
                 End If
 
@@ -841,7 +841,7 @@ Friend NotInheritable Class GiftRequest
                 ' happens when a non-empty DONATIONDATE set isDonation.
                 SaveTransaction("9DC7AD6E-BDAD-4704-A719-4610D665B33A", transaction, transaction.RERecordID, transaction.LuminateID, transaction.Gift.LuminateGiftID, _
                                 Nothing, teamRaiserRegistration.RegistrationID, False, Nothing, Nothing, Nothing, transaction.Gift.GiftDate.Replace("Z", ""), _
-                                Nothing, transaction.Gift.AppealID.ToString, Nothing, Nothing, isRecordedToEuro, False, 0, _
+                                Nothing, transaction.Gift.AppealID.ToString, Nothing, Nothing, isOnline, False, 0, _
                                 False, False, Nothing, Nothing)
 
             End If

@@ -29,10 +29,10 @@ Namespace LO
             ' read.
             Revisions.RunRevisions(Me.REContext, credentials)
 
-            Dim isDebugMode As String = System.Configuration.ConfigurationManager.AppSettings("Debug")
+            Dim debugSetting As String = System.Configuration.ConfigurationManager.AppSettings("Debug")
             ' Only the value "true", in any letter case, enables debug mode. A missing key leaves
             ' it off.
-            DebugMode = (isDebugMode IsNot Nothing AndAlso isDebugMode.ToUpper = "TRUE")
+            DebugMode = (debugSetting IsNot Nothing AndAlso debugSetting.ToUpper = "TRUE")
         End Sub
 
         Public Function GetOptions() As Options
