@@ -187,12 +187,12 @@ Namespace LO
 							' LuminateId is copied across so the caller can pair each result with
 							' its input.
 							Dim matchedRecord As New MatchedRecordInformation With {.LuminateId = record.LuminateId}
-							Dim checkByConsituentId As Boolean = Not String.IsNullOrEmpty(record.ConstituentId)
+							Dim checkByConstituentId As Boolean = Not String.IsNullOrEmpty(record.ConstituentId)
 							Dim checkByImportId As Boolean = Not String.IsNullOrEmpty(record.ImportId)
 
 							' Check constituent id first, as it is most unique
 							' Import id may not be unique (depending on the system setup)
-							If checkByConsituentId Then
+							If checkByConstituentId Then
 								selectLuminateIDByConstituentIdCommand.Parameters.Item(0).Value = record.ConstituentId
 								' Each reader is closed by its Using block before the next command
 								' runs on the shared connection.

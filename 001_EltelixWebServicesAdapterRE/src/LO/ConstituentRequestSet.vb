@@ -1677,8 +1677,8 @@ Namespace LO
                     Return exclusionList
                 End If
 
-                Using conection As SqlConnection = _context.GetDatabaseConnection()
-                    Using command = conection.CreateCommand()
+                Using connection As SqlConnection = _context.GetDatabaseConnection()
+                    Using command = connection.CreateCommand()
 
                         command.CommandType = CommandType.Text
                         Using queryObjects = New QueryObjects(_context.SessionContext, bbQueryTypes.bbQueryTypeSQL)
@@ -1705,8 +1705,8 @@ Namespace LO
             End Function
 
             Private Sub UpdateFailedTransaction(transactionID As Integer)
-                Using conection = _context.GetDatabaseConnection()
-                    Using command = conection.CreateCommand()
+                Using connection = _context.GetDatabaseConnection()
+                    Using command = connection.CreateCommand()
 
                         command.CommandType = CommandType.Text
                         ' Sets ProcessedDate and ProcessedUserID to NULL rather than recording a
