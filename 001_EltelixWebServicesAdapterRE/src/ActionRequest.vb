@@ -584,16 +584,18 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
 
          Dim tableStore As CTableEntry = New CTableEntry()
 
-         ' Every bypass flag except BYPASS_DB_CONTEXT_RESET is used for this save.
-         CType(tableStore, IBBTopObject).Init(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_DB_CONTEXT_RESET))
-         tableStore.Fields(ETableEntryFields.eTableEntryCategory) = ECodeTableNumbers.etaActionNotepadTable
-         tableStore.Fields(ETableEntryFields.eTableEntryTableEntry) = MobileNotepadType
-         tableStore.Fields(ETableEntryFields.eTableEntryUserDefined) = Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTrue
-         tableStore.Save()
-
-         tableStore.CloseDown()
-         ReleaseComObject(tableStore)
-         tableStore = Nothing
+         Try
+            ' Every bypass flag except BYPASS_DB_CONTEXT_RESET is used for this save.
+            CType(tableStore, IBBTopObject).Init(GetBypassContext(BYPASS_FLAG.BYPASS_ALL - BYPASS_FLAG.BYPASS_DB_CONTEXT_RESET))
+            tableStore.Fields(ETableEntryFields.eTableEntryCategory) = ECodeTableNumbers.etaActionNotepadTable
+            tableStore.Fields(ETableEntryFields.eTableEntryTableEntry) = MobileNotepadType
+            tableStore.Fields(ETableEntryFields.eTableEntryUserDefined) = Eltelix.PIA.RE7.BBInterfaces.bbTF.bbTrue
+            tableStore.Save()
+         Finally
+            tableStore.CloseDown()
+            ReleaseComObject(tableStore)
+            tableStore = Nothing
+         End Try
 
       End If
 
