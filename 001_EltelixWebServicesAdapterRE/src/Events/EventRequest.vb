@@ -98,7 +98,7 @@ Namespace Events
                                                                       .Attended = ConvertDatabaseValue(Of Nullable(Of Integer))(reader.GetValue(9))
                                                                       }
 
-                                                                  Dim settings As EventSettings = GetEventSettings(REContext, eventId)
+                                                                  Dim settings As EventSettings = GetEventSettings(REContext, details.EventID.Value)
                                                                   If settings.IndividualDefaultSetId.HasValue AndAlso settings.IndividualDefaultSetId.Value > 0 Then
                                                                       details.IndividualDefaults = GetIndividualFieldDefaultsForDefaultSet(settings.IndividualDefaultSetId.Value)
                                                                   End If
@@ -316,7 +316,9 @@ Namespace Events
         End Function
 
         Friend Function GetPassthruDefaultSetItem(ByVal eventId As Integer) As DefaultSet
-            Return GetPassthruDefaultSetItem(REContext.GetDatabaseConnection, eventId)
+            Using conn As SqlConnection = REContext.GetDatabaseConnection()
+                Return GetPassthruDefaultSetItem(conn, eventId)
+            End Using
         End Function
 
         Friend Shared Function GetPassthruDefaultSetItem(ByVal conn As SqlConnection, ByVal eventId As Integer) As DefaultSet
@@ -794,7 +796,7 @@ Namespace Events
             End If
 
 
-            Dim cacheKey As String = REContext.GetCacheKey() & "GetCampaignForEvent;"
+            Dim cacheKey As String = REContext.GetCacheKey() & "GetCampaignForEventUnlock;"
             Dim sql As String = GetCachedSqlStatement(cacheKey)
             If String.IsNullOrEmpty(sql) Then
                 Using querier As New QueryObjects(REContext, bbQueryTypes.qtListOneTableWRefs)
@@ -843,7 +845,7 @@ Namespace Events
                 Return prices
             End If
 
-            Dim cacheKey As String = REContext.GetCacheKey() & "GetEventPrices;"
+            Dim cacheKey As String = REContext.GetCacheKey() & "GetEventPricesUnlock;"
             Dim sql As String = GetCachedSqlStatement(cacheKey)
             If String.IsNullOrEmpty(sql) Then
                 Using querier As New QueryObjects(REContext, bbQueryTypes.qtListOneTableWRefs)
