@@ -1046,6 +1046,7 @@ Namespace Events
         ''' </summary>
         Private Class HoldRemover
             Private Shared _cleanupThreads As Dictionary(Of String, Thread)
+            Private Shared ReadOnly _cleanupThreadsLock As New Object
             Private _dsn As String
 
             Public Sub New(ByVal dsn As String)
@@ -1053,16 +1054,18 @@ Namespace Events
             End Sub
 
             Public Sub SetupBackgroundWorker()
-                If _cleanupThreads Is Nothing Then
-                    _cleanupThreads = New Dictionary(Of String, Thread)
-                End If
+                SyncLock _cleanupThreadsLock
+                    If _cleanupThreads Is Nothing Then
+                        _cleanupThreads = New Dictionary(Of String, Thread)
+                    End If
 
-                If Not (_cleanupThreads.ContainsKey(_dsn)) Then
-                    Dim thread As New System.Threading.Thread(AddressOf BackgroundWorker)
-                    thread.Name = "Participant Hold Remover for " & _dsn
-                    _cleanupThreads.Add(_dsn, thread)
-                    thread.Start()
-                End If
+                    If Not (_cleanupThreads.ContainsKey(_dsn)) Then
+                        Dim thread As New System.Threading.Thread(AddressOf BackgroundWorker)
+                        thread.Name = "Participant Hold Remover for " & _dsn
+                        _cleanupThreads.Add(_dsn, thread)
+                        thread.Start()
+                    End If
+                End SyncLock
             End Sub
 
             ''' <summary>
@@ -1075,15 +1078,23 @@ Namespace Events
 
                 While (holdsExist)
                     System.Threading.Thread.Sleep(5 * 60 * 1000)
-                    Using conn As SqlConnection = Global.Eltelix.WebServices.Adapter.RE.REContext.GetDatabaseConnection(_dsn)
-                        DeleteHolds(conn)
-                        ' The loop keeps going while any hold remains, including ones too young to
-                        ' delete on this pass.
-                        holdsExist = GetHoldsExist(conn)
-                    End Using
+                    Try
+                        Using conn As SqlConnection = Global.Eltelix.WebServices.Adapter.RE.REContext.GetDatabaseConnection(_dsn)
+                            DeleteHolds(conn)
+                            ' The loop keeps going while any hold remains, including ones too young to
+                            ' delete on this pass.
+                            SyncLock _cleanupThreadsLock
+                                holdsExist = GetHoldsExist(conn)
+                                If Not holdsExist Then
+                                    _cleanupThreads.Remove(_dsn)
+                                End If
+                            End SyncLock
+                        End Using
+                    Catch ex As System.Exception
+                        ' Try again on the next pass.
+                        holdsExist = True
+                    End Try
                 End While
-
-                _cleanupThreads.Remove(_dsn)
             End Sub
 
             Private Function GetHoldsExist(ByVal conn As SqlConnection) As Boolean
@@ -1570,7 +1581,7 @@ Namespace Events
                                 End If
                             End Using
                         End Using
-                        AddGiftToParticipant(conn, participantId, 0, 0, 0, gift, Nothing)
+                        AddGiftToParticipant(conn, REContext.UserCache(ParticipantIdSqlParameter, participantId), 0, 0, 0, gift, Nothing)
                     End If
 
                     Using cmd As SqlCommand = conn.CreateCommand
