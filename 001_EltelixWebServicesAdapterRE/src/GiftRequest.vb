@@ -63,7 +63,7 @@ Friend NotInheritable Class GiftRequest
 					Else
 						'Without favoritesOnly and without a ConstituentID we fetch recent gifts for all constituents. So just
 						'get the most recent gifts for the last 30 days which should be more than enough
-						query.SqlStmt.FilterFields.add(536, bbSQLOperators.SQL_OP_LESS_THAN, ESQLCompare.SQL_NONE, False, False, DateTime.Now.AddMonths(-1))
+						query.SqlStmt.FilterFields.add(536, bbSQLOperators.OP_GREATER_THAN, ESQLCompare.SQL_NONE, False, False, DateTime.Now.AddMonths(-1))
 					End If
 					query.SqlStmt.SortFields.add(536, 2, 0)
 					' The SQL text is captured before the query object is disposed, because
