@@ -349,6 +349,8 @@ Public Class AutoMatchSearch
                     'look up the field ID from our meta data field
                     If oMetaFld IsNot Nothing Then
                         cti = oMetaFld.TableNumber(i)
+                    Else
+                        cti = 0
                     End If
                     constitValue = GetConstitFieldByID(oConstitData, eFld, 0)
 
@@ -395,7 +397,7 @@ Public Class AutoMatchSearch
                             Case EAutoMatchFields.EFldPhoneOrEmail
 
                                 'loop through searchable phone data and add to queue
-                                If (oConstitData.Address.Preferred_Address.Phones IsNot Nothing) Then
+                                If (oConstitData.Address IsNot Nothing AndAlso oConstitData.Address.Preferred_Address IsNot Nothing AndAlso oConstitData.Address.Preferred_Address.Phones IsNot Nothing) Then
 
                                     Dim searchPhones As LO.Data.PhoneData() = Array.FindAll(oConstitData.Address.Preferred_Address.Phones, Function(phone) Not String.IsNullOrEmpty(phone.Phone_number))
                                     ' Empty numbers were dropped above, so the first and last kept
