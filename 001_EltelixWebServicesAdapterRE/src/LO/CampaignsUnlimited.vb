@@ -372,7 +372,7 @@ Friend NotInheritable Class CampaignsUnlimited
             Using reader As SqlDataReader = cmd.ExecuteReader()
                 Dim item As T = Nothing
 
-                While reader.Read()
+                While currentCount < limit AndAlso reader.Read()
                     item = populateDelegate(reader)
                     ' Rows for which the delegate returns Nothing are skipped and not counted.
                     If item IsNot Nothing Then
