@@ -164,26 +164,36 @@ Namespace LO
         te.Fields(PIA.RE7.RELibB.ETableEntryFields.eTableEntryDescription) = value
         Dim i As Integer = 0
         ' The loop ends only once Save has assigned an ID to the entry.
-        Do While tableEntryID = 0
-          Try
-            te.Save()
-          Catch ex As Exception
-            ' The most likely reason for the code table violation exception is because the shortdescription has been used before.  Try different combination
-            If (useShort OrElse (InStr(ex.Message, "unique short description") > 0)) AndAlso i < 50 Then
-              i = i + 1
-              ' A taken short description gets a numeric suffix, trimmed to fit the table's limit:
-              ' with a limit of 6 and the value "Scholarship", retry 1 gives "Schol1" and retry 12
-              ' gives "Scho12".
-              te.Fields(PIA.RE7.RELibB.ETableEntryFields.eTableEntryShortDesc) = Mid(value, 1, maximumCodeLength - Len(i.ToString())) & i.ToString()
-            Else
-              Throw
-            End If
-          End Try
-          tableEntryID = te.Fields(PIA.RE7.RELibB.ETableEntryFields.eTableEntryID)
-        Loop
-        te.CloseDown()
-        ComHelper.ReleaseComObject(te)
-        te = Nothing
+        Try
+          Do While tableEntryID = 0
+            Try
+              te.Save()
+            Catch ex As Exception
+              ' The most likely reason for the code table violation exception is because the shortdescription has been used before.  Try different combination
+              If (useShort OrElse (InStr(ex.Message, "unique short description") > 0)) AndAlso i < 50 Then
+                i = i + 1
+                If maximumCodeLength = 0 Then
+                  Dim ctLen As New PIA.RE7.RELibB.CCodeTableClass
+                  ctLen.Init(SessionContext)
+                  ctLen.Load(codeTableNumber)
+                  Integer.TryParse(ctLen.Fields(PIA.RE7.RELibB.ECodeTableFields.eCodeTableShortDescChars).ToString, maximumCodeLength)
+                  ctLen.CloseDown()
+                End If
+                ' A taken short description gets a numeric suffix, trimmed to fit the table's limit:
+                ' with a limit of 6 and the value "Scholarship", retry 1 gives "Schol1" and retry 12
+                ' gives "Scho12".
+                te.Fields(PIA.RE7.RELibB.ETableEntryFields.eTableEntryShortDesc) = Mid(value, 1, maximumCodeLength - Len(i.ToString())) & i.ToString()
+              Else
+                Throw
+              End If
+            End Try
+            tableEntryID = te.Fields(PIA.RE7.RELibB.ETableEntryFields.eTableEntryID)
+          Loop
+        Finally
+          te.CloseDown()
+          ComHelper.ReleaseComObject(te)
+          te = Nothing
+        End Try
 
         If codeTableNumber = PIA.RE7.BBInterfaces.ECodeTableNumbers.eCountryTable_ Then
           AddCountryAddressBlock(SessionContext, tableEntryID)
