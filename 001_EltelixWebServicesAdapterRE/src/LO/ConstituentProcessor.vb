@@ -459,6 +459,10 @@ Namespace LO
                             'Unlink old spouse record
                             RemoveSpouse(indiv2)
                         End If
+                    ElseIf indiv2 IsNot Nothing Then
+                        indiv2.CloseDown()
+                        ReleaseComObject(indiv2)
+                        indiv2 = Nothing
                     End If
 
                     'Create new spouse
@@ -887,10 +891,10 @@ Namespace LO
             If Transaction.Data.Address.Preferred_Address.Phones IsNot Nothing Then
                 For Each phone As PhoneData In Transaction.Data.Address.Preferred_Address.Phones
                     If (phone.Selected AndAlso Not String.IsNullOrEmpty(phone.Phone_number)) Then
-                        ' The lookup may create a phone of that type with no number. Its empty
-                        ' number then differs from the incoming one and counts as a change.
-                        Dim existingPhone = GetConstituentPhoneByType(address, phone.Phone_type.Trim, True, phone.Phone_number)
-                        If Not (CStr(existingPhone.Fields(ECONSTIT_ADDRESS_PHONEFields.CONSTIT_ADDRESS_PHONES_fld_NUM)) = phone.Phone_number) Then
+                        ' A missing phone of that type differs from the incoming one and counts
+                        ' as a change.
+                        Dim existingPhone = GetConstituentPhoneByType(address, phone.Phone_type.Trim, False, phone.Phone_number)
+                        If existingPhone Is Nothing OrElse Not (CStr(existingPhone.Fields(ECONSTIT_ADDRESS_PHONEFields.CONSTIT_ADDRESS_PHONES_fld_NUM)) = phone.Phone_number) Then
                             Return True
                         End If
                         ReleaseComObject(existingPhone)
@@ -945,7 +949,7 @@ Namespace LO
 
         ''' <summary>
         ''' Detaches a spouse. For a linked constituent spouse, it breaks the link group on the
-        ''' preferred address of the record loaded by CONSTIT_ID and saves that record. It then
+        ''' preferred address of the record loaded by RELATION_ID and saves that record. It then
         ''' clears the spouse flag, turns shared-owner phones into owned phones, breaks the spouse
         ''' address links and saves. The object is closed down, released and set to Nothing through
         ''' the ByRef parameter whether or not the save succeeds, so the caller must not use it
@@ -957,7 +961,7 @@ Namespace LO
                 Dim linkedSpouse As CRecord
                 linkedSpouse = New CRecord
                 linkedSpouse.Init(SessionContext)
-                linkedSpouse.Load(_spouse(EINDIVIDUAL2Fields.INDIVIDUAL2_fld_CONSTIT_ID))
+                linkedSpouse.Load(_spouse(EINDIVIDUAL2Fields.INDIVIDUAL2_fld_RELATION_ID))
                 linkedSpouse.PreferredAddress.Links.BreakLink(CInt(linkedSpouse.PreferredAddress(ECONSTIT_ADDRESSFields.CONSTIT_ADDRESS_fld_LINK_GROUP)))
                 Try
                     linkedSpouse.Save()
