@@ -225,7 +225,7 @@ Namespace LO
                         "and LuminateRecord.DateConfirmed is null " &
                         "and (LuminateRecord.DateSent is null or datediff(minute,LuminateRecord.DateSent,getdate()) > @MESSAGETIMEOUT) and  (RECORDS.KEY_INDICATOR =  'I' ) " &
                         "AND (RECORDS.IS_CONSTITUENT = -1) " &
-                        "UNION " &
+                        "UNION ALL " &
                         "SELECT  COUNT(*) howmany " &
                         "FROM dbo.LuminateRecord (nolock) " &
                         "WHERE LuminateRecord.Action = 3 and  LuminateRecord.Dirty = 1 and LuminateRecord.DateConfirmed is null " &
