@@ -204,7 +204,7 @@ Namespace LO
                     Using command = conn.CreateCommand
                         command.CommandType = CommandType.Text
                         command.CommandText = "select top 1 RecordID from dbo.LuminateRecord (nolock) where LuminateID=@LUMINATEID"
-                        command.Parameters.AddWithValue("@LUMINATEID", recordLuminateID)
+                        command.Parameters.AddWithValue("@LUMINATEID", If(CObj(recordLuminateID), DBNull.Value))
 
                         recordID = ConvertDatabaseValue(Of Integer)(command.ExecuteScalar)
                     End Using
@@ -545,6 +545,7 @@ Namespace LO
                 (Not String.IsNullOrEmpty(username)) And
                 (username.Equals(strTransUsername)) And
                 (Not String.IsNullOrEmpty(password)) And
+                (Not String.IsNullOrEmpty(strTransPassword)) And
                 (Not password.Equals(strTransPassword)) Then
                 UpdatePassword(recordID, strTransPassword)
 
@@ -1289,10 +1290,16 @@ Namespace LO
                                     attribute.Value = oBBBool.Value.ToString
                                 End If
                             ElseIf (sServerAttribute.AttributeDataType = bbAttributeTypes.bbMoney) Then
-                                ' Textual comparison against the stored amount with two decimals.
-                                ' For example, incoming "12.5" against a stored 12.50 counts as a
-                                ' change.
-                                dirty = Not (UCase(attribute.Value) = UCase(Me.ConvertDatabaseValue(Of Double)(sServerAttribute.Fields(EattributeFields.ATTRIBUTES_fld_VALUE)).ToString("0.00")))
+                                ' Numeric values are compared by amount to two decimals. For
+                                ' example, incoming "12.5" against a stored 12.50 is not a change.
+                                ' Other text is compared against the stored amount with two decimals.
+                                Dim dValue As Double
+                                Dim dStored As Double = Me.ConvertDatabaseValue(Of Double)(sServerAttribute.Fields(EattributeFields.ATTRIBUTES_fld_VALUE))
+                                If Double.TryParse(attribute.Value, dValue) Then
+                                    dirty = Not (Math.Round(dValue, 2) = Math.Round(dStored, 2))
+                                Else
+                                    dirty = Not (UCase(attribute.Value) = UCase(dStored.ToString("0.00")))
+                                End If
                             Else
                                 dirty = Not UCase(attribute.Value) = UCase(Me.ConvertDatabaseValue(Of String)(sServerAttribute.Fields(EattributeFields.ATTRIBUTES_fld_VALUE)))
                             End If
@@ -1554,6 +1561,7 @@ Namespace LO
             Private _context As REContext
             Private _options As Options
             Private _thread As Thread
+            Private _retired As Boolean
             Private _constituentProcessor As ConstituentProcessor
             Private _credentials As ContextCredentials
 
@@ -1580,7 +1588,14 @@ Namespace LO
             End Function
 
             Public Sub AddTransaction(transactionID As Integer, trans As ConstituentTransaction)
-                _transactions.Enqueue(New KeyValuePair(Of Integer, ConstituentTransaction)(transactionID, trans))
+                SyncLock _transactions
+                    If Not _retired Then
+                        _transactions.Enqueue(New KeyValuePair(Of Integer, ConstituentTransaction)(transactionID, trans))
+                        Return
+                    End If
+                End SyncLock
+                ' A retired processor hands new transactions to the one now registered for the DSN.
+                GetAutomaticProcessor(_dsn, _credentials).AddTransaction(transactionID, trans)
             End Sub
 
             Public Sub AutomaticallyProcessTransactions()
@@ -1619,9 +1634,26 @@ Namespace LO
                 End Try
 
                 Dim p As AutomaticProcessor = Nothing
+                Dim removed As Boolean
 
                 ' Removal lets a later call start a fresh processor for this DSN.
-                If _automaticProcessors.TryRemove(_dsn, p) AndAlso Not p Is Nothing Then
+                SyncLock _transactions
+                    _retired = True
+                    removed = _automaticProcessors.TryRemove(_dsn, p)
+                End SyncLock
+
+                ' Transactions queued before retiring are still worked through here.
+                Try
+                    While _transactions.Count > 0
+                        Dim kvp As New KeyValuePair(Of Integer, ConstituentTransaction)()
+                        If _transactions.TryDequeue(kvp) Then _
+                        AutomaticallyProcessTransaction(kvp.Key, kvp.Value)
+                    End While
+                Catch ex As Exception
+                    UpdateAllFailedTransactions()
+                End Try
+
+                If removed AndAlso Not p Is Nothing Then
                     p.Finalize()
                 End If
             End Sub
