@@ -256,6 +256,7 @@ Namespace LO.Data
         Public State As FieldData
         Public ZIP As FieldData
         Public Phones() As PhoneData
+        Public Attributes As AttrData
 
 
     End Class
