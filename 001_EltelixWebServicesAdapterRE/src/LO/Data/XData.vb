@@ -23,14 +23,14 @@ Namespace LO.Data
 
         ''' <summary>
         ''' o must not be Nothing, since GetType on it throws. The same encoding writes and reads
-        ''' the buffer, so text round-trips. Encoding.Default is the system ANSI code page on .NET
-        ''' Framework.
+        ''' the buffer, so text round-trips. When no encoding is given, UTF-8 is used so that every
+        ''' character is kept.
         ''' </summary>
         Public Shared Function ObjectToXML(ByVal o As Object, Optional ByVal encoding As System.Text.Encoding = Nothing) As String
             Dim serializer As XmlSerializer = GetSerializer(o.GetType())
             Dim buffer As New MemoryStream()
             If encoding Is Nothing Then
-                encoding = System.Text.Encoding.Default
+                encoding = System.Text.Encoding.UTF8
             End If
             Dim writer As New StreamWriter(buffer, encoding)
             serializer.Serialize(writer, o)
@@ -45,11 +45,13 @@ Namespace LO.Data
         End Function
 
         Private Shared Function GetSerializer(ByVal t As Type) As XmlSerializer
-            If Not serializerDict.ContainsKey(t) Then
-                Dim serializer As New XmlSerializer(t, "urn:eltelix.RE7.XDATA")
-                serializerDict.Add(t, serializer)
-            End If
-            Return serializerDict(t)
+            SyncLock serializerDict
+                If Not serializerDict.ContainsKey(t) Then
+                    Dim serializer As New XmlSerializer(t, "urn:eltelix.RE7.XDATA")
+                    serializerDict.Add(t, serializer)
+                End If
+                Return serializerDict(t)
+            End SyncLock
         End Function
 
         Public Shared Function ObjectFromXML(ByVal t As Type, ByVal s As String) As Object
