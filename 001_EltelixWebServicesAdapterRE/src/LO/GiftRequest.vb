@@ -106,8 +106,8 @@ Friend NotInheritable Class GiftRequest
 
 
     ''' <summary>
-    ''' Set by GetDesignations from the designee IDs and passed to SaveTransaction as strings. Only
-    ''' SetRecordDetails_TeamRaiserRegistration resets them.
+    ''' Set by GetDesignations from the designee IDs and passed to SaveTransaction as strings.
+    ''' SetRecordDetails_Payment and SetRecordDetails_TeamRaiserRegistration reset them.
     ''' </summary>
     Dim _fid1 As Integer = 0
     Dim _fid2 As Integer = 0
@@ -142,6 +142,8 @@ Friend NotInheritable Class GiftRequest
         _isOnline = True
         _isTribute = False
         _settledStatus = String.Empty
+        _fid1 = 0
+        _fid2 = 0
 
 		' Without a context nothing is saved or logged; only the debug copy above has been
 		' written.
@@ -406,9 +408,10 @@ Friend NotInheritable Class GiftRequest
     ''' </summary>
     Private Sub TryLookupTributeFromRecurringGiftID(ByVal trans As GiftTransaction)
         If trans.Donor.BackOfficeID > 0 Then
+            Dim record As CRecord = Nothing
             Try
                 Dim attributeTypeID As Integer = GetRecurringGiftAttributeID()
-                Dim record As New CRecord
+                record = New CRecord
                 record.Init(Me.REContext.SessionContext)
                 record.Load(trans.Donor.BackOfficeID)
                 Dim gifts As CConstituentGifts = record.Gifts
@@ -432,6 +435,12 @@ Friend NotInheritable Class GiftRequest
                 Next
                 record.CloseDown()
             Catch
+                If Not record Is Nothing Then
+                    Try
+                        record.CloseDown()
+                    Catch
+                    End Try
+                End If
             End Try
         End If
     End Sub
@@ -1317,8 +1326,8 @@ Friend NotInheritable Class GiftRequest
 
                     Dim publicName As String = String.Empty
                     Dim value As String = String.Empty
-                    Dim price As Decimal
-                    Dim taxDeductible As Decimal
+                    Dim price As Decimal = 0
+                    Dim taxDeductible As Decimal = 0
 
                     For Each field As ServiceBus.Field In From dataRef In upsell.Fields Where Not String.IsNullOrWhiteSpace(dataRef.Name)
 
@@ -1371,13 +1380,13 @@ Friend NotInheritable Class GiftRequest
 
             If Not rawDesignations Is Nothing AndAlso Not rawDesignations.Conj Is Nothing Then
 
+                Dim numDesignations = 0
                 For Each designation As ServiceBus.Data In From dataRef In rawDesignations.Conj Where Not dataRef Is Nothing AndAlso Not dataRef.Fields Is Nothing
 
                     Dim writeInName As String = Nothing
                     Dim designationFundID As Int32
                     Dim designationAmount As Decimal
 
-                    Dim numDesignations = 0
                     For Each field As ServiceBus.Field In From dataRef In designation.Fields Where Not String.IsNullOrWhiteSpace(dataRef.Name)
 
                         Select Case field.Name.ToUpper()
