@@ -96,7 +96,7 @@ Namespace LO
 
         Friend Shared Function MappingsHaveBeenLoaded(ByVal reContext As REContext) As Boolean
             Dim returnValue As Boolean = True
-            returnValue = Cache.Get(Of List(Of TableEntryMapping))(reContext.GetCacheKey() + MyCachedValuesKey) Is Nothing
+            returnValue = Cache.Get(Of List(Of TableEntryMapping))(reContext.GetCacheKey() + MyCachedValuesKey) IsNot Nothing
             Return returnValue
         End Function
 
