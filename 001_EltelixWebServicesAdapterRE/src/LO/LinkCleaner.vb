@@ -121,13 +121,14 @@ Namespace LO
             Try
                 ' Any non-blank LOPluginStopLinkCleaner value disables cleaning. A missing key or
                 ' value, or a failure reading the registry, lets cleaning run.
-                Dim regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Eltelix\Raisers Edge\7.0")
-                If regKey IsNot Nothing Then
-                    Dim regValue = regKey.GetValue("LOPluginStopLinkCleaner")
-                    If regValue IsNot Nothing Then
-                        Return Not String.IsNullOrWhiteSpace(regValue.ToString())
+                Using regKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Eltelix\Raisers Edge\7.0")
+                    If regKey IsNot Nothing Then
+                        Dim regValue = regKey.GetValue("LOPluginStopLinkCleaner")
+                        If regValue IsNot Nothing Then
+                            Return Not String.IsNullOrWhiteSpace(regValue.ToString())
+                        End If
                     End If
-                End If
+                End Using
             Catch ex As Exception
                 Return False
             End Try
@@ -255,8 +256,8 @@ Namespace LO
             ' Runs after both sets are final, so every pending row of this type tied to any linked
             ' record or cons ID is flagged deleted.
             Common.RunNonQuerySQL("UPDATE LUMINATETRANSACTION SET isDeleted=1" & " WHERE TRANSACTIONTYPE='" & "DCEAFCC7-0290-488e-A194-953DE66D6AAB" & "'" &
-                                       " AND (RECORDID IN(" & String.Join(",", setOfRecordIds.ToArray()) & ") " &
-                                       " OR LUMINATEID IN (" & String.Join(",", setOfConsIds.ToArray()) & "))", connection)
+                                       " AND (RECORDID IN(" & If(setOfRecordIds.Count > 0, String.Join(",", setOfRecordIds.ToArray()), "NULL") & ") " &
+                                       " OR LUMINATEID IN (" & If(setOfConsIds.Count > 0, String.Join(",", setOfConsIds.ToArray()), "NULL") & "))", connection)
         End Sub
 
         Private Sub UnlinkAndDirtyInRE(ByVal setOfRecordIds As HashSet(Of Integer))
