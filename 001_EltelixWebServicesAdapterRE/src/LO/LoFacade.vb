@@ -143,6 +143,7 @@ Namespace LO
                             For Each record In records
                                 Try
                                     requestHelper.SetRecordDetails_Payment2(record.Fields, record.Attributes, record.UniversalVersion, record.LocalVersion)
+                                    response.Add(New ServiceCallResponse() With {.ReturnCode = 1})
                                 Catch ex As Exception
                                     response.Add(New ServiceCallResponse() With {.ReturnCode = 0, .Message = "d:" & Log.GetExceptionMessage(ex)})
                                     Call Log.AddException(ex, "else " & ex.StackTrace, LogLevel.Errors, TraceEventType.Error)
