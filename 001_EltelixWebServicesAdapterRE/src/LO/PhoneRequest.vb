@@ -73,7 +73,7 @@ Namespace LO
         End Function
 
         Friend Shared Function MappingsHaveBeenLoaded(ByVal reContext As REContext) As Boolean
-            Return Cache.Get(Of List(Of Eltelix.WebServices.DTO.RE.LO.TableEntryMapping))(reContext.GetCacheKey & MyCachedValuesKey) Is Nothing
+            Return Cache.Get(Of List(Of Eltelix.WebServices.DTO.RE.LO.TableEntryMapping))(reContext.GetCacheKey & MyCachedValuesKey) IsNot Nothing
         End Function
 
     End Class
