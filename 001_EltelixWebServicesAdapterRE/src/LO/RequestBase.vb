@@ -117,7 +117,7 @@ Namespace LO
                     cmd.Parameters.AddWithValue("@INTERACTIONID", IIf(String.IsNullOrWhiteSpace(interactionID), DBNull.Value, interactionID))
                     cmd.Parameters.AddWithValue("@READYSTATE", IIf(String.IsNullOrWhiteSpace(readyState), DBNull.Value, readyState))
                     cmd.Parameters.AddWithValue("@EVENTID", IIf(String.IsNullOrWhiteSpace(eventid), DBNull.Value, eventid))
-                    cmd.Parameters.AddWithValue("@GIFTDATE", giftDate)
+                    cmd.Parameters.AddWithValue("@GIFTDATE", IIf(giftDate Is Nothing, DBNull.Value, giftDate))
                     cmd.Parameters.AddWithValue("@APPEALID", IIf(String.IsNullOrWhiteSpace(appealid), DBNull.Value, appealid))
                     cmd.Parameters.AddWithValue("@REID", IIf(String.IsNullOrWhiteSpace(reid), DBNull.Value, reid))
                     cmd.Parameters.AddWithValue("@FID1", IIf(String.IsNullOrWhiteSpace(fid1), DBNull.Value, fid1))
@@ -155,13 +155,13 @@ Namespace LO
         End Function
 
         Protected Sub SaveDebugTransaction(ByVal transactionType As String, ByVal fields As List(Of DTO.RE.LO.Field), attributes As List(Of DTO.RE.Attribute), universalVersion As Integer, localVersion As Integer)
-            If GetOptions.RemoveDebugLogs Then
+            If GetOptions()?.RemoveDebugLogs Then
                 DeleteDebugTransaction()
             End If
             ' Once DebugMode is true it stays true for the life of this instance. Either the
             ' config setting or the stored option can turn it on.
             If DebugMode = False Then
-                DebugMode = GetOptions().IsDebugMode()
+                DebugMode = If(GetOptions()?.IsDebugMode(), False)
             End If
             If DebugMode = True Then
                 Dim xmlData = Me.Serialize(New DebugTransaction() With {.Fields = fields, .Attributes = attributes})
@@ -170,11 +170,11 @@ Namespace LO
         End Sub
 
         Protected Sub SaveDebugTransaction(Of T)(ByVal transactionType As String, ByVal [object] As T)
-            If GetOptions.RemoveDebugLogs Then
+            If GetOptions()?.RemoveDebugLogs Then
                 DeleteDebugTransaction()
             End If
             If DebugMode = False Then
-                DebugMode = GetOptions().IsDebugMode()
+                DebugMode = If(GetOptions()?.IsDebugMode(), False)
             End If
             If DebugMode = True Then
                 Dim xmlData = Me.Serialize([object])
@@ -198,7 +198,7 @@ Namespace LO
 
         Private Sub SaveDebugTransaction(ByVal transactionType As String, ByVal data As String, universalVersion As Integer, localVersion As Integer)
             If DebugMode = False Then
-                DebugMode = GetOptions().IsDebugMode()
+                DebugMode = If(GetOptions()?.IsDebugMode(), False)
             End If
             If DebugMode = True Then
                 ' With a String argument the private non-generic overload is chosen over the
@@ -265,7 +265,7 @@ Namespace LO
         ''' second call does not decrypt already plain values again.
         ''' </summary>
         Protected Sub DecryptOptions(ByRef options As Options)
-            If options.IsEncrypted Then
+            If options IsNot Nothing AndAlso options.IsEncrypted Then
                 options.ConvioAPIKey = DecryptString(options.ConvioAPIKey)
                 options.ConvioAPIPassword = DecryptString(options.ConvioAPIPassword)
                 options.IsEncrypted = False
