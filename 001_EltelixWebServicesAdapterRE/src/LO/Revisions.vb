@@ -38,18 +38,16 @@ Namespace LO
 
       ''' <summary>
       ''' One lock object per key, created on first request and kept for the life of the process;
-      ''' entries are never removed. The second check inside SyncLock stops two threads adding the
-      ''' same key, which would make Dictionary.Add throw.
+      ''' entries are never removed. The check, the add and the read all run inside SyncLock, so
+      ''' two threads never add the same key, which would make Dictionary.Add throw.
       ''' </summary>
       Private Shared Function GetLock(key As String) As Object
-         If Not locks.ContainsKey(key) Then
-            SyncLock locks
-               If Not locks.ContainsKey(key) Then
-                  locks.Add(key, New Object())
-               End If
-            End SyncLock
-         End If
-         Return locks(key)
+         SyncLock locks
+            If Not locks.ContainsKey(key) Then
+               locks.Add(key, New Object())
+            End If
+            Return locks(key)
+         End SyncLock
       End Function
 
       ''' <summary>
@@ -139,7 +137,7 @@ Namespace LO
                               Else
                                  ' The pass stops at the first failing revision that is marked to
                                  ' fail. Later revisions do not run until the next call.
-                                 Throw New ExpectedException("Error running database revision " & revisionId & ". " & ex.Message, ex.InnerException)
+                                 Throw New ExpectedException("Error running database revision " & revisionId & ". " & ex.Message, ex)
                               End If
                            End Try
                         End Using
@@ -156,7 +154,7 @@ Namespace LO
                      Try
                         EncryptDataColumn(context, Connection)
                      Catch ex As Exception
-                        Throw New ExpectedException("Error running VB.NET revision " & revision & ". " & ex.Message, ex.InnerException)
+                        Throw New ExpectedException("Error running VB.NET revision " & revision & ". " & ex.Message, ex)
                      End Try
                   End If
                End Using
@@ -1291,7 +1289,7 @@ after update as begin set nocount on
    inner join dbo.CONSTIT_RELATIONSHIPS CR on CR.RELATION_ID = inserted.ID 
    inner join dbo.LuminateRecord on LuminateRecord.RecordID = CR.CONSTIT_ID 
    where (CR.IS_PRIMARY = -1 or CR.IS_SPOUSE = -1)
-   and CR.CONSTIT_ID not in ( select LT.RecordID from LuminateTransaction LT where TransactionType='DCEAFCC7-0290-488e-A194-953DE66D6AAB' and  ProcessedDate is null and IsDeleted=0 ) 
+   and CR.CONSTIT_ID not in ( select LT.RecordID from LuminateTransaction LT where TransactionType='DCEAFCC7-0290-488e-A194-953DE66D6AAB' and  ProcessedDate is null and IsDeleted=0 and LT.RecordID is not null ) 
 end", True)
             ' The column is NOT NULL with a default, so SQL Server fills existing rows with 0.
             ' Every row present at that point is therefore picked up by the encryption pass.
