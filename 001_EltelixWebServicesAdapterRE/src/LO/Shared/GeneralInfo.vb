@@ -41,8 +41,8 @@ Namespace LO.Shared
         ''' failure returns an empty string.
         ''' </summary>
         Public Function TimedChangedRecords(credentials As UserCredentials) As String
-            Static beginTime As DateTime
-            Static endTime As DateTime
+            Dim beginTime As DateTime
+            Dim endTime As DateTime
             Dim ts As System.TimeSpan
             Try
                 beginTime = Now
