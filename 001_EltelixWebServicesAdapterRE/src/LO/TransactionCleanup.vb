@@ -121,7 +121,7 @@ Namespace LO
                                             " AND BATCHDATA.OBJECTID = " & giftIdCategoryId & _
                                             " AND BATCHDATA.DATA = LUMINATETRANSACTION.LUMINATEGIFTID) "
 
-            ' Keeps only the highest ID per LuminateGiftID among pending, undeleted rows. For IDs
+            ' Keeps only the highest ID per LuminateGiftID among pending, undeleted gift and registration rows. For IDs
             ' 5, 9 and 12 sharing one gift ID, rows 5 and 9 are marked deleted.
             Dim whereClauseCase3 = " /****** Case #3, where the gift has a duplicate pending in the luminatetransaction table (ie, isn't the top most recent version)  *********/" & _
                                     " LUMINATETRANSACTION.ID <> " & _
@@ -130,6 +130,7 @@ Namespace LO
                                                             " WHERE LT1.PROCESSEDDATE IS NULL " & _
                                                               " AND LT1.ISDELETED = 0 " & _
                                                               " AND LT1.LUMINATEGIFTID = LUMINATETRANSACTION.LUMINATEGIFTID " & _
+                                                              " AND LT1.TransactionType IN ('" & "9DC7AD6E-BDAD-4704-A719-4610D665B33A" & "','" & "F15C00B4-E4AA-45cb-BF13-BF3B58D340F1" & "') " & _
                                                               " ORDER BY LT1.ID DESC)"
 
 
