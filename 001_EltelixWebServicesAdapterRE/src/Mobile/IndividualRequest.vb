@@ -410,7 +410,7 @@ Namespace Mobile
 
             Dim result As New List(Of IndividualDetails)
 
-            If REContext IsNot Nothing Then
+            If REContext IsNot Nothing AndAlso REContext.Security.CanViewConstituents AndAlso REContext.Security.CanViewRelationships_Individuals Then
                 ' Check the SQL cache
                 Dim cacheKey As String = REContext.GetCacheKey() & "GetIndividualRelationshipDetails;"
                 ' The filtered statement needs both ids positive. If either is 0 and favoritesOnly
@@ -622,17 +622,32 @@ Namespace Mobile
                                     End If
 
                                     'Organization info
-                                    sels.add(90697)
-                                    sels.add(90696)
+                                    If REContext.Security.CanViewRelationships_Organizations Then
+                                        sels.add(90697)
+                                        sels.add(90696)
+                                    Else
+                                        sels.add(349)
+                                        sels.add(349)
+                                    End If
 
                                     'Address info
-                                    sels.add(482)
-                                    sels.add(486)
-                                    sels.add(791)
-                                    sels.add(484)
-                                    sels.add(96638)
-                                    sels.add(13535)
-                                    sels.add(13529)
+                                    If REContext.Security.CanViewConstituentAddresses Then
+                                        sels.add(482)
+                                        sels.add(486)
+                                        sels.add(791)
+                                        sels.add(484)
+                                        sels.add(96638)
+                                        sels.add(13535)
+                                        sels.add(13529)
+                                    Else
+                                        sels.add(349)
+                                        sels.add(349)
+                                        sels.add(349)
+                                        sels.add(349)
+                                        sels.add(349)
+                                        sels.add(349)
+                                        sels.add(349)
+                                    End If
 
                                     'Favorites
                                     sels.add(130950)
@@ -713,20 +728,21 @@ Namespace Mobile
 
                                     PopulateListFromSql(cn, cmd, result, limit,
                                         Function(reader As SqlClient.SqlDataReader) As Individual
-                                            Dim tempState As String = ConvertDatabaseValue(Of String)(reader.GetValue(6))
-                                            Dim tempCity2 As String = ConvertDatabaseValue(Of String)(reader.GetValue(7))
-                                            Dim tempCity As String = ConvertDatabaseValue(Of String)(reader.GetValue(8))
-                                            Dim tempZip As String = ConvertDatabaseValue(Of String)(reader.GetValue(9))
-                                            Dim tempAddress2 As String = ConvertDatabaseValue(Of String)(reader.GetValue(10))
-                                            Dim tempAddress1 As String = ConvertDatabaseValue(Of String)(reader.GetValue(11))
-                                            Dim tempCountry As String = ConvertDatabaseValue(Of String)(reader.GetValue(12))
-                                            Dim tempAddrType As String = DirectCast(CommonCode, IBBCommonCode2).BuildFullAddressNew(tempState, tempCity2, tempCity, tempZip, 0, GetTableEntryID(tempCountry, ECodeTableNumbers.TABLE_LOOKUP_COUNTRY), tempAddress1, tempAddress2)
+                                            Dim tempAddrType As String = Nothing
+                                            If REContext.Security.CanViewConstituentAddresses Then
+                                                Dim tempState As String = ConvertDatabaseValue(Of String)(reader.GetValue(6))
+                                                Dim tempCity2 As String = ConvertDatabaseValue(Of String)(reader.GetValue(7))
+                                                Dim tempCity As String = ConvertDatabaseValue(Of String)(reader.GetValue(8))
+                                                Dim tempZip As String = ConvertDatabaseValue(Of String)(reader.GetValue(9))
+                                                Dim tempAddress2 As String = ConvertDatabaseValue(Of String)(reader.GetValue(10))
+                                                Dim tempAddress1 As String = ConvertDatabaseValue(Of String)(reader.GetValue(11))
+                                                Dim tempCountry As String = ConvertDatabaseValue(Of String)(reader.GetValue(12))
+                                                tempAddrType = DirectCast(CommonCode, IBBCommonCode2).BuildFullAddressNew(tempState, tempCity2, tempCity, tempZip, 0, GetTableEntryID(tempCountry, ECodeTableNumbers.TABLE_LOOKUP_COUNTRY), tempAddress1, tempAddress2)
+                                            End If
 
                                             Dim item As New Individual With {.IndividualID = ConvertDatabaseValue(Of Integer?)(reader.GetValue(0)),
                                                                              .Name = ConvertDatabaseValue(Of String)(reader.GetValue(1)),
                                                                              .LastName = ConvertDatabaseValue(Of String)(reader.GetValue(2)),
-                                                                             .Position = ConvertDatabaseValue(Of String)(reader.GetValue(4)),
-                                                                             .Business = ConvertDatabaseValue(Of String)(reader.GetValue(5)),
                                                                              .Address = tempAddrType}
                                             ' The comparison is lifted over Integer?. A null
                                             ' column gives Nothing, not False, so IsFavorite stays
@@ -736,6 +752,10 @@ Namespace Mobile
                                                 .IsFavorite = favorite
                                                 If REContext.Security.CanViewRelationships_Individuals Then
                                                     .SpouseName = ConvertDatabaseValue(Of String)(reader.GetValue(3))
+                                                End If
+                                                If REContext.Security.CanViewRelationships_Organizations Then
+                                                    .Position = ConvertDatabaseValue(Of String)(reader.GetValue(4))
+                                                    .Business = ConvertDatabaseValue(Of String)(reader.GetValue(5))
                                                 End If
                                             End With
                                             Return item
