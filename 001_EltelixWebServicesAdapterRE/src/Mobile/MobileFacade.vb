@@ -446,7 +446,11 @@ Namespace Mobile
 
             Using Request
                 ' Mobile only queries on "Constituent" tables.
-                Return Request.GetQueries("Mobile", CType(0, bbQueryTypes))
+                Dim queries As List(Of Query) = Request.GetQueries("Mobile", CType(0, bbQueryTypes))
+                If limit > 0 AndAlso queries IsNot Nothing AndAlso queries.Count > limit Then
+                    queries = queries.GetRange(0, limit)
+                End If
+                Return queries
             End Using
         End Function
 
