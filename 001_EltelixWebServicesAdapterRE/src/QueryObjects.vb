@@ -35,7 +35,7 @@ Public NotInheritable Class QueryObjects
 
 	''' <summary>
 	''' One permit shared by the whole process, so only one instance can exist at a time. Each
-	''' constructor takes the permit and only Dispose gives it back.
+	''' constructor takes the permit; Dispose gives it back, or the constructor itself if it fails.
 	''' </summary>
 	Private Shared _semaphore As New Semaphore(1, 1)
 
@@ -104,16 +104,26 @@ Public NotInheritable Class QueryObjects
 		' Blocks with no timeout until the current holder disposes. A thread that creates a
 		' second instance before disposing its first waits forever.
 		_semaphore.WaitOne()
-		_hasFeatureAccessRestrictions = context.Security.HasFeatureAccessRestrictions
-		Initialize(context.SessionContext, queryType)
+		Try
+			_hasFeatureAccessRestrictions = context.Security.HasFeatureAccessRestrictions
+			Initialize(context.SessionContext, queryType)
+		Catch
+			_semaphore.Release()
+			Throw
+		End Try
 	End Sub
 
 	Public Sub New(ByVal sessionContext As IBBSessionContext, ByVal queryType As bbQueryTypes)
 		_startTime = Date.Now
 		_semaphore.WaitOne()
-		' Restrictions are read once, here. GetSql uses this captured value.
-		_hasFeatureAccessRestrictions = sessionContext.Security.HasFeatureAccessRestrictions(ESecurityFeatureTypes.bbefQueryRep, 0, False)
-		Initialize(sessionContext, queryType)
+		Try
+			' Restrictions are read once, here. GetSql uses this captured value.
+			_hasFeatureAccessRestrictions = sessionContext.Security.HasFeatureAccessRestrictions(ESecurityFeatureTypes.bbefQueryRep, 0, False)
+			Initialize(sessionContext, queryType)
+		Catch
+			_semaphore.Release()
+			Throw
+		End Try
 	End Sub
 
 	Public Sub LoadById(ByVal queryId As Integer)
@@ -260,9 +270,10 @@ Public NotInheritable Class QueryObjects
 				ReleaseComObject(_sqlStmt)
 			End If
 			ReleaseComObject(_queryHeader)
-			' Nothing else releases the permit, so an instance that is never disposed blocks
-			' every later constructor. The _disposedValue guard keeps a repeated Dispose from
-			' releasing twice, which would exceed the maximum count of 1.
+			' Apart from a failing constructor, nothing else releases the permit, so an instance
+			' that is never disposed blocks every later constructor. The _disposedValue guard
+			' keeps a repeated Dispose from releasing twice, which would exceed the maximum count
+			' of 1.
 			Finally
 			_semaphore.Release()
 			End Try
