@@ -274,10 +274,10 @@ Friend NotInheritable Class QueryRequest
                         ' later pages, so the snapshot is built only once.
                         queryResultId = temp.qid
                         temp.EndCreate(Nothing, False, True)
-                    End If
 
-                    'Insert Records Into Q
-                    insertFieldName = "select distinct " & query.GetSql.Substring(7)
+                        'Insert Records Into Q
+                        insertFieldName = "select distinct " & query.GetSql.Substring(7)
+                    End If
                 Finally
                     If temp IsNot Nothing Then
                         temp.CloseDown()
