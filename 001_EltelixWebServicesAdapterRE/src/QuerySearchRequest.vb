@@ -204,9 +204,9 @@ Friend NotInheritable Class QuerySearchRequest
 						Case GetQueriesParam.description
 							command.Parameters.AddWithValue(QueryDescriptionSqlParameter, GetLikeParameterValue(description, onlyExactMatches))
 						Case GetQueriesParam.createdOn
-							' The date is sent as text, and SQL Server converts it where the
-							' parameter is compared.
-							command.Parameters.AddWithValue(QueryCreadedOnSqlParameter, createdOn.ToString())
+							' The date is sent as a typed date value, so no text conversion
+							' takes place where the parameter is compared.
+							command.Parameters.AddWithValue(QueryCreadedOnSqlParameter, createdOn)
 						Case GetQueriesParam.createdBy
 							command.Parameters.AddWithValue(QueryCreadedBySqlParameter, createdBy)
 					End Select
@@ -241,10 +241,10 @@ Friend NotInheritable Class QuerySearchRequest
 	End Function
 
 	Private Function GetLikeParameterValue(parameterValue As String, exactMatch As Boolean) As String
+		If exactMatch Then Return parameterValue
 		' Backslashes are doubled first, so the escapes added for [ and ] are not doubled
 		' again.
 		parameterValue = parameterValue.Replace(ESCAPE_CHAR, ESCAPE_CHAR + ESCAPE_CHAR).Replace("[", ESCAPE_CHAR + "[").Replace("]", ESCAPE_CHAR + "]")
-		If exactMatch Then parameterValue = parameterValue.Replace("%", ESCAPE_CHAR + "%").Replace("_", ESCAPE_CHAR + "_")
 		' Non-exact input gets a trailing % and turns * into % and ? into _. For example,
 		' "Gift*" becomes "Gift%%".
 		If Not exactMatch Then
