@@ -353,6 +353,7 @@ Namespace RP
 
                     End If
                 Catch e As Exception
+                    Throw
                 End Try
 
                 ' Only the first row is used.
