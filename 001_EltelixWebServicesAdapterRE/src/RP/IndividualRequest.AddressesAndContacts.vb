@@ -37,13 +37,15 @@ Namespace RP
 
             ' Check for valid RE context
             If (Me.REContext IsNot Nothing) AndAlso (Me.REContext.Security.CanViewConstituents) Then
-                ' The key starts with the context's cache key and ends with a suffix for each
-                ' optional filter. The SQL with an address-type filter is then cached apart from
-                ' the SQL without it, so the suffix condition must stay the same as the filter and
-                ' parameter conditions below.
+                ' The key starts with the context's cache key, has a suffix for each optional
+                ' filter and ends with the current date. The SQL with an address-type filter is
+                ' then cached apart from the SQL without it, so the suffix condition must stay the
+                ' same as the filter and parameter conditions below.
+                Dim queryTime As DateTime = DateTime.Now
                 Dim sqlStatementCacheKey As String = (Me.REContext.GetCacheKey + "GetIndividualAddresses;")
                 sqlStatementCacheKey += "ByIndividualId"
                 If (addressType > 0) Then sqlStatementCacheKey += "ByAddressType"
+                sqlStatementCacheKey += ";" + queryTime.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
 
                 ' Get the SQL statement from ASP.NET cache
                 Dim sqlStr As String = GetCachedSqlStatement(sqlStatementCacheKey)
@@ -81,9 +83,9 @@ Namespace RP
                         qo.SqlStmt.FilterFields.add(13579, bbSQLOperators.bbOpISNULL, ESQLCompare.escAND, True, False)
                         ' Whatever GetSql produces for these current-time values is cached with
                         ' the rest of the statement and reused for later calls under the same key.
-                        qo.SqlStmt.FilterFields.add(13579, bbSQLOperators.bbOpLESSTHANEQUAL, ESQLCompare.escOR, False, True, DateTime.Now)
+                        qo.SqlStmt.FilterFields.add(13579, bbSQLOperators.bbOpLESSTHANEQUAL, ESQLCompare.escOR, False, True, queryTime)
                         qo.SqlStmt.FilterFields.add(13580, bbSQLOperators.bbOpISNULL, ESQLCompare.escAND, True, False)
-                        qo.SqlStmt.FilterFields.add(13580, bbSQLOperators.bbOpGREATERTHANEQUAL, ESQLCompare.escOR, False, True, DateTime.Now)
+                        qo.SqlStmt.FilterFields.add(13580, bbSQLOperators.bbOpGREATERTHANEQUAL, ESQLCompare.escOR, False, True, queryTime)
 
                         ' This filters on the same field that is read back as Type, and only when
                         ' a positive address type is given.
