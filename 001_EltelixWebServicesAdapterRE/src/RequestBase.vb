@@ -282,7 +282,7 @@ Friend MustInherit Class RequestBase
         Dim c As Integer
         Using reader As SqlDataReader = cmd.ExecuteReader()
 
-            While reader.Read AndAlso c < limit
+            While c < limit AndAlso reader.Read
                 Dim obj As T = populateDelegate.Invoke(reader)
 
                 If obj IsNot Nothing Then
