@@ -30,6 +30,9 @@ Namespace ServiceBus
     <JsonProperty("Field")>
     Public Property Fields As List(Of Field)
 
+    <JsonProperty("$")>
+    Public Property Value As String
+
     Public Shared Function DeserializeJson(value As String) As Data
       Return JsonConvert.DeserializeObject(Of Data)(value)
     End Function
@@ -56,13 +59,15 @@ Namespace ServiceBus
     End Function
 
     Public Overrides Function ReadJson(reader As JsonReader, objectType As Type, existingValue As Object, serializer As JsonSerializer) As Object
-      ' Loads the whole object; properties other than the three handled are ignored.
+      ' Loads the whole object; properties other than the four handled are ignored.
       Dim json As JObject = JObject.Load(reader)
       Dim result As New Data
       For Each prop As JProperty In json.Properties()
         Select Case prop.Name
           Case "@name"
             result.Name = prop.Value.ToString()
+          Case "$"
+            result.Value = prop.Value.ToString()
           Case "Data"
             ' Nested Data objects pass through this converter again by way of the class attribute.
             result.Conj = DeserializeArrayOrObject(Of Data)(prop)
