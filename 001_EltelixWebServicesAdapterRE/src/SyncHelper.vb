@@ -227,11 +227,15 @@ Friend Class SyncHelper
     Private Shared Function LinkExists(linkValue As String, service As String, ByRef record As CRecord) As Boolean
         ' The search covers the phones exposed through IBBPhonesParent on the record itself, while
         ' new links are added under PreferredAddress.
-        For Each p As IBBPhone In CType(record, IBBPhonesParent).Phones
-            If CStr(p.Fields(EPhonesFields.bbPhF_Type)) = service AndAlso CStr(p.Fields(EPhonesFields.bbPhF_LocalNumber)) = linkValue Then Return True
+        Dim phones = CType(record, IBBPhonesParent).Phones
+        Dim found As Boolean = False
+        For Each p As IBBPhone In phones
+            If Not found AndAlso CStr(p.Fields(EPhonesFields.bbPhF_Type)) = service AndAlso CStr(p.Fields(EPhonesFields.bbPhF_LocalNumber)) = linkValue Then found = True
+            ComHelper.ReleaseComObject(p)
         Next
+        ComHelper.ReleaseComObject(phones)
 
-        Return False
+        Return found
     End Function
 
     ''' <summary>
