@@ -141,9 +141,9 @@ Public NotInheritable Class WebServicesSettings : Implements IDisposable
          End If
 
       Catch ex As Exception
-         ' On any failure the properties keep their earlier values, so Applications can still
-         ' be Nothing.
-         Exit Sub
+         ' Any failure is passed on to the caller, so stored settings that cannot be read are
+         ' never replaced with empty ones by a later Save.
+         Throw
       Finally
          If (s IsNot Nothing) Then
             s.CloseDown()
