@@ -476,7 +476,7 @@ Namespace NonprofitCentralServiceProxy
 
         Private ownerIDField As Guid
 
-        Private othersCanModifyField As Boolean
+        Private othersCanModifyField As Boolean = True
 
         Private addedByIDField As Guid
 
@@ -529,8 +529,8 @@ Namespace NonprofitCentralServiceProxy
 
         ''' <summary>
         ''' DefaultValue(True) makes the serializer omit this attribute when the value is True. The
-        ''' field itself starts False, and XmlSerializer does not apply DefaultValue when reading,
-        ''' so a message without this attribute yields False.
+        ''' field itself starts True to match, as XmlSerializer does not apply DefaultValue when
+        ''' reading, so a message without this attribute yields True.
         ''' </summary>
         <System.Xml.Serialization.XmlAttributeAttribute(), _
          System.ComponentModel.DefaultValueAttribute(True)> _
@@ -732,7 +732,7 @@ Namespace NonprofitCentralServiceProxy
 
         Private iDSetInfoField As AdHocQueryIDSetInfo
 
-        Private othersCanModifyField As Boolean
+        Private othersCanModifyField As Boolean = True
 
         Private ownerField As String
 
@@ -843,7 +843,7 @@ Namespace NonprofitCentralServiceProxy
 
         ''' <summary>
         ''' Same rule as AdHocQuerySaveReply.OthersCanModify. True is omitted on write, and an
-        ''' absent attribute reads back as the field's initial False.
+        ''' absent attribute reads back as the field's initial True.
         ''' </summary>
         <System.Xml.Serialization.XmlAttributeAttribute(), _
          System.ComponentModel.DefaultValueAttribute(True)> _
