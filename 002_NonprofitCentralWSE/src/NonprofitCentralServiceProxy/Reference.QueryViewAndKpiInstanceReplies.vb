@@ -1385,15 +1385,14 @@ Namespace NonprofitCentralServiceProxy
         Private addedByIDField As System.Guid
         
         ''' <summary>
-        ''' AddedByUserName and ChangedByUserName have a "" default but no initializer. An empty
-        ''' name is therefore not written, yet a missing attribute reads back as Nothing rather than
-        ''' "", so callers can see either.
+        ''' AddedByUserName and ChangedByUserName have a "" default and start as "", so an empty
+        ''' name is not written and a missing attribute reads back as "".
         ''' </summary>
-        Private addedByUserNameField As String
+        Private addedByUserNameField As String = ""
         
         Private changedByIDField As System.Guid
         
-        Private changedByUserNameField As String
+        Private changedByUserNameField As String = ""
         
         ''' <summary>
         ''' Date fields start at DateTime.MinValue, which equals the "0001-01-01T00:00:00" default.
