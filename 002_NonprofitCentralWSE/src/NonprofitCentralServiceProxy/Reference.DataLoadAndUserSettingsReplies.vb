@@ -802,7 +802,7 @@ Namespace NonprofitCentralServiceProxy
         
         Private ownerIDField As System.Guid
         
-        Private othersCanModifyField As Boolean
+        Private othersCanModifyField As Boolean = true
         
         Private iDSetRegisterIDField As System.Guid
         
@@ -1043,7 +1043,7 @@ Namespace NonprofitCentralServiceProxy
         
         Private ownerIDField As System.Guid
         
-        Private othersCanModifyField As Boolean
+        Private othersCanModifyField As Boolean = true
         
         Public Property Filter() As DataFormItem
             Get
