@@ -21,8 +21,9 @@ Partial Friend Class OptionsForm : Inherits Form : Implements System.Net.ICreden
 
     Private ReadOnly Property SelectedAttribute() As Long
         Get
-            ' This needs a selected item, or .Value throws on Nothing. The drop-down list style
-            ' keeps a selection once LoadAttributeCombo has set one.
+            ' The drop-down list style keeps a selection once LoadAttributeCombo has set one. With
+            ' no attribute types there is none, which counts as no EIN attribute (0).
+            If attributeCombo.SelectedItem Is Nothing Then Return 0
             Return DirectCast(attributeCombo.SelectedItem, ComboItem).Value
         End Get
     End Property
@@ -101,8 +102,10 @@ Partial Friend Class OptionsForm : Inherits Form : Implements System.Net.ICreden
         rstEIN.closeDS()
         ' The COM record set is released after it is closed.
         If System.Runtime.InteropServices.Marshal.IsComObject(rstEIN) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(rstEIN)
-        ' With no rows, setting index 0 on the empty list throws ArgumentOutOfRangeException.
-        attributeCombo.SelectedIndex = idx
+        ' With no rows, the empty list is left without a selection.
+        If attributeCombo.Items.Count > 0 Then
+            attributeCombo.SelectedIndex = idx
+        End If
     End Sub
 
     Public Function GetCredential(ByVal uri As System.Uri, ByVal authType As String) As System.Net.NetworkCredential Implements System.Net.ICredentials.GetCredential
