@@ -117,7 +117,7 @@ Friend Partial Class ProfileViewerForm
         End Try
         If hwnd = Me.AxWebBrowser.HWND Then
             Select Case m.Msg
-                Case WM_KEYDOWN, WM_KEYUP, WM_SYSKEYDOWN
+                Case WM_KEYDOWN, WM_KEYUP
                     Select Case key
                     End Select
                 Case WM_SYSKEYDOWN
