@@ -69,7 +69,7 @@ Friend Class Utility
         End Select
 
         'Open the specified key below the hive root and return the default value if none is found
-        Dim registryInfo As Microsoft.Win32.RegistryKey
+        Dim registryInfo As Microsoft.Win32.RegistryKey = Nothing
         Dim thisKeyValue As String = String.Empty
         Try
             registryInfo = registryRoot.OpenSubKey(key)
@@ -81,6 +81,7 @@ Friend Class Utility
         Catch ex As Exception
             errorInfo = ex.Message
         Finally
+            If registryInfo IsNot Nothing Then registryInfo.Close()
             'This ensures that if there's no error we still update the errorInfo parameter
             If errorInfo = String.Empty AndAlso thisKeyValue = String.Empty Then
                 errorInfo = "No value found for requested registry key."
