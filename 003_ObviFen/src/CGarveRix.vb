@@ -301,13 +301,13 @@ Retry:
                         lRetry += 1
                         GoTo Retry 'Then jump back just once and try again
                     Else
-                        ' After this moRequest is Nothing. ReleaseServerResources checks for that
-                        ' before calling Abandon.
-                        moRequest = Nothing 'Set the request to nothing
+                        ' After this moRequest is a new client with no session, so later calls
+                        ' on this instance start from a clean state.
+                        moRequest = New com.garverix.www.GarveRix 'Replace the request with a new one
                         Return False
                     End If
                 Else
-                    moRequest = Nothing 'Set the request to nothing
+                    moRequest = New com.garverix.www.GarveRix 'Replace the request with a new one
                     Return False
                 End If
             End Try
@@ -392,6 +392,7 @@ Retry:
     Public Sub GetSiteInformation(ByRef sValidFrom As String, ByRef sValidTo As String, ByRef iNumRecs As Integer, ByRef iNumRecsRemaining As Integer)
 
         sValidFrom = ""
+        sValidTo = ""
         iNumRecs = 0
         iNumRecsRemaining = 0
 
