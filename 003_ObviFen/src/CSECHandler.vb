@@ -244,6 +244,7 @@ Friend Class CSECHandler
             End If
 
             If Convert.ToBoolean(GetDecimal(oRow, "AmountOwnedInDirect")) Then
+                If Convert.ToBoolean(GetDecimal(oRow, "AmountOwnedDirect")) Then .Append(vbNewLine)
                 .Append("Indirect:" & vbNewLine)
                 .Append(FormatNumber(GetStringValue(oRow, "AmountOwnedInDirect"), 0, False) &
                         " shares at " & GetCurrencyValue(oRow, "PriceInDirect", 0) & " per share.")
