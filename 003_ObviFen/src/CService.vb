@@ -82,6 +82,7 @@ Public NotInheritable Class CService
 
             Dim frmReports As New frmGarveRixSummary(oDataObject, _sc)
             frmReports.ShowDialog(Me)
+            frmReports.Dispose()
 
         Else
             MsgBox(getAppTitle() & " searches may only be performed on individuals.",
@@ -102,8 +103,8 @@ Public NotInheritable Class CService
             Return False
         End If
 
-        ' Dialogs here are owned by the handle stored by the last Invoke call. Before any Invoke,
-        ' that handle is 0.
+        ' Dialogs here are owned by the host window handle passed in iHwnd.
+        _hwnd = iHwnd
         Dim frmOpts As New frmOptions(oSC, False)
         Dim userCanceled As Boolean
 
@@ -129,6 +130,7 @@ Public NotInheritable Class CService
             Return False
         End If
 
+        _hwnd = iHwnd
         Dim frmU As New frmUsage(oSC)
 
         ' This parses as (ShowDialog(Me) = Cancel) = False, so it returns True for any result
