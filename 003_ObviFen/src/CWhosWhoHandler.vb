@@ -232,7 +232,7 @@ Friend Class CWhosWhoHandler
             If Len(GetStringValue(oRow, "Line1")) <> 0 Then
                 sHomeAddr = "Home Address:" & vbCrLf
                 sHomeAddr = sHomeAddr & GetStringValue(oRow, "Line1") & vbCrLf
-                sHomeAddr = sHomeAddr & GetStringValue(oRow, "City") & IIf(Len(GetStringValue(oRow, "City")) <> 0, ", ", "") & GetStringValue(oRow, "State") & "  " & GetStringValue(oRow, "Zip")
+                sHomeAddr = sHomeAddr & GetStringValue(oRow, "City") & IIf(Len(GetStringValue(oRow, "City")) <> 0, ", ", "") & GetStringValue(oRow, "State") & "  " & GetStringValue(oRow, "Zip") & vbCrLf
             End If
 
             If Len(sHomeAddr) <> 0 Then .Append(sHomeAddr)
