@@ -370,7 +370,7 @@ Partial Friend Class frmGarveRixSummary
 
     If (lHWnd = AxWebBrowser1.HWND) Then
       Select Case m.Msg
-        Case WM_KEYDOWN, WM_KEYUP, WM_SYSKEYDOWN
+        Case WM_KEYDOWN, WM_KEYUP
           Select Case KeyPressed
             Case Keys.F1
               ' Help opens on key-up only, so auto-repeated key-downs from a held F1 do not open
@@ -522,7 +522,7 @@ Partial Friend Class frmGarveRixSummary
           ' The second call with True requests the PDF form of the results. It is stored as media
           ' only when at least one row has hits.
           If moWP.Search(oDs, True) Then
-            If MatchesWereFound(oDs) Then
+            If MatchesWereFound(moDS) Then
               moPDF = moWP.PDFDataset
               Me.StoreSearchPdfAsMedia()
             End If
@@ -555,7 +555,7 @@ Partial Friend Class frmGarveRixSummary
 
     If Not ds Is Nothing Then
       If Not ds.Tables("ClientData") Is Nothing Then
-        For Each dr As DataRow In moDS.Tables("ClientData").Rows
+        For Each dr As DataRow In ds.Tables("ClientData").Rows
           If Not IsDBNull(dr.Item("Hits")) Then
             If CInt(dr.Item("Hits")) > 0 Then
               bReturn = True
@@ -838,6 +838,7 @@ Partial Friend Class frmGarveRixSummary
 	Private Sub frmGarveRixSummary_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
     'Release the moRec COM proxy...
     On Error Resume Next
+    Application.RemoveMessageFilter(Me)
     If Not moRec Is Nothing Then
 			If System.Runtime.InteropServices.Marshal.IsComObject(moRec) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(moRec)
 			moRec = Nothing
@@ -1747,6 +1748,8 @@ Partial Friend Class frmGarveRixSummary
         fstream = New System.IO.FileStream(sCopyTo, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.Write)
         br = New System.IO.BinaryWriter(fstream)
         br.Write(ba)
+      Else
+        Return False
       End If
     Catch ex As Exception
       MsgBox("Unable to generate PDF profile.", MsgBoxStyle.Information, Utils.getAppTitle)
@@ -1790,6 +1793,7 @@ Partial Friend Class frmGarveRixSummary
     Dim oString As String
 
     oString = System.IO.Path.GetTempFileName
+    System.IO.File.Delete(oString)
 
     If Len(oString) < 4 Then
       Return ""
