@@ -25,9 +25,12 @@ Friend Class frmUsage
         Me.New()
 
         Dim oGarveRix As New CGarveRix(sc)
-        oGarveRix.GetSiteInformation(_validFrom, _validTo, _searches, _searchesRemaining)
-        oGarveRix.ReleaseServerResources()
-        oGarveRix = Nothing
+        Try
+            oGarveRix.GetSiteInformation(_validFrom, _validTo, _searches, _searchesRemaining)
+        Finally
+            oGarveRix.ReleaseServerResources()
+            oGarveRix = Nothing
+        End Try
 
     End Sub
 
