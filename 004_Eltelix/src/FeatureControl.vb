@@ -25,11 +25,12 @@ Public Class FeatureControl
   End Sub
 
   Private Sub lnkName_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkName.LinkClicked
-    Dim featureForm As FeatureForm = New FeatureForm(_service)
-    featureForm.Text = My.Resources.Content.WebServiceName
-    ' Relays the dialog's update notice so the host panel can refresh.
-    AddHandler featureForm.FeatureUpdated, Sub() RaiseEvent FeatureUpdated()
-    featureForm.ShowDialog()
+    Using featureForm As FeatureForm = New FeatureForm(_service)
+      featureForm.Text = My.Resources.Content.WebServiceName
+      ' Relays the dialog's update notice so the host panel can refresh.
+      AddHandler featureForm.FeatureUpdated, Sub() RaiseEvent FeatureUpdated()
+      featureForm.ShowDialog()
+    End Using
   End Sub
 End Class
 End Namespace
