@@ -161,7 +161,7 @@ Namespace WebServices.WSE.RE
           Applications = New ApplicationDictionary()
         End If
       Catch ex As Exception
-
+        Throw
       Finally
         If stream IsNot Nothing Then
           stream.CloseDown()
