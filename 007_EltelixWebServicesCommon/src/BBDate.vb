@@ -55,7 +55,7 @@ Public NotInheritable Class BBDate
                     stringYear = stringDate.Substring(0, 4)
                     stringMonth = stringDate.Substring(4, 2)
 
-                    If Integer.TryParse(stringYear, intYear) And Integer.TryParse(stringMonth, intMonth) Then
+                    If Integer.TryParse(stringYear, intYear) And Integer.TryParse(stringMonth, intMonth) AndAlso intYear >= 1 AndAlso intMonth >= 1 AndAlso intMonth <= 12 Then
                         _date = DateTime.SpecifyKind(New DateTime(intYear, intMonth, 1), DateTimeKind.Utc)
                         _isPartial = True
                         _monthExists = True
@@ -70,7 +70,7 @@ Public NotInheritable Class BBDate
                     stringMonth = stringDate.Substring(4, 2)
                     stringDay = stringDate.Substring(6, 2)
 
-                    If Integer.TryParse(stringYear, intYear) And Integer.TryParse(stringMonth, intMonth) And Integer.TryParse(stringDay, intDay) Then
+                    If Integer.TryParse(stringYear, intYear) And Integer.TryParse(stringMonth, intMonth) And Integer.TryParse(stringDay, intDay) AndAlso intYear >= 1 AndAlso intMonth >= 1 AndAlso intMonth <= 12 AndAlso intDay >= 1 AndAlso intDay <= DateTime.DaysInMonth(intYear, intMonth) Then
                         _date = DateTime.SpecifyKind(New DateTime(intYear, intMonth, intDay), DateTimeKind.Utc)
                         _monthExists = True
                         _dayExists = True
