@@ -67,11 +67,12 @@ Public NotInheritable Class ServiceHelper
                 ' throws, and the Catch supplies the fallback.
                 ' Mono's registry is not safe for threads: one reader at a time, as the adapter's readers do.
                 SyncLock GetType(Microsoft.Win32.Registry)
-                Dim RegistryKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(LocalMachineHivePath & "\General")
-                ' A missing DB_Description value also returns Nothing and fails on ToString,
-                ' which ends in the fallback.
-                RetStr = RegistryKey.GetValue("DB_Description").ToString()
-                RegistryKey.Close()
+                Using RegistryKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(LocalMachineHivePath & "\General")
+                    ' A missing DB_Description value also returns Nothing and fails on ToString,
+                    ' which ends in the fallback.
+                    RetStr = RegistryKey.GetValue("DB_Description").ToString()
+                    RegistryKey.Close()
+                End Using
                 End SyncLock
 
                 Return RetStr
