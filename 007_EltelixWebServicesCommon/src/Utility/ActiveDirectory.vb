@@ -64,13 +64,14 @@ Namespace Utility
                 ' Validate existence of supplied credentials
                 If principalContext.ValidateCredentials(userName, password, validateOptions) Then
                     ' If credentials are validated, get user principal for SID.
-                    Dim userPrincipal As UserPrincipal = UserPrincipal.FindByIdentity(principalContext, IdentityType.SamAccountName, userName)
-                    ' FindByIdentity returns Nothing when no account matches the SamAccountName.
-                    ' In that case String.Empty is returned even though the credentials were
-                    ' accepted.
-                    If userPrincipal IsNot Nothing Then
-                        retVal = userPrincipal.Sid.Value
-                    End If
+                    Using userPrincipal As UserPrincipal = UserPrincipal.FindByIdentity(principalContext, IdentityType.SamAccountName, userName)
+                        ' FindByIdentity returns Nothing when no account matches the SamAccountName.
+                        ' In that case String.Empty is returned even though the credentials were
+                        ' accepted.
+                        If userPrincipal IsNot Nothing Then
+                            retVal = userPrincipal.Sid.Value
+                        End If
+                    End Using
                 End If
             End Using
 
