@@ -63,14 +63,18 @@ Namespace ServiceModel
             ' The argument is found by parameter name. If a method has no parameter called "user",
             ' the logged user stays empty.
             If Log.LogLevel >= LogLevel.Debug Then
-                Dim method As Reflection.MethodInfo = instance.GetType().GetMethod(methodName)
+                Dim method As Reflection.MethodInfo = Nothing
+                Try
+                    method = instance.GetType().GetMethod(methodName)
+                Catch ambiguous As Reflection.AmbiguousMatchException
+                End Try
                 Dim userParam As String = String.Empty
 
                 ' inputs follows the method's parameter order, so the parameter index also indexes
                 ' inputs.
-                For i = 0 To method.GetParameters().Length - 1
+                For i = 0 To If(method Is Nothing, -1, method.GetParameters().Length - 1)
                     If method.GetParameters()(i).Name = UserParameterName Then
-                        userParam = inputs(i).ToString()
+                        userParam = Convert.ToString(inputs(i))
                         Exit For
                     End If
                 Next
