@@ -257,8 +257,10 @@ Friend Class frmInputForm
             dr(0) = ad.Fields(ECONSTIT_ADDRESSFields.ECONSTIT_ADDRESSFields_TYPE)
             dr(1) = ad.Fields(ECONSTIT_ADDRESSFields.ECONSTIT_ADDRESSFields_ID)
             dt.Rows.Add(dr)
+            safeCOMRelease(ad)
+            ad = Nothing
         Next
-        ' After the loop, ad holds only the last address, so that is the only one released here.
+        ' Each address is released inside the loop, so ad is Nothing here.
         ' With no addresses it is still Nothing.
         safeCOMRelease(ad)
 
@@ -311,6 +313,7 @@ Friend Class frmInputForm
         txtAddress.Text = oCommon.BuildFullAddressNew(msAddress, msCity, msState, msZip, moCTS.GetTableEntryID(msCounty, ECodeTableNumbers.ECodeTableNumbers_COUNTY), moCTS.GetTableEntryID(msCountry, ECodeTableNumbers.ECodeTableNumbers_COUNTRY), "", "")
 
         ' Kept for the results form and released when this form closes.
+        safeCOMRelease(moMatchingAddress)
         moMatchingAddress = ad
 
     End Sub
@@ -353,9 +356,9 @@ Friend Class frmInputForm
             Throw New System.Exception("Last Name is a required field.")
         End If
 
-        bState = msAddress.Length > 0 And msCity.Length > 0 And msState.Length > 0
+        bState = Len(msAddress) > 0 And Len(msCity) > 0 And Len(msState) > 0
         If Not bState Then
-            bState = msZip.Length > 0
+            bState = Len(msZip) > 0
         End If
 
         If Not bState Then
