@@ -225,12 +225,13 @@ Partial Friend Class frmSearchResultForm
 
     ''' <summary>
     ''' Handles both radio buttons, so it runs once for the button being unchecked and once for the
-    ''' one being checked. The result depends only on rdAddNew.
+    ''' one being checked. The enabled states depend only on rdAddNew.
     ''' </summary>
     Private Sub rdAddNew_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdReplace.CheckedChanged, rdAddNew.CheckedChanged
         cboPhoneTypeNew.Enabled = rdAddNew.Checked
         cboPhoneTypeReplace.Enabled = Not rdAddNew.Checked
         lblExistingPhone.Enabled = Not rdAddNew.Checked
+        cboPhoneTypeReplace_SelectedIndexChanged(cboPhoneTypeReplace, EventArgs.Empty)
     End Sub
 
     Private Sub cmdSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSearch.Click
@@ -383,7 +384,7 @@ Partial Friend Class frmSearchResultForm
         Catch ex As Exception
             MsgBox("Unable to open link that was clicked.", MsgBoxStyle.Exclamation, ModHelper.getAppTitle())
         Finally
-            objHelp.Dispose()
+            If objHelp IsNot Nothing Then objHelp.Dispose()
         End Try
     End Sub
 
