@@ -5,6 +5,7 @@ Namespace RP
     ''' Used for the home addresses list and for the business, spouse and spouse business addresses
     ''' of ConstituentSearchInformation, so a change here alters all four.
     ''' </summary>
+    <DataContract(Namespace:="http://eltelix.com/")> _
     Public Class SearchAddress
         ''' <summary>
         ''' I hold the search address information for ConstituentSearchInformation.
