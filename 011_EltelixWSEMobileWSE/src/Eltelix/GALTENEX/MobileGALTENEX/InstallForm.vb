@@ -246,7 +246,7 @@ Public Class InstallForm
             If progForm.DialogResult = DialogResult.OK Then
                 ' An OK result makes FormClosing skip the cancel confirmation.
                 Me.DialogResult = DialogResult.OK
-                MyBase.Dispose()
+                Me.Close()
             End If
         End Using
     End Sub
