@@ -88,8 +88,14 @@ Friend Class InstallLocationControl
         'Ensure that we can create a directory there
         If Not IO.Directory.Exists(path) Then
             Try
+                Dim topMissing As String = IO.Path.GetFullPath(path)
+                Dim parent As String = IO.Path.GetDirectoryName(topMissing)
+                Do While parent IsNot Nothing AndAlso Not IO.Directory.Exists(parent)
+                    topMissing = parent
+                    parent = IO.Path.GetDirectoryName(topMissing)
+                Loop
                 IO.Directory.CreateDirectory(path)
-                IO.Directory.Delete(path)
+                IO.Directory.Delete(topMissing, True)
             Catch
                 Return False
             End Try
