@@ -13,6 +13,7 @@ Partial Friend Class MainForm
     Private _pingNeeded As Boolean = True
     Private _domainName As String
     Private _connectedToADomain As Boolean
+    Private ReadOnly _copyKeyTip As New ToolTip
 
 
     ''' <summary>
@@ -145,19 +146,20 @@ Partial Friend Class MainForm
     ''' Updates UI with current service running state
     ''' </summary>
     Private Sub RefreshServiceStatus()
-        Dim ctrlr As New ServiceController(My.Resources.Content.WindowsServiceName)
-        If ctrlr IsNot Nothing Then
-            ' Any state other than Running, including start or stop pending, is shown as Stopped.
-            ' ServiceController.Status throws when no such service exists, so this should only run
-            ' when the service is installed locally.
-            If ctrlr.Status = ServiceControllerStatus.Running Then
-                Me.lblServerStatusValue.Text = My.Resources.Content.Status_Running
-                Me.lblServerStatusValue.ForeColor = Color.Green
-            Else
-                Me.lblServerStatusValue.Text = My.Resources.Content.Status_Stopped
-                Me.lblServerStatusValue.ForeColor = Color.Red
+        Using ctrlr As New ServiceController(My.Resources.Content.WindowsServiceName)
+            If ctrlr IsNot Nothing Then
+                ' Any state other than Running, including start or stop pending, is shown as Stopped.
+                ' ServiceController.Status throws when no such service exists, so this should only run
+                ' when the service is installed locally.
+                If ctrlr.Status = ServiceControllerStatus.Running Then
+                    Me.lblServerStatusValue.Text = My.Resources.Content.Status_Running
+                    Me.lblServerStatusValue.ForeColor = Color.Green
+                Else
+                    Me.lblServerStatusValue.Text = My.Resources.Content.Status_Stopped
+                    Me.lblServerStatusValue.ForeColor = Color.Red
+                End If
             End If
-        End If
+        End Using
     End Sub
 
     ''' <summary>
@@ -380,9 +382,9 @@ Partial Friend Class MainForm
             End Using
         End If
 
-        ' Load clears this before it first calls SetupFormControls. Every later refresh therefore
-        ' reuses the _pingSuccess from the initial-load dialog, which stays False when the
-        ' database is not stamped.
+        ' Load clears this before it first calls SetupFormControls. Later refreshes therefore
+        ' reuse the cached _pingSuccess, which stays False when the database is not stamped and
+        ' is cleared on uninstall.
         _pingNeeded = False
 
         ' update the form based on current state
@@ -416,30 +418,31 @@ Partial Friend Class MainForm
         ' already-stamped prompt.
         If String.IsNullOrEmpty(Me._bag.Key) OrElse MessageBox.Show(My.Resources.Content.DatabaseAlreadyStamped, My.Resources.Content.WebServiceName, MessageBoxButtons.YesNo, MessageBoxIcon.Information) <> System.Windows.Forms.DialogResult.No Then
             ' Install the service
-            Dim installDialog As New InstallForm
-            Dim result As DialogResult
-            installDialog.Action = InstallOptions.ActionType.Install
-            result = installDialog.ShowDialog()
-            If result = System.Windows.Forms.DialogResult.OK Then
-                ' An empty key from the install dialog keeps the existing key and stamp state.
-                If Len(installDialog.Key) > 0 Then
-                    Me._bag.Key = installDialog.Key
-                    Me._databaseIsStamped = True
+            Using installDialog As New InstallForm
+                Dim result As DialogResult
+                installDialog.Action = InstallOptions.ActionType.Install
+                result = installDialog.ShowDialog()
+                If result = System.Windows.Forms.DialogResult.OK Then
+                    ' An empty key from the install dialog keeps the existing key and stamp state.
+                    If Len(installDialog.Key) > 0 Then
+                        Me._bag.Key = installDialog.Key
+                        Me._databaseIsStamped = True
+                    End If
+
+                    Me._bag.ServerName = My.Computer.Name
+                    Me._bag.EndpointUrl = Utility.EndpointUrl
+                    Me._serviceIsInstalledLocally = True
+
+                    _bag.Save()
+
+                    _domainName = GetDomainName()
+
+                    Me.SetupFormControls()
+
+                    CreateMobileQueryCategory()
+
                 End If
-
-                Me._bag.ServerName = My.Computer.Name
-                Me._bag.EndpointUrl = Utility.EndpointUrl
-                Me._serviceIsInstalledLocally = True
-
-                _bag.Save()
-
-                _domainName = GetDomainName()
-
-                Me.SetupFormControls()
-
-                CreateMobileQueryCategory()
-
-            End If
+            End Using
         End If
     End Sub
 
@@ -448,30 +451,32 @@ Partial Friend Class MainForm
             Return
         End If
 
-        Dim installDialog As New InstallForm
-        Dim result As DialogResult
-        installDialog.Action = InstallOptions.ActionType.Uninstall
-        installDialog.Key = _bag.Key
+        Using installDialog As New InstallForm
+            Dim result As DialogResult
+            installDialog.Action = InstallOptions.ActionType.Uninstall
+            installDialog.Key = _bag.Key
 
-        result = installDialog.ShowDialog()
-        If result = System.Windows.Forms.DialogResult.OK Then
-            ' The key is cleared only when the user chose to deactivate as well. The server name
-            ' and endpoint are always cleared.
-            If installDialog.UninstallAndDeactivate Then
-                Me._bag.Key = String.Empty
-                Me._databaseIsStamped = False
+            result = installDialog.ShowDialog()
+            If result = System.Windows.Forms.DialogResult.OK Then
+                ' The key is cleared only when the user chose to deactivate as well. The server name
+                ' and endpoint are always cleared.
+                If installDialog.UninstallAndDeactivate Then
+                    Me._bag.Key = String.Empty
+                    Me._databaseIsStamped = False
+                End If
+
+                Me._bag.ServerName = String.Empty
+                Me._bag.EndpointUrl = String.Empty
+                Me._serviceIsInstalledLocally = False
+                _pingSuccess = False
+
+                _bag.Save()
+
+                Utility.EndpointUrl = String.Empty
+
+                Me.SetupFormControls()
             End If
-
-            Me._bag.ServerName = String.Empty
-            Me._bag.EndpointUrl = String.Empty
-            Me._serviceIsInstalledLocally = False
-
-            _bag.Save()
-
-            Utility.EndpointUrl = String.Empty
-
-            Me.SetupFormControls()
-        End If
+        End Using
     End Sub
 
     Private Sub lnkTestConnection_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkTestConnection.LinkClicked
@@ -571,6 +576,7 @@ Partial Friend Class MainForm
         If Me._bag IsNot Nothing Then
             Me._bag.Dispose()
         End If
+        _copyKeyTip.Dispose()
     End Sub
 
     Private Sub MainForm_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseMove
@@ -595,7 +601,7 @@ Partial Friend Class MainForm
         ' display a tooltip to let the user know it's been copied
         Dim x As Integer = lnkCopyKey.Left + lnkCopyKey.Parent.Left + lnkCopyKey.Width + 10
         Dim y As Integer = lnkCopyKey.Top + lnkCopyKey.Parent.Top + 28
-        Dim t As New ToolTip
+        Dim t As ToolTip = _copyKeyTip
         ' Adding the group box offsets turns link coordinates into form coordinates. With the
         ' designer layout, x = 215 + 6 + 102 + 10 = 333 and y = 61 + 137 + 28 = 226. The tip shows
         ' for 1000 ms.
@@ -625,15 +631,16 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub lnkEditDomain_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkEditDomain.LinkClicked
-        Dim domainDialog As New EditDomainForm()
-        domainDialog.Text = My.Resources.Content.WebServiceName
-        domainDialog.txtDomain.Text = _domainName
-        If domainDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' The domain is trimmed before saving. SaveDomainName writes only when the value
-            ' differs from the stored one.
-            _domainName = Trim(domainDialog.txtDomain.Text)
-            SaveDomainName(_domainName)
-            lblDomainValue.Text = _domainName
-        End If
+        Using domainDialog As New EditDomainForm()
+            domainDialog.Text = My.Resources.Content.WebServiceName
+            domainDialog.txtDomain.Text = _domainName
+            If domainDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                ' The domain is trimmed before saving. SaveDomainName writes only when the value
+                ' differs from the stored one.
+                _domainName = Trim(domainDialog.txtDomain.Text)
+                SaveDomainName(_domainName)
+                lblDomainValue.Text = _domainName
+            End If
+        End Using
     End Sub
 End Class
