@@ -82,6 +82,7 @@ Public NotInheritable Class Updater
         Else
             message = "Update did not install successfully:" & vbCrLf & message
         End If
+        My.Application.Log.WriteEntry(message, If(isSuccessful, TraceEventType.Information, TraceEventType.Error))
     End Sub
 
 End Class
