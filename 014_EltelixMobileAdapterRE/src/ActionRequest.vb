@@ -284,6 +284,7 @@ Friend NotInheritable Class ActionRequest
                     End If
                     notepad.Fields(ENotepadFields.ENotepadFields_NOTES) = action.Note
                     notepad.Fields(ENotepadFields.ENotepadFields_ACTUAL_NOTES) = action.Note
+                    MyBase.ReleaseComObject(notepad)
                 End If
                 MyBase.ReleaseComObject(notepads)
                 ' Save
