@@ -244,6 +244,7 @@ Partial Friend NotInheritable Class ConstituentRequest
     If Not REContext Is Nothing Then
       Using connection As SqlConnection = REContext.GetDatabaseConnection()
         Dim _Sql As String = String.Empty
+        Dim cap As Integer = limit
 
         ' Get Individual Relationships
         GetConstituentIndividualRelationships(constituentId, favoritesOnly, limit, connection, result)
@@ -255,25 +256,25 @@ Partial Friend NotInheritable Class ConstituentRequest
         ' Get Organization Relationships
         If limit > 0 Then
           GetConstituentOrganizationRelationships(constituentId, favoritesOnly, limit, connection, result)
-          limit -= result.Count
+          limit = cap - result.Count
         End If
 
         'Get Solicitors
         If limit > 0 Then
           GetConstituentSolicitorRelationships(constituentId, favoritesOnly, limit, connection, result)
-          limit -= result.Count
+          limit = cap - result.Count
         End If
 
         'Get Education Relationships.
         If limit > 0 Then
           GetConstituentEducationRelationships(constituentId, favoritesOnly, limit, connection, result)
-          limit -= result.Count
+          limit = cap - result.Count
         End If
 
         'Get Fund Relationships
         If limit > 0 Then
           GetConstituentFundRelationships(constituentId, favoritesOnly, limit, connection, result)
-          limit -= result.Count
+          limit = cap - result.Count
         End If
 
 
