@@ -442,7 +442,7 @@ Partial Friend NotInheritable Class ConstituentRequest
                                 ' Without address rights, columns 5 to 12 are placeholders and
                                 ' PreferredAddress stays unset.
                                 If Me.REContext.Security.CanViewConstituentAddresses Then
-                                    Dim addressType As String = ConvertDatabaseValue(Of String)(reader.GetValue(12))
+                                    Dim addressType As String = ConvertDatabaseValue(Of String)(reader.GetValue(11))
                                     Dim addressLine1 As String = ConvertDatabaseValue(Of String)(reader.GetValue(5))
                                     Dim addressLine3 As String = ConvertDatabaseValue(Of String)(reader.GetValue(6))
                                     Dim addressLine4 As String = ConvertDatabaseValue(Of String)(reader.GetValue(7))
