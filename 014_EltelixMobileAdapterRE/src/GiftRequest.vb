@@ -132,7 +132,7 @@ Friend NotInheritable Class GiftRequest
                             .Fund = ConvertDatabaseValue(Of String)(reader.GetValue(13))
                         End With
 
-                        If CodeTablesServer.StaticGetItemID(EStaticTableNumbers.bbCFGiftGiftType, giftType) =
+                        If CodeTablesServer.StaticGetItemID(EStaticTableNumbers.bbCFGiftGiftType, ConvertDatabaseValue(Of String)(reader.GetValue(10))) =
                             bbSTDGiftGiftTypes.bbSTDGFTypPLEDGE Then
                             gift.Balance = ConvertDatabaseValue(Of Single?)(reader.GetValue(14)) 'balance
                             Dim amountPaid As Single? = ConvertDatabaseValue(Of Single?)(reader.GetValue(2))                    'pledge amount paid
