@@ -76,32 +76,37 @@ Friend NotInheritable Class QueryObjects
 
         ' Semaphore to remove thread reentrancy issues inside QueryServer and SqlStmt
         _semaphore.WaitOne()
+        Try
 
-        ' Record start time
-        _startTime = DateTime.Now
+            ' Record start time
+            _startTime = DateTime.Now
 
-        _hasFeatureAccessRestrictions = context.Security.HasFeatureAccessRestrictions
+            _hasFeatureAccessRestrictions = context.Security.HasFeatureAccessRestrictions
 
-        _queryServer = New CQueryServer
-        _queryServer.Init(context.SessionContext)
-        _queryServer.ComingFromQueue = True
+            _queryServer = New CQueryServer
+            _queryServer.Init(context.SessionContext)
+            _queryServer.ComingFromQueue = True
 
-        _queryHeader = CType(_queryServer.QueryHeader, CQueryHeader)
-        _queryHeader.QueryID = 0
-        _queryHeader.QueryType = queryType
-        _queryHeader.QueryFormat = EQFormats.eQFSearch
+            _queryHeader = CType(_queryServer.QueryHeader, CQueryHeader)
+            _queryHeader.QueryID = 0
+            _queryHeader.QueryType = queryType
+            _queryHeader.QueryFormat = EQFormats.eQFSearch
 
-        With _queryHeader
-            .FromQueue = True
-            .DeceasedConstituents = True
-            .InactiveConstituents = True
-            .NovalidAddr = True
-        End With
+            With _queryHeader
+                .FromQueue = True
+                .DeceasedConstituents = True
+                .InactiveConstituents = True
+                .NovalidAddr = True
+            End With
 
-        _sqlStmt = New CSqlStmt
-        _sqlStmt.Init(context.SessionContext)
+            _sqlStmt = New CSqlStmt
+            _sqlStmt.Init(context.SessionContext)
 
-        _context = context
+            _context = context
+        Catch
+            _semaphore.Release()
+            Throw
+        End Try
 
     End Sub
 
