@@ -276,7 +276,9 @@ Friend Class frmInputInfoForm
          dr(0) = oAddress.Fields(ECONSTIT_ADDRESSFields.kFieldType)
          dr(1) = oAddress.Fields(ECONSTIT_ADDRESSFields.kFieldID)
          dt.Rows.Add(dr)
+         If Runtime.InteropServices.Marshal.IsComObject(oAddress) Then Runtime.InteropServices.Marshal.ReleaseComObject(oAddress)
       Next
+      oAddress = Nothing
       With cboAddressType
          .DisplayMember = "Type"
          .ValueMember = "ID"
@@ -313,6 +315,9 @@ Friend Class frmInputInfoForm
       msCountry = oAddress.Fields(ECONSTIT_ADDRESSFields.kFieldCountry)
       txtAddress.Text = oCommonCode2.BuildFullAddressNew(msAddress, msCity, msState, msZip, moCTS.GetTableEntryID(msCounty, ECodeTableNumbers.kCountyCodes, False), moCTS.GetTableEntryID(msCountry, ECodeTableNumbers.kCountryCodes, False), "", "")
       ' The selected address is kept for the results form and released when the form closes.
+      If Not moMatchingAddress Is Nothing Then
+         If Runtime.InteropServices.Marshal.IsComObject(moMatchingAddress) Then Runtime.InteropServices.Marshal.ReleaseComObject(moMatchingAddress)
+      End If
       moMatchingAddress = oAddress
    End Sub
 
@@ -362,6 +367,7 @@ Friend Class frmInputInfoForm
    Private Sub LinkUsage_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkUsage.LinkClicked
       Dim frm As New frmUsage(moSC, moPF)
       frm.ShowDialog()
+      frm.Dispose()
    End Sub
 
    Private Sub linkInfo_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles linkInfo.LinkClicked
@@ -380,7 +386,9 @@ Friend Class frmInputInfoForm
       Catch ex As Exception
          MsgBox("Unable to open link that was clicked.", MsgBoxStyle.Exclamation, getAppTitle)
       Finally
-         frm.Dispose()
+         If Not frm Is Nothing Then
+            frm.Dispose()
+         End If
       End Try
 
 
