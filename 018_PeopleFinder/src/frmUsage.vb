@@ -46,7 +46,7 @@ Partial Friend Class frmUsage
         MyClass.New()
 
         Dim bLocalOPF As Boolean
-        Dim oWS As PeopleFinderWS.CPeopleFinder = New PeopleFinderWS.CPeopleFinder
+        Dim oWS As PeopleFinderWS.CPeopleFinder = Nothing
 
         moSC = oSC
 
@@ -55,6 +55,7 @@ Partial Friend Class frmUsage
         If Not (oPF Is Nothing) Then
             moPF = oPF
         Else
+            oWS = New PeopleFinderWS.CPeopleFinder
             oWS.Credentials = System.Net.CredentialCache.DefaultCredentials
 
             ' The cookie container keeps any cookies the service sets across calls on this client.
