@@ -217,7 +217,7 @@ Friend MustInherit Class ServiceHostBase
                         Dim soapBinding = New BasicHttpRelayBinding(EndToEndBasicHttpSecurityMode.None, RelayClientAuthenticationType.None)
                         soapBinding.MaxReceivedMessageSize = MaxContentLength
                         soapBinding.ReaderQuotas.MaxStringContentLength = MaxContentLength
-                        With _svcHost.AddServiceEndpoint(ImplementedContract, soapBinding, SoapUrl & "/")
+                        With _svcHost.AddServiceEndpoint(ImplementedContract, soapBinding, SoapUrl)
                             .Behaviors.Add(serviceBusCredentials)
                         End With
                     End If
