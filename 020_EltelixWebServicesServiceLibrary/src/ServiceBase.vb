@@ -49,8 +49,10 @@ Public MustInherit Class ServiceBase
     Protected Function ProcessRequest(Of T)(ByVal user As String, ByVal password As String, ByVal databaseNumber As Integer, ByVal key As String, ByVal deviceId As String, ByVal tag As String, ByVal response As T, ByVal processor As RequestProcessor(Of T)) As T
         Dim startTime As DateTime = DateTime.Now
         ' With position 1, the name skips GetMethodName and this method and gives the direct
-        ' caller. Adding another wrapper frame would change which name is logged.
+        ' caller; when that caller is the shorter overload, position 2 gives its caller instead.
+        ' Adding another wrapper frame would change which name is logged.
         Dim methodName As String = GetMethodName(1)
+        If methodName = "ProcessRequest" Then methodName = GetMethodName(2)
         ' T must convert to ServiceCallResponseWrapper. This runs before the Try, so a failed
         ' conversion escapes as an exception rather than an error response.
         Dim callResponse As ServiceCallResponse = CTypeDynamic(Of ServiceCallResponseWrapper)(response).Response
