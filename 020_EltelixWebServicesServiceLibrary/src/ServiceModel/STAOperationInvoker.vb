@@ -79,16 +79,21 @@ Public Class STAOperationInvoker
         ' Parameter lookup uses reflection, so it is done only at Debug level. Parameter positions
         ' match the positions in inputs.
         If Log.LogLevel >= LogLevel.Debug Then
-            Dim lParams() As ParameterInfo = instance.GetType.GetMethod(thisMethodName).GetParameters
+            Dim lParams() As ParameterInfo = New ParameterInfo() {}
+            Try
+                Dim lMethod As MethodInfo = instance.GetType.GetMethod(thisMethodName)
+                If lMethod IsNot Nothing Then lParams = lMethod.GetParameters
+            Catch ex As AmbiguousMatchException
+            End Try
             For ix As Integer = 0 To lParams.Length - 1
                 If lParams(ix).Name = UserParameterName Then
-                    thisUser = inputs(ix).ToString
+                    thisUser = Convert.ToString(inputs(ix))
                     Exit For
                 End If
             Next
             For ix As Integer = 0 To lParams.Length - 1
                 If lParams(ix).Name = DBParameterName Then
-                    thisDB = inputs(ix).ToString
+                    thisDB = Convert.ToString(inputs(ix))
                     Exit For
                 End If
             Next
