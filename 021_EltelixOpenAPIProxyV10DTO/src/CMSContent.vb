@@ -1934,7 +1934,7 @@ Public Class linkTarget
 
     Private autoLoginAllowedField As Boolean
 
-    Private pageListField()() As linkPage
+    Private pageListField() As linkPage
 
     ''' <summary>
     ''' This is an unwrapped list: each linkParameter is written directly inside the link
@@ -2016,11 +2016,11 @@ Public Class linkTarget
 
     '''<remarks/>
     <System.Xml.Serialization.XmlArrayItemAttribute("page", GetType(linkPage), IsNullable:=False)> _
-    Public Property pageList() As linkPage()()
+    Public Property pageList() As linkPage()
         Get
             Return Me.pageListField
         End Get
-        Set(ByVal value As linkPage()())
+        Set(ByVal value As linkPage())
             Me.pageListField = value
         End Set
     End Property
