@@ -33,8 +33,8 @@ Namespace Global.Eltelix.OpenAPI.Proxy.V1_0.Constituent
                                          , ByVal emailAddress As String) As DTO.isEmailValidResult
 
             ' This call uses GET, while dirtyConsById and getUser use POST. The address is
-            ' appended to "email=" exactly as passed in.
-            Return Generic.GetResponse(Of isEmailValidResult)(url, ServerServlet, ApiMethod, apiKey, username, password, "email=" & emailAddress, HttpMethod.GET)
+            ' URL-encoded and appended to "email=".
+            Return Generic.GetResponse(Of isEmailValidResult)(url, ServerServlet, ApiMethod, apiKey, username, password, "email=" & Uri.EscapeDataString(emailAddress), HttpMethod.GET)
 
         End Function
 
