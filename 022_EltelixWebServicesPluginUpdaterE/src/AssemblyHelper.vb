@@ -17,40 +17,42 @@ Class AssemblyHelper
         'This will use Microsoft's regasm.exe from the .NET Framework to both register the .NET Assembly and set it up for COM interop
 
         ' Create a process for regasm.exe
-        Dim p As New Process
+        Using p As New Process
 
-        'RuntimeEnvironment.GetRuntimeDirectory is a static method of RuntimeEnvironment and it points to the .NET framework directory
-        p.StartInfo.FileName = RuntimeEnvironment.GetRuntimeDirectory & "\regasm.exe"
-        'Hide the regasm window.
-        p.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
-        ' A non-empty path becomes the switch value: C:\x.tlb gives /tlb:"C:\x.tlb". An empty path
-        ' leaves a plain /tlb.
-        If (Len(tlbPath) > 0) Then
-            tlbPath = ":" & Chr(34) & tlbPath & Chr(34)
-        End If
-        If (setCodeBase) Then
-            'Setting regasm.exe parameters: 
-            'tlb to generate Type Library Assembly (TLB) file. Being a COM Interop Type Library
-            'If caller passes in a .tlb path, we will use it.
-            'codebase to add the path to the Registry. Running from outside the GAC
-            p.StartInfo.Arguments = $"""{assemblyPath}"" /tlb{tlbPath} /codebase"
-        Else
-            p.StartInfo.Arguments = $"""{assemblyPath}"" /tlb{tlbPath}"
-        End If
-        'Start the regasm process
-        p.Start()
-        'Wait for regasm.exe to exit
-        p.WaitForExit()
-        ' The second run reuses the same arguments with the 32-bit regasm, so 32-bit COM clients
-        ' also see the registration.
-        If (PathIsFramework64(p.StartInfo.FileName)) Then
-            p.StartInfo.FileName = ConvertFramework64PathTo32(p.StartInfo.FileName)
+            'RuntimeEnvironment.GetRuntimeDirectory is a static method of RuntimeEnvironment and it points to the .NET framework directory
+            p.StartInfo.FileName = RuntimeEnvironment.GetRuntimeDirectory & "\regasm.exe"
+            'Hide the regasm window.
+            p.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+            ' A non-empty path becomes the switch value: C:\x.tlb gives /tlb:"C:\x.tlb". An empty path
+            ' leaves a plain /tlb.
+            If (Len(tlbPath) > 0) Then
+                tlbPath = ":" & Chr(34) & tlbPath & Chr(34)
+            End If
+            If (setCodeBase) Then
+                'Setting regasm.exe parameters: 
+                'tlb to generate Type Library Assembly (TLB) file. Being a COM Interop Type Library
+                'If caller passes in a .tlb path, we will use it.
+                'codebase to add the path to the Registry. Running from outside the GAC
+                p.StartInfo.Arguments = $"""{assemblyPath}"" /tlb{tlbPath} /codebase"
+            Else
+                p.StartInfo.Arguments = $"""{assemblyPath}"" /tlb{tlbPath}"
+            End If
             'Start the regasm process
             p.Start()
             'Wait for regasm.exe to exit
             p.WaitForExit()
-        End If
-        Return True
+            If p.ExitCode <> 0 Then Return False
+            ' The second run reuses the same arguments with the 32-bit regasm, so 32-bit COM clients
+            ' also see the registration.
+            If (PathIsFramework64(p.StartInfo.FileName)) Then
+                p.StartInfo.FileName = ConvertFramework64PathTo32(p.StartInfo.FileName)
+                'Start the regasm process
+                p.Start()
+                'Wait for regasm.exe to exit
+                p.WaitForExit()
+            End If
+            Return p.ExitCode = 0
+        End Using
     End Function
 
     Private Shared Function ConvertFramework64PathTo32(ByVal framework64Path As String) As String
