@@ -36,7 +36,7 @@ Namespace My
                 proc.Arguments = "elevated"
 
                 If (Application.CommandLineArgs.Count > 0) Then
-                    proc.Arguments = String.Join(" ", Application.CommandLineArgs.ToArray) & " elevated"
+                    proc.Arguments = String.Join(" ", Application.CommandLineArgs.Select(Function(a) """" & a.Replace("""", "\""") & If(a.EndsWith("\"), "\", "") & """").ToArray) & " elevated"
                 Else
                     proc.Arguments = "elevated"
                 End If
@@ -48,6 +48,7 @@ Namespace My
                 Catch ex As Exception
                     'User didn't like elevating
                     ShowRequireAdminMessage()
+                    e.Cancel = True
                 End Try
             End If
         End Sub
