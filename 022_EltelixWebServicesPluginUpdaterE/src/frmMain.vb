@@ -232,6 +232,7 @@ Public Class frmMain
 
   Private Sub PerformUpdate(ByVal ar As System.IAsyncResult)
     Try
+      CType(ar.AsyncState, ProcessDelegate).EndInvoke(ar)
       ' Reached when the wait timed out or was cancelled while the host was still running.
       If _foundActiveApp Then
         TopMessageSetText(String.Format("{1} update for {0} has been canceled. You can restart the update from within {0}.", APP_TO_UPDATE_PRETTY_NAME, PLUGIN_PRETTY_NAME))
@@ -449,6 +450,7 @@ Public Class frmMain
     regKey = My.Computer.Registry.LocalMachine.OpenSubKey(SOFTWARE_KEY_32 & APP_TO_UPDATE_REGISTRY_KEY)
     If regKey IsNot Nothing Then
       path = CType(regKey.GetValue("SystemPath"), String)
+      regKey.Close()
     End If
     Return path
   End Function
@@ -575,21 +577,24 @@ Public Class frmMain
     _log.WriteLine(String.Format("Opening zip {0}", zipFilePath))
     ' The package stays open until Close below.
     Dim zf As ZipFile = New ZipFile(zipFilePath)
+    Try
 
-    _log.WriteLine(String.Format("Zip contents count {0}", CInt(zf.Count)))
-    ' One progress step per zip entry, including directory entries.
-    SetProgressMax(CInt(zf.Count))
-    UpdateProgress(0)
-    Dim progressCounter As Integer = 0
+      _log.WriteLine(String.Format("Zip contents count {0}", CInt(zf.Count)))
+      ' One progress step per zip entry, including directory entries.
+      SetProgressMax(CInt(zf.Count))
+      UpdateProgress(0)
+      Dim progressCounter As Integer = 0
 
-    For Each zipEntry As ZipEntry In zf
-      _fileHelper.UnzipFile(unZipFolderLocation, zipEntry, zf)
-      progressCounter += 1
-      UpdateProgress(progressCounter)
-    Next
+      For Each zipEntry As ZipEntry In zf
+        _fileHelper.UnzipFile(unZipFolderLocation, zipEntry, zf)
+        progressCounter += 1
+        UpdateProgress(progressCounter)
+      Next
 
-    _log.WriteLine("Closing zip")
-    zf.Close()
+    Finally
+      _log.WriteLine("Closing zip")
+      zf.Close()
+    End Try
   End Sub
 #End Region
 
