@@ -132,11 +132,15 @@ Friend NotInheritable Class Common
                 ' Only hosted installs query the directory. FindOne returns Nothing when no
                 ' account matches, which leaves the path empty.
                 Dim domainSearcher As New DirectorySearcher("samaccountname=" + System.Environment.UserName)
-                Dim result As SearchResult = domainSearcher.FindOne()
+                Try
+                    Dim result As SearchResult = domainSearcher.FindOne()
 
-                If result IsNot Nothing Then
-                    userCurrentADPath = result.Path
-                End If
+                    If result IsNot Nothing Then
+                        userCurrentADPath = result.Path
+                    End If
+                Finally
+                    domainSearcher.Dispose()
+                End Try
 
                 domainSearcher = Nothing
             End If
@@ -248,6 +252,7 @@ Friend NotInheritable Class Common
                         'Open the configuration object for the running service
                         Dim serviceConfig As Configuration = ConfigurationManager.OpenExeConfiguration(strImagePath)
 
+                        Extension = Settings.Extension
                         Dim extensionElement As KeyValueConfigurationElement = serviceConfig.AppSettings.Settings("Extension")
                         If extensionElement IsNot Nothing Then
                             Dim ext As String = extensionElement.Value
