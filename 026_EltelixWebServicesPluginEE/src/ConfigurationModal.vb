@@ -165,7 +165,11 @@ Public Class ConfigurationModal
             If sc IsNot Nothing Then
                 ' Any status other than Running, including pending states, is shown as
                 ' stopped.
-                serviceRunning = (sc.Status = ServiceProcess.ServiceControllerStatus.Running)
+                Try
+                    serviceRunning = (sc.Status = ServiceProcess.ServiceControllerStatus.Running)
+                Catch ex As InvalidOperationException
+                    ' A service that is not installed is shown as stopped.
+                End Try
             End If
         End Using
         Return <span style=<%= "color:" & If(serviceRunning, "green", "red") %>>
@@ -267,19 +271,20 @@ Public Class ConfigurationModal
 
 #Region "Edit Domain"
     Private Function EditDomain(ByVal formValues As Collections.Specialized.NameValueCollection) As ModalReturn
-        Dim dlg = New EditDomainForm
-        dlg.Text = "Edit domain"
-        ' _domainName is only filled by GetDomainName, which runs while Body builds the
-        ' markup, so this dialog shows the value from the last build.
-        dlg.txtDomain.Text = _domainName
-        If dlg.ShowDialog() = DialogResult.OK Then
-            ' Surrounding spaces are dropped. An empty entry is saved as an empty setting, so
-            ' the next build guesses the domain again.
-            _domainName = Trim(dlg.txtDomain.Text)
-            SaveDomainName(_domainName)
-            'Reload modal
-            Build()
-        End If
+        Using dlg = New EditDomainForm
+            dlg.Text = "Edit domain"
+            ' _domainName is only filled by GetDomainName, which runs while Body builds the
+            ' markup, so this dialog shows the value from the last build.
+            dlg.txtDomain.Text = _domainName
+            If dlg.ShowDialog() = DialogResult.OK Then
+                ' Surrounding spaces are dropped. An empty entry is saved as an empty setting, so
+                ' the next build guesses the domain again.
+                _domainName = Trim(dlg.txtDomain.Text)
+                SaveDomainName(_domainName)
+                'Reload modal
+                Build()
+            End If
+        End Using
 
         Dim mr As New ModalReturn
         mr.RefreshModal = True
