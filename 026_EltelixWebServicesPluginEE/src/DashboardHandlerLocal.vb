@@ -6,8 +6,8 @@ Imports Eltelix.WebServices.Revisions.EE
 Partial Public Class DashboardHandler
   Inherits FormHandlerLocal
   ''' <summary>
-  ''' Handlers from every modal opened here pile up. The lookup takes the first one whose command
-  ''' matches, so an earlier entry wins over a later one with the same command.
+  ''' Handlers from the modals opened here. Opening a modal replaces any earlier handlers with the
+  ''' same command, so the lookup finds the one from the latest modal.
   ''' </summary>
   Private _customHandlers As New List(Of ModalHandler)
   ''' <summary>
@@ -52,6 +52,7 @@ Partial Public Class DashboardHandler
               Dim intApp As Application = CType([Enum].Parse(GetType(Application), strApp), Application)
               Dim mdlFeature As New FeatureModal(intApp, _usageFactory.FeatureUsage, moPlugin.SessionContext)
               Dim modalHandlers = SetModal("dlgFeature", mdlFeature.Build())
+              _customHandlers.RemoveAll(Function(h) modalHandlers.Any(Function(n) n.Command.ToUpper = h.Command.ToUpper))
               _customHandlers.AddRange(modalHandlers)
               ShowModal("dlgFeature")
               Return True
@@ -89,6 +90,7 @@ Partial Public Class DashboardHandler
               'triggers configuration modal
               Dim mdlConfig As New ConfigurationModal
               Dim modalHandlers = SetModal("dlgConfiguration", mdlConfig.Build())
+              _customHandlers.RemoveAll(Function(h) modalHandlers.Any(Function(n) n.Command.ToUpper = h.Command.ToUpper))
               _customHandlers.AddRange(modalHandlers)
               ShowModal("dlgConfiguration")
               Return True
