@@ -319,12 +319,13 @@ Public Class EEDatabaseAccess
 
             ' The key is relative to the chosen hive. A missing key or value leaves the result
             ' as an empty string.
-            Dim regKey As RegistryKey = rHive.OpenSubKey(key)
-            If regKey IsNot Nothing Then
-                If regKey.GetValue(value) IsNot Nothing Then
-                    GetRegistryValue = CType(regKey.GetValue(value), String)
+            Using regKey As RegistryKey = rHive.OpenSubKey(key)
+                If regKey IsNot Nothing Then
+                    If regKey.GetValue(value) IsNot Nothing Then
+                        GetRegistryValue = CType(regKey.GetValue(value), String)
+                    End If
                 End If
-            End If
+            End Using
         Catch ex As Exception
             If [error] IsNot Nothing Then
                 [error] = ex.Message
