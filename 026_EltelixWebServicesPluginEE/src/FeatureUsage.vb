@@ -77,6 +77,7 @@ Friend Class FeatureStatistics
                 Dim feature As Nullable(Of CommonComponents.Application)
                 For Each row As DataRow In ds.Tables(0).AsEnumerable
                     Dim stat As New FeatureStatistics
+                    feature = Nothing
                     Try
                         feature = CType(row.Field(Of Integer)(0), CommonComponents.Application)
                     Catch ex As Exception
