@@ -95,7 +95,11 @@ Public Class FileHelper
 
         If ZipEntry.IsDirectory = False Then
             Dim fileName As String = ZipEntry.Name.Replace("/", Path.DirectorySeparatorChar)
-            fileName = Path.Combine(rootFolder, fileName)
+            fileName = Path.GetFullPath(Path.Combine(rootFolder, fileName))
+            Dim rootPath As String = Path.GetFullPath(rootFolder).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
+            If Not fileName.StartsWith(rootPath, StringComparison.OrdinalIgnoreCase) Then
+                Throw New IOException(String.Format("Zip entry {0} is outside the target folder.", ZipEntry.Name))
+            End If
             Log(String.Format("Unzipping {0}", fileName))
 
             ' Create directory
