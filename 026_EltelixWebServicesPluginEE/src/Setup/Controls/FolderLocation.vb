@@ -126,8 +126,14 @@ Friend NotInheritable Class FolderLocation
     Friend Shared Function ValidPath(ByVal path As String) As Boolean
         If Not Directory.Exists(path) Then
             Try
+                Dim topMissing As String = System.IO.Path.GetFullPath(path)
+                Dim parentFolder As DirectoryInfo = Directory.GetParent(topMissing)
+                While parentFolder IsNot Nothing AndAlso Not parentFolder.Exists
+                    topMissing = parentFolder.FullName
+                    parentFolder = parentFolder.Parent
+                End While
                 System.IO.Directory.CreateDirectory(path)
-                System.IO.Directory.Delete(path)
+                System.IO.Directory.Delete(topMissing, True)
                 Return True
             Catch
                 Return False
