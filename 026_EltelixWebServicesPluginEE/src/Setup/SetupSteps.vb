@@ -40,7 +40,7 @@ Public Class SetupSteps
                 ' PreviousLocation uses it to name the backup folder Backups\<version>.
                 PreviousVersion = FileVersionInfo.GetVersionInfo(Common.ServiceFullPath).FileVersion.ToString() 'get previous version
 
-                Add(New Routine(AddressOf StopServiceSilent)) 'stop any and all outstanding services to avoid conflicts
+                Add(New Routine(AddressOf StopServiceSilent), New Routine(AddressOf StartServiceSilent)) 'stop any and all outstanding services to avoid conflicts
                 Add(New Routine(AddressOf DeleteBackupFolder)) 'Clear the Backup folder to avoid old backups
                 Add(New Routine(AddressOf CopyBackupFiles)) 'Backup Web service files in case we need to roll back
                 ' The backup step has no paired routine, and CopyBackupFiles swallows its errors,
@@ -52,7 +52,7 @@ Public Class SetupSteps
             Case Options.ActionType.Activate
                 If Common.ServiceIsInstalledLocally Then
                     'Only stop the service if it is actually installed. Otherwise use the copy last downloaded if any.
-                    Add(New Routine(AddressOf StopServiceSilent)) 'opportunity to activate multiple services
+                    Add(New Routine(AddressOf StopServiceSilent), New Routine(AddressOf StartServiceSilent)) 'opportunity to activate multiple services
                 End If
                 ' GetKey throws when no key comes back, so EnableServiceInConfigFile and the
                 ' restart run only after a key was obtained.
