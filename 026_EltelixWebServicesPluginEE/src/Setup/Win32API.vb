@@ -95,7 +95,9 @@ Module Win32Api 'This file was converted from VB 6 code within the instup.frm fo
 
     Public Declare Auto Function OpenService Lib "advapi32.dll" (ByVal hSCManager As Integer, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpServiceName As String, ByVal dwDesiredAccess As Integer) As Integer
     Public Declare Auto Function DeleteService Lib "advapi32.dll" (ByVal hSvc As Integer) As Boolean
-    Public Declare Auto Function GetLastError Lib "KERNEL32" () As Integer
+    Public Function GetLastError() As Integer
+        Return Marshal.GetLastWin32Error()
+    End Function
     ''' <summary>
     ''' The layout must match the native struct, which holds a single string pointer.
     ''' </summary>
