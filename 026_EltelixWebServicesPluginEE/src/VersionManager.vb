@@ -303,8 +303,11 @@ Public Class VersionManager
 
         ElseIf IsZipValid() Then
             'Unzip the SharpZip dll and the installer exe to be used for the install step
-            UnzipInstallerFiles()
-            _downloadCallbacks.DownloadComplete()
+            If UnzipInstallerFiles() Then
+                _downloadCallbacks.DownloadComplete()
+            Else
+                _downloadCallbacks.DownloadError("An error occurred while extracting the update installer files.")
+            End If
         Else
             _downloadCallbacks.DownloadError("An unspecified error occurred while downloading the update.")
             'Try to cleanup any files that may be laying around
