@@ -182,10 +182,10 @@ Friend Class AddressAccelerator
         Catch exOuter As Exception
             ex = exOuter
         Finally
-            rep.CloseDown()
+            If rep IsNot Nothing Then rep.CloseDown()
             ' CloseDown ends the report's work, and ReleaseComObject then drops the runtime
             ' wrapper's reference at once instead of waiting for garbage collection.
-            Marshal.ReleaseComObject(rep)
+            If rep IsNot Nothing Then Marshal.ReleaseComObject(rep)
             rep = Nothing
             Cursor.Current = Cursors.Default
 
@@ -285,8 +285,8 @@ Friend Class AddressAccelerator
         Catch exOuter As Exception
             ex = exOuter
         Finally
-            rep.CloseDown()
-            Marshal.ReleaseComObject(rep)
+            If rep IsNot Nothing Then rep.CloseDown()
+            If rep IsNot Nothing Then Marshal.ReleaseComObject(rep)
             rep = Nothing
             Cursor.Current = Cursors.Default
 
