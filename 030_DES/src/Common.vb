@@ -452,23 +452,26 @@ Friend Module Common
         ' and the reader constructor throws.
         resourceStream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(caller.GetType.Namespace & "." & resource)
         sr = New System.IO.BinaryReader(resourceStream)
+        Try
 
-        'remove two back slashes in case the path has double backslashes
+            'remove two back slashes in case the path has double backslashes
 
-        filename = Replace(IIf(Len(targetPath) = 0, AppDomain.CurrentDomain.BaseDirectory, targetPath) & "\" & IIf(Len(targetName) = 0, resource, targetName), "\\", "\")
-        ' With no targetPath the file goes to the application's base directory, and with no
-        ' targetName it keeps the resource name. FileMode.Create overwrites any existing file.
-        fs = New System.IO.FileStream(filename, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.Write)
-        sw = New System.IO.BinaryWriter(fs)
+            filename = Replace(IIf(Len(targetPath) = 0, AppDomain.CurrentDomain.BaseDirectory, targetPath) & "\" & IIf(Len(targetName) = 0, resource, targetName), "\\", "\")
+            ' With no targetPath the file goes to the application's base directory, and with no
+            ' targetName it keeps the resource name. FileMode.Create overwrites any existing file.
+            fs = New System.IO.FileStream(filename, System.IO.FileMode.Create, System.IO.FileAccess.Write, System.IO.FileShare.Write)
+            sw = New System.IO.BinaryWriter(fs)
 
-        ReDim b(resourceStream.Length)
-        b = sr.ReadBytes(resourceStream.Length)
-        sw.Write(b)
+            ReDim b(resourceStream.Length)
+            b = sr.ReadBytes(resourceStream.Length)
+            sw.Write(b)
 
-        sr.Close()
-        resourceStream.Close()
-        sw.Close()
-        fs.Close()
+            sw.Close()
+            fs.Close()
+        Finally
+            sr.Close()
+            resourceStream.Close()
+        End Try
 
     End Sub
 
@@ -492,13 +495,16 @@ Friend Module Common
         ' StreamWriter overwrites an existing file, and the full path written is returned.
         resourceStream = System.Reflection.Assembly.GetExecutingAssembly().GetManifestResourceStream(caller.GetType.Namespace & "." & resource)
         sr = New System.IO.StreamReader(resourceStream)
-        sw = New System.IO.StreamWriter(filename)
+        Try
+            sw = New System.IO.StreamWriter(filename)
 
-        sw.Write(sr.ReadToEnd)
+            sw.Write(sr.ReadToEnd)
 
-        sr.Close()
-        resourceStream.Close()
-        sw.Close()
+            sw.Close()
+        Finally
+            sr.Close()
+            resourceStream.Close()
+        End Try
 
         Return filename
     End Function
@@ -532,7 +538,7 @@ Friend Module Common
         address += state & IIf(postCode.Length > 0, "  ", " ")
         address += postCode
 
-        If address.Length = 0 Then address = "&nbsp;"
+        If address.Trim().Length = 0 Then address = "&nbsp;"
 
         Return address
 
@@ -576,6 +582,7 @@ Friend Module Common
                 If Not subKey.GetValue(value) Is Nothing Then
                     GetRegistryValue = CStr(subKey.GetValue(value))
                 End If
+                subKey.Close()
             End If
         Catch ex As Exception
             If Not [error] Is Nothing Then
@@ -586,7 +593,7 @@ Friend Module Common
             ' not found". So an empty result comes with error text. This includes a value that
             ' exists but holds an empty string. An error text passed in non-empty is left as
             ' it was.
-            If [error].Length = 0 AndAlso GetRegistryValue.Length = 0 Then
+            If Not [error] Is Nothing AndAlso [error].Length = 0 AndAlso GetRegistryValue.Length = 0 Then
                 [error] = "Registry key not found"
             End If
         End Try
@@ -887,6 +894,7 @@ Friend Module Common
             subKey = registryRoot.CreateSubKey(key)
             If Not subKey Is Nothing Then
                 subKey.SetValue(value, data)
+                subKey.Close()
             End If
         Catch ex As Exception
             ' Errors are reported only through error, and a successful call never clears it. A
