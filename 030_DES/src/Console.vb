@@ -56,6 +56,9 @@ Imports Eltelix.PIA.RE7.RELibA
         Me.New()
         _sc = sc
 
+        If (Not _paths Is Nothing) Then
+            Marshal.ReleaseComObject(_paths)
+        End If
         _paths = CreateInSameApartment(_sc, "RELibA7.CPaths")
 
         ' This object is needed only to read the product flag, so it is closed and released
@@ -114,6 +117,7 @@ Imports Eltelix.PIA.RE7.RELibA
             'HTML file is in Manifest for ClickOnce deployment so no need to extract
             Dim slf As ScorecardLoadingForm = New ScorecardLoadingForm(_sc, m_doc)
             slf.ShowDialog()
+            slf.Dispose()
         Else
             _htmlLoader.HideNavBar()
             _htmlLoader.LoadPage("des_services")
@@ -266,6 +270,9 @@ Imports Eltelix.PIA.RE7.RELibA
 
         Catch ex As Exception
             ' Errors are reported in the page rather than thrown back to the host.
+            If _htmlLoader Is Nothing Then
+                _htmlLoader = Utils.HtmlLoader.GetInstance(_sc, m_doc)
+            End If
             _htmlLoader.ShowError(ex.Message)
         End Try
 
