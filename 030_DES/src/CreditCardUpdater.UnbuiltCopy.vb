@@ -175,8 +175,9 @@ Friend Class CreditCardUpdater
         Dim ex As Exception = Nothing
         Dim ccuQuery As Eltelix.PIA.RE7.BBInterfaces.IBBPayCloud = Nothing
         Dim ccuReport As Eltelix.PIA.RE7.BBInterfaces.IBBReportInstance = Nothing
+        Dim form As CreditCardUpdaterForm = Nothing
         Try
-            Dim form As New CreditCardUpdaterForm(Me)
+            form = New CreditCardUpdaterForm(Me)
             Common.CenterFormOnMain(_sc, form)
             form.ShowDialog()
             ' A cancelled dialog skips all work, and no COM objects are created.
@@ -228,6 +229,9 @@ Friend Class CreditCardUpdater
                 Runtime.InteropServices.Marshal.ReleaseComObject(ccuReport)
             End If
             ccuReport = Nothing
+            If (form IsNot Nothing) Then
+                form.Dispose()
+            End If
             Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
             ' Errors are rethrown to the caller only after cleanup and cursor reset.
             If (ex IsNot Nothing) Then
