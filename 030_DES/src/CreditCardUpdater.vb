@@ -157,46 +157,47 @@ Friend Class CreditCardUpdater
     Dim ccuReport As BBInterfaces.IBBReportInstance = Nothing
 
     Try
-      Dim frmUpdateParameters As CreditCardUpdaterForm = New CreditCardUpdaterForm(Me)
-      Common.CenterFormOnMain(_sc, frmUpdateParameters)
-      frmUpdateParameters.ShowDialog()
-      If Not frmUpdateParameters.Canceled Then
+      Using frmUpdateParameters As CreditCardUpdaterForm = New CreditCardUpdaterForm(Me)
+        Common.CenterFormOnMain(_sc, frmUpdateParameters)
+        frmUpdateParameters.ShowDialog()
+        If Not frmUpdateParameters.Canceled Then
 
-        ' Set the mouse pointer to an hourglass/sand timer.
-        WinForms.Cursor.Current = WinForms.Cursors.WaitCursor
+          ' Set the mouse pointer to an hourglass/sand timer.
+          WinForms.Cursor.Current = WinForms.Cursors.WaitCursor
 
-        ' create PayCloud object.
-        payCloudService = CType(Common.CreateInSameApartment(_sc, "ReLibB7.CPayCloud"), BBInterfaces.IBBPayCloud)
-        ' Init must run before the progress form is shown, because the progress form drives this
-        ' object.
-        payCloudService.Init(_sc, "", "", "")
-        Common.ShowProgressForm(_sc, payCloudService, "Update Credit Cards", "Initializing...", True)
+          ' create PayCloud object.
+          payCloudService = CType(Common.CreateInSameApartment(_sc, "ReLibB7.CPayCloud"), BBInterfaces.IBBPayCloud)
+          ' Init must run before the progress form is shown, because the progress form drives this
+          ' object.
+          payCloudService.Init(_sc, "", "", "")
+          Common.ShowProgressForm(_sc, payCloudService, "Update Credit Cards", "Initializing...", True)
 
-        ccuReport = CType(Common.CreateInSameApartment(_sc, "RepBo18_7.CCreditCardUpdaterReport"), BBInterfaces.IBBReportInstance)
+          ccuReport = CType(Common.CreateInSameApartment(_sc, "RepBo18_7.CCreditCardUpdaterReport"), BBInterfaces.IBBReportInstance)
 
-        ' The parameter slots are filled only after ShowProgressForm returns. The registered and
-        ' deregistered counts are therefore read once that run has finished.
-        ccuReport.Init(_sc, False)
-        ' Slots 1 to 4 are positional parameters of the report object. They carry the query
-        ' option, the two counts and the attribute option, in that order.
-        ccuReport.ParametersReportSpecific(1) = frmUpdateParameters.CreateOutputQueries
-        ccuReport.ParametersReportSpecific(2) = payCloudService.CreditCardUpdaterNumRegistered
-        ccuReport.ParametersReportSpecific(3) = payCloudService.CreditCardUpdaterNumDeregistered
-        ccuReport.ParametersReportSpecific(4) = frmUpdateParameters.AddAttributes
+          ' The parameter slots are filled only after ShowProgressForm returns. The registered and
+          ' deregistered counts are therefore read once that run has finished.
+          ccuReport.Init(_sc, False)
+          ' Slots 1 to 4 are positional parameters of the report object. They carry the query
+          ' option, the two counts and the attribute option, in that order.
+          ccuReport.ParametersReportSpecific(1) = frmUpdateParameters.CreateOutputQueries
+          ccuReport.ParametersReportSpecific(2) = payCloudService.CreditCardUpdaterNumRegistered
+          ccuReport.ParametersReportSpecific(3) = payCloudService.CreditCardUpdaterNumDeregistered
+          ccuReport.ParametersReportSpecific(4) = frmUpdateParameters.AddAttributes
 
-        ' Set the mouse pointer back to normal
-        WinForms.Cursor.Current = WinForms.Cursors.Default
+          ' Set the mouse pointer back to normal
+          WinForms.Cursor.Current = WinForms.Cursors.Default
 
-        ' With no control report requested, the PayCloud run still happens and only the printing
-        ' is skipped.
-        If frmUpdateParameters.CreateControlReport Then
-          If frmUpdateParameters.PrintControlReport Then
-            ccuReport.Process(ERER_PROCESSOPTIONS.EReR_ProcessOptions_PRINTUI_NOPREVIEW, True, _sc.MainForm)
-          Else
-            ccuReport.Process(ERER_PROCESSOPTIONS.EReR_ProcessOptions_PRINTUI, True, _sc.MainForm)
+          ' With no control report requested, the PayCloud run still happens and only the printing
+          ' is skipped.
+          If frmUpdateParameters.CreateControlReport Then
+            If frmUpdateParameters.PrintControlReport Then
+              ccuReport.Process(ERER_PROCESSOPTIONS.EReR_ProcessOptions_PRINTUI_NOPREVIEW, True, _sc.MainForm)
+            Else
+              ccuReport.Process(ERER_PROCESSOPTIONS.EReR_ProcessOptions_PRINTUI, True, _sc.MainForm)
+            End If
           End If
         End If
-      End If
+      End Using
     Catch ex As Exception
       caughtException = ex
     Finally
