@@ -177,16 +177,21 @@ Friend Class DbHandler : Implements IBBProgressClient
       If _oracle Then
         Dim cmd As OracleCommand = CreateOracleCommand( _
           "INSERT INTO REWIN.DES_REQUESTS (SERVICE_ID, REQUEST_FILENAME, REQUEST_PARAMETERS) " & _
-          "VALUES (:ServiceId, :RequestFilename, :RequestParameters)")
+          "VALUES (:ServiceId, :RequestFilename, :RequestParameters) " & _
+          "RETURNING REQUEST_ID INTO :NewId")
         cmd.Parameters.Add("ServiceId", OracleType.Int32).Value = service
         cmd.Parameters.Add("RequestFilename", OracleType.VarChar, 255).Value = file
         ' A Nothing parameter string is stored as NULL.
         cmd.Parameters.Add("RequestParameters", OracleType.VarChar, 255).Value = IIf(parameters Is Nothing, DBNull.Value, parameters)
+        Dim newIdParam As OracleParameter = cmd.Parameters.Add("NewId", OracleType.Int32)
+        newIdParam.Direction = ParameterDirection.Output
         cmd.ExecuteNonQuery()
-        ' On Oracle the new id is taken as the highest REQUEST_ID visible inside this transaction.
+        ' On Oracle the new id is returned by the insert and read back inside this transaction.
         Dim idCmd As OracleCommand = CreateOracleCommand( _
-          "SELECT MAX(REQUEST_ID) " & _
-          "FROM REWIN.DES_REQUESTS")
+          "SELECT REQUEST_ID " & _
+          "FROM REWIN.DES_REQUESTS " & _
+          "WHERE REQUEST_ID = :NewId")
+        idCmd.Parameters.Add("NewId", OracleType.Int32).Value = newIdParam.Value
         Dim idRead As OracleDataReader = idCmd.ExecuteReader()
         If idRead.HasRows Then
           idRead.Read()
@@ -375,7 +380,7 @@ Friend Class DbHandler : Implements IBBProgressClient
         End If
         reader.Close()
       End If
-      If getFile Then RetrieveFile(req.Id, "REQUEST_FILE", req.FileName)
+      If getFile And ex Is Nothing Then RetrieveFile(req.Id, "REQUEST_FILE", req.FileName)
     Catch e As Exception
       ex = e
     Finally
@@ -520,6 +525,7 @@ Friend Class DbHandler : Implements IBBProgressClient
     If _currentOperation <> BinaryOperation.Unspecified Then
       Dim offset As Integer = 0
       Dim cancel As Boolean = False
+      _previousPercentage = 0
       Try
         If _currentOperation = BinaryOperation.Read Then
           Dim bytes() As Byte = New Byte(BUFFER_LENGTH - 1) {}
@@ -647,7 +653,7 @@ Friend Class DbHandler : Implements IBBProgressClient
         If oraReader.HasRows Then
           oraReader.Read()
           ' The Long is narrowed to Integer. A length above Int32.MaxValue throws.
-          length = oraReader.GetInt64(0)
+          If Not oraReader.IsDBNull(0) Then length = oraReader.GetInt64(0)
         End If
         oraReader.Close()
       Else
@@ -657,7 +663,7 @@ Friend Class DbHandler : Implements IBBProgressClient
         sqlReader = sqlCmd.ExecuteReader()
         If sqlReader.HasRows Then
           sqlReader.Read()
-          length = sqlReader.GetInt32(0)
+          If Not sqlReader.IsDBNull(0) Then length = sqlReader.GetInt32(0)
         End If
       End If
     Catch e As Exception
@@ -1007,6 +1013,7 @@ Friend Class DbHandler : Implements IBBProgressClient
         reader.Read()
       End If
       _oraLob = reader.GetOracleLob(0)
+      _oraLob.SetLength(0)
       cancel = Not ShowProgressForm(_sc, Me, "Store File", "Storing data file to database...", True)
     Catch e As Exception
       ex = e
