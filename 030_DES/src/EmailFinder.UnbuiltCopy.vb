@@ -202,6 +202,7 @@ Partial Friend Class EmailFinder
                             Exit Do
                         End If
                         System.Runtime.InteropServices.Marshal.ReleaseComObject(phone)
+                        phone = Nothing
                     Loop
                 Finally
                     ' e is still Nothing if GetEnumerator failed. TypeOf Nothing Is
@@ -362,7 +363,7 @@ Partial Friend Class EmailFinder
             FileCopy(file, schemaLoc)
 
 
-            d = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & IO.Path.GetDirectoryName(file) & ";Extended Properties='text;HDR=Yes;FMT=CommaDelimited'")
+            d = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & IO.Path.GetDirectoryName(schemaLoc) & ";Extended Properties='text;HDR=Yes;FMT=CommaDelimited'")
 
 
             d.Open()
