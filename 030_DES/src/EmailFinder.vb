@@ -212,6 +212,7 @@ Friend Partial Class EmailFinder
                         Exit For
                     End If
 					Marshal.ReleaseComObject(AddressPhone)
+					AddressPhone = Nothing
 				Next AddressPhone
 			End If
 
@@ -351,7 +352,7 @@ Friend Partial Class EmailFinder
 			FileCopy(file, copiedFilePath)
 
 			'Open the export file
-			connection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.GetDirectoryName(file) & ";Extended Properties='text;HDR=Yes;FMT=CommaDelimited'")
+			connection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.GetDirectoryName(copiedFilePath) & ";Extended Properties='text;HDR=Yes;FMT=CommaDelimited'")
 			connection.Open()
 
 			'Pull the schema out of the file and prepare the SQL statement
@@ -385,6 +386,7 @@ Friend Partial Class EmailFinder
 			End Try
 			If ex IsNot Nothing Then Throw ex
 		End Try
+		Return True
 	End Function
 	Private Sub CreateSchemaFile(fileLoc As String)
 		' schema.ini is deleted and rewritten each time, so it holds only the section for the
