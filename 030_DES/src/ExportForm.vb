@@ -1224,7 +1224,7 @@ Partial Friend NotInheritable Class ExportForm
     txtSummary.Text = "Summary of Criteria for " & _service.Name & " Export"
     AppendSummaryText(txtSummary, "Records to include:  ", 2)
 
-    queryType = CLng(Val(GetQueryProperty(rimd, BBInterfaces.EReR_QueryParamters.ReR_QueryParameter_QueryType, BBInterfaces.EReR_ParameterValuesFields.FldRI_ValueSetColumn)))
+    queryType = CLng(Val(GetQueryProperty(rimd, BBInterfaces.EReR_QueryParamters.ReR_QueryParameter_QueryType, BBInterfaces.EReR_ParameterValuesFields.FldRI_Value)))
     Select Case queryType
       Case BBInterfaces.EReR_QueryType.ekeQT_AllRecords
         AppendSummaryText(txtSummary, "All constituents", 0)
