@@ -208,7 +208,7 @@ Friend Class GivingScore
             ' empty or partly filled.
             data.Clear()
             FileSystem.FileCopy([file], tempCopy)
-            Using conn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & System.IO.Path.GetDirectoryName([file]) & ";Extended Properties='text;HDR=Yes;FMT=CommaDelimited'")
+            Using conn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & System.IO.Path.GetDirectoryName(tempCopy) & ";Extended Properties='text;HDR=Yes;FMT=CommaDelimited'")
                 conn.Open()
                 Dim sql As String = "select * from " & System.IO.Path.GetFileName(tempCopy)
                 Using cmd As New System.Data.OleDb.OleDbCommand(sql, conn)
