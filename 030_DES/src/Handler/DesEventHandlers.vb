@@ -48,6 +48,7 @@ Namespace Handler
         Public Overrides Sub CloseEvents()
             scorecardButtonEvent = Nothing
             servicesButtonEvent = Nothing
+            dataHealthCenterButtonEvent = Nothing
         End Sub
 
         Private Function ScorecardClickEvent() As Boolean Handles scorecardButtonEvent.onclick
@@ -75,6 +76,7 @@ Namespace Handler
             Dim loadingForm = New DhcLoadingForm(_sc, _doc)
             ' ShowDialog blocks until the loading form closes, so the page loads only after that.
             loadingForm.ShowDialog()
+            loadingForm.Dispose()
 
             loader.LoadPage("des_services")
 
