@@ -112,7 +112,7 @@ Partial Public Class DesServicesHandler
         ' for action (string explaining the action to be taken: accept, download, submit, etc)
         ' and service (numerical id copied from DES Service class ServiceId enumeration
 
-        If strId.Length > 0 Then
+        If strId.Length > 0 AndAlso Not IsDBNull(srcElement.getAttribute("action", 0)) Then
             action = CType(srcElement.getAttribute("action", 0), String)
             enabled = CType(srcElement.getAttribute("enabled", 0), Boolean)
             Try
@@ -129,8 +129,9 @@ Partial Public Class DesServicesHandler
             ' These keyword actions are checked before the service id, so they work from any
             ' element whatever its service attribute holds.
             If action.ToLower() = "diagnostics" Then
-                Dim f As New DiagnosticsForm(_sc, Me.Version, DES.Utils.DesUtils.GetInstance(Me._sc).GetServices)
-                f.ShowDialog()
+                Using f As New DiagnosticsForm(_sc, Me.Version, DES.Utils.DesUtils.GetInstance(Me._sc).GetServices)
+                    f.ShowDialog()
+                End Using
             ElseIf action.ToLower() = "ftpcreds" Then
                 Using props As New CDHCPropertyBag(Me._sc)
                     Using ftpCreds As New FtpCredentialsForm(Me._sc, props)
