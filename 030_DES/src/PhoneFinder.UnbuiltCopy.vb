@@ -311,7 +311,7 @@ Partial Friend Class PhoneFinder
             FileCopy(file, tempFile)
 
             ' Open the connection
-            conn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & System.IO.Path.GetDirectoryName(file) & ";Extended Properties='text;HDR=Yes;FMT=CommaDelimited'")
+            conn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & System.IO.Path.GetDirectoryName(tempFile) & ";Extended Properties='text;HDR=Yes;FMT=CommaDelimited'")
             conn.Open()
 
             ' Get the schema from it
