@@ -281,7 +281,7 @@ Partial Friend Class PhoneFinder
       ' Clearing first keeps rows from an earlier parse out of the table.
       data.Clear()
       FileCopy(file, tempFile)
-      conn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.GetDirectoryName(file) & ";" & "Extended Properties='text;HDR=Yes;FMT=CommaDelimited'")
+      conn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.GetDirectoryName(tempFile) & ";" & "Extended Properties='text;HDR=Yes;FMT=CommaDelimited'")
       conn.Open()
 
       command = New OleDbCommand("SELECT * FROM " & Path.GetFileName(tempFile), conn)
@@ -400,10 +400,10 @@ Partial Friend Class PhoneFinder
   Public Overrides Sub UploadAuxiliaryInformation(ByVal ftp As FtpHandler)
     If CurrentRequest.Parameters.IndexOf("DONOTCALL=YES") >= 0 Then
       Try
-        ' A failure to place the semaphore is ignored and the upload continues.
+        ' A failure to place the semaphore is passed on to the caller.
         ftp.PutSemaphore(CurrentRequest.FileName, "INCLUDEDNC")
       Catch ex As Exception
-
+        Throw
       End Try
     End If
   End Sub
