@@ -95,11 +95,12 @@ Public MustInherit Class PropertyBag
 
             _tsm.Clear()
             _tsm.WriteText(_xml)
+            m_sc.Transactor.Commit()
 
         Catch ex As Exception
             If m_sc.Transactor.TranCount > 0 Then m_sc.Transactor.Rollback()
+            Throw
         Finally
-            m_sc.Transactor.Commit()
             If _tsm IsNot Nothing Then
                 _tsm.CloseDown()
                 Marshal.ReleaseComObject(_tsm)
