@@ -426,7 +426,7 @@ Partial Friend Class Request
         Catch ex As Exception
             failure = ex
         Finally
-            db.ReleaseUnmanagedResources()
+            If db IsNot Nothing Then db.ReleaseUnmanagedResources()
             If failure IsNot Nothing Then
                 Throw New Exception("Unable to update last run information:" & vbCrLf & failure.Message, failure)
             End If
