@@ -403,6 +403,8 @@ Friend Class [Response]
 
         End If
 
+        Return True
+
     End Function
 
 End Class
