@@ -686,7 +686,7 @@ Friend MustInherit Class Service
             ElseIf reader.GetFieldType(field) Is GetType(String) Then
                 line += Quote(SafeGetString(reader, field))
             ElseIf reader.GetFieldType(field) Is GetType(Integer) Then
-                line += SafeGetInt32(reader, field)
+                line &= SafeGetInt32(reader, field)
             End If
         Next
 
@@ -1449,6 +1449,9 @@ Friend MustInherit Class Service
                     Marshal.ReleaseComObject(_ri)
                     _ri = Nothing
                 End If
+                paramForm.ReleaseUnmanagedResources()
+                paramForm.Dispose()
+                paramForm = Nothing
             End If
 
             If doCreate Then
