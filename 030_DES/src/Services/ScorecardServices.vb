@@ -13,7 +13,7 @@ Public Class ScorecardServices
     ''' </summary>
     ''' <param name="Data">A dictionary where it's keys are the different types of activeRecords and values are a dictionary <string,string> where their keys and values can be extracted from the Eltelix.PIA.Services.CheckActiveRecords.ActiveRecords</param>
     Sub New(ByVal Data As Dictionary(Of String, Dictionary(Of String, String)))
-        Dim totalRecords As Integer = 0
+        totalRecords = 0
         ' Stays -1 only when there is no "Metadata" entry. A failed parse there sets 0, which
         ' prices at the first tier.
         Dim totalRecordsForPricing As Integer = -1
