@@ -104,6 +104,16 @@ Friend Class UpdateForm
             _selected = Nothing
         End Try
 
+        Try
+            btnCancel = Nothing
+        Catch e As System.Exception
+        End Try
+
+        Try
+            btnSubmit = Nothing
+        Catch e As System.Exception
+        End Try
+
         _sc = Nothing
     End Sub
 
@@ -182,6 +192,7 @@ Friend Class UpdateForm
         ' Runs once per form, because Activated fires on every refocus. The filter is removed
         ' first so it is never registered twice.
         If Not _documentLoaded Then
+            _documentLoaded = True
             Try
                 System.Windows.Forms.Application.RemoveMessageFilter(Me)
             Catch ex As Exception
@@ -221,8 +232,10 @@ Friend Class UpdateForm
 
         End Try
 
-        SetRegistryValue(Microsoft.Win32.RegistryHive.CurrentUser, _sc.RegRoot & "\FormStates\User_" & _sc.CurrentUserID & "\DHC\UpdateForm", _
-                                 "state", CStr(Me.WindowState), "")
+        If Me.WindowState <> FormWindowState.Minimized Then
+            SetRegistryValue(Microsoft.Win32.RegistryHive.CurrentUser, _sc.RegRoot & "\FormStates\User_" & _sc.CurrentUserID & "\DHC\UpdateForm", _
+                                     "state", CStr(Me.WindowState), "")
+        End If
         ' Bounds are saved only in the Normal state, so a maximized close keeps the last normal
         ' bounds.
         If Me.WindowState = FormWindowState.Normal Then
