@@ -2,17 +2,17 @@ Namespace Utils
 
 ''' <summary>
 ''' Builds a name-keyed table from the scorecards cached in the property bag, and turns one
-''' scorecard's Data text into count entries with similar-organization percents. PropertyBag is
-''' Shared, so every instance reads and saves through whichever bag was created last.
+''' scorecard's Data text into count entries with similar-organization percents. Each instance
+''' reads and saves through the bag created by its own constructor.
 ''' </summary>
 <CLSCompliant(False)>
 Public Class ScorecardParser 
 
     ''' <summary>
-    ''' Replaced by every constructor call and every GetScorecardData call. Cost and filter-type
-    ''' reads and writes go to the most recent one.
+    ''' Created by the constructor for this instance's session. Cost and filter-type reads and
+    ''' writes go to this one.
     ''' </summary>
-    Private Shared PropertyBag As ScorecardPropertyBag
+    Private PropertyBag As ScorecardPropertyBag
 
     Private InfoTableValue As Dictionary(Of String, ScorecardGeneratorReference.Scorecard)
 
@@ -62,7 +62,7 @@ Public Class ScorecardParser
         End Try
 
         'Save the scorecard data
-        PropertyBag = New ScorecardPropertyBag(_sc)
+        Dim PropertyBag As New ScorecardPropertyBag(_sc)
         PropertyBag.ReadBag()
         If returnData IsNot Nothing Then
             PropertyBag.ScorecardData = returnData
@@ -205,7 +205,7 @@ Public Class ScorecardParser
     End Function
 
     ''' <summary>
-    ''' Needs a bag created by the constructor or GetScorecardData first. The value is saved at
+    ''' Uses the bag created by the constructor. The value is saved at
     ''' once.
     ''' </summary>
     Public Sub UpdateCostPer(ByVal validatedCost As Double)
