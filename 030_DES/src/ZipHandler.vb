@@ -49,6 +49,7 @@ Class ZipHandler
     Default ReadOnly Property FilesInArchive(ByVal file As String) As Integer
         Get
             Dim result As Integer = 0
+            _error = ""
 
             ' Assigned to the WithEvents field so the message handler receives this control's
             ' events. It is cleared again afterwards.
@@ -243,6 +244,7 @@ Class ZipHandler
         ' reports or report a stale cancel.
         _previousPercentage = 0
         _canceled = False
+        _error = ""
 
         Select Case _currentFunction
             Case ZipOperation.Compress
@@ -487,7 +489,8 @@ Class ZipHandler
             If ec = UnzipErrorCode.UE_OK Then
                 ' The stored entry name is kept unless the caller asked for a different name.
                 If fileName <> name Then
-                    Rename(path & fileName, path & name)
+                    Rename(path & CStr(IIf(path.EndsWith("\"), "", "\")) & fileName, _
+                           path & CStr(IIf(path.EndsWith("\"), "", "\")) & name)
                 End If
             Else
 
@@ -642,6 +645,8 @@ Class ZipHandler
                 UnzipMessageCode.UZMC_TESTING_FILE
                 response = ZipUnzipReturnCode.IDOK
         End Select
+
+        rc = response
 
     End Sub
 
