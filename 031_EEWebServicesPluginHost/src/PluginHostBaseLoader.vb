@@ -59,9 +59,10 @@ Public Class PluginHostBaseLoader
         Try
           Dim asmName As AssemblyName = AssemblyName.GetAssemblyName(versionPath)
           ' Keyed by assembly version, so a later path with the same version replaces an earlier
-          ' one. Only FileLoadException is swallowed, and that file is left out.
+          ' one. Only FileLoadException and BadImageFormatException are swallowed, and that file is left out.
           dict(asmName.Version) = versionPath
         Catch ex As System.IO.FileLoadException
+        Catch ex As BadImageFormatException
         End Try
       End If
     Next
@@ -76,6 +77,7 @@ Public Class PluginHostBaseLoader
 
     pluginDLL = System.Reflection.Assembly.LoadFile(GetLatestVersionAssemblyPath())
 
+    RemoveHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf ResolveAssembly
     AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf ResolveAssembly
 
     typ = pluginDLL.GetType(typeName)
