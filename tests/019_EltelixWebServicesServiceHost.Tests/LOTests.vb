@@ -167,4 +167,16 @@ Public Class LOTests
         Assert.Equal(1, CInt(_host.Scalar("select count(*) from dbo.LuminateTransaction where LuminateID = @p0", "901")))
     End Sub
 
+    <Fact>
+    Public Sub RE5_UnchangedUpdateWithoutPassword_KeepsTheStoredPassword()
+        Lo("GetPhoneTypes")
+        _host.Scalar("update dbo.LuminateRecord set LuminateID = @p1, ui = @p2, up = @p3, Dirty = 0 where RecordID = @p0", 1, "701", "hernandez", "pw-701")
+        ' Record 1 as stored: no field changed, and LO sends no password.
+        Dim fields = {New With {.key = "UniversalId", .value = "1"}, New With {.key = "ConvioId", .value = "701"}, New With {.key = "OnlineUserName", .value = "hernandez"}, New With {.key = "FirstName", .value = "Robert"}, New With {.key = "LastName", .value = "Hernandez"},
+                      New With {.key = "HomeStreet1", .value = "12 Oak Lane"}, New With {.key = "HomeCity", .value = "Charleston"}, New With {.key = "HomeState", .value = "SC"}, New With {.key = "HomePostalCode", .value = "29403"}}
+        Assert.Equal(1, Code(Lo("SetRecordDetails?recordType=1&universalVersion=1&localVersion=1", New With {.fields = fields, .attributes = New Object() {}})))
+        Assert.Equal("pw-701", CStr(_host.Scalar("select up from dbo.LuminateRecord where RecordID = @p0", 1)))
+        _host.Scalar("update dbo.LuminateRecord set ui = null, up = null where RecordID = @p0", 1)
+    End Sub
+
 End Class
