@@ -1384,8 +1384,8 @@ Friend NotInheritable Class GiftRequest
                 For Each designation As ServiceBus.Data In From dataRef In rawDesignations.Conj Where Not dataRef Is Nothing AndAlso Not dataRef.Fields Is Nothing
 
                     Dim writeInName As String = Nothing
-                    Dim designationFundID As Int32
-                    Dim designationAmount As Decimal
+                    Dim designationFundID As Int32 = 0
+                    Dim designationAmount As Decimal = 0
 
                     For Each field As ServiceBus.Field In From dataRef In designation.Fields Where Not String.IsNullOrWhiteSpace(dataRef.Name)
 
