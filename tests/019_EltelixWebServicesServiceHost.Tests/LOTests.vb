@@ -179,4 +179,24 @@ Public Class LOTests
         _host.Scalar("update dbo.LuminateRecord set ui = null, up = null where RecordID = @p0", 1)
     End Sub
 
+    <Fact>
+    Public Sub RE5_BulkGifts_EachSavesItsOwnDesignationFunds()
+        Dim designations As String = "{""Data"":[{""Field"":[{""@name"":""DesigneeUniversalId"",""$"":""31""},{""@name"":""Amount"",""$"":""20""}]}," &
+            "{""Field"":[{""@name"":""DesigneeUniversalId"",""$"":""32""},{""@name"":""Amount"",""$"":""30""}]}]}"
+        Dim answer As JObject = Lo("BulkSetRecordDetails?recordType=2", New With {.records = {
+            New With {.universalVersion = 1, .localVersion = 1, .attributes = New Object() {}, .fields = {New With {.key = "ContactLocalId", .value = "951"}, New With {.key = "DonationDate", .value = "2026-03-01T10:00:00Z"}, New With {.key = "Amount", .value = "50"}, New With {.key = "Designations", .value = designations}}},
+            New With {.universalVersion = 1, .localVersion = 1, .attributes = New Object() {}, .fields = {New With {.key = "ContactLocalId", .value = "952"}, New With {.key = "DonationDate", .value = "2026-03-02T10:00:00Z"}, New With {.key = "Amount", .value = "15"}}}}})
+        Assert.Equal({1, 1}, answer("responseDetails").Select(Function(r) CInt(r("returnCode"))).ToArray())
+        ' The first gift keeps both its funds; the next one, without designations, none of them.
+        Dim funds = Function(id As String) _host.Scalar("select fid1 from dbo.LuminateTransaction where LuminateID = @p0", id).ToString() & " " & _host.Scalar("select fid2 from dbo.LuminateTransaction where LuminateID = @p0", id).ToString()
+        Assert.Equal({"31 32", "0 0"}, {funds("951"), funds("952")})
+    End Sub
+
+    <Fact>
+    Public Sub RE5_BulkRecordsOfAnUnlistedType_AnswerOncePerRecord()
+        Dim record = New With {.universalVersion = 1, .localVersion = 1, .attributes = New Object() {}, .fields = {New With {.key = "ContactLocalId", .value = "961"}}}
+        Dim answer As JObject = Lo("BulkSetRecordDetails?recordType=6", New With {.records = {record, record}})
+        Assert.Equal({1, 1}, answer("responseDetails").Select(Function(r) CInt(r("returnCode"))).ToArray())
+    End Sub
+
 End Class
