@@ -102,16 +102,14 @@ Namespace LO
 		''' </summary>
 		Protected Function GetLock() As Object
 			Dim key As String = REContext.GetDsn()
-			If Not locks.ContainsKey(key) Then
-				' The second ContainsKey inside the lock stops two threads that both missed the
-				' first check from adding the same key twice.
-				SyncLock (locks)
-					If Not locks.ContainsKey(key) Then
-						locks.Add(key, New Object())
-					End If
-				End SyncLock
-			End If
-			Return locks(key)
+			' The check, the add and the read all run inside the lock, so no thread reads the
+			' dictionary while another adds to it, and no two threads add the same key.
+			SyncLock (locks)
+				If Not locks.ContainsKey(key) Then
+					locks.Add(key, New Object())
+				End If
+				Return locks(key)
+			End SyncLock
 		End Function
 
 		''' <summary>
