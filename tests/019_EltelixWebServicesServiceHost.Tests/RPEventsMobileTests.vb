@@ -92,6 +92,14 @@ Public Class RPEventsMobileTests
     End Sub
 
     <Fact>
+    Public Sub RE17_QueriesList_ExactNameAndCreatedOn()
+        Dim queryId As Integer = CInt(_host.Scalar("insert into dbo.QUERIES2 (NAME, DESCRIPTION, TYPE, QFORMAT, ADDEDBYID, DATEADDED, OTHERSEXECUTE, HIDDEN, NUMRECORDS) values ('Gala_2026 [table]', 'exact', 1, 1, 2, getdate(), -1, 0, 0); select SCOPE_IDENTITY()"))
+        Dim queries As JObject = _host.Post("EltelixRPService/GetQueries?type=0&format=0&name=" & Uri.EscapeDataString("Gala_2026 [table]") & "&description=&createdOn=" & DateTime.Today.ToString("yyyy-MM-dd") & "&createdBy=0&onlyMergedQueries=false&onlyExactMatches=true&onlyQueryLists=false&limit=10", _host.Creds())
+        Assert.True(Code(queries) = 1, queries.ToString())
+        Assert.Equal(queryId, CInt(Assert.Single(queries("queries"))("queryId")))
+    End Sub
+
+    <Fact>
     Public Sub RE18_EventsList_Details_Settings()
         WithProduct(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.RecordsAndProspect)
         Dim id As Integer = CInt(_host.Scalar("insert into dbo.SPECIAL_EVENT (EVENTID, NAME, START_DATE, END_DATE, CAPACITY, INACTIVE, HIDDEN) values ('GALA19', @p0, @p1, @p1, 150, 0, 0); select SCOPE_IDENTITY()", "Harbor Lights Gala", DateTime.Today.AddDays(30)))
@@ -111,6 +119,20 @@ Public Class RPEventsMobileTests
         Dim settings As JObject = _host.Post("EltelixEventsService/GetEventSettings?eventId=" & id, EventsCreds())
         Assert.Equal({CStr(id), "Walk-in"}, {CStr(Assert.Single(settings("settings"))("eventId")), CStr(settings("settings")(0)("individualDefaultSetName"))})
         _host.Scalar("delete from dbo.FieldDefaultSets where FieldDefaultSetsId = @p0", setId)   ' RE-23 lists the database's sets
+    End Sub
+
+    <Fact>
+    Public Sub RE18_EventDetailsWithoutAnID_PricesOfTheListedEvent()
+        WithProduct(Eltelix.PIA.RE7.BBInterfaces.EBBProductTypes.RecordsAndProspect)
+        _host.Scalar("insert into dbo.SPECIAL_EVENT (EVENTID, NAME, START_DATE, END_DATE, CAPACITY, INACTIVE, HIDDEN) values ('DINE18', 'Harbor Dinner', @p0, @p0, 40, 0, 0)", DateTime.Today.AddDays(20))
+        Dim unit = _host.Scalar("insert into dbo.TABLEENTRIES (CODETABLESID, LONGDESCRIPTION, ACTIVE, SEQUENCE) values (5040, 'Seat', -1, 1); select SCOPE_IDENTITY()")
+        _host.Scalar("insert into dbo.EventPrices (EventID, Unit, GiftAmount, ReceiptAmount, Sequence) select ID, @p0, 60, 50, 1 from dbo.SPECIAL_EVENT where ID not in (select EventID from dbo.EventPrices)", unit)
+        ' Without an ID the first event is listed, with the prices and participant counts of its own settings.
+        Dim details As JObject = _host.Post("EltelixEventsService/GetEventDetails?eventId=0", EventsCreds())
+        Assert.True(Code(details) = 1, details.ToString())
+        Dim listed As JToken = Assert.Single(details("details"))
+        Dim byId As JToken = _host.Post("EltelixEventsService/GetEventDetails?eventId=" & CStr(listed("eventId")), EventsCreds())("details")(0)
+        Assert.Equal(byId("prices").ToString(), listed("prices").ToString())
     End Sub
 
     <Fact>
@@ -288,6 +310,17 @@ Public Class RPEventsMobileTests
         Dim recent As JObject = _host.Post("EltelixMobileService/GetRecentGifts?constituentId=" & id & "&favoritesOnly=false&limit=10", _host.Creds())
         Assert.Equal({125D, 40D}, recent("gifts").Select(Function(g) CDec(g("amount"))).ToArray())
         Assert.Equal(ytdBefore + 125D, CDec(_host.Post("EltelixMobileService/GetYTDGiving", _host.Creds())("YTDGiving")))
+    End Sub
+
+    <Fact>
+    Public Sub RE22_RecentGiftsOfAllConstituents_LastMonthOnly()
+        Dim id As Integer = AddIndividual("Leopold", "Ravensworth", Nothing, "5 Bay St", "Sumter")
+        For Each gift In {New Object() {70D, DateTime.Today}, New Object() {30D, DateTime.Today.AddMonths(-3)}}
+            _host.Scalar("insert into dbo.GIFT (CONSTIT_ID, AMOUNT, DTE, TYPE) values (@p0, @p1, @p2, 1)", id, gift(0), gift(1))
+        Next
+        Dim recent As JObject = _host.Post("EltelixMobileService/GetRecentGifts?constituentId=0&favoritesOnly=false&limit=0", _host.Creds())
+        Assert.Equal(1, Code(recent))
+        Assert.Equal({70D}, recent("gifts").Where(Function(g) CStr(g("constituentId")) = CStr(id)).Select(Function(g) CDec(g("amount"))).ToArray())
     End Sub
 
 End Class
