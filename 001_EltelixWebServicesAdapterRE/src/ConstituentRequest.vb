@@ -733,6 +733,7 @@ Friend Class ConstituentRequest
 
     If Not Me.REContext Is Nothing Then
       Using con As SqlConnection = Me.REContext.GetDatabaseConnection()
+        Dim cap As Integer = limit
         'individual relationships
         GetConstituentIndividualRelationships(constituentId, favoritesOnly, limit, con, constituentRelationshipList)
         limit -= constituentRelationshipList.Count
@@ -740,25 +741,25 @@ Friend Class ConstituentRequest
         If limit > 0 Then
           'organization relationships
           GetConstituentOrganizationRelationships(constituentId, favoritesOnly, limit, con, constituentRelationshipList)
-          limit -= constituentRelationshipList.Count
+          limit = cap - constituentRelationshipList.Count
         End If
 
         If limit > 0 Then
           'soliciter relationships
           GetConstituentSolicitorRelationships(constituentId, favoritesOnly, limit, con, constituentRelationshipList)
-          limit -= constituentRelationshipList.Count
+          limit = cap - constituentRelationshipList.Count
         End If
 
         If limit > 0 Then
           'education relationships
           GetConstituentEducationRelationships(constituentId, favoritesOnly, limit, con, constituentRelationshipList)
-          limit -= constituentRelationshipList.Count
+          limit = cap - constituentRelationshipList.Count
         End If
 
         If limit > 0 Then
           'fund relationships
           GetConstituentFundRelationships(constituentId, favoritesOnly, limit, con, constituentRelationshipList)
-          limit -= constituentRelationshipList.Count
+          limit = cap - constituentRelationshipList.Count
         End If
       End Using
     End If
