@@ -31,7 +31,7 @@ Namespace RP
                 If REContext IsNot Nothing AndAlso REContext.Security.CanViewConstituentAddresses Then
                     ' The key starts with the context's cache key, so the statement is built once
                     ' per key and then reused.
-                    Dim key As String = REContext.GetCacheKey & "Get5ConstituentAddress;ById"
+                    Dim key As String = REContext.GetCacheKey & "Get5ConstituentAddress;ById;" & System.DateTime.Now.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
                     Dim sql As String = GetCachedSqlStatement(key)
 
                     If String.IsNullOrEmpty(sql) Then

@@ -44,6 +44,7 @@ Namespace RP
                         ' query shape for the call.
                         cacheKey = cacheKey + "ByType"
                     End If
+                    cacheKey = cacheKey + ";" + DateTime.Today.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
                     Dim sqlQuery As String = GetCachedSqlStatement(cacheKey)
 
                     If String.IsNullOrEmpty(sqlQuery) Then
