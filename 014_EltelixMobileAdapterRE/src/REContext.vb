@@ -606,11 +606,12 @@ Friend Class REContext
                      If pc.ValidateCredentials(user, _password, options) Then
                         ' Valid credentials with no account of that SAM name leave SID empty,
                         ' and the login then fails like a bad password.
-                        Dim userPrincipal As UserPrincipal = UserPrincipal.FindByIdentity(pc, IdentityType.SamAccountName, user)
-                        ' Find the SID of the domain user
-                        If userPrincipal IsNot Nothing Then
-                           SID = userPrincipal.Sid.Value
-                        End If
+                        Using userPrincipal As UserPrincipal = UserPrincipal.FindByIdentity(pc, IdentityType.SamAccountName, user)
+                           ' Find the SID of the domain user
+                           If userPrincipal IsNot Nothing Then
+                              SID = userPrincipal.Sid.Value
+                           End If
+                        End Using
                      End If
                   End Using
 
