@@ -358,7 +358,7 @@ Partial Friend NotInheritable Class ConstituentRequest
   If limit = 0 OrElse limit > Eltelix.Mobile.Adapter.RE.RequestBase.MaxNumberOfRecords Then limit = Eltelix.Mobile.Adapter.RE.RequestBase.MaxNumberOfRecords
 
   Dim detailsList As New System.Collections.Generic.List(Of IndividualDetails)()
-  If REContext IsNot Nothing Then
+  If REContext IsNot Nothing AndAlso REContext.Security.CanViewConstituents AndAlso REContext.Security.CanViewRelationships_Individuals Then
 
    Dim sql As String = Nothing
 

@@ -264,8 +264,8 @@ Partial Friend NotInheritable Class ConstituentRequest
                                 Dim addressInputCode As String = ConvertDatabaseValue(Of String)(reader.GetValue(11))
                                 Dim addressTypeCode As String = ConvertDatabaseValue(Of String)(reader.GetValue(12))
 
-                                Dim address As String = CommonCode.BuildFullAddressNew(addressLine1, addressLine3, addressLine4, addressLine5, 0, GetTableEntryID(addressTypeCode, ECodeTableNumbers.CstAddrType),
-                                                                            addressInputCode, addressTypeId)
+                                Dim address As String = If(Me.REContext.Security.CanViewConstituentAddresses, CommonCode.BuildFullAddressNew(addressLine1, addressLine3, addressLine4, addressLine5, 0, GetTableEntryID(addressTypeCode, ECodeTableNumbers.CstAddrType),
+                                                                            addressInputCode, addressTypeId), Nothing)
                                 ' Line breaks become two spaces, so the full address is sent as a
                                 ' single line.
                                 If address <> String.Empty Then
@@ -277,8 +277,6 @@ Partial Friend NotInheritable Class ConstituentRequest
                     With { .IndividualID = ConvertDatabaseValue(Of System.Nullable(Of Int32))(reader.GetValue(0)),
                             .Name = ConvertDatabaseValue(Of String)(reader.GetValue(1)),
                             .LastName = ConvertDatabaseValue(Of String)(reader.GetValue(2)),
-                            .Position = ConvertDatabaseValue(Of String)(reader.GetValue(4)),
-                            .Business = ConvertDatabaseValue(Of String)(reader.GetValue(5)),
                             .Address = address
                          }
 
@@ -291,6 +289,10 @@ Partial Friend NotInheritable Class ConstituentRequest
                                 ' read.
                                 If Me.REContext.Security.CanViewRelationships_Individuals Then
                                     returnConstituent.SpouseName = ConvertDatabaseValue(Of String)(reader.GetValue(3))
+                                End If
+                                If Me.REContext.Security.CanViewRelationships_Organizations Then
+                                    returnConstituent.Position = ConvertDatabaseValue(Of String)(reader.GetValue(4))
+                                    returnConstituent.Business = ConvertDatabaseValue(Of String)(reader.GetValue(5))
                                 End If
 
                                 Return returnConstituent
