@@ -296,6 +296,33 @@ Public Class RPEventsMobileTests
     End Sub
 
     <Fact>
+    Public Sub RE21_Relationships_LimitCountsWhatIsLeft()
+        Dim id As Integer = AddIndividual("Cornelius", "Ashgrove", Nothing, "3 Mill St", "Aiken")
+        Dim cousin As Integer = AddIndividual("Delphine", "Ashgrove", Nothing, "4 Mill St", "Aiken")
+        _host.Scalar("insert into dbo.CONSTIT_RELATIONSHIPS (CONSTIT_ID, RELATION_ID, KIND, NAME, POSITION) values (@p0, @p1, 'I', 'Delphine Ashgrove', 'Cousin')", id, cousin)
+        _host.Scalar("insert into dbo.CONSTIT_SOLICITORS (CONSTIT_ID, SOLICITOR_ID, SOLICITOR_TYPE) values (@p0, @p1, 0)", id, cousin)
+        ' A limit of 2: one individual relationship, then the solicitor with the one left.
+        Dim relationships As JObject = _host.Post("EltelixMobileService/GetConstituentRelationship?constituentId=" & id & "&favoritesOnly=false&limit=2", _host.Creds())
+        Assert.Equal({"Individual", "Solicitor"}, relationships("relationships").Select(Function(r) CStr(r("category"))).OrderBy(Function(c) c).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub RE21_IndividualsList_NoAddressWithoutTheAddressRight()
+        Dim id As Integer = AddIndividual("Rosalind", "Penhallow", Nothing, "8 Mill St", "Aiken")
+        Dim group = _host.Scalar("insert into dbo.SECURITYGROUP (NAME, Date_Last_Changed) values ('No addresses', getdate()); select SCOPE_IDENTITY()")
+        Dim user = _host.Scalar("insert into dbo.USERS (NAME, PASSWORD, HASSUPERVISORRIGHTS) values ('NoAddr19', 'noaddr19', 0); select SCOPE_IDENTITY()")
+        _host.Scalar("insert into dbo.SECURITYUSER (SECURITYGROUP_ID, USERS_ID) values (@p0, @p1)", group, user)
+        _host.Scalar("insert into dbo.SECURITYSECTOR (SECURITYGROUP_ID, TYPE, SETTING_ID, RIGHTS) values (@p0, 1, 32, 0)", group)   ' constituent addresses: no rights
+        Dim creds = _host.Creds(password:="noaddr19", deviceId:="phone-19-noaddr")
+        creds("user") = "NoAddr19"
+        Dim list As JObject = _host.Post("EltelixMobileService/GetIndividuals?name=Penhallow&queryId=0&favoritesOnly=false&limit=10", creds)
+        Assert.True(Code(list) = 1, list.ToString())
+        Dim individual As JToken = Assert.Single(list("individuals"))
+        Assert.Equal(CStr(id), CStr(individual("individualId")))
+        Assert.True(String.IsNullOrEmpty(CStr(individual("address"))), CStr(individual("address")))
+    End Sub
+
+    <Fact>
     Public Sub RE22_GivingSummary_RecentGifts_YearToDate()
         Dim id As Integer = AddIndividual("Perpetua", "Quillfeather", Nothing, "1 Bay St", "Sumter")
         Dim thisYear As New DateTime(DateTime.Today.Year, 1, 2)
