@@ -42,7 +42,7 @@ Public NotInheritable Class BBDate
                 If stringDate.Length = 4 Then
                     stringYear = stringDate
 
-                    If Integer.TryParse(stringYear, intYear) Then
+                    If Integer.TryParse(stringYear, intYear) AndAlso intYear >= 1 Then
                         _date = DateTime.SpecifyKind(New DateTime(intYear, 1, 1), DateTimeKind.Utc)
                         _isPartial = True
                     Else
