@@ -75,6 +75,24 @@ Public Class LOTests
     End Sub
 
     <Fact>
+    Public Sub RE4_ChangedConstituentOut_BirthDateWithoutItsDay()
+        Lo("GetPhoneTypes")
+        Dim birth = _host.Scalar("select BIRTH_DATE from dbo.RECORDS where ID = @p0", 1)
+        _host.Scalar("update dbo.RECORDS set BIRTH_DATE = '19700500' where ID = @p0", 1)
+        Try
+            _host.Scalar("update dbo.LuminateRecord set Dirty = 1, DateSent = null, DateConfirmed = null, REVersion = 8 where RecordID = @p0", 1)
+            Dim changed As JObject = Lo("GetChangedRecords?recordType=1&batchSize=10")
+            Assert.True(Code(changed) = 1, changed.ToString())
+            Dim record = changed("recordDetails").Single()
+            Assert.Equal("Hernandez", CStr(record("fields").Single(Function(f) CStr(f("key")) = "LastName")("value")))
+            Assert.True(String.IsNullOrEmpty(CStr(record("fields").Single(Function(f) CStr(f("key")) = "BirthDate")("value"))))
+        Finally
+            _host.Scalar("update dbo.RECORDS set BIRTH_DATE = @p0 where ID = @p1", If(birth, DBNull.Value), 1)
+            _host.Scalar("update dbo.LuminateRecord set Dirty = 0 where RecordID = @p0", 1)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RE7_AttributeTypes_PhoneAndEmailMappings()
         Dim typeId = CInt(_host.Scalar("insert into dbo.ATTRIBUTETYPES (DESCRIPTION, RECORDTYPE, TYPEOFDATA, SEQUENCE, ACTIVE, MUSTBEUNIQUE) values (@p0, 1, 1, 2, -1, -1); select SCOPE_IDENTITY()", "LO member number"))
         Dim types As JObject = Lo("GetAttributeTypes?recordType=1")
