@@ -480,11 +480,11 @@ Namespace NonprofitCentralServiceProxy
 
         Private addedByIDField As Guid
 
-        Private addedByUserNameField As String
+        Private addedByUserNameField As String = ""
 
         Private changedByIDField As Guid
 
-        Private changedByUserNameField As String
+        Private changedByUserNameField As String = ""
 
         Private dateAddedField As Date
 
@@ -752,7 +752,7 @@ Namespace NonprofitCentralServiceProxy
 
         Private recordTypeField As String
 
-        Private addedByUserNameField As String
+        Private addedByUserNameField As String = ""
 
         Private dateChangedField As Date
 
@@ -762,7 +762,7 @@ Namespace NonprofitCentralServiceProxy
 
         Private changedByIDField As Guid
 
-        Private changedByUserNameField As String
+        Private changedByUserNameField As String = ""
 
         Public Property QueryView() As QueryView
             Get

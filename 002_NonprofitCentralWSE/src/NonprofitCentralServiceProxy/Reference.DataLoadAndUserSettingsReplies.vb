@@ -776,13 +776,13 @@ Namespace NonprofitCentralServiceProxy
         
         ''' <summary>
         ''' Here an empty string matches DefaultValue("") and is left out, as is Nothing. Both read
-        ''' back as the field's starting value, which is Nothing.
+        ''' back as the field's starting value, which is "".
         ''' </summary>
-        Private addedByUserNameField As String
+        Private addedByUserNameField As String = ""
         
         Private changedByIDField As System.Guid
         
-        Private changedByUserNameField As String
+        Private changedByUserNameField As String = ""
         
         ''' <summary>
         ''' This DefaultValue equals Date.MinValue. MinValue is not written, and a missing attribute
@@ -1018,11 +1018,11 @@ Namespace NonprofitCentralServiceProxy
         
         Private addedByIDField As System.Guid
         
-        Private addedByUserNameField As String
+        Private addedByUserNameField As String = ""
         
         Private changedByIDField As System.Guid
         
-        Private changedByUserNameField As String
+        Private changedByUserNameField As String = ""
         
         ''' <summary>
         ''' This DefaultValue equals Date.MinValue. MinValue is not written, and a missing attribute
