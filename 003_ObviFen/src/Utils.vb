@@ -775,7 +775,7 @@ Module Utils
                              Optional ByRef ErrInfo As String = "") As String
         ' LocalMachine is the fallback for any hive the Select does not list.
         Dim regh As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
-        Dim regk As Microsoft.Win32.RegistryKey
+        Dim regk As Microsoft.Win32.RegistryKey = Nothing
         Dim rVal As String = ""
 
         ' this routine will throw an error not found right
@@ -809,6 +809,7 @@ Module Utils
         Catch e As Exception
             ErrInfo = e.Message
         Finally
+            If Not (regk Is Nothing) Then regk.Close()
             ' send back requested value
             If ErrInfo = "" AndAlso rVal = "" Then ErrInfo = "No value found for requested registry key."
         End Try
