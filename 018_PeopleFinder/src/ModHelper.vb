@@ -170,7 +170,7 @@ Partial Friend Module ModHelper
     Private Function RegValue(ByVal Hive As Microsoft.Win32.RegistryHive, ByVal Key As String, ByVal ValueName As String, Optional ByRef ErrInfo As String = "") As String
 
         Dim oHive As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine
-        Dim oKey As Microsoft.Win32.RegistryKey
+        Dim oKey As Microsoft.Win32.RegistryKey = Nothing
         Dim sValue As String = ""
 
         'load specified hive
@@ -209,6 +209,7 @@ Partial Friend Module ModHelper
             ErrInfo = ex.Message
 
         Finally
+            If Not oKey Is Nothing Then oKey.Close()
             If ErrInfo = "" And sValue = "" Then
                 ErrInfo = "No value found for requested registry key."
             End If
