@@ -212,6 +212,7 @@ Friend Class CPhoneFinderClass
             moPropBag = New CPhoneFinderPropertyBag(moSC)
             userPWDEntry = True
         End If
+        oForm.Dispose()
     End Function
 
     Public Sub getSiteInformation(ByRef sValidFrom As String, ByRef sValidTo As String, ByRef iNumRecs As Integer, ByRef iNumRecsRemaining As Integer)

@@ -118,6 +118,7 @@ Public NotInheritable Class CService
             If oForm.ContinueLoading Then
                 oForm.ShowDialog(Me)
             End If
+            oForm.Dispose()
         Else
             MsgBox(ModHelper.getAppTitle() & " searches may only be performed on individuals.", MsgBoxStyle.ApplicationModal + MsgBoxStyle.Information, ModHelper.getAppTitle)
         End If
@@ -136,6 +137,7 @@ Public NotInheritable Class CService
             MsgBox(ModHelper.getAppTitle() & " is not compatible with the current installed country.", MsgBoxStyle.ApplicationModal + MsgBoxStyle.Information, ModHelper.getAppTitle())
             Return False
         End If
+        miHwnd = iHwnd
         oForm = New frmOptions(CType(oSC, IBBSessionContext), False)
         oForm.ShowDialog(Me)
 
@@ -145,6 +147,7 @@ Public NotInheritable Class CService
             MsgBox("These options will be applied the next time a search is performed.", MsgBoxStyle.ApplicationModal + MsgBoxStyle.Information, ModHelper.getAppTitle())
             InvokeConfiguration = True
         End If
+        oForm.Dispose()
     End Function
 
     Public Function InvokeUsageStatistics(iHwnd As Integer, oSC As Object) As Boolean Implements WSECore.IBBWebServiceExtension.InvokeUsageStatistics
@@ -155,9 +158,11 @@ Public NotInheritable Class CService
         End If
         Dim oForm As frmUsage
         Dim oSearchObject As CPhoneFinderClass = Nothing
+        miHwnd = iHwnd
         oForm = New frmUsage(CType(oSC, IBBSessionContext), oSearchObject)
 
         InvokeUsageStatistics = (oForm.ShowDialog(Me) <> System.Windows.Forms.DialogResult.Cancel)
+        oForm.Dispose()
     End Function
 
     Public Function SupportsConfiguration() As Boolean Implements WSECore.IBBWebServiceExtension.SupportsConfiguration

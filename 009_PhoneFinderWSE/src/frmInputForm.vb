@@ -373,6 +373,7 @@ Friend Class frmInputForm
     Private Sub LinkUsage_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkUsage.LinkClicked
         Dim frmUsageObj As New frmUsage(moSC, moPF)
         frmUsageObj.ShowDialog()
+        frmUsageObj.Dispose()
     End Sub
 
     Private Sub linkInfo_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles linkInfo.LinkClicked
@@ -390,7 +391,7 @@ Friend Class frmInputForm
         Catch ex As Exception
             MsgBox("Unable to open link that was clicked.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, Microsoft.VisualBasic.MsgBoxStyle), getAppTitle)
         Finally
-            Matchcodes.Dispose()
+            If Not Matchcodes Is Nothing Then Matchcodes.Dispose()
         End Try
     End Sub
 #End Region
