@@ -46,7 +46,7 @@ Partial Friend Class frmUsage
         MyClass.New()
 
         Dim bLocalOPF As Boolean
-        Dim oWS As PhoneFinder.CPhoneFinder = New PhoneFinder.CPhoneFinder
+        Dim oWS As PhoneFinder.CPhoneFinder = Nothing
 
         moSC = oSC
 
@@ -55,6 +55,7 @@ Partial Friend Class frmUsage
         If Not (oPF Is Nothing) Then
             moPF = oPF
         Else
+            oWS = New PhoneFinder.CPhoneFinder
             oWS.Credentials = System.Net.CredentialCache.DefaultCredentials
 
             ' The cookie container keeps any cookies the service sets across calls on this client.
