@@ -762,7 +762,7 @@ Partial Friend Class frmSearchResultsForm
             MsgBox("Unable to open link that was clicked.", MsgBoxStyle.Exclamation, ModHelper.getAppTitle())
         Finally
             'dispose of form regardless of success or failure
-            frmtemp.Dispose()
+            If Not frmtemp Is Nothing Then frmtemp.Dispose()
         End Try
     End Sub
 
