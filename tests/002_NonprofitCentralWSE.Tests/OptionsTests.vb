@@ -52,6 +52,26 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub W2_2_WithoutOrganizationAttributeTypesTheOptionsOpenAndSaveTheLogin()
+        _npc.SaveOptions("User1", "npc-unpaid", "unpaid-pw")
+        ' A database whose attribute types are all for other record types.
+        _npc.Scalar("update dbo.ATTRIBUTETYPES set RECORDTYPE = 101 where RECORDTYPE = 1")
+        Try
+            Dim saved As Boolean = Host.Run("User1", 0, True,
+                Sub(f)
+                    Member(f, "txtUser").Text = "npc-paid"
+                    Member(f, "txtPwd").Text = "paid-pw"
+                    Raise(f, "lblOK_Click", EventArgs.Empty)
+                End Sub)
+            Assert.True(saved)
+            Assert.Contains("<UserName>npc-paid</UserName>", _npc.Options(2))
+            Assert.Contains("<EinAttribute>0</EinAttribute>", _npc.Options(2))
+        Finally
+            _npc.Scalar("update dbo.ATTRIBUTETYPES set RECORDTYPE = 1 where RECORDTYPE = 101")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TheServiceRefusesUnknownAndUnpaidAccounts_OptionsStayUnsavedAndTheViewerSaysSo()
         _npc.SaveOptions("Supervisor", "npc-unpaid", "unpaid-pw")
         Dim viewerMessage As String = Nothing
