@@ -92,6 +92,25 @@ Public Class PhoneFinderTests
     End Sub
 
     <Fact>
+    Public Sub Choosing_overwrite_shows_the_number_of_the_preselected_phone_type()
+        Dim id As Integer = _f.AddConstituent("Ann", "Whitfield", "12 Elm Street", "Columbia", "SC", "29201", "Home", "803-555-0000")
+        _f.ServiceHolds(Data(PaidAccount))
+        _f.UserAccount("acme", "pw1")
+        Dim existing As String = Nothing
+        Dim driver As New FormDriver()
+        driver.Then("frmInputForm", Sub(f) FormDriver.Click(f, "cmdSearch")) _
+              .Then("frmSearchResultForm", Sub(f)
+                                                FormDriver.Field(Of RadioButton)(f, "rdReplace").Checked = True
+                                                existing = FormDriver.Field(Of Label)(f, "lblExistingPhone").Text
+                                                FormDriver.Click(f, "cmdCancel")
+                                            End Sub)
+        Invoke(driver, id)
+
+        Assert.Equal(0, driver.StepsLeft)
+        Assert.Equal("803-555-0000", existing)
+    End Sub
+
+    <Fact>
     Public Sub A_missing_last_name_is_reported_then_a_search_without_a_listing_finds_nothing()
         Dim id As Integer = _f.AddConstituent("Carl", "Nolisting", "5 Oak Road", "Columbia", "SC", "29201")
         _f.ServiceHolds(Data(PaidAccount))
@@ -112,6 +131,24 @@ Public Class PhoneFinderTests
         Assert.Equal(0, driver.StepsLeft)
         Assert.Equal({"Last Name is a required field.", "Search request did not return any results. Do you want to search again?"}, driver.Messages.ToArray())
         Assert.Equal(0, Phones(id).Count)
+    End Sub
+
+    <Fact>
+    Public Sub A_record_without_an_address_is_asked_for_one_and_the_form_offered_again()
+        Dim id As Integer = _f.AddConstituent("Ann", "Whitfield", "12 Elm Street", "Columbia", "SC", "29201")
+        _f.Scalar("delete from dbo.CONSTIT_ADDRESS where CONSTIT_ID = @p0", id)
+        _f.ServiceHolds(Data(PaidAccount))
+        _f.UserAccount("acme", "pw1")
+        Dim driver As New FormDriver()
+        driver.Then("frmInputForm", Sub(f)
+                                         FormDriver.Click(f, "cmdSearch")
+                                         driver.Forget(f)
+                                     End Sub) _
+              .Then("frmInputForm", Sub(f) FormDriver.Click(f, "cmdCancel"))
+        Invoke(driver, id)
+
+        Assert.Equal({"Complete address or ZIP code is required."}, driver.Messages.ToArray())
+        Assert.Equal(0, driver.StepsLeft)
     End Sub
 
     <Fact>
