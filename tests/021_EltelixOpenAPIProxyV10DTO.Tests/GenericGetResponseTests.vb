@@ -53,7 +53,17 @@ Public Class GenericGetResponseTests
         served.Wait()
         Assert.True(result.valid)
         Assert.Equal("GET", _lastMethod)
-        Assert.StartsWith("/site/SRConsAPI?method=isEmailValid&apiKey=key1&username=api%20user&password=p%26w&email=a@mail.example", _lastQuery)
+        Assert.StartsWith("/site/SRConsAPI?method=isEmailValid&apiKey=key1&username=api%20user&password=p%26w&email=a%40mail.example", _lastQuery)
+    End Sub
+
+    <Fact>
+    Public Sub IsEmailValid_SendsAnAddressWithAPlusAsItIs()
+        Dim served = ServeOnce(200, Function(v) "<isEmailValidResponse " & Ns & "><valid>" & (v("email") = "a+b@mail.example").ToString().ToLower() & "</valid></isEmailValidResponse>")
+
+        Dim result = Constituent.IsEmailValid.GetResponse(_url, "k", "u", "p", "a+b@mail.example")
+
+        served.Wait()
+        Assert.True(result.valid)
     End Sub
 
     <Fact>
