@@ -224,6 +224,7 @@ Friend Class Utility
         Catch ex As Exception
             errorInfo = ex.Message
         Finally
+            If regKey IsNot Nothing Then regKey.Close()
             ' If the registry value or key does not exist, then set the error info.
             If errorInfo = String.Empty AndAlso value = String.Empty Then
                 ' errorInfo is ByRef and not cleared first, so a non-empty incoming value is kept
