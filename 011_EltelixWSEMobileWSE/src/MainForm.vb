@@ -494,28 +494,29 @@ Partial Friend Class MainForm
             Return
         End If
 
-        Dim installDialog As New InstallForm
-        installDialog.Action = InstallOptions.ActionType.Activate
+        Using installDialog As New InstallForm
+            installDialog.Action = InstallOptions.ActionType.Activate
 
-        result = installDialog.ShowDialog()
-        If result = System.Windows.Forms.DialogResult.OK Then
-            If Len(installDialog.Key) > 0 Then
-                Me._bag.Key = installDialog.Key
-                ' Hosted setups keep no endpoint in the bag; only local installs record one.
-                If Not Utility.BBHosting Then
-                    Me._bag.EndpointUrl = Utility.EndpointUrl
+            result = installDialog.ShowDialog()
+            If result = System.Windows.Forms.DialogResult.OK Then
+                If Len(installDialog.Key) > 0 Then
+                    Me._bag.Key = installDialog.Key
+                    ' Hosted setups keep no endpoint in the bag; only local installs record one.
+                    If Not Utility.BBHosting Then
+                        Me._bag.EndpointUrl = Utility.EndpointUrl
+                    End If
+                    _bag.Save()
+                    Me._databaseIsStamped = True
                 End If
-                _bag.Save()
-                Me._databaseIsStamped = True
+
+
+                ' The form is refreshed on any OK result, even when no key came back.
+                Me.SetupFormControls()
+
+                CreateMobileQueryCategory()
+
             End If
-
-
-            ' The form is refreshed on any OK result, even when no key came back.
-            Me.SetupFormControls()
-
-            CreateMobileQueryCategory()
-
-        End If
+        End Using
     End Sub
 
     Private Sub lnkDeactivate_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkDeactivate.LinkClicked
