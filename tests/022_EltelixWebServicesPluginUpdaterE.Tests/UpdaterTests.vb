@@ -109,6 +109,25 @@ Public Class UpdaterTests
     End Sub
 
     <Fact>
+    Public Sub AHostDllThatRegasmRefusesEndsInTheErrorLog()
+        Using zip = ZipFile.Open(Path.Combine(_download, "2.2.0.0.zip"), ZipArchiveMode.Create)
+            Using w As New StreamWriter(zip.CreateEntry("EEWebServicesPluginHost.dll").Open()) : w.Write("no assembly") : End Using
+        End Using
+        Dim errorLog As String = Path.Combine(_download, "error.log")
+        Using p = Updater(Nothing)
+            Dim waited = Stopwatch.StartNew()
+            While Not File.Exists(errorLog) AndAlso waited.Elapsed.TotalSeconds < 120 AndAlso Not p.HasExited
+                Threading.Thread.Sleep(200)
+            End While
+            Threading.Thread.Sleep(500)
+            If Not p.HasExited Then p.Kill()
+        End Using
+
+        Assert.Contains("Failed to register assemblies.", File.ReadAllText(errorLog))
+        Assert.DoesNotContain("Update successful.", File.ReadAllText(Path.Combine(_plugin, "update.log")))
+    End Sub
+
+    <Fact>
     Public Sub WaitsUntilTheShellItAskedToCloseHasEndedThenStartsOneShell()
         ' The host: the EE example shell's build output (the plug-in as built) on database 1 of the SQL Server
         ' stand-in, started through its native launcher FE7Shell, the process the updater asks to close.
