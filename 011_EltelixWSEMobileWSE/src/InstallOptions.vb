@@ -66,7 +66,7 @@ Friend Class InstallOptions
                 steps.Add(AddressOf GetKey, Nothing)
             Case ActionType.Update
                 InstallLocation = ServiceLocation
-                steps.Add(AddressOf StopServiceSilent, Nothing)
+                steps.Add(AddressOf StopServiceSilent, AddressOf StartServiceSilent)
                 steps.Add(AddressOf CopyFilesLocally, Nothing)
                 steps.Add(AddressOf StartServiceSilent, Nothing)
             Case ActionType.Uninstall
