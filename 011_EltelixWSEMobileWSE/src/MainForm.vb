@@ -329,11 +329,12 @@ Partial Friend Class MainForm
         If Utility.BBHosting Then
             ' Without a search root the search runs in the current user's domain, matched on the
             ' Windows account name. No match leaves CurrentUserADPath unchanged.
-            Dim searcher As New DirectoryServices.DirectorySearcher("samaccountname=" + Environment.UserName)
-            Dim result As DirectoryServices.SearchResult = searcher.FindOne()
-            If Not result Is Nothing Then
-                Utility.CurrentUserADPath = result.Path
-            End If
+            Using searcher As New DirectoryServices.DirectorySearcher("samaccountname=" + Environment.UserName)
+                Dim result As DirectoryServices.SearchResult = searcher.FindOne()
+                If Not result Is Nothing Then
+                    Utility.CurrentUserADPath = result.Path
+                End If
+            End Using
         End If
 
         If Not Utility.BBHosting Then
