@@ -54,6 +54,18 @@ Public Class ConsoleTests
     End Sub
 
     <Fact>
+    Public Sub ClickOnTheVersionTextDoesNothing()
+        Dim d As Driver = NewDriver()
+        d.Run(Sub()
+                  Using c As New HostedConsole(_f)
+                      ' an element with an id but no action attribute
+                      c.Click("VersionDivId")
+                  End Using
+              End Sub)
+        Assert.Empty(d.Seen.Where(Function(s) s <> "FtpCredentialsForm"))
+    End Sub
+
+    <Fact>
     Public Sub DownloadFetchesTheResultsIntoTheDatabase()
         Dim id As Integer = Seed(_f, 12, "PF_200_Org_Contact_1202100000_u_REQ.txt", 1)
         Dim texts As New Dictionary(Of String, String)
