@@ -177,7 +177,7 @@ Friend Class AddressAccelerator : Inherits Service
 		Catch ex As Exception
 			excp = ex
 		Finally
-			reUpdateAddressReport.CloseDown()
+			If reUpdateAddressReport IsNot Nothing Then reUpdateAddressReport.CloseDown()
 			' ReleaseComObject drops the runtime wrapper's reference now rather than at
 			' garbage collection, so the report object does not outlive this call.
 			Marshal.ReleaseComObject(reUpdateAddressReport)
@@ -272,7 +272,7 @@ Friend Class AddressAccelerator : Inherits Service
 		Catch ex As Exception
 			excp = ex
 		Finally
-			reUpdateAddresses.CloseDown()
+			If reUpdateAddresses IsNot Nothing Then reUpdateAddresses.CloseDown()
 			Marshal.ReleaseComObject(reUpdateAddresses)
 			reUpdateAddresses = Nothing
 			Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
