@@ -278,6 +278,7 @@ Friend Class DeceasedRecordFinder
         Throw caughtException
       End If
     End Try
+    Return True
 
   End Function
   ''' <summary>

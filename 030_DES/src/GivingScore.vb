@@ -233,6 +233,7 @@ Friend Class GivingScore
                 Throw ex
             End If
         End Try
+        Return True
     End Function
 
     ''' <summary>
