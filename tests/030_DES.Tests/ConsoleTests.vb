@@ -158,6 +158,28 @@ Public Class ConsoleTests
     End Sub
 
     <Fact>
+    Public Sub ExportSummaryNamesTheRecordsChosen()
+        Dim summary As String = Nothing
+        Dim d As Driver = NewDriver()
+        d.Answer("ExportForm", Sub(form)
+                                   ' the user picks "All records" from the records button's menu
+                                   Dim menu As New ContextMenu()
+                                   menu.MenuItems.Add("All records")
+                                   menu.MenuItems.Add("Selected records...")
+                                   form.GetType().GetMethod("mnuIncludeRecords_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(form, {menu.MenuItems(0), EventArgs.Empty})
+                                   Driver.Field(Of TabControl)(form, "tabs").SelectedTab = Driver.Field(Of TabPage)(form, "tabSummary")
+                                   summary = Driver.Field(Of TextBox)(form, "txtSummary").Text
+                                   Driver.Click(form, "btnCancel")
+                               End Sub)
+        d.Run(Sub()
+                  Using c As New HostedConsole(_f)
+                      c.Click("Service2SubmitLinkDivId")
+                  End Using
+              End Sub)
+        Assert.Contains("Records to include:  All constituents", summary)
+    End Sub
+
+    <Fact>
     Public Sub FirstCheckupOfTheYearOpensTheExport()
         ' last year's checkup does not count against this year
         Seed(_f, 4, "CK_450_Org_Contact_1201100000_u_REQ.txt", 1, New Date(Date.Today.Year - 1, 12, 1))
