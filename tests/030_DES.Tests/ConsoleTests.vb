@@ -357,4 +357,49 @@ Public Class ConsoleTests
         Assert.Equal(0, CInt(_f.Scalar("select count(*) from dbo.CONSTITUENTATTRIBUTES where PARENTID = @p0", left)))
     End Sub
 
+    <Fact>
+    Public Sub InteractiveUpdateClosedMinimizedOpensNormallyNextTime()
+        Dim id As Integer = Seed(_f, 7, "DR_720_Org_Contact_1207120000_u_REQ.txt", 3)
+        _f.Scalar("update dbo.DES_REQUESTS set RESPONSE_TIMESTAMP = getdate() where REQUEST_ID = @p0", id)
+        ' a user who has not opened the update grid before
+        Dim sc = _f.OpenSession()
+        Dim formKey As String = sc.RegRoot & "\FormStates\User_" & sc.CurrentUserID & "\DHC\UpdateForm"
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(formKey, False)
+        Dim txt As String = ResponseFile("DR_720_Org_Contact_1207120000_u_RES.txt", DeceasedLine("Cy Ray", "DR-721", "B1", "20240401"))
+        MakeZip(sc, txt)
+        File.Delete(txt)
+        sc.CloseDown()
+        Dim d As Driver = NewDriver()
+        d.Answer("UpdateParametersForm", Sub(form)
+                                             Driver.Field(Of RadioButton)(form, "optInteractive").Checked = True
+                                             Driver.Field(Of CheckBox)(form, "chkCreateControlReport").Checked = False
+                                             Driver.Field(Of CheckBox)(form, "chkCreateOutputQuery").Checked = False
+                                             Driver.Field(Of CheckBox)(form, "chkCreateExceptionQuery").Checked = False
+                                             Driver.Click(form, "btnSubmit")
+                                         End Sub)
+        ' the grid closed from the taskbar while minimized (once the window manager has it so)
+        d.Answer("UpdateForm", Sub(form)
+                                   form.WindowState = FormWindowState.Minimized
+                                   Dim t As New Timer With {.Interval = 100}
+                                   AddHandler t.Tick, Sub()
+                                                          If form.WindowState <> FormWindowState.Minimized Then Return
+                                                          t.Stop()
+                                                          form.Close()
+                                                      End Sub
+                                   t.Start()
+                               End Sub)
+        d.Run(Sub()
+                  Using c As New HostedConsole(_f)
+                      c.Click("Service7UpdateLinkDivId")
+                  End Using
+              End Sub)
+        ' the window state the next opening starts from, as UpdateForm's constructor reads it
+        Dim state As Object = Nothing
+        Using k = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(formKey)
+            If k IsNot Nothing Then state = k.GetValue("state")
+        End Using
+        Assert.True(d.Seen.Contains("UpdateForm"), String.Join(" | ", d.Seen))
+        Assert.Equal(FormWindowState.Normal, CType(CInt(Val(CStr(state))), FormWindowState))
+    End Sub
+
 End Class
