@@ -442,6 +442,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
          Else
             cacheKey = cacheKey & "DueAndPastDueActions"
          End If
+         cacheKey = cacheKey & ";" & DateTime.Now.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
 
          Dim sqlStatement As String = GetCachedSqlStatement(cacheKey)
 

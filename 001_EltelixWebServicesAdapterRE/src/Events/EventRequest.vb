@@ -404,7 +404,7 @@ Namespace Events
             Dim searchByName As Boolean = False
             Dim searchByID As Boolean = False
             If upcomingEvents Then
-                cacheKey = cacheKey & "Upcoming;"
+                cacheKey = cacheKey & "Upcoming;" & Now.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & ";"
             ElseIf Not String.IsNullOrEmpty(name) Then
                 searchByName = True
                 cacheKey = cacheKey & "Name;"
@@ -706,7 +706,7 @@ Namespace Events
             Dim searchByName As Boolean = False
             Dim searchByID As Boolean = False
             If upcomingEvents Then
-                cacheKey = cacheKey & "Upcoming;"
+                cacheKey = cacheKey & "Upcoming;" & Now.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & ";"
             ElseIf Not String.IsNullOrEmpty(name) Then
                 searchByName = True
                 cacheKey = cacheKey & "Name;"
