@@ -14,8 +14,9 @@ Public Class MobilePluginTests
         _db = db
     End Sub
 
+    ''' <summary>The main form once its Load has shown the service status; Load's progress dialog lets a step run before that.</summary>
     Private Shared Function IsMain(ByVal f As Form) As Boolean
-        Return f.GetType().Name = "MainForm"
+        Return f.GetType().Name = "MainForm" AndAlso Text(f, "lblServerStatusValue") <> ""
     End Function
 
     Private Shared Function Text(ByVal f As Form, ByVal name As String) As String
