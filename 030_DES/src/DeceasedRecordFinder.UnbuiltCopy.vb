@@ -160,7 +160,7 @@ Friend Class DeceasedRecordFinder
             ' is reported as "Yes", or "Yes (date)" when an end date is present.
             If (Val(con.Fields(ERECORDSFields.bbRECORDsEndDateReason)) <> 0) Then
                 If (con.Fields(ERECORDSFields.bbRECORDsEndDate) IsNot Nothing) Then
-                    'Bug 5953 - Eltelix.PIA.RE7.RELibA._CFieldFormater.FormatField() the following p_FormatDescriptor parameters: 
+                    'Eltelix.PIA.RE7.RELibA._CFieldFormater.FormatField() the following p_FormatDescriptor parameters: 
                     'Dropped the bbMedSmallDate and  bbWebDate; replaced the bbSmallDate and bbWhitelistDate parameter with bbDate 
                     indicatorDeceased = _ff.FormatField(EFormatDescriptors.bbDate, CStr(con.Fields(ERECORDSFields.bbRECORDsEndDate)), False)
                 End If
