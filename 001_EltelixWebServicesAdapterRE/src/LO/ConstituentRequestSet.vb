@@ -1621,11 +1621,7 @@ Namespace LO
 
                     _constituentProcessor = New ConstituentProcessor(_context.SessionContext, key)
                     _exclusionList = GenerateExcludeQueryResults()
-                    While _transactions.Count > 0
-                        Dim kvp As New KeyValuePair(Of Integer, ConstituentTransaction)()
-                        If _transactions.TryDequeue(kvp) Then _
-                        AutomaticallyProcessTransaction(kvp.Key, kvp.Value)
-                    End While
+                    ProcessQueuedTransactions()
 
                 Catch ex As Exception
                     ' Any failure during setup or in the loop marks every transaction still queued
@@ -1644,11 +1640,7 @@ Namespace LO
 
                 ' Transactions queued before retiring are still worked through here.
                 Try
-                    While _transactions.Count > 0
-                        Dim kvp As New KeyValuePair(Of Integer, ConstituentTransaction)()
-                        If _transactions.TryDequeue(kvp) Then _
-                        AutomaticallyProcessTransaction(kvp.Key, kvp.Value)
-                    End While
+                    ProcessQueuedTransactions()
                 Catch ex As Exception
                     UpdateAllFailedTransactions()
                 End Try
@@ -1656,6 +1648,14 @@ Namespace LO
                 If removed AndAlso Not p Is Nothing Then
                     p.Finalize()
                 End If
+            End Sub
+
+            Private Sub ProcessQueuedTransactions()
+                While _transactions.Count > 0
+                    Dim kvp As New KeyValuePair(Of Integer, ConstituentTransaction)()
+                    If _transactions.TryDequeue(kvp) Then _
+                    AutomaticallyProcessTransaction(kvp.Key, kvp.Value)
+                End While
             End Sub
 
             Protected Sub DecryptOptions(ByRef options As Options, encryptionKey As String)
