@@ -71,7 +71,6 @@ Public NotInheritable Class ServiceHelper
                     ' A missing DB_Description value also returns Nothing and fails on ToString,
                     ' which ends in the fallback.
                     RetStr = RegistryKey.GetValue("DB_Description").ToString()
-                    RegistryKey.Close()
                 End Using
                 End SyncLock
 
