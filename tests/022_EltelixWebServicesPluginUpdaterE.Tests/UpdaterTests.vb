@@ -57,6 +57,21 @@ Public Class UpdaterTests
         Return Run(Path.Combine(_download, "Eltelix.WebServices.PluginUpdater.EE.exe"), "", output)
     End Function
 
+    ''' <summary>Runs the updater on a failing update and gives the path of its error log.</summary>
+    Private Function UpdaterErrorLog() As String
+        Dim errorLog As String = Path.Combine(_download, "error.log")
+        Using p = Updater(Nothing)
+            ' On an error the window stays open for the user to read; the test closes it once the log is there.
+            Dim waited = Stopwatch.StartNew()
+            While Not File.Exists(errorLog) AndAlso waited.Elapsed.TotalSeconds < 120 AndAlso Not p.HasExited
+                Threading.Thread.Sleep(200)
+            End While
+            Threading.Thread.Sleep(500)
+            If Not p.HasExited Then p.Kill()
+        End Using
+        Return errorLog
+    End Function
+
     <Fact>
     Public Sub AppliesTheDownloadedUpdateOverTheInstalledPlugin()
         Using zip = ZipFile.Open(Path.Combine(_download, "2.1.0.0.zip"), ZipArchiveMode.Create)
@@ -90,16 +105,7 @@ Public Class UpdaterTests
     <Fact>
     Public Sub BrokenPackageEndsInTheErrorLogAndLeavesThePluginAsItWas()
         File.WriteAllText(Path.Combine(_download, "3.0.0.0.zip"), "not a zip archive")
-        Dim errorLog As String = Path.Combine(_download, "error.log")
-        Using p = Updater(Nothing)
-            ' On an error the window stays open for the user to read; the test closes it once the log is there.
-            Dim waited = Stopwatch.StartNew()
-            While Not File.Exists(errorLog) AndAlso waited.Elapsed.TotalSeconds < 120 AndAlso Not p.HasExited
-                Threading.Thread.Sleep(200)
-            End While
-            Threading.Thread.Sleep(500)
-            If Not p.HasExited Then p.Kill()
-        End Using
+        Dim errorLog As String = UpdaterErrorLog()
 
         Dim text = File.ReadAllText(errorLog)
         Assert.Contains("Online Express update Error.", text)
@@ -113,15 +119,7 @@ Public Class UpdaterTests
         Using zip = ZipFile.Open(Path.Combine(_download, "2.2.0.0.zip"), ZipArchiveMode.Create)
             Using w As New StreamWriter(zip.CreateEntry("EEWebServicesPluginHost.dll").Open()) : w.Write("no assembly") : End Using
         End Using
-        Dim errorLog As String = Path.Combine(_download, "error.log")
-        Using p = Updater(Nothing)
-            Dim waited = Stopwatch.StartNew()
-            While Not File.Exists(errorLog) AndAlso waited.Elapsed.TotalSeconds < 120 AndAlso Not p.HasExited
-                Threading.Thread.Sleep(200)
-            End While
-            Threading.Thread.Sleep(500)
-            If Not p.HasExited Then p.Kill()
-        End Using
+        Dim errorLog As String = UpdaterErrorLog()
 
         Assert.Contains("Failed to register assemblies.", File.ReadAllText(errorLog))
         Assert.DoesNotContain("Update successful.", File.ReadAllText(Path.Combine(_plugin, "update.log")))

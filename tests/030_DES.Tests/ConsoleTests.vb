@@ -18,6 +18,17 @@ Public Class ConsoleTests
                End Sub
     End Function
 
+    ''' <summary>The update's parameters: this update mode (option button), no report or queries, then Submit.</summary>
+    Private Shared Function SubmitUpdate(ByVal mode As String) As Action(Of Form)
+        Return Sub(form)
+                   Driver.Field(Of RadioButton)(form, mode).Checked = True
+                   Driver.Field(Of CheckBox)(form, "chkCreateControlReport").Checked = False
+                   Driver.Field(Of CheckBox)(form, "chkCreateOutputQuery").Checked = False
+                   Driver.Field(Of CheckBox)(form, "chkCreateExceptionQuery").Checked = False
+                   Driver.Click(form, "btnSubmit")
+               End Sub
+    End Function
+
     ''' <summary>A driver that gives the FTP credentials when asked.</summary>
     Private Function NewDriver() As Driver
         Dim d As New Driver()
@@ -206,13 +217,7 @@ Public Class ConsoleTests
         Dim id As Integer = Seed(_f, 7, "DR_700_Org_Contact_1207100000_u_REQ.txt", 3)
         _f.Scalar("update dbo.DES_REQUESTS set RESPONSE_TIMESTAMP = getdate() where REQUEST_ID = @p0", id)
         Dim d As Driver = NewDriver()
-        d.Answer("UpdateParametersForm", Sub(form)
-                                             Driver.Field(Of RadioButton)(form, "optBatch").Checked = True
-                                             Driver.Field(Of CheckBox)(form, "chkCreateControlReport").Checked = False
-                                             Driver.Field(Of CheckBox)(form, "chkCreateOutputQuery").Checked = False
-                                             Driver.Field(Of CheckBox)(form, "chkCreateExceptionQuery").Checked = False
-                                             Driver.Click(form, "btnSubmit")
-                                         End Sub)
+        d.Answer("UpdateParametersForm", SubmitUpdate("optBatch"))
         Dim finished As String = Nothing
         d.Answer("FinishedForm", Sub(form)
                                      finished = Driver.Field(Of Label)(form, "lblSummary").Text
@@ -311,13 +316,7 @@ Public Class ConsoleTests
         Dim id As Integer = Seed(_f, 7, "DR_710_Org_Contact_1207110000_u_REQ.txt", 3)
         _f.Scalar("update dbo.DES_REQUESTS set RESPONSE_TIMESTAMP = getdate() where REQUEST_ID = @p0", id)
         Dim d As Driver = NewDriver()
-        d.Answer("UpdateParametersForm", Sub(form)
-                                             Driver.Field(Of RadioButton)(form, "optInteractive").Checked = True
-                                             Driver.Field(Of CheckBox)(form, "chkCreateControlReport").Checked = False
-                                             Driver.Field(Of CheckBox)(form, "chkCreateOutputQuery").Checked = False
-                                             Driver.Field(Of CheckBox)(form, "chkCreateExceptionQuery").Checked = False
-                                             Driver.Click(form, "btnSubmit")
-                                         End Sub)
+        d.Answer("UpdateParametersForm", SubmitUpdate("optInteractive"))
         Dim rows As Integer = -1
         ' in the grid: approve the first row only, then Update Now
         d.Answer("UpdateForm", Sub(form)
@@ -370,13 +369,7 @@ Public Class ConsoleTests
         File.Delete(txt)
         sc.CloseDown()
         Dim d As Driver = NewDriver()
-        d.Answer("UpdateParametersForm", Sub(form)
-                                             Driver.Field(Of RadioButton)(form, "optInteractive").Checked = True
-                                             Driver.Field(Of CheckBox)(form, "chkCreateControlReport").Checked = False
-                                             Driver.Field(Of CheckBox)(form, "chkCreateOutputQuery").Checked = False
-                                             Driver.Field(Of CheckBox)(form, "chkCreateExceptionQuery").Checked = False
-                                             Driver.Click(form, "btnSubmit")
-                                         End Sub)
+        d.Answer("UpdateParametersForm", SubmitUpdate("optInteractive"))
         ' the grid closed from the taskbar while minimized (once the window manager has it so)
         d.Answer("UpdateForm", Sub(form)
                                    form.WindowState = FormWindowState.Minimized
