@@ -442,7 +442,6 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
          Else
             cacheKey = cacheKey & "DueAndPastDueActions"
          End If
-         cacheKey = cacheKey & ";" & DateTime.Now.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
 
          Dim sqlStatement As String = GetCachedSqlStatement(cacheKey)
 
@@ -472,13 +471,13 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
 
                   If futureActions Then
                      ' this returns actions from now through the next seven days
-                     FilterFields.add(EACTIONFields.eaActionsActionDate, bbSQLOperators.bbSQLOpGreaterEqual, , True, False, DateTime.Now)
+                     FilterFields.add(EACTIONFields.eaActionsActionDate, bbSQLOperators.bbSQLOpGreaterEqual, , True, False, QueryObjects.QueryStringPlaceHolder1)
                      ' The window is from now up to, but not including, now plus 7 days. For
                      ' example, Monday 10:00 gives actions up to next Monday 09:59.
-                     FilterFields.add(EACTIONFields.eaActionsActionDate, bbSQLOperators.bbSQLOpSmaller, , False, True, DateTime.Now.AddDays(7))
+                     FilterFields.add(EACTIONFields.eaActionsActionDate, bbSQLOperators.bbSQLOpSmaller, , False, True, QueryObjects.QueryStringPlaceHolder2)
                   Else
                      ' this returns overdue actions from before today
-                     FilterFields.add(EACTIONFields.eaActionsActionDate, bbSQLOperators.bbSQLOpSmaller, , , , DateTime.Now)
+                     FilterFields.add(EACTIONFields.eaActionsActionDate, bbSQLOperators.bbSQLOpSmaller, , , , QueryObjects.QueryStringPlaceHolder1)
                      ' Overdue means dated before now and not completed. The future window also
                      ' includes completed actions.
                      FilterFields.add(EACTIONFields.eaActionsCompleted, bbSQLOperators.bbSQLOpEqual, , , , Eltelix.PIA.RE7.BBInterfaces.bbTF.bbFalse)
@@ -505,6 +504,7 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
                End If
 
                sqlStatement = QueryObjects.ReplaceIntegerPlaceHolder(sqlStatement, "@CONSTITUENTID")
+               sqlStatement = QueryObjects.ReplaceStringPlaceHolders(sqlStatement, "@NOW", "@WEEKAHEAD", False)
 
                CacheSqlStatement(cacheKey, sqlStatement)
 
@@ -518,6 +518,9 @@ Friend NotInheritable Class ActionRequest : Inherits RequestBase
                command.CommandType = CommandType.Text
                command.CommandText = sqlStatement
                command.Parameters.AddWithValue("@CONSTITUENTID", recordId)
+               Dim queryTime As DateTime = DateTime.Now
+               command.Parameters.AddWithValue("@NOW", queryTime)
+               command.Parameters.AddWithValue("@WEEKAHEAD", queryTime.AddDays(7))
 
                PopulateListFromSql(conn, command, result, limit, Function(reader) New [Action] With {
                                       .ConstituentID = ConvertDatabaseValue(Of Integer?)(reader.GetValue(1)),

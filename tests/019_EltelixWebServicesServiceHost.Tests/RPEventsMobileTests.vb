@@ -256,6 +256,23 @@ Public Class RPEventsMobileTests
     End Sub
 
     <Fact>
+    Public Sub RE20_NearbyActions_OverdueFromTheTimeOfEachRequest()
+        ' An action due in a few seconds is not overdue yet; asked again after that time, it is.
+        Dim id As Integer = AddIndividual("Perpetua", "Quillfeather", Nothing, "8 Dock St", "Lexington")
+        Dim due As DateTime = DateTime.Now.AddSeconds(4)
+        Assert.Equal(1, Code(_host.Post("EltelixMobileService/SetConstituentAction?actionId=0&constituentId=" & id & "&category=1&type=0&solicitor=&complete=false&date=" & due.ToString("yyyy-MM-ddTHH:mm:ss"), _host.Creds())))
+        _host.Scalar("update dbo.USERS set CONSTITUENTID = @p0 where NAME = 'User1'", id)
+        Try
+            Dim overdue As Func(Of JToken) = Function() _host.Post("EltelixMobileService/GetNearbyConstituentActions?futureActions=false&limit=10", _host.Creds())("actions")
+            Assert.Empty(overdue())
+            Threading.Thread.Sleep(due.AddSeconds(1) - DateTime.Now)
+            Assert.Equal(due.ToString("yyyy-MM-dd HH:mm:ss"), CDate(Assert.Single(overdue())("date")).ToString("yyyy-MM-dd HH:mm:ss"))
+        Finally
+            _host.Scalar("update dbo.USERS set CONSTITUENTID = null where NAME = 'User1'")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RE21_IndividualsList_Favourite_FavouritesOnly()
         Dim id As Integer = AddIndividual("Ottoline", "Vanderpool", Nothing, "9 Mill St", "Aiken")
         Dim list As JObject = _host.Post("EltelixMobileService/GetIndividuals?name=Vanderpool&queryId=0&favoritesOnly=false&limit=10", _host.Creds())
