@@ -361,10 +361,10 @@ Friend NotInheritable Class ActionRequest
                         ' Future means from now to seven days ahead, whether complete or not.
                         ' Otherwise it means dated up to now and not complete.
                         If futureActions Then
-                            filterFields.add(ActionQueryFields.[Date], bbSQLOperators.bbSQLO_GREATER_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, True, False, Date.Now)
-                            filterFields.add(ActionQueryFields.[Date], bbSQLOperators.bbSQLO_LESS_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, False, True, Date.Now.AddDays(7))
+                            filterFields.add(ActionQueryFields.[Date], bbSQLOperators.bbSQLO_GREATER_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, True, False, QueryObjects.QueryStringPlaceHolder1)
+                            filterFields.add(ActionQueryFields.[Date], bbSQLOperators.bbSQLO_LESS_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, False, True, QueryObjects.QueryStringPlaceHolder2)
                         Else
-                            filterFields.add(ActionQueryFields.[Date], bbSQLOperators.bbSQLO_LESS_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, False, False, Date.Now)
+                            filterFields.add(ActionQueryFields.[Date], bbSQLOperators.bbSQLO_LESS_THAN_OR_EQUAL_TO, ESQLCompare.ESQLCompare_AND, False, False, QueryObjects.QueryStringPlaceHolder1)
                             filterFields.add(ActionQueryFields.Completed, bbSQLOperators.bbSQLO_EQUAL, ESQLCompare.ESQLCompare_AND, False, False, bbTF.bbTF_FALSE)
                         End If
                         MyBase.ReleaseComObject(filterFields)
@@ -381,6 +381,7 @@ Friend NotInheritable Class ActionRequest
                     sqlStatement = sqlStatement.Replace("SELECT ", "SELECT '',")
                 End If
                 sqlStatement = QueryObjects.ReplaceIntegerPlaceHolder(sqlStatement, ConstituentIdSqlParameter)
+                sqlStatement = QueryObjects.ReplaceStringPlaceHolders(sqlStatement, "@NOW", "@WEEKAHEAD", False)
                 MyBase.CacheSqlStatement(cacheKey, sqlStatement)
             End If
             Using connection As SqlConnection = MyBase.REContext.GetDatabaseConnection()
@@ -388,6 +389,9 @@ Friend NotInheritable Class ActionRequest
                     command.CommandType = System.Data.CommandType.Text
                     command.CommandText = sqlStatement
                     command.Parameters.AddWithValue(ConstituentIdSqlParameter, recordId)
+                    Dim queryTime As Date = Date.Now
+                    command.Parameters.AddWithValue("@NOW", queryTime)
+                    command.Parameters.AddWithValue("@WEEKAHEAD", queryTime.AddDays(7))
                     Me.PopulateListFromSql(Of Action)(connection,
                         command,
                         result,
