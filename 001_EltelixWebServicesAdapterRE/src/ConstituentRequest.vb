@@ -224,6 +224,9 @@ Friend Class ConstituentRequest
         sqlCacheKey &= "IncludeExpired"
       End If
 
+      ' The filters below hold today's date, so the key ends with the day.
+      sqlCacheKey &= ";" & DateTime.Now.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
+
       Dim sql As String = GetCachedSqlStatement(sqlCacheKey)
 
       If String.IsNullOrEmpty(sql) Then
