@@ -26,7 +26,7 @@ Partial Friend NotInheritable Class ConstituentRequest
         End If
 
         If Me.REContext IsNot Nothing Then
-            ' One SQL text is cached per mode, and the all-donors mode adds no suffix. The id is
+            ' One SQL text is cached per mode and day; the all-donors mode adds no mode suffix. The id is
             ' bound as a parameter and the limit is applied while reading, so neither may be part
             ' of the key.
             Dim cacheKey As String = Me.REContext.GetCacheKey() & "GetConstituentCodes;"
@@ -39,6 +39,9 @@ Partial Friend NotInheritable Class ConstituentRequest
             ElseIf byId Then
                 cacheKey &= "ByConstituentId"
             End If
+
+            ' The filters below hold today's date, so the key ends with the day.
+            cacheKey &= ";" & DateTime.Now.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
 
             Dim sql As String = GetCachedSqlStatement(cacheKey)
             If String.IsNullOrEmpty(sql) = True Then
