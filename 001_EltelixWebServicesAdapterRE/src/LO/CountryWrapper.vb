@@ -27,12 +27,12 @@ Namespace LO
 			If _useShort Is Nothing Then
 				Dim oCC As New RMW.CCommonCodeClass()
 				CType(oCC, RMW._CCommonCode).Init(oSC)
-				' A preference value of -1 selects the full description. Any other value selects
-				' the short one.
+				' A preference value of -1 (True) selects the short description. Any other value selects
+				' the full one.
 				If CInt(CType(oCC, RMW._CCommonCode).Users_GetUserPref(Bsi.EUSERFields.BBOption_UseShortenedName)) = -1 Then
-					_useShort = False
-				Else
 					_useShort = True
+				Else
+					_useShort = False
 				End If
 				CType(oCC, RMW._CCommonCode).CloseDown()
 				' Released explicitly so the COM object does not stay alive until the garbage
