@@ -75,6 +75,16 @@ Public Class RPEventsMobileTests
     End Sub
 
     <Fact>
+    Public Sub RE12_IndividualAddresses_ListGivesTheAddressOfTheSingleAddress()
+        ' An address of two lines: the list and the single address give the same Address.
+        Dim id As Integer = AddIndividual("Hortensia", "Blackwood", Nothing, "12 Harbor St" & vbCrLf & "Suite 4", "Beaufort")
+        _host.Scalar("update dbo.CONSTIT_ADDRESS set IMPORT_ID = 'HB-ADDR-12' where CONSTIT_ID = @p0", id)
+        Dim listed As JToken = Assert.Single(_host.Post("EltelixRPService/GetIndividualAddresses?individualId=" & id & "&addressType=0&limit=10", _host.Creds())("addresses"))
+        Dim one As JToken = _host.Post("EltelixRPService/GetIndividualAddress?addressImportId=HB-ADDR-12", _host.Creds())("address")
+        Assert.Equal({"12 Harbor St" & vbCrLf & "Suite 4", "12 Harbor St" & vbCrLf & "Suite 4"}, {CStr(one("address")), CStr(listed("address"))})
+    End Sub
+
+    <Fact>
     Public Sub RE17_QueriesList_PagedResultsOfASavedQuery_Delete()
         Dim id As Integer = AddIndividual("Wilhelmina", "Strathmore", Nothing, "2 Quay St", "Florence")
         Dim queryId As Integer = CInt(_host.Scalar("insert into dbo.QUERIES2 (NAME, DESCRIPTION, TYPE, QFORMAT, ADDEDBYID, DATEADDED, OTHERSEXECUTE, HIDDEN, NUMRECORDS) values ('Strathmore family', 'by last name', 1, 1, 2, getdate(), -1, 0, 0); select SCOPE_IDENTITY()"))

@@ -64,7 +64,7 @@ Namespace RP
                         ' State 2, Zip 3, Type 4, ImportId 5. Adding or reordering fields means
                         ' changing the reader mapping as well.
                         With selectFields
-                            .add(13581)
+                            .add(13587)
                             .add(13589)
                             .add(13595)
                             .add(13597)
