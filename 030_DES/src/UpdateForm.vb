@@ -278,93 +278,100 @@ Friend Class UpdateForm
     Private Sub browser_DocumentComplete(ByVal sender As Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_DocumentCompleteEvent) Handles browser.DocumentComplete
         Dim url As String = CStr(e.uRL)
 
-        If url.EndsWith("des_update.htm") Then 'we have navigated to the base page
-            _docMain = CType(browser.Document, HTMLDocument)
-            _docButtons = CType(CType(GetIFrame(_docMain, "ButtonsFrameId"), DispHTMLIFrame).contentWindow.document, HTMLDocument)
-            SetupControlColors()
+        Try
+            If url.EndsWith("des_update.htm") Then 'we have navigated to the base page
+                _docMain = CType(browser.Document, HTMLDocument)
+                _docButtons = CType(CType(GetIFrame(_docMain, "ButtonsFrameId"), DispHTMLIFrame).contentWindow.document, HTMLDocument)
+                SetupControlColors()
 
-            Try 'make sure the temp css folder exists
-                MkDir(System.IO.Path.GetTempPath & "css")
-            Catch ex As Exception
+                Try 'make sure the temp css folder exists
+                    MkDir(System.IO.Path.GetTempPath & "css")
+                Catch ex As Exception
 
-            End Try
+                End Try
 
-            ' FileMode.CreateNew fails if the file exists, so the old output is deleted first. A
-            ' missing file throws here and is ignored.
-            Try
-                Kill(System.IO.Path.GetTempPath & "des_update_data.htm")
-                Kill(System.IO.Path.GetTempPath & "css\des.css")
-            Catch ex As Exception
+                ' FileMode.CreateNew fails if the file exists, so the old output is deleted first. A
+                ' missing file throws here and is ignored.
+                Try
+                    Kill(System.IO.Path.GetTempPath & "des_update_data.htm")
+                    Kill(System.IO.Path.GetTempPath & "css\des.css")
+                Catch ex As Exception
 
-            End Try
+                End Try
 
-            Dim fo As System.IO.FileStream = Nothing
-            Dim wr As System.IO.StreamWriter = Nothing
-            Dim fi As System.IO.FileStream = Nothing
-            Dim rd As System.IO.StreamReader = Nothing
-            Dim fileError As Exception = Nothing
-            Try
-                fo = New System.IO.FileStream(System.IO.Path.GetTempPath & "des_update_data.htm", System.IO.FileMode.CreateNew)
-                wr = New System.IO.StreamWriter(CType(fo, System.IO.Stream))
-                If _sc.VersionInfo(BBVersionInfo.bbvMinor) >= 782 Then
-                    fi = New System.IO.FileStream(_paths.BBPath(bbPaths.bbpDocs) & "deshtml\des_update_data_start.htm", System.IO.FileMode.Open)
+                Dim fo As System.IO.FileStream = Nothing
+                Dim wr As System.IO.StreamWriter = Nothing
+                Dim fi As System.IO.FileStream = Nothing
+                Dim rd As System.IO.StreamReader = Nothing
+                Dim fileError As Exception = Nothing
+                Try
+                    fo = New System.IO.FileStream(System.IO.Path.GetTempPath & "des_update_data.htm", System.IO.FileMode.CreateNew)
+                    wr = New System.IO.StreamWriter(CType(fo, System.IO.Stream))
+                    If _sc.VersionInfo(BBVersionInfo.bbvMinor) >= 782 Then
+                        fi = New System.IO.FileStream(_paths.BBPath(bbPaths.bbpDocs) & "deshtml\des_update_data_start.htm", System.IO.FileMode.Open)
+                    Else
+                        fi = New System.IO.FileStream(_paths.BBPath(bbPaths.bbpExtras) & "deshtml\des_update_data_start.htm", System.IO.FileMode.Open)
+                    End If
+
+                    rd = New System.IO.StreamReader(CType(fi, System.IO.Stream))
+
+                    wr.Write(rd.ReadToEnd) 'copy the start file
+
+                    ' The handler appends its rows after the start file and sets _rowsAdded by
+                    ' reference; the closing tags are written after it returns.
+                    RaiseEvent LoadTable(wr, _rowsAdded) 'raise the event for the service to copy the query result file
+
+                    sb.Text = "  Data loaded (" & _rowsAdded & " rows added).  Loading page..."
+                    wr.WriteLine(vbTab & "</TABLE>")
+                    ' Hidden row count, read from the page rather than shown.
+                    wr.WriteLine(vbTab & "<DIV id=""RowCountDivId"" style=""display: none"">" & _rowsAdded & "</DIV>")
+                    wr.WriteLine("</BODY>")
+                    wr.WriteLine("</HTML>")
+                Catch e1 As Exception
+                    fileError = e1
+                Finally
+                    ' Readers and writers are closed before their streams; closing wr flushes the
+                    ' buffered output into fo.
+                    If Not rd Is Nothing Then rd.Close()
+                    If Not fi Is Nothing Then fi.Close()
+                    If Not wr Is Nothing Then wr.Close()
+                    If Not fo Is Nothing Then fo.Close()
+                End Try
+
+                If fileError Is Nothing Then
+                    If _sc.VersionInfo(BBVersionInfo.bbvMinor) >= 782 Then
+                        ' The data page is loaded from the temp folder, so its stylesheet is copied
+                        ' into a css folder beside it.
+                        FileCopy(_paths.BBPath(bbPaths.bbpDocs) &
+                        "deshtml\css\des.css", System.IO.Path.GetTempPath & "css\des.css")
+                    Else
+                        FileCopy(_paths.BBPath(bbPaths.bbpExtras) &
+                        "deshtml\css\des.css", System.IO.Path.GetTempPath & "css\des.css")
+                    End If
+                    ShowTable()
                 Else
-                    fi = New System.IO.FileStream(_paths.BBPath(bbPaths.bbpExtras) & "deshtml\des_update_data_start.htm", System.IO.FileMode.Open)
+                    ShowError(fileError.Message)
                 End If
 
-                rd = New System.IO.StreamReader(CType(fi, System.IO.Stream))
-
-                wr.Write(rd.ReadToEnd) 'copy the start file
-
-                ' The handler appends its rows after the start file and sets _rowsAdded by
-                ' reference; the closing tags are written after it returns.
-                RaiseEvent LoadTable(wr, _rowsAdded) 'raise the event for the service to copy the query result file
-
-                sb.Text = "  Data loaded (" & _rowsAdded & " rows added).  Loading page..."
-                wr.WriteLine(vbTab & "</TABLE>")
-                ' Hidden row count, read from the page rather than shown.
-                wr.WriteLine(vbTab & "<DIV id=""RowCountDivId"" style=""display: none"">" & _rowsAdded & "</DIV>")
-                wr.WriteLine("</BODY>")
-                wr.WriteLine("</HTML>")
-            Catch e1 As Exception
-                fileError = e1
-            Finally
-                ' Readers and writers are closed before their streams; closing wr flushes the
-                ' buffered output into fo.
-                If Not rd Is Nothing Then rd.Close()
-                If Not fi Is Nothing Then fi.Close()
-                If Not wr Is Nothing Then wr.Close()
-                If Not fo Is Nothing Then fo.Close()
-            End Try
-
-            If fileError Is Nothing Then
-                If _sc.VersionInfo(BBVersionInfo.bbvMinor) >= 782 Then
-                    ' The data page is loaded from the temp folder, so its stylesheet is copied
-                    ' into a css folder beside it.
-                    FileCopy(_paths.BBPath(bbPaths.bbpDocs) &
-                    "deshtml\css\des.css", System.IO.Path.GetTempPath & "css\des.css")
-                Else
-                    FileCopy(_paths.BBPath(bbPaths.bbpExtras) &
-                    "deshtml\css\des.css", System.IO.Path.GetTempPath & "css\des.css")
-                End If
-                ShowTable()
             Else
-                ShowError(fileError.Message)
-            End If
-
-        Else
-            If url.EndsWith("des_update_data.htm") Then 'we have navigated to the data loading page
-                _docData = CType(CType(GetIFrame(_docMain, "DataFrameId"), DispHTMLIFrame).contentWindow.document, HTMLDocument)
-                sb.Text = "  Page loaded (" & _rowsAdded & " rows)."
-                _navigateComplete = True
-            ElseIf url.EndsWith("des_update_error.htm") Then 'we have navigated to the error page
-                ' _error is set by ShowError before the error page is requested.
-                If _error.Length > 0 Then
-                    CType(GetDivElement(CType(CType(GetIFrame(_docMain, "DataFrameId"), DispHTMLIFrame).contentWindow.document, HTMLDocument), "ErrorMessageDivId"), DispHTMLDivElement).innerHTML = _error
+                If url.EndsWith("des_update_data.htm") Then 'we have navigated to the data loading page
+                    _docData = CType(CType(GetIFrame(_docMain, "DataFrameId"), DispHTMLIFrame).contentWindow.document, HTMLDocument)
+                    sb.Text = "  Page loaded (" & _rowsAdded & " rows)."
+                    _navigateComplete = True
+                ElseIf url.EndsWith("des_update_error.htm") Then 'we have navigated to the error page
+                    ' _error is set by ShowError before the error page is requested.
+                    If _error.Length > 0 Then
+                        CType(GetDivElement(CType(CType(GetIFrame(_docMain, "DataFrameId"), DispHTMLIFrame).contentWindow.document, HTMLDocument), "ErrorMessageDivId"), DispHTMLDivElement).innerHTML = _error
+                    End If
+                    _navigateComplete = True
                 End If
-                _navigateComplete = True
             End If
-        End If
+        Catch
+            ' Ends the wait in NavigateTo, which would otherwise spin on for a page that never
+            ' completes.
+            _navigateComplete = True
+            Throw
+        End Try
     End Sub
 
     Private Function btnCancel_onclick() As Boolean Handles btnCancel.onclick
