@@ -13,7 +13,7 @@ Partial Public Class FeatureModal : Inherits Modal
 
     Private Async Sub DeleteDefaultAccessToken()
 
-        Dim source As VendorDataSource
+        Dim source As New VendorDataSource With {.ServiceUrl = ServiceUrl, .DbNumber = CInt(DBNumber)}
 
         Dim vendorId As String
 
