@@ -342,11 +342,11 @@ Public Class SetupSteps
     Private Sub RegisterService()
         OnStatusChange(My.Resources.Content.Install_RegisterService)
 
-        Dim hService As Integer
+        Dim hService As IntPtr
         Dim sPath As String = IO.Path.Combine(_options.InstallLocation, My.Resources.Content.ServiceExeName)
         ' Passing Nothing for machine and database opens the local machine's active service
         ' database. A zero handle means failure.
-        Dim hSCM As Integer = OpenSCManager(Nothing, Nothing, Win32Api.SC_MANAGER_ALL_ACCESS)
+        Dim hSCM As IntPtr = OpenSCManager(Nothing, Nothing, Win32Api.SC_MANAGER_ALL_ACCESS)
 
         If hSCM = Nothing Then
             Throw New Exception(My.Resources.Errors.InsufficientWindowsRights)
@@ -389,8 +389,8 @@ Public Class SetupSteps
         OnStatusChange(My.Resources.Content.Install_UnregisterService)
 
         Dim deleted As Boolean
-        Dim hService As Integer
-        Dim hSCM As Integer = OpenSCManager(Nothing, Nothing, Win32Api.SC_MANAGER_ALL_ACCESS)
+        Dim hService As IntPtr
+        Dim hSCM As IntPtr = OpenSCManager(Nothing, Nothing, Win32Api.SC_MANAGER_ALL_ACCESS)
 
         If hSCM = Nothing Then
             Throw New Exception(My.Resources.Errors.InsufficientWindowsRights) 'Can't open service control

@@ -70,31 +70,31 @@ Module Win32Api 'This file was converted from VB 6 code within the instup.frm fo
     End Enum
 
     ''' <summary>
-    ''' Handles come back as Integer, and zero means failure. VBByRefStr passes each string by
+    ''' Handles come back as IntPtr, and zero means failure. VBByRefStr passes each string by
     ''' reference, and Nothing passes a null pointer.
     ''' </summary>
     Public Declare Auto Function OpenSCManager Lib "advapi32.dll" (
                    <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sMachName As String,
                    <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sDbName As String,
-                   ByVal iAccess As Integer) As Integer
+                   ByVal iAccess As Integer) As IntPtr
 
-    Public Declare Auto Function CloseServiceHandle Lib "advapi32.dll" (ByVal sHandle As Integer) As Integer
+    Public Declare Auto Function CloseServiceHandle Lib "advapi32.dll" (ByVal sHandle As IntPtr) As Integer
 
     Public Declare Auto Function CreateService Lib "advapi32.dll" (
-       ByVal hSCM As Integer,
+       ByVal hSCM As IntPtr,
       <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sName As String,
       <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sDisplay As String,
        ByVal iAccess As Integer, ByVal iSvcType As Integer, ByVal iStartType As Integer,
        ByVal iError As Integer,
       <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sPath As String,
       <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sGroup As String,
-       ByVal iTag As Integer,
+       ByVal iTag As IntPtr,
       <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sDepends As String,
       <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sUser As String,
-      <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sPass As String) As Integer
+      <MarshalAs(UnmanagedType.VBByRefStr)> ByRef sPass As String) As IntPtr
 
-    Public Declare Auto Function OpenService Lib "advapi32.dll" (ByVal hSCManager As Integer, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpServiceName As String, ByVal dwDesiredAccess As Integer) As Integer
-    Public Declare Auto Function DeleteService Lib "advapi32.dll" (ByVal hSvc As Integer) As Boolean
+    Public Declare Auto Function OpenService Lib "advapi32.dll" (ByVal hSCManager As IntPtr, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpServiceName As String, ByVal dwDesiredAccess As Integer) As IntPtr
+    Public Declare Auto Function DeleteService Lib "advapi32.dll" (ByVal hSvc As IntPtr) As Boolean
     Public Function GetLastError() As Integer
         Return Marshal.GetLastWin32Error()
     End Function
@@ -108,7 +108,7 @@ Module Win32Api 'This file was converted from VB 6 code within the instup.frm fo
     ''' <summary>
     ''' The alias binds the ANSI entry point of ChangeServiceConfig2.
     ''' </summary>
-    Public Declare Auto Function ChangeServiceConfig2 Lib "advapi32.dll" Alias "ChangeServiceConfig2A" (ByVal hService As Integer, ByVal dwInfoLevel As InfoLevel, <MarshalAs(UnmanagedType.Struct)> ByRef lpInfo As SERVICE_DESCRIPTION) As Boolean
+    Public Declare Auto Function ChangeServiceConfig2 Lib "advapi32.dll" Alias "ChangeServiceConfig2A" (ByVal hService As IntPtr, ByVal dwInfoLevel As InfoLevel, <MarshalAs(UnmanagedType.Struct)> ByRef lpInfo As SERVICE_DESCRIPTION) As Boolean
 
 End Module
 End Namespace
