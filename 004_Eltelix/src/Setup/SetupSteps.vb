@@ -79,9 +79,9 @@ Public Class SetupSteps
     Private Sub RegisterService()
         OnStatusChange(My.Resources.Content.Install_RegisterService)
         Dim sPath As String = Path.Combine(_options.InstallLocation, My.Resources.Content.ServiceExeName)
-        Dim hSCM As Integer = OpenSCManager(Nothing, Nothing, SC_MANAGER_ALL_ACCESS)
+        Dim hSCM As IntPtr = OpenSCManager(Nothing, Nothing, SC_MANAGER_ALL_ACCESS)
         If hSCM = 0 Then Throw New Exception(My.Resources.Errors.InsufficientWindowsRights)
-        Dim hService As Integer = CreateService(hSCM, My.Resources.Content.WindowsServiceName, My.Resources.Content.WindowsServiceName,
+        Dim hService As IntPtr = CreateService(hSCM, My.Resources.Content.WindowsServiceName, My.Resources.Content.WindowsServiceName,
                                                 SERVICE_ALL_ACCESS, SERVICE_WIN32_OWN_PROCESS, SERVICE_AUTO_START, SERVICE_ERROR_NORMAL,
                                                 sPath, vbNullString, Nothing, "HTTP" & vbNullChar, vbNullString, vbNullString)
         If hService = 0 Then
@@ -94,9 +94,9 @@ Public Class SetupSteps
 
     Private Sub UnregisterService()
         OnStatusChange(My.Resources.Content.Install_UnregisterService)
-        Dim hSCM As Integer = OpenSCManager(Nothing, Nothing, SC_MANAGER_ALL_ACCESS)
+        Dim hSCM As IntPtr = OpenSCManager(Nothing, Nothing, SC_MANAGER_ALL_ACCESS)
         If hSCM = 0 Then Throw New Exception(My.Resources.Errors.InsufficientWindowsRights)
-        Dim hService As Integer = OpenService(hSCM, My.Resources.Content.WindowsServiceName, SERVICE_ALL_ACCESS)
+        Dim hService As IntPtr = OpenService(hSCM, My.Resources.Content.WindowsServiceName, SERVICE_ALL_ACCESS)
         If hService = 0 Then
             CloseServiceHandle(hSCM)
             Throw New Exception(My.Resources.Errors.InsufficientWindowsRights)

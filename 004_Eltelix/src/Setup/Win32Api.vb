@@ -53,11 +53,11 @@ Module Win32Api
     ''' OpenSCManager, OpenService and CreateService return 0 on failure. Check for 0 before using
     ''' the handle, and pass every nonzero handle to CloseServiceHandle.
     ''' </summary>
-    Public Declare Auto Function OpenSCManager Lib "advapi32.dll" (ByVal sMachName As String, ByVal sDbName As String, ByVal iAccess As Integer) As Integer
-    Public Declare Auto Function CloseServiceHandle Lib "advapi32.dll" (ByVal sHandle As Integer) As Integer
-    Public Declare Auto Function CreateService Lib "advapi32.dll" (ByVal hSCM As Integer, ByVal sName As String, ByVal sDisplay As String, ByVal iAccess As Integer, ByVal iSvcType As Integer, ByVal iStartType As Integer, ByVal iError As Integer, ByVal sPath As String, ByVal sGroup As String, ByVal iTag As Integer, ByVal sDepends As String, ByVal sUser As String, ByVal sPass As String) As Integer
-    Public Declare Auto Function OpenService Lib "advapi32.dll" (ByVal hSCManager As Integer, ByVal lpServiceName As String, ByVal dwDesiredAccess As Integer) As Integer
-    Public Declare Auto Function DeleteService Lib "advapi32.dll" (ByVal hSvc As Integer) As Boolean
+    Public Declare Auto Function OpenSCManager Lib "advapi32.dll" (ByVal sMachName As String, ByVal sDbName As String, ByVal iAccess As Integer) As IntPtr
+    Public Declare Auto Function CloseServiceHandle Lib "advapi32.dll" (ByVal sHandle As IntPtr) As Integer
+    Public Declare Auto Function CreateService Lib "advapi32.dll" (ByVal hSCM As IntPtr, ByVal sName As String, ByVal sDisplay As String, ByVal iAccess As Integer, ByVal iSvcType As Integer, ByVal iStartType As Integer, ByVal iError As Integer, ByVal sPath As String, ByVal sGroup As String, ByVal iTag As IntPtr, ByVal sDepends As String, ByVal sUser As String, ByVal sPass As String) As IntPtr
+    Public Declare Auto Function OpenService Lib "advapi32.dll" (ByVal hSCManager As IntPtr, ByVal lpServiceName As String, ByVal dwDesiredAccess As Integer) As IntPtr
+    Public Declare Auto Function DeleteService Lib "advapi32.dll" (ByVal hSvc As IntPtr) As Boolean
     Public Declare Auto Function GetLastError Lib "KERNEL32" () As Integer
 
     ''' <summary>
@@ -98,7 +98,7 @@ Module Win32Api
     ''' here. SERVICE_CONFIG_FAILURE_ACTIONS expects a different structure.
     ''' </summary>
     Public Declare Auto Function ChangeServiceConfig2 Lib "advapi32.dll" Alias _
-      "ChangeServiceConfig2A" (ByVal hService As Integer, _
+      "ChangeServiceConfig2A" (ByVal hService As IntPtr, _
       ByVal dwInfoLevel As InfoLevel, ByRef lpInfo As SERVICE_DESCRIPTION) _
         As Boolean
 
