@@ -23,16 +23,14 @@ namespace Eltelix.WebServices.Adapter.EE.Revisions {
 		#region Internal methods
 
 	    internal static object GetLock(string key) {
-	        // The unlocked check can race with Add on another thread; only the locked check
-	        // prevents duplicate keys.
-	        if (!Locks.ContainsKey(key)) {
-	            lock (Locks) {
-	                if (!Locks.ContainsKey(key)) {
-	                    Locks.Add(key, new object());
-	                }
+	        // The check, the add and the read all run inside the lock, so no thread reads the
+	        // dictionary while another adds to it, and no two threads add the same key.
+	        lock (Locks) {
+	            if (!Locks.ContainsKey(key)) {
+	                Locks.Add(key, new object());
 	            }
+	            return Locks[key];
 	        }
-	        return Locks[key];
 	    }
 
         internal static int HighestRevisionAvailable() {
