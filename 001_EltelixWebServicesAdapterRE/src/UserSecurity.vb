@@ -91,8 +91,11 @@ Friend NotInheritable Class UserSecurity
 				_semaphore.WaitOne()
 				Try
 					' This check is repeated after the wait so that a thread which queued behind
-					' the loader does not add every group a second time.
+					' the loader does not query the groups a second time.
 					If _securityGroups.Count = 0 Then
+						' Filled apart and stored whole, so a thread past the first check never
+						' reads a list that is still being filled.
+						Dim groups As New List(Of Integer)
 						Using conn = context.GetDatabaseConnection()
 							Using comm = conn.CreateCommand()
 								comm.CommandType = Data.CommandType.Text
@@ -100,11 +103,12 @@ Friend NotInheritable Class UserSecurity
 								comm.Parameters.AddWithValue("@USERID", context.UserId)
 								Using reader = comm.ExecuteReader()
 									While reader.Read()
-										_securityGroups.Add(reader.GetInt32(0))
+										groups.Add(reader.GetInt32(0))
 									End While
 								End Using
 							End Using
 						End Using
+						_securityGroups = groups
 					End If
 				Finally
 					_semaphore.Release()
