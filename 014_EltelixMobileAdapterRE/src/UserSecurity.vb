@@ -85,7 +85,9 @@ Friend NotInheritable Class UserSecurity
 
     ''' <summary>
     ''' Group ids the user belongs to, loaded once. The count is checked again after taking the
-    ''' semaphore so that a thread that waited does not add the same groups twice. An empty list
+    ''' semaphore so that a thread that waited does not query the groups again. The list is
+    ''' filled apart and stored whole, so a thread past the first check never reads a list that
+    ''' is still being filled. An empty list
     ''' counts as not loaded, so a user in no group runs the query on every call.
     ''' </summary>
     Private ReadOnly Property SecurityGroups(ByVal context As REContext) As List(Of Integer)
@@ -94,6 +96,7 @@ Friend NotInheritable Class UserSecurity
                 _semaphore.WaitOne()
                 Try
                     If _securityGroups.Count = 0 Then
+                        Dim groups As New List(Of Integer)
                         Using connection As SqlConnection = context.GetDatabaseConnection()
                             Using command As SqlCommand =  connection.CreateCommand()
                                 command.CommandType = CommandType.Text
@@ -101,11 +104,12 @@ Friend NotInheritable Class UserSecurity
                                 command.Parameters.AddWithValue("@USERID",  context.UserId)
                                 Using reader As  SqlDataReader = command.ExecuteReader()
                                     While reader.Read()
-                                        _securityGroups.Add(reader.GetInt32(0))
+                                        groups.Add(reader.GetInt32(0))
                                     End While
                                 End Using
                             End Using
                         End Using
+                        _securityGroups = groups
                     End If
                 Finally
                     _semaphore.Release()
