@@ -37,7 +37,7 @@ namespace Eltelix.WebServices.EE.Adapter
         /// Static, so one lock is shared by every user's instance, not just this one.
         /// </summary>
         private static readonly SemaphoreSlim GroupsSemaphore = new SemaphoreSlim(1, 1);
-        private readonly List<int> _securityGroups = new List<int>();
+        private List<int> _securityGroups = new List<int>();
 
         private bool? _hasSupervisorRights;
 
@@ -55,6 +55,9 @@ namespace Eltelix.WebServices.EE.Adapter
                 {
                     if (_securityGroups.Count == 0)
                     {
+                        // Filled apart and stored whole, so a thread past the first check never
+                        // reads a list that is still being filled.
+                        var groups = new List<int>();
                         using (var conn = new EEContext.EEWebServiceRoleConn(context))
                         {
                             using (var cmd = conn.Conn.CreateCommand())
@@ -67,11 +70,12 @@ namespace Eltelix.WebServices.EE.Adapter
                                 {
                                     while (reader.Read())
                                     {
-                                        _securityGroups.Add(reader.GetInt32(0));
+                                        groups.Add(reader.GetInt32(0));
                                     }
                                 }
                             }
                         }
+                        _securityGroups = groups;
                     }
                 }
                 finally
