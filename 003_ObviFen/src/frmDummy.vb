@@ -334,6 +334,8 @@ Friend Class frmDummy
 
         End If
       Next
+      ' No element matched: the loop variable still holds the page's last element.
+      oEl = Nothing
     Else
       oEl = Me.moDoc.all.item(sID)
     End If
