@@ -117,7 +117,7 @@ Class CFECHandler
                     IncrementMultiplier(lOtherGiftId)
                 Else
                     'normal processing - add record
-                    CopyContributionToRE(sHash)
+                    If Not CopyContributionToRE(sHash) Then Exit Function
                 End If
 
 
@@ -192,8 +192,7 @@ Class CFECHandler
                     'increment the other gift
                     IncrementMultiplier(iOtherGiftId)
                 Else
-                    CopyContributionToRE(CType(orow("FullHash"), String))
-                    retIdx += 1
+                    If CopyContributionToRE(CType(orow("FullHash"), String)) Then retIdx += 1
                 End If
             End If
         Next
@@ -205,9 +204,9 @@ Class CFECHandler
 #Region "Copy Contribution"
     ''' <summary>
     ''' Adds a new outside gift built from the FEC row with this full hash, then saves the
-    ''' record.
+    ''' record. Returns True when the record was saved.
     ''' </summary>
-    Public Sub CopyContributionToRE(ByVal sFullHash As String)
+    Public Function CopyContributionToRE(ByVal sFullHash As String) As Boolean
         Dim oRow As DataRow = Utils.positionOtherGiftDataRow(moDS, sFullHash, "FEC")
 
         Dim reOtherGift
@@ -239,15 +238,16 @@ Class CFECHandler
             .Fields(EOTHER_GIFTFields.OTHER_GIFT_fld_LETTER_DATE) = GetStringValue(oRow, "PartialHash")
         End With
 
-        ' A failed save is shown in a message box and not rethrown, so callers such as
-        ' transferAll and the click handler are not told of it.
+        ' A failed save is shown in a message box and not rethrown; the copy then returns
+        ' False, so transferAll and the click handler neither count nor mark the row.
         Try
             moRec.Save()
+            CopyContributionToRE = True
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, getAppTitle())
         End Try
 
-    End Sub
+    End Function
 
     Private Sub IncrementMultiplier(ByVal otherGiftId As Integer)
         ' Does nothing when the id is not among the prospect's outside gifts.
