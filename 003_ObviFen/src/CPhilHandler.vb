@@ -144,7 +144,7 @@ Friend Class CPhilHandler
 				'from crashing the WSE.
 				Try
 					'Call the addOtherGift function on the RE record based on the full hash.
-					copyOtherGiftToRE(sFullHash)
+					If Not copyOtherGiftToRE(sFullHash) Then Exit Function
 
 					With oSrc
 						.setattribute("RETran", 0)
@@ -207,8 +207,7 @@ Friend Class CPhilHandler
                 ' Perform Re-Duplicate Check
 				If Not Utils.REOtherGiftRecordExists(moRec, CStr(dr.Item("FullHash") & ""), iREIndex) Then
 					If Utils.matchCodeValid(CStr(dr.Item("MC")), lFilter) Then
-						copyOtherGiftToRE(CStr(dr.Item("FullHash")))
-						iCount = iCount + 1
+						If copyOtherGiftToRE(CStr(dr.Item("FullHash"))) Then iCount = iCount + 1
 					End If
 				End If
 			End If
@@ -221,7 +220,7 @@ Friend Class CPhilHandler
 #End Region
 
 #Region "Submethods- Movement of data from Dynamic Div to RE"
-	Private Sub copyOtherGiftToRE(ByVal sFullHash As String)
+	Private Function copyOtherGiftToRE(ByVal sFullHash As String) As Boolean
 
 		Dim dr As DataRow
 		Dim oOtherGift As Object
@@ -259,12 +258,13 @@ Friend Class CPhilHandler
 
 		'commit changes
 		Try
-			' Exceptions from Save are shown here and not rethrown, so callers carry on as if the
-			' copy succeeded, and transferAll still counts the row.
+			' Exceptions from Save are shown here and not rethrown; the copy then returns False,
+			' so the click handler does not mark the link and transferAll does not count the row.
 			moRec.Save()
+			copyOtherGiftToRE = True
 		Catch ex As Exception
 			MsgBox(ex.Message, MsgBoxStyle.Exclamation, Utils.getAppTitle)
 		End Try
-	End Sub
+	End Function
 #End Region
 End Class

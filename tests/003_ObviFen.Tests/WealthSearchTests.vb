@@ -132,6 +132,52 @@ Public Class WealthSearchTests
     End Sub
 
     <Fact>
+    Public Sub GiftOrContributionNotSavedStaysACopyLink()
+        Dim gift As String = Nothing, contribution As String = Nothing
+        Dim ui As New Ui() With {.AnswerAnyMessage = True}
+        Search(ui, Sub(doc)
+                       ' Each panel is drawn, then the record can no longer be saved (it is
+                       ' open read-only) when its copy link is clicked.
+                       doc.getElementById("mLinkGiving").click()
+                       Dim link = CopyLinks(Panel(doc, "PhilPanel")).First()
+                       _record.ReadOnlyMode = True
+                       link.click()
+                       gift = link.innerText
+                       _record.ReadOnlyMode = False
+                       doc.getElementById("mLinkFEC").click()
+                       link = CopyLinks(Panel(doc, "FECPanel")).First()
+                       _record.ReadOnlyMode = True
+                       link.click()
+                       contribution = link.innerText
+                   End Sub)
+
+        Assert.Contains(ui.Messages, Function(m) m.Contains("The record is open read-only."))
+        Assert.Equal(0, _fx.Rows("SELECT ID FROM OTHERGIFTS").Rows.Count)
+        Assert.DoesNotContain("has been copied", gift)
+        Assert.DoesNotContain("has been copied", contribution)
+    End Sub
+
+    <Fact>
+    Public Sub CopyAllCountsNoGiftOrContributionThatWasNotSaved()
+        Dim ui As New Ui()
+        ui.OnForm("frmGarveRixSummary", Sub(f) Ui.Page(f).getElementById("TransferWiz").click(), Function(f) f.Text.StartsWith("Search results"))
+        ui.OnForm("frmCopyRE", Sub(f)
+                                   ' The record can no longer be saved (it is now open read-only).
+                                   _record.ReadOnlyMode = True
+                                   Ui.Click(f, "lblOK")
+                               End Sub)
+        ui.OnMessage()
+        ui.OnMessage()
+        ui.OnMessage()
+        ui.OnForm("frmGarveRixSummary", Sub(f) f.Close())
+        ui.Run(Function() New ObviFen.CService().Invoke(_host.Handle.ToInt32(), _sc, _record, "wp_search", Nothing))
+
+        Assert.Contains(ui.Messages, Function(m) m.Contains("The record is open read-only."))
+        Assert.Equal(0, _fx.Rows("SELECT ID FROM OTHERGIFTS").Rows.Count)
+        Assert.Contains(ui.Messages, Function(m) m.Contains("Records transferred: 0"))
+    End Sub
+
+    <Fact>
     Public Sub PdfProfileIsWrittenForTheViewer()
         Dim started As DateTime = DateTime.Now.AddSeconds(-1)
         Search(New Ui() With {.AnswerAnyMessage = True}, Sub(doc) doc.getElementById("Profile").click())
