@@ -15,9 +15,10 @@ Imports Eltelix.PIA.RE7.REAPI
 ''' </summary>
 <CLSCompliant(False)> _
 Public NotInheritable Class NonprofitCentralPropertyBag
-    Implements IDisposable, ICredentials
+    Implements IDisposable, ICredentials, IBBDataSecurity
 
 #Region "Private Constants"
+    Private Const PASSWORD_FIELD As Integer = 1
     ' Base stream name. Will be appended with User ID.
     Private Const RE_DB_STREAM_BASE As String = "Eltelix\System\NonprofitCentral"
 #End Region
@@ -26,12 +27,16 @@ Public NotInheritable Class NonprofitCentralPropertyBag
     Private _streamName As String = String.Empty
     Private _sessionContext As Eltelix.PIA.RE7.BBInterfaces.IBBSessionContext
     Private _dbStreams As Eltelix.PIA.RE7.REAPI.CDBTextStreams
+    Private _dataObjectHelper As IBBDataObjectHelper
     Private _disposed As Boolean = False
 #End Region
 
 #Region "Public Properties"
+    ' Only EncryptedPassword (the password in the host's data object helper's form) is stored; the
+    ' plain Password of options saved before is still read.
     Public UserName As String = String.Empty
     Public Password As String = String.Empty
+    Public EncryptedPassword As String = String.Empty
     Public EinAttribute As Long = 0
 #End Region
 
@@ -43,6 +48,8 @@ Public NotInheritable Class NonprofitCentralPropertyBag
         _sessionContext = sessionContext
         _streamName = RE_DB_STREAM_BASE & "_" & _sessionContext.CurrentUserID
         _dbStreams = CType(Utility.SafeComNew(_sessionContext, "REAPI7.CDBTextStreams"), CDBTextStreams)
+        _dataObjectHelper = CType(Utility.SafeComNew(_sessionContext, "RELibB7.CDataObjectHelper"), IBBDataObjectHelper)
+        _dataObjectHelper.Init(_sessionContext, False)
         Me.ReadStream()
     End Sub
 
@@ -56,6 +63,7 @@ Public NotInheritable Class NonprofitCentralPropertyBag
             startedTransaction = False
 
             'Init
+            Me.EncryptedPassword = CStr(_dataObjectHelper.EncryptDataSecurityField(Me, PASSWORD_FIELD, Me.Password))
             x = Me.ToXML()
 
             'Save it
@@ -104,6 +112,48 @@ Public NotInheritable Class NonprofitCentralPropertyBag
         Me.EinAttribute = 0
     End Sub
 
+    Public Function ShouldSerializePassword() As Boolean
+        Return False
+    End Function
+
+    Private ReadOnly Property EncryptionMethod(ByVal lFieldConstant As Integer) As EBBEncryptionMethods Implements IBBDataSecurity.EncryptionMethod
+        Get
+            ' The password takes the method that 030's bag gives the password it reads back for its
+            ' login, and the helper gives it back in the same way.
+            Return EBBEncryptionMethods.EBBEncryptionMethodNSDHash
+        End Get
+    End Property
+
+    Private ReadOnly Property MaskCharacter(ByVal lFieldConstant As Integer) As String Implements IBBDataSecurity.MaskCharacter
+        Get
+            Return String.Empty
+        End Get
+    End Property
+
+    Private ReadOnly Property MaskExpression(ByVal lFieldConstant As Integer) As String Implements IBBDataSecurity.MaskExpression
+        Get
+            Return String.Empty
+        End Get
+    End Property
+
+    Private ReadOnly Property MaskField(ByVal lFieldConstant As Integer) As Boolean Implements IBBDataSecurity.MaskField
+        Get
+            Return False
+        End Get
+    End Property
+
+    Private ReadOnly Property UnmaskedCharacterCount(ByVal lFieldConstant As Integer) As Integer Implements IBBDataSecurity.UnmaskedCharacterCount
+        Get
+            Return 0
+        End Get
+    End Property
+
+    Private ReadOnly Property UnmaskedCharacterPosition(ByVal lFieldConstant As Integer) As EBBUnmaskedCharacterPosition Implements IBBDataSecurity.UnmaskedCharacterPosition
+        Get
+            Return EBBUnmaskedCharacterPosition.EBBUnmaskedCharacterPositionLeft
+        End Get
+    End Property
+
 
     Private Sub ReadStream()
         Dim xmlData As String = String.Empty
@@ -122,7 +172,7 @@ Public NotInheritable Class NonprofitCentralPropertyBag
                     o = CType(x.Deserialize(reader), NonprofitCentralPropertyBag)
 
                     Me.UserName = o.UserName
-                    Me.Password = o.Password
+                    Me.Password = If(String.IsNullOrEmpty(o.EncryptedPassword), o.Password, CStr(_dataObjectHelper.FormatDataSecurityField(Me, PASSWORD_FIELD, o.EncryptedPassword, False, False)))
                     Me.EinAttribute = o.EinAttribute
                 End Using
             Else
@@ -143,6 +193,11 @@ Public NotInheritable Class NonprofitCentralPropertyBag
     Private Sub Dispose(ByVal disposing As Boolean)
         If Not _disposed Then
             Try
+                If _dataObjectHelper IsNot Nothing Then
+                    _dataObjectHelper.CloseDown()
+                    If System.Runtime.InteropServices.Marshal.IsComObject(_dataObjectHelper) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(_dataObjectHelper)
+                    _dataObjectHelper = Nothing
+                End If
                 If _dbStreams IsNot Nothing Then
                     _dbStreams.CloseDown()
                     System.Runtime.InteropServices.Marshal.ReleaseComObject(_dbStreams)

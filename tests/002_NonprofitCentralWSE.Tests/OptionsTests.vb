@@ -72,6 +72,28 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub W2_2_ThePasswordIsStoredEncryptedAndShownAgainWhenTheOptionsReopen()
+        _npc.SaveOptions("User1", "npc-unpaid", "unpaid-pw")
+        Dim saved As Boolean = Host.Run("User1", 0, True,
+            Sub(f)
+                Member(f, "txtUser").Text = "npc-paid"
+                Member(f, "txtPwd").Text = "paid-pw"
+                Raise(f, "lblOK_Click", EventArgs.Empty)
+            End Sub)
+        Assert.True(saved)
+        Assert.Contains("<UserName>npc-paid</UserName>", _npc.Options(2))
+        Assert.DoesNotContain("paid-pw", _npc.Options(2))
+
+        Dim shown As String = Nothing
+        Host.Run("User1", 0, True,
+            Sub(f)
+                shown = Member(f, "txtPwd").Text
+                Raise(f, "lblCancel_Click", EventArgs.Empty)
+            End Sub)
+        Assert.Equal("paid-pw", shown)
+    End Sub
+
+    <Fact>
     Public Sub TheServiceRefusesUnknownAndUnpaidAccounts_OptionsStayUnsavedAndTheViewerSaysSo()
         _npc.SaveOptions("Supervisor", "npc-unpaid", "unpaid-pw")
         Dim viewerMessage As String = Nothing
