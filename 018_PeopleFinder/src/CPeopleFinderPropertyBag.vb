@@ -7,15 +7,19 @@ Imports Eltelix.PIA.RE7.REAPI
 
 <System.CLSCompliant(False)> _
 Public Class CPeopleFinderPropertyBag
-    Implements IDisposable
+    Implements IDisposable, IBBDataSecurity
 
+    Private Const PASSWORD_FIELD As Integer = 1
     Private Const RE_DB_STREAM_BASE As String = "\Eltelix\System\PeopleFinder\"
     Dim msThisStreamName As String = ""
     Dim moSC As IBBSessionContext
     Dim moStreams As CDBTextStreams
-    'Property Bag Items; public so serializer stuff works.
+    Dim moDOH As IBBDataObjectHelper
+    'Property Bag Items; public so serializer stuff works. Only EncryptedPassword (the password in the
+    'host's data object helper's form) is stored; the plain Password of a bag saved before is still read.
     Public UserName As String
     Public Password As String
+    Public EncryptedPassword As String
 
     Public Sub New()
         Call setDefaultProps()
@@ -27,6 +31,8 @@ Public Class CPeopleFinderPropertyBag
         msThisStreamName = RE_DB_STREAM_BASE & "_" & moSC.CurrentUserID
         moStreams = ModHelper.safeCOMNew(moSC, "REAPI7.CDBTextStreams")
         moStreams.Init(moSC)
+        moDOH = ModHelper.safeCOMNew(moSC, "RELibB7.CDataObjectHelper")
+        moDOH.Init(moSC, False)
 
         readStream()
     End Sub
@@ -36,6 +42,7 @@ Public Class CPeopleFinderPropertyBag
         Dim sXML As String
 
         Try
+            EncryptedPassword = moDOH.EncryptDataSecurityField(Me, PASSWORD_FIELD, Password)
             sXML = ToXML()
 
             oStream = moStreams.OpenStream(msThisStreamName)
@@ -80,7 +87,7 @@ Public Class CPeopleFinderPropertyBag
                 oXmlReader = System.Xml.XmlReader.Create(sReader, New System.Xml.XmlReaderSettings With {.DtdProcessing = System.Xml.DtdProcessing.Prohibit, .XmlResolver = Nothing})
                 oCPeopleFinderPropertyBag = CType(xmlser.Deserialize(oXmlReader), CPeopleFinderPropertyBag)
                 UserName = oCPeopleFinderPropertyBag.UserName
-                Password = oCPeopleFinderPropertyBag.Password
+                Password = If(Len(oCPeopleFinderPropertyBag.EncryptedPassword) = 0, oCPeopleFinderPropertyBag.Password, moDOH.FormatDataSecurityField(Me, PASSWORD_FIELD, oCPeopleFinderPropertyBag.EncryptedPassword, False, False))
             End If
 
         Catch ex As Exception
@@ -102,6 +109,10 @@ Public Class CPeopleFinderPropertyBag
             If System.Runtime.InteropServices.Marshal.IsComObject(moStreams) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(moStreams)
             moStreams = Nothing
         End If
+        If Not moDOH Is Nothing Then
+            If System.Runtime.InteropServices.Marshal.IsComObject(moDOH) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(moDOH)
+            moDOH = Nothing
+        End If
     End Sub
 
     Public Function ToXML() As String
@@ -121,5 +132,47 @@ Public Class CPeopleFinderPropertyBag
         UserName = ""
         Password = ""
     End Sub
+
+    Public Function ShouldSerializePassword() As Boolean
+        Return False
+    End Function
+
+    Private ReadOnly Property EncryptionMethod(ByVal lFieldConstant As Integer) As EBBEncryptionMethods Implements IBBDataSecurity.EncryptionMethod
+        Get
+            ' The password takes the method that 030's bag gives the password it reads back for its
+            ' login, and the helper gives it back in the same way.
+            Return EBBEncryptionMethods.EBBEncryptionMethodNSDHash
+        End Get
+    End Property
+
+    Private ReadOnly Property MaskCharacter(ByVal lFieldConstant As Integer) As String Implements IBBDataSecurity.MaskCharacter
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Private ReadOnly Property MaskExpression(ByVal lFieldConstant As Integer) As String Implements IBBDataSecurity.MaskExpression
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Private ReadOnly Property MaskField(ByVal lFieldConstant As Integer) As Boolean Implements IBBDataSecurity.MaskField
+        Get
+            Return False
+        End Get
+    End Property
+
+    Private ReadOnly Property UnmaskedCharacterCount(ByVal lFieldConstant As Integer) As Integer Implements IBBDataSecurity.UnmaskedCharacterCount
+        Get
+            Return 0
+        End Get
+    End Property
+
+    Private ReadOnly Property UnmaskedCharacterPosition(ByVal lFieldConstant As Integer) As EBBUnmaskedCharacterPosition Implements IBBDataSecurity.UnmaskedCharacterPosition
+        Get
+            Return EBBUnmaskedCharacterPosition.EBBUnmaskedCharacterPositionLeft
+        End Get
+    End Property
 
 End Class

@@ -194,6 +194,29 @@ Public Class PhoneFinderTests
     End Sub
 
     <Fact>
+    Public Sub Options_store_the_password_encrypted_in_the_users_stream()
+        _f.ServiceHolds(Data(PaidAccount))
+        _f.UserAccount("", "")
+        Dim driver As New FormDriver()
+        driver.Then("frmOptions", Sub(f)
+                                       FormDriver.Field(Of TextBox)(f, "txtUser").Text = "acme"
+                                       FormDriver.Field(Of TextBox)(f, "txtPwd").Text = "pw1"
+                                       FormDriver.Click(f, "lblOK")
+                                   End Sub)
+        Dim saved As Boolean = driver.Run(Function(hwnd)
+                                              Dim sc = _f.OpenSession()
+                                              Dim r As Boolean = New PhoneFinderWSE.CService().InvokeConfiguration(hwnd, sc)
+                                              sc.CloseDown()
+                                              Return r
+                                          End Function)
+
+        Assert.True(saved, String.Join(" | ", driver.Messages))
+        Dim stored As String = CStr(_f.Scalar("select b.TXT from dbo.TXTSTREAM s join dbo.TXTBLOCK b on b.TXTSTREAMID = s.ID where s.NAME = @p0", "\Eltelix\System\PhoneFinder\_1"))
+        Assert.Contains("<UserName>acme</UserName>", stored)
+        Assert.DoesNotContain("pw1", stored)
+    End Sub
+
+    <Fact>
     Public Sub Usage_shows_the_accounts_searches_and_what_is_left()
         _f.ServiceHolds(Data("<account name='acme' password='pw1' serial='WRE11111' validFrom='2026-01-01' validTo='2099-12-31' searches='7'/>"))
         _f.UserAccount("acme", "pw1")

@@ -152,6 +152,29 @@ Public Class PeopleFinderTests
     End Sub
 
     <Fact>
+    Public Sub Options_store_the_password_encrypted_in_the_users_stream()
+        _f.ServiceHolds(Data(PaidAccount, ""))
+        _f.UserAccount("", "")
+        Dim driver As New FormDriver()
+        driver.Then("frmOptions", Sub(f)
+                                       FormDriver.Field(Of TextBox)(f, "txtUser").Text = "acme"
+                                       FormDriver.Field(Of TextBox)(f, "txtPwd").Text = "pw1"
+                                       FormDriver.Click(f, "lblOK")
+                                   End Sub)
+        Dim saved As Boolean = driver.Run(Function(hwnd)
+                                              Dim sc = _f.OpenSession()
+                                              Dim r As Boolean = New PeopleFinder.CService().InvokeConfiguration(hwnd, sc)
+                                              sc.CloseDown()
+                                              Return r
+                                          End Function)
+
+        Assert.True(saved, String.Join(" | ", driver.Messages))
+        Dim stored As String = CStr(_f.Scalar("select b.TXT from dbo.TXTSTREAM s join dbo.TXTBLOCK b on b.TXTSTREAMID = s.ID where s.NAME = @p0", "\Eltelix\System\PeopleFinder\_1"))
+        Assert.Contains("<UserName>acme</UserName>", stored)
+        Assert.DoesNotContain("pw1", stored)
+    End Sub
+
+    <Fact>
     Public Sub Usage_shows_the_accounts_searches_and_what_is_left()
         _f.ServiceHolds(Data(PaidAccount, People("Whitfield")))
         _f.UserAccount("acme", "pw1")
