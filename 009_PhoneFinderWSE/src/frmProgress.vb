@@ -72,7 +72,8 @@ Friend Class frmProgress
         End If
 
         'This block of code only hits when the form is naturally closed, not when it is cancelled
-        mworker.Dispose()
+        ' The worker is made only once the blank page has loaded; a close before that has none.
+        If Not mworker Is Nothing Then mworker.Dispose()
         mworker = Nothing
 
         MyBase.OnClosing(e)

@@ -71,7 +71,8 @@ Friend Class frmProgress
             m_bCanceled = True
             mworker.CancelAsync()
         End If
-        mworker.Dispose()
+        ' The worker is made only once the blank page has loaded; a close before that has none.
+        If Not mworker Is Nothing Then mworker.Dispose()
         mworker = Nothing
         MyBase.OnClosing(e)
     End Sub

@@ -134,6 +134,24 @@ Public Class PhoneFinderTests
     End Sub
 
     <Fact>
+    Public Sub Escape_on_the_progress_window_as_it_opens_cancels_the_search()
+        Dim id As Integer = _f.AddConstituent("Ann", "Whitfield", "12 Elm Street", "Columbia", "SC", "29201")
+        _f.ServiceHolds(Data(PaidAccount))
+        _f.UserAccount("acme", "pw1")
+        Dim driver As New FormDriver()
+        ' Escape (the form's cancel button) reaches the progress window as it opens, before its page
+        ' has loaded and its search has started.
+        driver.Then("frmInputForm", Sub(f)
+                                         f.BeginInvoke(New MethodInvoker(Sub() FormDriver.Click(Application.OpenForms.Cast(Of Form)().Last(), "Button1")))
+                                         FormDriver.Click(f, "cmdSearch")
+                                     End Sub)
+        Invoke(driver, id)
+
+        Assert.Equal(0, driver.StepsLeft)
+        Assert.Empty(driver.Messages)
+    End Sub
+
+    <Fact>
     Public Sub A_record_without_an_address_is_asked_for_one_and_the_form_offered_again()
         Dim id As Integer = _f.AddConstituent("Ann", "Whitfield", "12 Elm Street", "Columbia", "SC", "29201")
         _f.Scalar("delete from dbo.CONSTIT_ADDRESS where CONSTIT_ID = @p0", id)

@@ -111,6 +111,24 @@ Public Class PeopleFinderTests
     End Sub
 
     <Fact>
+    Public Sub Escape_on_the_progress_window_as_it_opens_cancels_the_search()
+        Dim id As Integer = _f.AddConstituent("Ann", "Whitfield", "12 Elm Street", "Columbia", "SC", "29201")
+        _f.ServiceHolds(Data(PaidAccount, People("Whitfield")))
+        _f.UserAccount("acme", "pw1")
+        Dim driver As New FormDriver()
+        ' Escape (the form's cancel button) reaches the progress window as it opens, before its page
+        ' has loaded and its search has started.
+        driver.Then("frmInputInfoForm", Sub(f)
+                                             f.BeginInvoke(New MethodInvoker(Sub() FormDriver.Click(Application.OpenForms.Cast(Of Form)().Last(), "Button1")))
+                                             FormDriver.Click(f, "cmdSearch")
+                                         End Sub)
+        Invoke(driver, id)
+
+        Assert.Equal(0, driver.StepsLeft)
+        Assert.Empty(driver.Messages)
+    End Sub
+
+    <Fact>
     Public Sub An_account_without_searches_left_is_refused_before_the_form_opens()
         Dim id As Integer = _f.AddConstituent("Ann", "Whitfield", "12 Elm Street", "Columbia", "SC", "29201")
         _f.ServiceHolds(Data("<account name='acme' password='pw1' serial='WRE11111' validFrom='2026-01-01' validTo='2099-12-31' searches='0'/>", People("Whitfield")))
