@@ -279,7 +279,7 @@ Friend Class frmInputForm
     End Sub
     ''' <summary>
     ''' Refreshes the shown address and the ms fields used by validation and the request. With no
-    ''' selection the ID stays 0.
+    ''' selection the shown address is cleared and nothing is looked up.
     ''' </summary>
     Private Sub cboAddressType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboAddressType.SelectedIndexChanged
 
@@ -294,6 +294,9 @@ Friend Class frmInputForm
             If .SelectedIndex > -1 Then
                 'Retrieving the selected Item's value memeber that is the Address ID
                 lAddressID = CInt(.SelectedValue)
+            Else
+                ' No selection (a record without addresses): no address to look up.
+                Exit Sub
             End If
         End With
 

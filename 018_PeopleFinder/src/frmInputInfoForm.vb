@@ -299,9 +299,12 @@ Friend Class frmInputInfoForm
       txtAddress.Text = ""
 
       With cboAddressType
-         ' With no selection iAID stays 0, and the lookup below uses the key "0".
+         ' With no selection (a record without addresses) there is no address to look up, so the
+         ' address fields stay empty.
          If .SelectedIndex > -1 Then
             iAID = .SelectedValue
+         Else
+            Exit Sub
          End If
       End With
 
