@@ -576,9 +576,9 @@ Friend NotInheritable Class UserSecurity
 			comm.Parameters.AddWithValue("@TYPE", type)
 			comm.Parameters.AddWithValue("@SETTINGID", settingId)
 			Dim obj = comm.ExecuteScalar()
-			' No matching row returns the default. Callers pass AllRights for general settings
-			' and 0 for action types.
-			If obj Is Nothing Then Return defaultValue
+			' No matching row, or a NULL value, returns the default. Callers pass AllRights for general
+			' settings and 0 for action types.
+			If obj Is Nothing OrElse IsDBNull(obj) Then Return defaultValue
 			Return Convert.ToInt32(obj)
 		End Using
 	End Function

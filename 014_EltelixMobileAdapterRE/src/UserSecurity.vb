@@ -444,7 +444,7 @@ Friend NotInheritable Class UserSecurity
 
     ''' <summary>
     ''' Returns the stored RIGHTS value for one group, type and setting, or defaultValue when no
-    ''' row matches. Runs on the caller's connection.
+    ''' row matches or RIGHTS is NULL. Runs on the caller's connection.
     ''' </summary>
     Private Function GetSecuritySettingForGroup(ByVal conn As SqlConnection, ByVal groupId As Integer, ByVal type As Integer, ByVal settingId As Integer, ByVal defaultValue As Integer) As Integer
         Using command As SqlCommand = conn.CreateCommand()
@@ -454,7 +454,7 @@ Friend NotInheritable Class UserSecurity
             command.Parameters.AddWithValue("@TYPE", type)
             command.Parameters.AddWithValue("@SETTINGID", settingId)
             Dim obj As Object = command.ExecuteScalar()
-            If obj Is Nothing Then
+            If obj Is Nothing OrElse IsDBNull(obj) Then
                 Return defaultValue
             End If
             Return Convert.ToInt32(obj)

@@ -350,6 +350,20 @@ Public Class RPEventsMobileTests
     End Sub
 
     <Fact>
+    Public Sub RE21_IndividualsList_AGroupWithTheAddressRightUnsetGetsTheDefault()
+        Dim id As Integer = AddIndividual("Leopold", "Quenby", Nothing, "9 Mill St", "Aiken")
+        Dim group = _host.Scalar("insert into dbo.SECURITYGROUP (NAME, Date_Last_Changed) values ('Addresses unset', getdate()); select SCOPE_IDENTITY()")
+        Dim user = _host.Scalar("insert into dbo.USERS (NAME, PASSWORD, HASSUPERVISORRIGHTS) values ('Unset19', 'unset19', 0); select SCOPE_IDENTITY()")
+        _host.Scalar("insert into dbo.SECURITYUSER (SECURITYGROUP_ID, USERS_ID) values (@p0, @p1)", group, user)
+        _host.Scalar("insert into dbo.SECURITYSECTOR (SECURITYGROUP_ID, TYPE, SETTING_ID, RIGHTS) values (@p0, 1, 32, NULL)", group)   ' constituent addresses: unset
+        Dim creds = _host.Creds(password:="unset19", deviceId:="phone-19-unset")
+        creds("user") = "Unset19"
+        Dim list As JObject = _host.Post("EltelixMobileService/GetIndividuals?name=Quenby&queryId=0&favoritesOnly=false&limit=10", creds)
+        Assert.True(Code(list) = 1, list.ToString())
+        Assert.Contains("9 Mill St", CStr(Assert.Single(list("individuals"))("address")))
+    End Sub
+
+    <Fact>
     Public Sub RE22_GivingSummary_RecentGifts_YearToDate()
         Dim id As Integer = AddIndividual("Perpetua", "Quillfeather", Nothing, "1 Bay St", "Sumter")
         Dim thisYear As New DateTime(DateTime.Today.Year, 1, 2)
