@@ -1046,7 +1046,7 @@ Friend Class ConstituentRequest
           End If
         End If
 
-        notePad.Fields(BBInterfaces.ENotepadFields.bbnFLD_TITLE) = note.Note
+        notePad.Fields(BBInterfaces.ENotepadFields.bbnFLD_TITLE) = note.Title
         notePad.Fields(BBInterfaces.ENotepadFields.bbnFLD_BODY) = note.Note
         ' Stored as eight digits, year then month then day, with no separators.
         notePad.Fields(BBInterfaces.ENotepadFields.bbnFLD_DATE) = note.Date.ToString("yyyyMMdd")

@@ -190,7 +190,7 @@ Public Class RPEventsMobileTests
             Dim notes As JObject = _host.Post(service & "/GetConstituentNotes?constituentId=" & id & "&favoritesOnly=false&limit=10", _host.Creds())
             Assert.Equal(1, Code(notes))
             Dim note As JToken = Assert.Single(notes("notes"))
-            Assert.Equal({"Prefers jazz", "User1", "Hortensia Blackwood"}, {CStr(note("description")), CStr(note("author")), CStr(note("name"))})
+            Assert.Equal({"Gala", "Prefers jazz", "User1", "Hortensia Blackwood"}, {CStr(note("title")), CStr(note("description")), CStr(note("author")), CStr(note("name"))})
             Assert.Equal(New DateTime(2026, 11, 30), CDate(note("date")).Date)
         Next
         ' The note is edited by the import ID it was given.
