@@ -326,12 +326,13 @@ Partial Friend Class frmSearchResultsForm
                             ElseIf sDateParts.Length = 2 Then                 'catches bad input data
                                 'both 0
 
-                                If Val(sDateParts(0)) = 0 And Val(sDateParts(1)) = 0 Then saDt(iCtr) = ""
+                                If Val(sDateParts(0)) = 0 And Val(sDateParts(1)) = 0 Then
+                                    saDt(iCtr) = ""
 
                                 ' A zero month becomes January, so "0/2005" gives "01/2005". A
                                 ' zero year takes the current year, so "7/0" gives "7/" plus this
                                 ' year.
-                                If Val(sDateParts(0)) = 0 And Val(sDateParts(1)) > 0 Then 'month is 0
+                                ElseIf Val(sDateParts(0)) = 0 And Val(sDateParts(1)) > 0 Then 'month is 0
                                     'set to the first month of the year
                                     saDt(iCtr) = "01/" & sDateParts(1)
                                 Else
@@ -339,7 +340,8 @@ Partial Friend Class frmSearchResultsForm
                                     If Val(sDateParts(1)) = 0 Then
                                         saDt(iCtr) = sDateParts(0) & "/" & DateTime.Today.Year
                                     Else
-                                        'incomplete data?? hoping no one does - this shouldn't be possible.
+                                        ' A month and a year, such as "7/2005", are stored unchanged.
+                                        saDt(iCtr) = sDate
                                     End If
                                 End If
 

@@ -21,7 +21,7 @@ Public Class PeopleFinderTests
     ''' <summary>Two people of the constituent's last name, one at the record's address.</summary>
     Private Function People(ByVal last As String) As String
         Return "<person first='Ann' middle='M' last='" & last & "' ssn='' dob=''>" &
-               "<address street='12 Elm Street' city='Columbia' state='SC' zip='29201' dated='06/01/2001-'/>" &
+               "<address street='12 Elm Street' city='Columbia' state='SC' zip='29201' dated='06/2001-'/>" &
                "<address street='400 King Street' city='Charleston' state='SC' zip='29401' dated='01/01/1995-05/31/2001'/></person>" &
                "<person first='Bob' last='" & last & "'><address street='9 Palm Drive' city='Savannah' state='GA' zip='31401'/></person>" &
                "<person first='Ann' last='Other'><address street='1 Bay Road' city='Columbia' state='SC' zip='29201'/></person>"
