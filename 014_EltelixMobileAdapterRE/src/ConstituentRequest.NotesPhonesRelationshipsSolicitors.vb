@@ -366,11 +366,11 @@ Partial Friend NotInheritable Class ConstituentRequest
           If _byConstituentId Then
             _cmd.Parameters.AddWithValue(ConstituentIdSqlParameter, constituentId)
           End If
-          ' Indexes follow the add order above: 0 is SOLCTR_ID and 3 is CLASS_DSCRPTN. Column 1
-          ' is selected but not read here.
+          ' Indexes follow the add order above: 0 is SOLCTR_ID, 1 is SOLCTR_NAME and 3 is
+          ' CLASS_DSCRPTN. Column 2 is selected but not read here.
           PopulateListFromSql(_conn, _cmd, results, limit, Function(reader As SqlDataReader) New Solicitor() With _
                                                           {.ConstituentID = ConvertDatabaseValue(Of Integer?)(reader.GetValue(0)),
-                                                           .Name = ConvertDatabaseValue(Of String)(reader.GetValue(2)),
+                                                           .Name = ConvertDatabaseValue(Of String)(reader.GetValue(1)),
                                                            .Type = ConvertDatabaseValue(Of String)(reader.GetValue(3))
                                                           })
 
