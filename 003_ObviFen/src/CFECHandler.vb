@@ -185,7 +185,7 @@ Class CFECHandler
         Dim otable As DataTable = moDS.Tables("FEC")
         Dim retIdx As Integer = 0
         For Each orow As DataRow In otable.Rows
-            If orow.IsNull("FullHash") = False AndAlso matchCodeValid(CType(orow("MC"), String), lFilter) Then
+            If orow.IsNull("FullHash") = False AndAlso matchCodeValid(CType(orow("MC") & "", String), lFilter) Then
                 'check if it already exists as another gift
                 Dim iOtherGiftId As Integer
                 If Utils.REOtherGiftRecordExists(moRec, orow("FullHash") & "", iOtherGiftId) = True Then

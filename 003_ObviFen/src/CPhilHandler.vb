@@ -206,7 +206,7 @@ Friend Class CPhilHandler
             If dr.IsNull("FullHash") = False Then
                 ' Perform Re-Duplicate Check
 				If Not Utils.REOtherGiftRecordExists(moRec, CStr(dr.Item("FullHash") & ""), iREIndex) Then
-					If Utils.matchCodeValid(CStr(dr.Item("MC")), lFilter) Then
+					If Utils.matchCodeValid(CStr(dr.Item("MC") & ""), lFilter) Then
 						If copyOtherGiftToRE(CStr(dr.Item("FullHash"))) Then iCount = iCount + 1
 					End If
 				End If
