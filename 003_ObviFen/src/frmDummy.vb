@@ -94,7 +94,7 @@ Friend Class frmDummy
       lAddrID = getSafeAttr(oSrc, "AID", gsaTypeConvs.gsa_Numeric)
       For Each oAddr In moRec.Addresses
         If oAddr(ECONSTIT_ADDRESSFields.ADDRESS_ID) = lAddrID Then
-          moAddr = oAddr
+          getAddressFromConstit(oAddr)
           mapIt()
           Exit For
         End If
