@@ -138,9 +138,10 @@ Friend Class frmDummy
       miZoom = 8
     End If
 
-    ' For example, "1 Main St", "Springfield", "IL", "62701" in map view gives q=1 Main
-    ' St%20Springfield,%20 IL%2062701&z=8. Satellite view adds &t=k.
-    msUrl = "http://maps.google.com/maps?q=" & msAddr1 & "%20" & msCity & ",%20 " & msState & "%20" & msZip & "&z=" & miZoom & sView
+    ' For example, "1 Main St", "Springfield", "IL", "62701" in map view gives
+    ' q=1+Main+St%20Springfield,%20 IL%2062701&z=8. Satellite view adds &t=k. Each part is URL-encoded,
+    ' so an "&", "#" or "+" in it stays text.
+    msUrl = "http://maps.google.com/maps?q=" & System.Web.HttpUtility.UrlEncode(msAddr1) & "%20" & System.Web.HttpUtility.UrlEncode(msCity) & ",%20 " & System.Web.HttpUtility.UrlEncode(msState) & "%20" & System.Web.HttpUtility.UrlEncode(msZip) & "&z=" & miZoom & sView
 
     lTop = AxWebBrowser1.Top
     ' The browser is kept off screen while loading so the page is not seen before its elements are
