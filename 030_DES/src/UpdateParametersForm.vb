@@ -245,8 +245,14 @@ Partial Friend Class UpdateParametersForm
         If _saveImportFileTo.Length > 0 Then
             'Must NOT have parameters in the file name...
             If _saveImportFileTo.IndexOf("/") < 0 Then
-                Dim fi As New System.IO.FileInfo(_saveImportFileTo)
-                If fi.Directory Is Nothing OrElse fi.Directory.Exists Then
+                Dim fi As System.IO.FileInfo = Nothing
+                ' A path that can't name a file, as with a character not allowed in paths or a
+                ' misplaced colon, leaves fi Nothing and is rejected.
+                Try
+                    fi = New System.IO.FileInfo(_saveImportFileTo)
+                Catch ex As Exception
+                End Try
+                If fi IsNot Nothing AndAlso (fi.Directory Is Nothing OrElse fi.Directory.Exists) Then
                     LocationIsValid = True
                     'If a folder was provided, check to see if it is accessible.
                     If fi.Attributes > -1 Then
