@@ -513,7 +513,7 @@ Namespace LO
 
         Private Sub UpdateEmploymentFields()
             ' bizOrg is Nothing when the constituent has no primary business.
-            ' UpdateOrganizationRecord then creates one.
+            ' UpdateOrganizationRecord then creates one, if the transaction names a business.
             Dim bizOrg As COrganization2 = PrimaryBusiness 'Will initialize the business if applicable
 
             If Transaction.DeletePrimaryBusiness Then
@@ -523,7 +523,7 @@ Namespace LO
                     bizOrg.OverrideMembershipCheck = True
                     bizOrg.Delete(True)
                 End If
-            Else
+            ElseIf bizOrg IsNot Nothing OrElse Not String.IsNullOrEmpty(Transaction.Data.Primary_Business_information.Org_Name) Then
                 UpdateOrganizationRecord(bizOrg)
 
                 Dim dataObject As IBBDataObject = bizOrg
