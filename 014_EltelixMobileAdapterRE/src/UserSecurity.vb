@@ -87,8 +87,8 @@ Friend NotInheritable Class UserSecurity
     ''' Group ids the user belongs to, loaded once. The count is checked again after taking the
     ''' semaphore so that a thread that waited does not query the groups again. The list is
     ''' filled apart and stored whole, so a thread past the first check never reads a list that
-    ''' is still being filled. An empty list
-    ''' counts as not loaded, so a user in no group runs the query on every call.
+    ''' is still being filled. An empty list counts as not loaded, so a user in no group runs the
+    ''' query on every call.
     ''' </summary>
     Private ReadOnly Property SecurityGroups(ByVal context As REContext) As List(Of Integer)
         Get
